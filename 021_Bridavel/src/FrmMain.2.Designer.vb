@@ -1,0 +1,50 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem_1_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_1_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_1_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_1_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_1_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_1_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_1_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_1_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_2_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_2_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_2_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_3_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_4_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_4_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_2_13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_2_15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_2_17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_1_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_3_1_6 As System.Windows.Forms.ToolStripMenuItem
+End Class

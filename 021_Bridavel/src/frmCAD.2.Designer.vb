@@ -1,0 +1,61 @@
+Partial Class frmCAD
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents Model1 As devDept.Eyeshot.Control.Design
+    Friend WithEvents movebutton As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Make3D As System.Windows.Forms.Button
+    Friend WithEvents Fillet_button As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents OpenButton As System.Windows.Forms.Button
+    Friend WithEvents SaveButton As System.Windows.Forms.Button
+    Friend WithEvents Z_value As System.Windows.Forms.TextBox
+    Friend WithEvents Fillet_value As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Return_button As System.Windows.Forms.Button
+    Friend WithEvents Foward_button As System.Windows.Forms.Button
+    Friend WithEvents split As System.Windows.Forms.Button
+    Friend WithEvents snapflg As System.Windows.Forms.CheckBox
+    Friend WithEvents selectBox As System.Windows.Forms.ToolStrip
+    Friend WithEvents tbLinechk As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbSquare As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbCircle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbMove As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents tbPickbox As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents tbPointChk As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents SnapDiv As System.Windows.Forms.TextBox
+    Friend WithEvents tbRot As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Rotbutton As Button
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents DX_TXT As TextBox
+    Friend WithEvents DRX As TextBox
+    Friend WithEvents AutoPoint As Button
+    Friend WithEvents UnionButton As Button
+    Friend WithEvents IntersectionButton As Button
+    Friend WithEvents DifButton As Button
+    Friend WithEvents RevolveButton As Button
+    Friend WithEvents ChamferButton As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents ImportButton As Button
+    Friend WithEvents Exbutton As Button
+    Friend WithEvents alpha_check As CheckBox
+    Friend WithEvents DZ_TXT As TextBox
+    Friend WithEvents DY_TXT As TextBox
+    Friend WithEvents DRZ As TextBox
+    Friend WithEvents DRY As TextBox
+    Friend WithEvents RegenPara As TextBox
+    Friend WithEvents RegenButton As Button
+    Friend WithEvents ChgColor As Button
+    Friend WithEvents CalcVolumeButton As Button
+    Friend WithEvents Gridchk As CheckBox
+End Class

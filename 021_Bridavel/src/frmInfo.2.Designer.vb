@@ -1,0 +1,56 @@
+Partial Class frmInfo
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _txtDev_3 As System.Windows.Forms.TextBox
+    Public WithEvents _txtDev_4 As System.Windows.Forms.TextBox
+    Public WithEvents _lblDev_14 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_13 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_12 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_11 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_10 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_9 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_8 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_7 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_6 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_5 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_0 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_1 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_2 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_3 As System.Windows.Forms.Label
+    Public WithEvents _lblDev_4 As System.Windows.Forms.Label
+    Public WithEvents _fraInfo_5 As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_4 As System.Windows.Forms.GroupBox
+    Public WithEvents _txtSngl_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtSngl_0 As System.Windows.Forms.TextBox
+    Public WithEvents _lblSngl_0 As System.Windows.Forms.Label
+    Public WithEvents _lblSngl_1 As System.Windows.Forms.Label
+    Public WithEvents _fraInfo_10 As System.Windows.Forms.GroupBox
+    Public WithEvents _optSpeed2_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _optSpeed2_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optSpeed2_2 As System.Windows.Forms.RadioButton
+    Public WithEvents fraSpeed2 As System.Windows.Forms.GroupBox
+    Public WithEvents _txtCrdnt_6 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_7 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_8 As System.Windows.Forms.TextBox
+    Public WithEvents _optRCrdnt_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optRCrdnt_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _txtCrdnt_4 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_0 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_3 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCrdnt_5 As System.Windows.Forms.TextBox
+    Public WithEvents _lblCrdnt_6 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_7 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_8 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_0 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_1 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_2 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_3 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_4 As System.Windows.Forms.Label
+    Public WithEvents _lblCrdnt_5 As System.Windows.Forms.Label
+    Public WithEvents _fraInfo_8 As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_2 As System.Windows.Forms.GroupBox
+    Public WithEvents _optRobot_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optRobot_0 As System.Windows.Forms.RadioButton
+End Class

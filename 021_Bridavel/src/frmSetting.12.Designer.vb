@@ -1,0 +1,50 @@
+Partial Class frmSetting
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _lblBit2_21 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_20 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_19 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_18 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_17 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_16 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_15 As System.Windows.Forms.Label
+    Public WithEvents _lblBitId2_0 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_0 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_1 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_2 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_3 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_4 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_5 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_6 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_7 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_8 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_9 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_10 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_11 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_12 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_13 As System.Windows.Forms.Label
+    Public WithEvents _lblBit2_14 As System.Windows.Forms.Label
+    Public WithEvents _cmdInit2_6 As System.Windows.Forms.Button
+    Public WithEvents _fraLmt_3 As System.Windows.Forms.GroupBox
+    Friend WithEvents _chkLmt_11 As System.Windows.Forms.CheckBox
+    Friend WithEvents _chkLmt_10 As System.Windows.Forms.CheckBox
+    Friend WithEvents _chkLmt_9 As System.Windows.Forms.CheckBox
+    Public WithEvents _txtLmt_18 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_19 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_20 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_21 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_22 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_23 As System.Windows.Forms.TextBox
+    Public WithEvents _lblLmt_18 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_19 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_20 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_21 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_22 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_23 As System.Windows.Forms.Label
+    Public WithEvents _fraLmt_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents _chkLmt_8 As System.Windows.Forms.CheckBox
+    Friend WithEvents _chkLmt_7 As System.Windows.Forms.CheckBox
+    Friend WithEvents _chkLmt_6 As System.Windows.Forms.CheckBox
+    Public WithEvents _txtLmt_17 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_16 As System.Windows.Forms.TextBox
+End Class

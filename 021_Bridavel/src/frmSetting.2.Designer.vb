@@ -1,0 +1,52 @@
+Partial Class frmSetting
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _lblBit_26 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_25 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_24 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_23 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_22 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_21 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_20 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_19 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_18 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_17 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_16 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_15 As System.Windows.Forms.Label
+    Public WithEvents _lblBitId_0 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_0 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_1 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_2 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_3 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_4 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_5 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_6 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_7 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_8 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_9 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_10 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_11 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_12 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_13 As System.Windows.Forms.Label
+    Public WithEvents _lblBit_14 As System.Windows.Forms.Label
+    Public WithEvents fraBit As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdInit_6 As System.Windows.Forms.Button
+    Public WithEvents _fraTab_5 As System.Windows.Forms.GroupBox
+    Public WithEvents _txtLmt_6 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_7 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_8 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_9 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_10 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_11 As System.Windows.Forms.TextBox
+    Public WithEvents _lblLmt_6 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_7 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_8 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_9 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_10 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_11 As System.Windows.Forms.Label
+    Public WithEvents _fraLmt_1 As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdInit_3 As System.Windows.Forms.Button
+    Public WithEvents _txtLmt_5 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_4 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_3 As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,62 @@
+Partial Class frmSetting
+    Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナで生成されたコード "
+    Public WithEvents _txtLmt_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtLmt_0 As System.Windows.Forms.TextBox
+    Public WithEvents _lblLmt_5 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_4 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_3 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_2 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_1 As System.Windows.Forms.Label
+    Public WithEvents _lblLmt_0 As System.Windows.Forms.Label
+    Public WithEvents _fraLmt_0 As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_2 As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdInit_5 As System.Windows.Forms.Button
+    Public WithEvents chkLight As System.Windows.Forms.CheckBox
+    Public WithEvents fraLight As System.Windows.Forms.GroupBox
+    Public WithEvents chkSrch As System.Windows.Forms.CheckBox
+    Public WithEvents lblSrch As System.Windows.Forms.Label
+    Public WithEvents fraSrch As System.Windows.Forms.GroupBox
+    Public WithEvents _lblOpe_0 As System.Windows.Forms.Label
+    Public WithEvents _lblOpe_1 As System.Windows.Forms.Label
+    Public WithEvents _lblOpe_2 As System.Windows.Forms.Label
+    Public WithEvents _lblOpe_3 As System.Windows.Forms.Label
+    Public WithEvents _lblOpe_4 As System.Windows.Forms.Label
+    Public WithEvents _lblOpe_5 As System.Windows.Forms.Label
+    Public WithEvents lblQuick As System.Windows.Forms.Label
+    Public WithEvents lblSlow As System.Windows.Forms.Label
+    Public WithEvents fraOpe As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_4 As System.Windows.Forms.GroupBox
+    Public WithEvents _chkGrid_5 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkGrid_4 As System.Windows.Forms.CheckBox
+    Public WithEvents _cmdColor_1 As System.Windows.Forms.Button
+    Public WithEvents _cmdColor_2 As System.Windows.Forms.Button
+    Public WithEvents _chkGrid_2 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkGrid_1 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkGrid_0 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkGrid_3 As System.Windows.Forms.CheckBox
+    Public WithEvents lblInt As System.Windows.Forms.Label
+    Public WithEvents _lblColor_1 As System.Windows.Forms.Label
+    Public WithEvents _lblColor_2 As System.Windows.Forms.Label
+    Public WithEvents fraGrid As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdInit_2 As System.Windows.Forms.Button
+    Public WithEvents chkDispArc As System.Windows.Forms.CheckBox
+    Public WithEvents fraColor As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_1 As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdColor_9 As System.Windows.Forms.Button
+    Public WithEvents _cmdColor_10 As System.Windows.Forms.Button
+    Public WithEvents _lblTouch_0 As System.Windows.Forms.Label
+    Public WithEvents _lblColor_9 As System.Windows.Forms.Label
+    Public WithEvents _lblColor_10 As System.Windows.Forms.Label
+    Public WithEvents _lblTouch_1 As System.Windows.Forms.Label
+    Public WithEvents fraTouch As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdColor_5 As System.Windows.Forms.Button
+    Public WithEvents _lblTCP_2 As System.Windows.Forms.Label
+    Public WithEvents _lblTCP_1 As System.Windows.Forms.Label
+    Public WithEvents _lblTCP_0 As System.Windows.Forms.Label
+    Public WithEvents _lblColor_5 As System.Windows.Forms.Label
+    Public WithEvents fraTCP As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdColor_16 As System.Windows.Forms.Button
+#End Region
+End Class

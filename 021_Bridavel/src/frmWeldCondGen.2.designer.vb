@@ -1,0 +1,51 @@
+Partial Class frmWeldCondGen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolStripMenuItemFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StripMenuItemSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StripMenuItemExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemDisplay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StripMenuItemSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelFacilitiesInfomation As System.Windows.Forms.Label
+    Friend WithEvents ButtonResister As System.Windows.Forms.Button
+    Friend WithEvents LabelDrawingInformation As System.Windows.Forms.Label
+    Friend WithEvents ButtonLoad As System.Windows.Forms.Button
+    Friend WithEvents LabelWeldingInformation As System.Windows.Forms.Label
+    Friend WithEvents ButtonConditionGeneration As System.Windows.Forms.Button
+    Friend WithEvents LabelLaminatingMethod As System.Windows.Forms.Label
+    Friend WithEvents LabelGenerationConditions As System.Windows.Forms.Label
+    Friend WithEvents ButtonJobOutput As System.Windows.Forms.Button
+    Friend WithEvents LabelResisterStatus As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDownPlateThickness1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TableLayoutPanelDrawingInformation As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents NumericUpDownRootFace As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownRootGap As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownLegLength2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownLegLength1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownPlateThickness2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownGrooveLength As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownGrooveAngle As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownRootRadius As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ComboBoxJointShape As System.Windows.Forms.ComboBox
+    Friend WithEvents Bar1 As System.Windows.Forms.Label
+    Friend WithEvents Bar2 As System.Windows.Forms.Label
+    Friend WithEvents Bar3 As System.Windows.Forms.Label
+    Friend WithEvents Bar4 As System.Windows.Forms.Label
+    Friend WithEvents Bar5 As System.Windows.Forms.Label
+    Friend WithEvents Bar6 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanelWeldingInformation As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ComboBoxPowerSupply As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxWeldingPotision As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxIncreaceLegLength As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelRecommendedRange As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LabelLaminatingMethodLeft As System.Windows.Forms.Label
+    Friend WithEvents LabelLaminatingMethodMid As System.Windows.Forms.Label
+    Friend WithEvents LabelLaminatingMethodRight As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewGenerationConditions As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripMenuItemHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StripMenuItemHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StripMenuItemVersion As System.Windows.Forms.ToolStripMenuItem
+End Class

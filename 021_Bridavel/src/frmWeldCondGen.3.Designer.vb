@@ -1,0 +1,49 @@
+Partial Class frmWeldCondGen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TextBoxCommandCurrentValue As TextBox
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents LabelJointShape As Label
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents LabelRootRadius As Label
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents LabelRootFace As Label
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents LabelRootGap As Label
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents LabelGrooveLength As Label
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents LabelGrooveAngle As Label
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents LabelLegLength2 As Label
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents LabelLegLength1 As Label
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents LabelPlateThickness2 As Label
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents LabelPlateThickness1 As Label
+    Friend WithEvents Panel18 As Panel
+    Friend WithEvents LabelIncreaceLegLength As Label
+    Friend WithEvents Panel17 As Panel
+    Friend WithEvents LabelCommandCurrentValue As Label
+    Friend WithEvents Panel16 As Panel
+    Friend WithEvents LabelWeldingPosition As Label
+    Friend WithEvents Panel15 As Panel
+    Friend WithEvents LabelPowerSupply As Label
+    Friend WithEvents Panel19 As Panel
+    Friend WithEvents LabelAmpere As Label
+    Friend WithEvents PanelBack As EnhancedScrollPanel
+    Friend WithEvents PanelFront As Panel
+    Friend WithEvents ButtonPlus As Button
+    Friend WithEvents ButtonMinus As Button
+    Friend WithEvents CheckBoxHeatInputLimit As CheckBox
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents LabelJoule As Label
+    Friend WithEvents ComboBoxHeatInputLimit As ComboBox
+    Friend WithEvents Panel22 As Panel
+End Class
