@@ -1,6 +1,5 @@
 namespace Ralvero.VALVARIO.ToolConsultingPlugin
 {
-  using Common.ComponentModel;
   using KMLib;
   using KMLib.ShareConfigs;
   using ViewerPluginBase;
@@ -8,7 +7,6 @@ namespace Ralvero.VALVARIO.ToolConsultingPlugin
   using Ralvero.VALVARIO.KMLib.Controls;
   using Ralvero.Common.Data;
   using System.Drawing;
-  using Ralvero.VALVARIO.ToolConsultingPlugin.Core;
 
   /// <summary>
   /// Viewer plug-in that adds the tool-consulting menu entry and opens tool-consulting shared

@@ -1,4 +1,3 @@
-using Ralvero.Common.ConsoleX;
 using Ralvero.Common.UI;
 using Ralvero.Valvario.TORDAVEX.Properties;
 using System;

@@ -42,6 +42,9 @@ namespace Ralvero.Valvario.TORDAVEX
             // CallerMemberName fills in the calling method, so callers normally pass nothing.
             MethodName = methodName?? "";
         }
+        public WebServiceExecuteArgs(string displayName, object parameter) : this(displayName, parameter, new List<string>(), "")
+        {
+        }
         public WebServiceExecuteArgs(string displayName, object parameter,string mcId, [CallerMemberName] string methodName = "") : this(displayName, parameter, List.New(mcId), methodName)
         {
         }

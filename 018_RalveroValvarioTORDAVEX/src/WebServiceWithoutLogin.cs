@@ -3,11 +3,8 @@ using System.Collections.Generic;
 
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Data.Media;
 using Ralvero.Valvario.TORDAVEX.MainServiceReference;
 using System.ServiceModel;
- using GalleVio.ServerTsFiles;
- using GalleVio.PowerServerCruisers.MapData;
  using GalleVio.SqlServerModel;
 using GalleVio.EdgeDevices;
 using GalleVio.ServiceArgses;

@@ -1,7 +1,5 @@
 using Ralvero.Common;
-using Ralvero.Common.Collections;
 using Ralvero.Common.Data;
-using Ralvero.Common.Diagnostics;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.CutResults;

@@ -13,7 +13,6 @@ using Steema.TeeChart.Tools;
 
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Log;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
@@ -21,7 +20,6 @@ using Ralvero.VALVARIO.KMLib.CutResults;
 using Ralvero.VALVARIO.KMLib.Mc;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV;
-using Ralvero.VALVARIO.KMV.Layers.Graph;
 using Ralvero.VALVARIO.KMLib.Enums;
 using Ralvero.VALVARIO.KMV.Forms;
 using Ralvero.VALVARIO.KMLib.CutResults.CutPaths;

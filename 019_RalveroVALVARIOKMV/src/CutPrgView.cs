@@ -16,7 +16,6 @@ using Ralvero.VALVARIO.KMLib.CutResults.CutPaths;
 using Ralvero.VALVARIO.KMLib.Mc;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV.Controls;
-using Ralvero.VALVARIO.KMV.CutResultForms;
 using Ralvero.VALVARIO.KMV.Welder3D;
 
 namespace Ralvero.VALVARIO.KMV

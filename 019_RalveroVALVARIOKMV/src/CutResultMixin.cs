@@ -3,7 +3,6 @@ using System.Linq;
 using System.Windows.Forms;
 
 using Ralvero.Common.Data;
-using Ralvero.Common.Log;
 
 
 using Ralvero.VALVARIO.KMLib.Work;

@@ -9,7 +9,6 @@ using Ionic.Zip;
 using OfficeOpenXml;
 using global::Ralvero.Common;
 using global::Ralvero.Common.Data;
-using global::Ralvero.Common.Lib;
 using global::Ralvero.Common.UI;
 
 using global::Ralvero.VALVARIO.KMLib; using global::Ralvero.VALVARIO.KMLib.LoggerLib; using global::Ralvero.VALVARIO.KMLib.Controls;

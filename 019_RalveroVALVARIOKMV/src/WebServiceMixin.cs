@@ -1,5 +1,4 @@
 using Ionic.Zip;
-using InfLib;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.Valvario.TORDAVEX;
@@ -7,9 +6,7 @@ using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.CutResults;
 using Ralvero.VALVARIO.KMLib.Mc;
-using Ralvero.VALVARIO.KMLib.ThickDatas;
 using Ralvero.VALVARIO.KMLib.Work;
-using KM_0720623_Lib.DateModels;
 using System;
 using System.Collections.Generic;
 using System.Drawing.Imaging;

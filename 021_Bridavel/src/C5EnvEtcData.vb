@@ -777,4 +777,56 @@ Public Class ClsChkModel
 
     End Function
 
+    ''' <summary>機種軸長の不一致(長さは /100 mm)</summary>
+    Public Structure AXIS_LENGTH_MISMATCH
+        Public AxisNo As Integer
+        Public ModelLength As Integer
+        Public ControllerLength As Integer
+    End Structure
+
+    ''' <summary>ツールパラメータの不一致</summary>
+    Public Structure TOOL_PARAMETER_MISMATCH
+        Public ToolNo As Integer
+        Public ModelParameter() As Double
+        Public MachineParameter() As Double
+    End Structure
+
+    ''' <summary>
+    ''' コントローラの軸長(/100 mm、軸1から)をモデルの機種軸長(g_RobotKinematic の jiku)と比べる
+    ''' </summary>
+    Public Function GetAxisLengthMismatch(ByVal RbtNo As Integer, ByVal Lengths() As Integer) As List(Of AXIS_LENGTH_MISMATCH)
+        Dim Ret As New List(Of AXIS_LENGTH_MISMATCH)
+        If Lengths Is Nothing OrElse g_RobotKinematic(RbtNo, 0) Is Nothing Then Return Ret
+        With g_RobotKinematic(RbtNo, 0)
+            For i As Integer = 0 To Math.Min(Lengths.Length, .jiku.Length) - 1
+                Dim Model As Integer = CInt(Math.Round(.jiku(i) * 100000.0))
+                If Model <> Lengths(i) Then
+                    Ret.Add(New AXIS_LENGTH_MISMATCH With {.AxisNo = i + 1, .ModelLength = Model, .ControllerLength = Lengths(i)})
+                End If
+            Next
+        End With
+        Return Ret
+    End Function
+
+    ''' <summary>
+    ''' コントローラのツールパラメータ(ツール0-7 × TX,TY,TZ[mm],TA,TB,TC[deg])を、モデルに取り付けたツールと比べる
+    ''' </summary>
+    Public Function GetToolParameterMismatch(ByVal RbtNo As Integer, ByVal Params(,) As Double) As List(Of TOOL_PARAMETER_MISMATCH)
+        Dim Ret As New List(Of TOOL_PARAMETER_MISMATCH)
+        Dim ToolNo As Integer = g_ToolNo(RbtNo)
+        If ToolNo < 0 OrElse ToolNo > Params.GetUpperBound(0) OrElse Not g_ToolExist(RbtNo, ToolNo) Then Return Ret
+        With g_MoniToolPara(RbtNo)
+            Dim Model() As Double = {.toolx * 1000.0, .tooly * 1000.0, .toolz * 1000.0, .toola, .toolb, .toolc}
+            Dim Mach(5) As Double
+            Dim Diff As Boolean = False
+            For i As Integer = 0 To 5
+                Model(i) = Math.Round(Model(i), 2)
+                Mach(i) = Params(ToolNo, i)
+                If Math.Abs(Model(i) - Mach(i)) > 0.005 Then Diff = True
+            Next
+            If Diff Then Ret.Add(New TOOL_PARAMETER_MISMATCH With {.ToolNo = ToolNo + 1, .ModelParameter = Model, .MachineParameter = Mach})
+        End With
+        Return Ret
+    End Function
+
 End Class

@@ -628,7 +628,7 @@ Friend Class CCommPosition
         '圧力・流量（１つ前の）目標値０
         For i = 0 To 2
             lReceiveData = GetLong(recvData, sno)
-            g_TumonData(m_ControllerNo).Target(i) = lReceiveData
+            g_TumonData(m_ControllerNo).SensXYZ(i) = lReceiveData
             sno = sno + 4
         Next i
         'シフト量 X,Y,Z

@@ -13,6 +13,7 @@ Imports System.Collections.Generic
 Public Class CCone
     Private Const C_ALPHA80 As Integer = 80
     Private Const C_ALPHA255 As Integer = 255
+    Private Const ConstEpsilonAlmostZero As Single = 0.0000873F
     ''' <summary>
     ''' Frame selectors for m_Frame. C_RF also serves as array index 0 when GetMatrix reads a Pos
     ''' axis value.

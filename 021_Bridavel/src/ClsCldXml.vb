@@ -75,6 +75,9 @@ Public Class ClsCldXml
         If Not m_Open Then
             Exit Sub
         End If
+        ' Data sheets taken by GetSheets are read after Close (ClsJobDefine), and a disposed
+        ' workbook's sheets cannot be read, so the workbook is kept while they are held.
+        If m_DataSheet IsNot Nothing Then Exit Sub
 
         m_Book.Dispose()
     End Sub
@@ -207,7 +210,7 @@ Public Class ClsCldXml
             ReDim DataList(rng.RowCount - 1, rng.ColumnCount - 1)
             For i = 0 To rng.RowCount - 1
                 For j = 0 To rng.ColumnCount - 1
-                    DataList(i, j) = CStr(rng.Cell(i + 1, j + 1).Value)
+                    DataList(i, j) = rng.Cell(i + 1, j + 1).Value.ToString()
                 Next
             Next
             rng.Dispose()

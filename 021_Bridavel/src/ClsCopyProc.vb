@@ -282,8 +282,8 @@ Public Class ClsCopyProc
             Dgv.Rows(w_Sidx).Cells(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
             w_Txt = m_StepSave(Cnt).CmdNo.ToString() & "," & m_StepSave(Cnt).TypeNo.ToString()
             Dgv.Rows(w_Sidx).Cells(0).Value = w_Txt
-            Dgv.Rows(w_Sidx).Cells(2).Value = m_CmdInfo.CmdName()
-            Dgv.Rows(w_Sidx).Cells(3).Value = m_CmdInfo.TypeName()
+            Dgv.Rows(w_Sidx).Cells(2).Value = m_CmdInfo.CmdName
+            Dgv.Rows(w_Sidx).Cells(3).Value = m_CmdInfo.TypeName
             Dgv.Rows(w_Sidx).Cells(4).Value = w_CmdName
             Fmain.ChgColum(m_StepSave(Cnt).CmdNo, m_StepSave(Cnt).TypeNo, Dgv)
             Call Fmain.SetParamSeq(Dgv.Rows(w_Sidx))
@@ -430,8 +430,8 @@ Public Class ClsCopyProc
             w_Drow = Fmain.GetRowData(Dgv, w_Cnt)
             Dgv.Rows(w_Cnt).Cells(0).Value = "127,0"
             Dgv.Rows(w_Cnt).Cells(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
-            Dgv.Rows(w_Cnt).Cells(2).Value = m_CmdInfo.CmdName()
-            Dgv.Rows(w_Cnt).Cells(3).Value = m_CmdInfo.TypeName()
+            Dgv.Rows(w_Cnt).Cells(2).Value = m_CmdInfo.CmdName
+            Dgv.Rows(w_Cnt).Cells(3).Value = m_CmdInfo.TypeName
             Dgv.Rows(w_Cnt).Cells(4).Value = w_Param
             Call Fmain.SetParamSeq(Dgv.Rows(w_Cnt))
             CHist.SetHistory(w_Cnt, w_Drow, 2, Fmain.GetRowData(Dgv, w_Cnt))
@@ -478,8 +478,8 @@ Public Class ClsCopyProc
             Dgv.Rows(w_Pos).Cells(0).Value = "127,0"
             Dgv.Rows(w_Pos).Cells(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
             Dgv.Rows(w_Pos).Cells(1).Value = w_StepNo
-            Dgv.Rows(w_Pos).Cells(2).Value = m_CmdInfo.CmdName()
-            Dgv.Rows(w_Pos).Cells(3).Value = m_CmdInfo.TypeName()
+            Dgv.Rows(w_Pos).Cells(2).Value = m_CmdInfo.CmdName
+            Dgv.Rows(w_Pos).Cells(3).Value = m_CmdInfo.TypeName
             Dgv.Rows(w_Pos).Cells(4).Value = w_Param
             Call Fmain.ChgColum(&H7F, 0, Dgv)
             Call Fmain.SetParamSeq(Dgv.Rows(w_Pos))

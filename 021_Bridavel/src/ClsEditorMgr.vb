@@ -14,6 +14,7 @@ Public Class ClsEditorMgr
     Private m_Editor() As ST_EDITOR
     Private m_JobDefine As ClsJobDefine
     Private m_JobResorce As ClsResource
+    Private m_DefCulture As String = ""
     ''' <summary>インスタンス取得</summary>
     Public Shared ReadOnly Property Instance() As ClsEditorMgr
         Get
@@ -121,15 +122,16 @@ Public Class ClsEditorMgr
     End Function
     ''' <summary>定義ファイル読込み</summary>
     ''' <returns>True - 読込み成功 or 既に読込み済み</returns>
-    Public Function ReadJobDef() As Boolean
+    Public Function ReadJobDef(Optional ByVal CultureName As String = "") As Boolean
         ' The workbook is loaded once. A failure resets it to Nothing so the next call retries.
-        If m_JobDefine IsNot Nothing Then
+        ' A culture name other than the loaded one reloads that language's workbook.
+        If m_JobDefine IsNot Nothing AndAlso (CultureName = "" OrElse CultureName = m_DefCulture) Then
             Return True
         End If
         ' Only ja-JP and zh-CN have their own workbook; every other culture uses the US one. Paths
         ' resolve against the working directory.
         Dim DefPath As String = ".\JobDefine_US.xlsx"
-        Dim CultureInfo As String = System.Globalization.CultureInfo.CurrentCulture.Name
+        Dim CultureInfo As String = If(CultureName <> "", CultureName, System.Globalization.CultureInfo.CurrentCulture.Name)
         If CultureInfo = "ja-JP" Then
             DefPath = ".\JobDefine_JP.xlsx"
         ElseIf CultureInfo = "zh-CN" Then
@@ -137,6 +139,7 @@ Public Class ClsEditorMgr
         End If
         m_JobDefine = ClsJobDefine.Instance
         Dim bRet As Boolean = m_JobDefine.ReadJobDef(DefPath)
+        m_DefCulture = CultureInfo
         If Not bRet Then
             m_JobDefine = Nothing
         End If

@@ -656,7 +656,7 @@ Public Class ClsJobDefine
 
 #Region "定義の取得"
     Public Function GetDefineSem(ByVal CmdNo As Byte, ByVal TypeNo As Byte, ByRef CmdInfo As CMD_INFO,
-                                ByRef DataInfo As List(Of DATA_INFO)) As Boolean
+                                ByRef DataInfo As List(Of DATA_INFO), Optional ByVal MsgBoxDisp As Boolean = True) As Boolean
         Dim sts As Boolean
 
         ' All *Sem methods share this single permit, so only one lookup runs at a time. The
@@ -664,7 +664,7 @@ Public Class ClsJobDefine
         ' itself forever.
         m_Sem.WaitOne()
         Try
-            sts = GetDefine(CmdNo, TypeNo, CmdInfo, DataInfo)
+            sts = GetDefine(CmdNo, TypeNo, CmdInfo, DataInfo, MsgBoxDisp)
         Catch ex As Exception
             sts = False
             Throw
@@ -678,7 +678,7 @@ Public Class ClsJobDefine
     End Function
 
     Private Function GetDefine(ByVal CmdNo As Byte, ByVal TypeNo As Byte, ByRef CmdInfo As CMD_INFO,
-                                ByRef DataInfo As List(Of DATA_INFO)) As Boolean
+                                ByRef DataInfo As List(Of DATA_INFO), ByVal MsgBoxDisp As Boolean) As Boolean
         Dim Filter As String
         Dim Rtns() As DataRow
         Dim sts As Boolean
@@ -690,7 +690,7 @@ Public Class ClsJobDefine
         If Rtns.Length <> 1 Then
             Dim ErrMsg As String = ClsResource.Instance.GetString("CJ_JobDefine_04")
             ErrMsg = ErrMsg + vbCrLf + "(" + Filter + ")"
-            MessageBox.Show(ErrMsg, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If MsgBoxDisp Then MessageBox.Show(ErrMsg, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
 
@@ -1403,5 +1403,33 @@ Public Class ClsJobDefine
         CmdCategory = Rtns.GetValue(0).Item(4).ToString
         Return True
     End Function
+
+#Region "名称からコマンド＆タイプ番号の取得"
+    ''' <summary>
+    ''' 命令名称とタイプ名称(テキストジョブの表記、表示タイプ名が空の命令は "")から命令No.とタイプNo.を求める
+    ''' </summary>
+    Public Function GetCmdTypeNo(ByVal CmdName As String, ByVal TypeName As String, ByRef CmdNo As Byte, ByRef TypeNo As Byte,
+                                 Optional ByVal MsgBoxDisp As Boolean = True) As Boolean
+        m_Sem.WaitOne()
+        Try
+            For Each Row As DataRow In m_CmdTbl.Rows
+                If Row(1).ToString <> CmdName Then Continue For
+                ' 表示タイプ名称が空の命令はタイプ名称なしで表記される
+                Dim Name As String = If(String.IsNullOrEmpty(Row(13).ToString), "", Row(3).ToString)
+                If Name <> TypeName Then Continue For
+                CmdNo = CByte(Row(0))
+                TypeNo = CByte(Row(2))
+                Return True
+            Next
+        Finally
+            m_Scnt = m_Sem.Release
+        End Try
+        If MsgBoxDisp Then
+            Dim ErrMsg As String = ClsResource.Instance.GetString("CJ_JobDefine_04")
+            MessageBox.Show(ErrMsg + vbCrLf + "(" + CmdName + "," + TypeName + ")", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        Return False
+    End Function
+#End Region
 
 End Class

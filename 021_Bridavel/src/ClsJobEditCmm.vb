@@ -448,7 +448,7 @@ Public Class ClsJobEditCmm
         Return True
     End Function
 
-    Private Shared Function CountJobCopyTraget(ByVal path As String) As Integer
+    Friend Shared Function CountJobCopyTraget(ByVal path As String) As Integer
         Try
             Dim count As Integer = Nothing
             Dim folders() As String = Directory.GetDirectories(path, m_FolderSearchPattern, SearchOption.AllDirectories)

@@ -112,7 +112,7 @@ Public Class ClsJobFile
             End If
             '******   2020.8.31   ここまで        *************************************************
 
-            Dim FileNames() As String = Directory.GetFiles(Folder(FIDX), RBT_FILE, SearchOption.TopDirectoryOnly)
+            Dim FileNames() As String = Directory.GetFiles(Folder(FIDX), "*", SearchOption.TopDirectoryOnly).Where(Function(f) IO.Path.GetFileName(f).ToUpperInvariant() Like RBT_FILE.ToUpperInvariant()).ToArray()
             Dim Cnt As Integer = FileNames.GetLength(0)
             If Cnt = 0 Then
                 Continue For
@@ -166,7 +166,7 @@ Public Class ClsJobFile
     ''' <param name="folder"></param>
     ''' <returns></returns>
     Private Function ChkJobFolder(ByVal folder As String) As Boolean
-        Dim tkrn() As String = folder.Split("\")
+        Dim tkrn() As String = folder.Split("\"c, "/"c)
         Dim tlast As Integer = tkrn.GetLength(0)
         If tlast = 0 Then
             Return False

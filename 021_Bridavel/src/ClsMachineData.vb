@@ -183,4 +183,43 @@ Public Class ClsMachineData
         Return ResAry
     End Function
 
+#Region "機種軸長・ツールパラメータ"
+    ''' <summary>軸長の定数No.(1始まり、軸1-8、/100 mm)</summary>
+    Private Const AXIS_LENGTH_NO As Integer = 101
+    Private Const AXIS_LENGTH_CNT As Integer = 8
+    ''' <summary>ツールパラメータの定数No.(ツール n の先頭 = 401 + n * 6、TX,TY,TZ,TA,TB,TC /100)</summary>
+    Private Const TOOL_PARAM_NO As Integer = 401
+
+    ''' <summary>C4 機械データの機種軸長</summary>
+    Public Function GetC4RobotAxisLengths() As Integer()
+        Dim Ret(AXIS_LENGTH_CNT - 1) As Integer
+        For i As Integer = 0 To AXIS_LENGTH_CNT - 1
+            Ret(i) = GetMdData(AXIS_LENGTH_NO - 1 + i)
+        Next
+        Return Ret
+    End Function
+
+    ''' <summary>C5 システムデータの機種軸長と走行軸長・BWS長。全て 0 なら False</summary>
+    Public Function TryGetC5RobotAxisLengths(ByRef Lengths() As Integer, ByRef RLength As Integer, ByRef BwsLength As Integer) As Boolean
+        Lengths = GetC4RobotAxisLengths()
+        RLength = GetMdData(AXIS_LENGTH_NO - 1 + AXIS_LENGTH_CNT)
+        BwsLength = GetMdData(AXIS_LENGTH_NO + AXIS_LENGTH_CNT)
+        Return Lengths.Any(Function(v) v <> 0)
+    End Function
+
+    ''' <summary>ツール ToolNo(0-7)のパラメータ(TX,TY,TZ[mm], TA,TB,TC[deg])。小数桁は定義の Machine シート</summary>
+    Public Function GetToolParameter(ByVal DataNo As Integer, ByVal ToolNo As Integer) As Double()
+        Dim Ret(5) As Double
+        Dim Job As ClsJobDefine = ClsJobDefine.Instance
+        For i As Integer = 0 To 5
+            Dim No As Integer = TOOL_PARAM_NO + ToolNo * 6 + i
+            Dim Dec As Integer = 0
+            Dim Name As String = ""
+            Job.GetSysMacSem(DataNo, No, Dec, Name)
+            Ret(i) = GetMdData(No - 1) / (10 ^ Dec)
+        Next
+        Return Ret
+    End Function
+#End Region
+
 End Class

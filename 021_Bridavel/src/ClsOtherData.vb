@@ -332,6 +332,14 @@ Public Class ClsC5EnvData
 
     End Sub
 
+    ''' <summary>環境データの工具パラメータ(ClsToolParaData)</summary>
+    Public Function GetToolParameter(ByVal ToolNo As Integer) As Double()
+        For Each Obj As ENV_OBJ In m_Class
+            If TypeOf Obj.ClsObj Is ClsToolParaData Then Return CType(Obj.ClsObj, ClsToolParaData).GetToolParameter(ToolNo)
+        Next
+        Return New Double(5) {}
+    End Function
+
 End Class
 
 '-------------------------------------------------------------------------------
@@ -585,6 +593,15 @@ Public Class ClsToolParaData
         Next El
 
     End Sub
+
+    ''' <summary>工具パラメータ(TX,TY,TZ[mm], TA,TB,TC[deg])。値は /100 で格納</summary>
+    Public Function GetToolParameter(ByVal ToolNo As Integer) As Double()
+        Dim Ret(5) As Double
+        For i As Integer = 0 To 5
+            Ret(i) = m_Tparam(ToolNo, i) / 100.0
+        Next
+        Return Ret
+    End Function
 
 End Class
 

@@ -126,7 +126,7 @@ Public Class ClsRbtData
         End Get
     End Property
 
-    Public Sub SetHeader(ByVal Data As Byte())              'Bunaryのデータをセット
+    Public Sub SetHeader(ByVal Data As Byte(), Optional ByVal EscSpace As Boolean = True)              'Bunaryのデータをセット
 
         m_sysNo = BitConverter.ToInt16(Data, 0)
         m_jobNo = BitConverter.ToInt16(Data, 8)
@@ -144,7 +144,7 @@ Public Class ClsRbtData
         ' Byte2String has already trimmed the padding, so only inner spaces become ChrW(2). This
         ' keeps the name one token when the header text is split on spaces, and SetJobName turns
         ' them back.
-        m_jobName = m_jobName.Replace(" ", ChrW(2))
+        If EscSpace Then m_jobName = m_jobName.Replace(" ", ChrW(2))
 
         m_StepCnt = BitConverter.ToInt16(m_kannri, 2)   'ステップ数
         m_sgyNo = m_kannri(4)                           '作業NO

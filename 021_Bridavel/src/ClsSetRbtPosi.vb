@@ -170,7 +170,7 @@ Public Class ClsSetRbtPosi
         SrchStr = Param(DataPos)
 
         'Set RbtPosi
-        RbtsStr = cls2.FormatVal(m_DataInfo(Pos).Len, m_RbtPosi.Item(RbtExtNo))
+        RbtsStr = cls2.FormatVal(m_DataInfo(Pos).Len, m_RbtPosi(RbtExtNo))
 
         ' A "---" token is left as it is and is not filled with the robot value.
         If SrchStr.IndexOf("---") >= 0 Then

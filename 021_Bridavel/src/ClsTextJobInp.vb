@@ -1380,8 +1380,8 @@ Public Class ClsTextJobInp
 								Return False
 							End If
 
-							Min = Decimal.Parse(ValArray(0))
-							Max = Decimal.Parse(ValArray(1))
+							Max = Decimal.Parse(ValArray(0))
+							Min = Decimal.Parse(ValArray(1))
 							Val = Decimal.Parse(Param(i))
 
 							Dim len As Integer = 0
@@ -1405,8 +1405,8 @@ Public Class ClsTextJobInp
 							End If
 
 						Case "N"
-							Min = Decimal.Parse(ValArray(0))
-							Max = Decimal.Parse(ValArray(1))
+							Max = Decimal.Parse(ValArray(0))
+							Min = Decimal.Parse(ValArray(1))
 							Val = Decimal.Parse(Param(i))
 
 							Dim len As Integer = 0
@@ -1435,8 +1435,8 @@ Public Class ClsTextJobInp
 								Exit Select
 							End If
 
-							Min = Decimal.Parse(ValArray(0))
-							Max = Decimal.Parse(ValArray(1))
+							Max = Decimal.Parse(ValArray(0))
+							Min = Decimal.Parse(ValArray(1))
 							Val = New Decimal(Convert.ToInt32(Param(i), 2))
 
 							If (Min > Val OrElse _
@@ -1480,8 +1480,8 @@ Public Class ClsTextJobInp
 								Exit Select
 							End If
 
-							Min = Decimal.Parse(ValArray(0))
-							Max = Decimal.Parse(ValArray(1))
+							Max = Decimal.Parse(ValArray(0))
+							Min = Decimal.Parse(ValArray(1))
 							Dim val_hikaku As String
 
 							If (Param(i).IndexOf("("c) >= 0) Then
@@ -1545,8 +1545,8 @@ Public Class ClsTextJobInp
 									Return False
 								End If
 
-								Min = Decimal.Parse(ValArray(0))
-								Max = Decimal.Parse(ValArray(1))
+								Max = Decimal.Parse(ValArray(0))
+								Min = Decimal.Parse(ValArray(1))
 
 								Val = Decimal.Parse(Param(i))
 
@@ -1567,8 +1567,8 @@ Public Class ClsTextJobInp
 										Return False
 									End If
 
-									Min = Decimal.Parse(ValArray(0))
-									Max = Decimal.Parse(ValArray(1))
+									Max = Decimal.Parse(ValArray(0))
+									Min = Decimal.Parse(ValArray(1))
 
 									Val = Decimal.Parse(Param(i))
 									Val = Math.Round(Val, 0, MidpointRounding.AwayFromZero)

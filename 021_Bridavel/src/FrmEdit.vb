@@ -1221,7 +1221,7 @@ Public Class FrmEdit
         Dim StrVal As String = ""
         ret = ClsRbtData.GetRbtExtIndex(DataInfo.Dtype, ExtIdx)
         If ret < 0 Then Return
-        DblVal = m_RbtPosi.Item(ret)
+        DblVal = m_RbtPosi(ret)
         StrVal = m_CjobComm.FormatVal(DataInfo.Len, DblVal)
         Cntl.Text = StrVal
     End Sub
@@ -1837,7 +1837,7 @@ Public Class FrmEdit
     Private Function SetChgMaxMin(Name As String, Str As String) As Boolean
         Dim Pos As Integer = m_CEditParts.GetNameToPos(Name)
         Dim Seq As Integer = m_CEditParts.GetNameToSeq(Name)
-        If m_CEditParts.Item(Pos) = False Then Return False         'Set(Index  As Integer)に値を作用させない
+        If m_CEditParts(Pos) = False Then Return False         'Set(Index  As Integer)に値を作用させない
         Dim Ary As Integer() = m_CEditParts.GetMaxMinPos(Pos)
         Dim Param As String() = m_Param
         Param(Seq) = Str

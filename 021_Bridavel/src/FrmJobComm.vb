@@ -562,14 +562,14 @@ Partial Public Class FrmJobComm
         Dim i, j, k1, k2 As Integer
 
         k1 = 0
-        Dos = Timer
+        Dos = DateAndTime.Timer
         k2 = Cnt
         Try
             ' Each read asks only for the bytes still missing (k2), so one frame never takes bytes
             ' of the next. Cnt must not exceed 271, the size of Sad, and Str must hold Cnt bytes.
             While Not Cnt = k1
                 'Check timeout
-                If Timer > Dos + mc_Timeout Then
+                If DateAndTime.Timer > Dos + mc_Timeout Then
                     Return False
                 End If
 

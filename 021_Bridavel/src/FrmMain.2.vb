@@ -227,7 +227,7 @@ Partial Public Class FrmMain
 
         SetEnable(True, True)
 
-        RemoveHandler FrmJobText.FormClosed, AddressOf FrmJobFilter_FormClosed
+        RemoveHandler FrmJobText.FormClosed, AddressOf FrmJobText_FormClosed
     End Sub
 
     Private Sub TSMenuItem_1_8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_1_8.Click
@@ -743,7 +743,7 @@ Partial Public Class FrmMain
     Private Sub TSMenuItem_3_4_2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_3_4_2.Click
         SrchSpeed()
     End Sub
-    Private Sub TSMenuItem_2_18_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSMenuItem_2_18_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_18.Click
         Dim Index As Integer = TabControl1.SelectedIndex
         Dim Dgv As DataGridView = CType(TabControl1.TabPages(Index).Controls(0), DataGridView)
 
@@ -753,7 +753,7 @@ Partial Public Class FrmMain
         f.RbtNo = m_RbtNo
         f.ShowDialog()
     End Sub
-    Private Sub TSMenuItem_2_19_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSMenuItem_2_19_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_19.Click
         FilterProc()
     End Sub
     Private Sub TSMenuItem_3_3_1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem_3_3_1.Click
@@ -802,7 +802,7 @@ Partial Public Class FrmMain
     '//------------------------------------------------------------------------------------------------------------------
     '// 機能：ジョブヘッダ編集　
     '//------------------------------------------------------------------------------------------------------------------
-    Private Sub TSMenuItem_2_20_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSMenuItem_2_20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_20.Click
         Dim Index As Integer = TabControl1.SelectedIndex
         Dim Dgv As DataGridView = CType(TabControl1.TabPages(Index).Controls(0), DataGridView)
 
@@ -829,7 +829,7 @@ Partial Public Class FrmMain
     '// 機能：EXCEL出力機能対応
     '//------------------------------------------------------------------------------------------------------------------
 
-    Private Sub TSMenuItem_2_21_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSMenuItem_2_21_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_21.Click
 
         Dim Index As Integer = TabControl1.SelectedIndex
         Dim Dgv As DataGridView = CType(TabControl1.TabPages(Index).Controls(0), DataGridView)

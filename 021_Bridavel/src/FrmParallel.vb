@@ -136,7 +136,7 @@ Public Class FrmParallel
     '=====================================================================
     Private Sub SetNumeric()
 
-        Dim CcontrolCmm As Control = Nothing           'コントロール
+        Dim CcontrolCmm As System.Windows.Forms.Control = Nothing           'コントロール
 
         Dim CupCmm As NumericUpDown         'アップダウンコントロール
         Dim StrName As String = ""          'コントロール名
@@ -184,7 +184,7 @@ Public Class FrmParallel
     '=====================================================================
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Dim CcontrolCmm As Control = Nothing     'コントロール
+        Dim CcontrolCmm As System.Windows.Forms.Control = Nothing     'コントロール
         Dim CupCmm As NumericUpDown   'アップダウンコントロール
         Dim StrName As String = ""    'コントロール名
 
@@ -230,7 +230,7 @@ Public Class FrmParallel
                                                                             NumUpDown13.Leave, NumUpDown14.Leave, _
                                                                             NumUpDown15.Leave
 
-        Dim CControl As Control = sender
+        Dim CControl As System.Windows.Forms.Control = sender
         Dim CupCmm As NumericUpDown = sender
 
         ' Reading Value takes in any pending typed text. Writing it back makes the box show the
@@ -272,7 +272,7 @@ Public Class FrmParallel
             End If
         Next
 
-        Dim CcontrolCmm As Control = Nothing     'コントロール
+        Dim CcontrolCmm As System.Windows.Forms.Control = Nothing     'コントロール
         Dim Cupcmm As NumericUpDown   'アップダウンコントロール
         Dim StrName As String = ""    'コントロール名
 

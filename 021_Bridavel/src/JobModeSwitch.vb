@@ -5,6 +5,8 @@ Public Class JobModeSwitch
         None
         JobEdit
         Emulate
+        ' neither editing nor emulating: the view follows the robots
+        Monitor = None
     End Enum
 
     Public Property Mode() As ModeEnum

@@ -84,6 +84,8 @@ Module JobModule
     Public Const DT_NL As String = "N_L"
 
     Public Const EDITOR_INI As String = ".\JobEditor.ini"
+    ''' <summary>テキストジョブ(CSV)の拡張子</summary>
+    Public Const CSV_JOBFILE_EXTENSION As String = ".csv"
 	Public Const SEC_NAME As String = "COMM_"
 	Public Const K_IP As String = "IP"
 	Public Const K_PORT As String = "Port"
@@ -234,6 +236,20 @@ Module JobModule
     Public Const CMD_ARC_SENS = 69
     Public Const TYPE_ARC_SENS_TRACK = 1
 #End Region
+
+    ''' <summary>
+    ''' ファイル名に使えない半角文字(\ / : * ? " < > |)を全角文字にする
+    ''' </summary>
+    Public Function ToFullWidthForFileName(ByVal Name As String) As String
+        Const Half As String = "\/:*?""<>|"
+        Const Full As String = "＼／：＊？" & ChrW(&HFF02) & "＜＞｜"
+        Dim sb As New System.Text.StringBuilder(Name)
+        For i As Integer = 0 To sb.Length - 1
+            Dim k As Integer = Half.IndexOf(sb(i))
+            If k >= 0 Then sb(i) = Full(k)
+        Next
+        Return sb.ToString()
+    End Function
 
 End Module
 

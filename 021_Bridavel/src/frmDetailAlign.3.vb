@@ -63,7 +63,7 @@ Partial Public Class frmDetailAlign
     Private Sub tenAwase1point(Optional isInvert As Boolean = False)
         Try
             ' Every TextBox in the group must parse, not just the fields used below.
-            For Each ctrl As Control In _page3_1tenawase.Controls
+            For Each ctrl As System.Windows.Forms.Control In _page3_1tenawase.Controls
                 If TypeOf ctrl Is TextBox Then
                     If checkNumeric(ctrl) = False Then
                         Return
@@ -108,7 +108,7 @@ Partial Public Class frmDetailAlign
 
     Private Sub tenAwase2point(Optional isInvert As Boolean = False)
         Try
-            For Each ctrl As Control In _page4_2tenawase.Controls
+            For Each ctrl As System.Windows.Forms.Control In _page4_2tenawase.Controls
                 If TypeOf ctrl Is TextBox Then
                     If checkNumeric(ctrl) = False Then
                         Return
@@ -167,7 +167,7 @@ Partial Public Class frmDetailAlign
         Try
             ' Every TextBox in the group must parse before any value is used. The first bad one
             ' shows a message and stops the command.
-            For Each ctrl As Control In _page5_3tenawase.Controls
+            For Each ctrl As System.Windows.Forms.Control In _page5_3tenawase.Controls
                 If TypeOf ctrl Is TextBox Then
                     If checkNumeric(ctrl) = False Then
                         Return

@@ -740,7 +740,7 @@ Public Class frmEmulator
             ' The C4 machine file is present for every job type, because PrepareJobFiles copies it
             ' in for C5 and default folders.
             cmd.ReadFile(Path.Combine(jobFolder, C4_MACHINE_FILE))
-            g_RegRouteSearchParameter(i).MD910 = cmd.Item(909)
+            g_RegRouteSearchParameter(i).MD910 = cmd.GetMdData(909)
 
         Next
         ' The search data is cleared for all four robots, not only the checked ones.

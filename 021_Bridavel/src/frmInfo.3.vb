@@ -558,7 +558,7 @@ Partial Friend Class frmInfo
         End If
     End Function
 	
-    Private Sub udTorch_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub udTorch_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles _txtTorchBtnL_0.MouseDown, _txtTorchBtnR_0.MouseDown, _txtTorchBtnL_1.MouseDown, _txtTorchBtnR_1.MouseDown
         ' MouseButtons.Left is &H100000, so bit 0 of bEnter is set only for the left button.
         Dim bEnter As Short = eventArgs.Button \ &H100000
         Dim bData As Short = -1
@@ -584,7 +584,7 @@ Partial Friend Class frmInfo
 
         Dim bKeyFix As Boolean
         Dim ctl = DirectCast(eventSender, System.Windows.Forms.Control)
-        bKeyFix = GetMouseStatus(ctl)
+        bKeyFix = frmSetting.GetMouseStatus(ctl)
 
         If bKeyFix = False Then
         Else

@@ -197,7 +197,7 @@ Partial Friend Class frmInfo
 	''' Step handler for the axis buttons. An L button subtracts m_AxisSpeed(Index) from
 	''' txtAxis(Index), and an R button adds it.
 	''' </summary>
-	Private Sub udAxis_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub udAxis_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles _txtAxisBtnL_0.MouseDown, _txtAxisBtnR_0.MouseDown, _txtAxisBtnL_1.MouseDown, _txtAxisBtnR_1.MouseDown, _txtAxisBtnL_2.MouseDown, _txtAxisBtnR_2.MouseDown, _txtAxisBtnL_3.MouseDown, _txtAxisBtnR_3.MouseDown, _txtAxisBtnL_4.MouseDown, _txtAxisBtnR_4.MouseDown, _txtAxisBtnL_5.MouseDown, _txtAxisBtnR_5.MouseDown, _txtAxisBtnL_6.MouseDown, _txtAxisBtnR_6.MouseDown, _txtAxisBtnL_7.MouseDown, _txtAxisBtnR_7.MouseDown, _txtAxisBtnL_8.MouseDown, _txtAxisBtnR_8.MouseDown, _txtAxisBtnL_9.MouseDown, _txtAxisBtnR_9.MouseDown, _txtAxisBtnL_10.MouseDown, _txtAxisBtnR_10.MouseDown, _txtAxisBtnL_11.MouseDown, _txtAxisBtnR_11.MouseDown, _txtAxisBtnL_12.MouseDown, _txtAxisBtnR_12.MouseDown, _txtAxisBtnL_13.MouseDown, _txtAxisBtnR_13.MouseDown, _txtAxisBtnL_14.MouseDown, _txtAxisBtnR_14.MouseDown
 		' MouseButtons.Left is &H100000, Right is &H200000 and Middle is &H400000. The division
 		' therefore yields 1, 2 or 4, and bit 1 means the left button.
 		Dim midbtn As Short = (eventArgs.Button \ &H100000)
@@ -304,7 +304,7 @@ Partial Friend Class frmInfo
         wvar = CType(eventSender, Control)
         ' When GetMouseStatus returns True, one step is applied and the timer is armed with kind
         ' 2, this sender and these args. That path returns before anything is sent.
-        bl = GetMouseStatus(wvar)
+        bl = frmSetting.GetMouseStatus(wvar)
         If bl = False Then
         Else
             If txtAxis(Index).Enabled And (IsNumeric(txtAxis(Index).Text)) Then
@@ -601,7 +601,7 @@ Partial Friend Class frmInfo
         Dim bl As Boolean
 
         wvar = CType(eventSender, Control)
-        bl = GetMouseStatus(wvar)
+        bl = frmSetting.GetMouseStatus(wvar)
         If bl = False Then
         Else
             If txtDev(Index).Enabled And (IsNumeric(txtDev(Index).Text)) Then

@@ -137,8 +137,8 @@ Partial Friend Class frmInfo
 
         Dim bTracking As Boolean
         ' ControlArray -> Control
-        Dim ctrl As Control = CType(sender, Control)
-        bTracking = GetMouseStatus(CType(sender, Control))
+        Dim ctrl As System.Windows.Forms.Control = CType(sender, System.Windows.Forms.Control)
+        bTracking = frmSetting.GetMouseStatus(CType(sender, System.Windows.Forms.Control))
 
         If bTracking Then 'Vrlable TRUE when MOUSE_BUTTON_d is already pressed.
 

@@ -142,7 +142,7 @@ Public Class frmInstantCalc
 
             '2行目以降にデータをセット
             Dim RowNo As Integer = 0
-            For Each instance In CalcDataList
+            For Each instance As clsInstantCalc In CalcDataList
                 worksheet.Cell(RowNo + 2, 1).Value = instance.Name
 
                 For RobotNo As Integer = 0 To 3

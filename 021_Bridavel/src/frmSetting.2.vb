@@ -163,7 +163,7 @@ Partial Friend Class frmSetting
             ' Outside Japanese culture RemoteMode is forced to "False". The tool-change tab stays,
             ' but all its controls are hidden.
             g_RegData.RemoteMode = False.ToString()
-            For Each ctl As Control In tabSetting.TabPages(6).Controls
+            For Each ctl As System.Windows.Forms.Control In tabSetting.TabPages(6).Controls
                 ctl.Visible = False
             Next
         End If

@@ -239,7 +239,7 @@ cmb_Click_err:
     ''' down at the moment of the call. Any other button state, or a cursor outside the control,
     ''' gives False.
     ''' </summary>
-    Private Function GetMouseStatus(cntrl As System.Windows.Forms.Control) As Boolean
+    Friend Shared Function GetMouseStatus(cntrl As System.Windows.Forms.Control) As Boolean
         Dim ret As Boolean = False
         Dim rectWin As Rectangle
         Dim pntCursoPos As Point

@@ -21,11 +21,11 @@ Public Class frmShape
     Private Sub frmShape_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The designer disables IME only on the box page's text boxes; this loop also covers the
         ' cylinder page so numbers are typed directly.
-        For Each cc0 As Control In Instance.Controls
+        For Each cc0 As System.Windows.Forms.Control In Instance.Controls
             If TypeOf cc0 Is TabControl Then
-                For Each cc1 As Control In cc0.Controls
+                For Each cc1 As System.Windows.Forms.Control In cc0.Controls
                     If TypeOf cc1 Is TabPage Then
-                        For Each cc2 As Control In cc1.Controls
+                        For Each cc2 As System.Windows.Forms.Control In cc1.Controls
                             If TypeOf cc2 Is TextBox Then
                                 cc2.ImeMode = ImeMode.Disable
                             End If
@@ -194,7 +194,7 @@ Public Class frmShape
 
         XmlEntityData(enEnty.EntType) = "0#0"
         XmlEntityData(enEnty.typeList) = 18
-        XmlEntityData(enEnty.kind) = "BOX"
+        XmlEntityData(enEnty.name) = "BOX"
         XmlEntityData(enEnty.color) = "C6C6C6"
         XmlEntityData(enEnty.LineWeight) = "1.0"
         XmlEntityData(enEnty.LineType) = "1"
@@ -217,7 +217,7 @@ Public Class frmShape
 
         XmlEntityData(enEnty.EntType) = "0#0"
         XmlEntityData(enEnty.typeList) = 19
-        XmlEntityData(enEnty.kind) = "Cylinder"
+        XmlEntityData(enEnty.name) = "Cylinder"
         XmlEntityData(enEnty.color) = "C6C6C6"
         XmlEntityData(enEnty.LineWeight) = "1.0"
         XmlEntityData(enEnty.LineType) = "1"

@@ -461,7 +461,7 @@ Partial Public Class frmToolPath
             ' offset is half the weave width, negated on the left. For example, width 6 gives 3 or
             ' -3.
             Select Case m_ColResult(index + 1).interference
-                Case InterferenceType.None
+                Case InterfereceType.None
                 Case Else
                     If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.None Then
                     Else
@@ -488,7 +488,7 @@ Partial Public Class frmToolPath
         End If
         Dim WeaveWidth2 As Double = 0
         Select Case m_ColResult(index + 1).interference
-            Case InterferenceType.None
+            Case InterfereceType.None
             Case Else
                 If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.None Then
                 Else

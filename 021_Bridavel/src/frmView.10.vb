@@ -18,9 +18,6 @@ Partial Public Class frmView
     Public WithEvents _mnSub2Mark_7 As ToolStripMenuItem
     Public WithEvents _mnSub2Mark_9 As ToolStripMenuItem
 
-    'ägëÂ
-    Const WM_SETREDRAW = 11
-
     '****************************************************
     'ï\é¶çXêV
     '****************************************************
@@ -66,7 +63,7 @@ Partial Public Class frmView
     '****************************************************
     'îÕàÕÉtÉHÅ[ÉJÉXïœçX
     '****************************************************
-    Private Sub focus_change()
+    Private Sub focus_change() Handles wirefocus.CheckedChanged
 
         ' When checked, every viewport pans with the middle button and no modifier, and uses
         ' standard zoom. When unchecked, IniMouseButton restores the mouse setup.
@@ -86,7 +83,7 @@ Partial Public Class frmView
     '****************************************************
     'ÉtÉHÅ[ÉJÉXïœçXÉ`ÉFÉbÉNÉ{ÉbÉNÉXÉNÉäÉbÉN
     '****************************************************
-    Private Sub ObjectManipulatorFlg_change()
+    Private Sub ObjectManipulatorFlg_change() Handles ObjectManipulatorFlg.CheckedChanged
     End Sub
     '****************************************************
     '****************************************************
@@ -225,7 +222,7 @@ Partial Public Class frmView
     '****************************************************
     'çyçxìÆì≠óÒê›íË&ï\é¶
     '****************************************************
-    Private Sub _mnSubDisp_3_Click(sender As Object, e As EventArgs)
+    Private Sub _mnSubDisp_3_Click(sender As Object, e As EventArgs) Handles _mnSubDisp_3.Click
         If frmRecorder.Instance.Visible = True Then
             frmRecorder.Instance.Close()
         Else
@@ -252,7 +249,7 @@ Partial Public Class frmView
     '****************************************************
     'Å@ÉfÅ[É^É|ÉCÉìÉgï\é¶&îÒï\é¶
     '****************************************************
-    Private Sub mnSub2Mark_Click(sender As Object, e As EventArgs)
+    Private Sub mnSub2Mark_Click(sender As Object, e As EventArgs) Handles _mnSub2Mark_0.Click, _mnSub2Mark_2.Click, _mnSub2Mark_4.Click, _mnSub2Mark_6.Click, _mnSub2Mark_7.Click, _mnSub2Mark_9.Click
         If sender Is Me._mnSub2Mark_2 Then
             ' m_Vertexflg is True only while the vertex is picked and its mark is created, and it
             ' is reset right after.
@@ -424,7 +421,7 @@ Partial Public Class frmView
     '****************************************************
     'ïièmóp
     '****************************************************
-    Private Sub model_simple(sender As Object, e As EventArgs)
+    Private Sub model_simple(sender As Object, e As EventArgs) Handles mesh_weld.Click
         For Each b As Block In Model1.Blocks
             For Each ent As Entity In b.Entities
                 If TypeOf (ent) Is Mesh Then
@@ -442,7 +439,7 @@ Partial Public Class frmView
     '****************************************************
     'åıÉÅÉjÉÖÅ[Çï¬Ç∂ÇÈ
     '****************************************************
-    Private Sub Close_mnLayer() Handles Me.Deactivate
+    Private Sub Close_mnLayer() Handles Me.Deactivate, Me.Move
         ' Closes the layer drop-down when the form loses focus, so it does not stay open over
         ' other windows.
         mnLayer.DropDown.Close()
@@ -452,7 +449,7 @@ Partial Public Class frmView
     '****************************************************
     'ÉÅÉjÉÖÅ["í¿ê¸"ï\é¶èàóù
     '****************************************************
-    Private Sub _mnSubDisp_9_Click(sender As Object, e As EventArgs)
+    Private Sub _mnSubDisp_9_Click(sender As Object, e As EventArgs) Handles _mnSubDisp_9.Click
         If _mnSubDisp_9.Checked = True Then
             DispWeldLine(False)
             _mnSubDisp_9.Checked = False
@@ -496,7 +493,7 @@ Partial Public Class frmView
     '****************************************************
     'ÉÅÉjÉÖÅ["ÉâÉxÉãï\é¶"èàóù
     '****************************************************
-    Private Sub _mnSubDisp_11_Click(sender As Object, e As EventArgs)
+    Private Sub _mnSubDisp_11_Click(sender As Object, e As EventArgs) Handles _mnSubDisp_11.Click
         If _mnSubDisp_11.Checked = True Then
             DispJobMarkName(False)
             DispMarkName(False)

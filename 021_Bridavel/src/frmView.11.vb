@@ -42,11 +42,11 @@ Partial Public Class frmView
 
     End Function
 
-    Private Sub WeldLineInfo(sender As Object, e As EventArgs)
+    Private Sub WeldLineInfo(sender As Object, e As EventArgs) Handles 溶接線情報ToolStripMenuItem.Click
         frmWeldLine.Instance.Show(Me)
     End Sub
 
-    Private Sub TechTestToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub TechTestToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TechTestToolStripMenuItem.Click
         'リモートモードかつ実機Modeの場合は禁止
         If g_RegData.RemoteMode = "True" AndAlso g_RemoteSubMode = enRemoteSubMode.ActualMachine Then
             MessageBox.Show(My.Resources.ResourceManager.GetString("FF_View_25"))

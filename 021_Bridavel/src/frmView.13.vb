@@ -8,10 +8,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmView
     Inherits System.Windows.Forms.Form
     ''' <summary>
-    ''' Windows message number that switches redrawing of a window on or off.
-    ''' </summary>
-    Private Const WM_SETREDRAW As Integer = 11
-    ''' <summary>
     ''' Colours the wire entity of robot RNo yellow when enable is set, otherwise brown, and redraws
     ''' at once. Block names containing "_" must split into at least four parts: part 1 is compared
     ''' with RNo and part 3 selects the wire blocks. Returns True after the first matching entity

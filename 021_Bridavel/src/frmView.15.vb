@@ -270,7 +270,7 @@ Partial Public Class frmView
         rb = Nothing
     End Sub
 
-    Private Sub PreColCheck_Click(sender As Object, e As EventArgs)
+    Private Sub PreColCheck_Click(sender As Object, e As EventArgs) Handles PreColCheck.Click
         ' Does nothing until the active robot has kinematics loaded.
         If (g_RobotKinematic(g_CommRobot, 1) Is Nothing) Then Exit Sub
         If (frmToolPath.Instance.Visible) Then
@@ -286,12 +286,12 @@ Partial Public Class frmView
     ''' <summary>
     ''' Menu checks are refreshed on opening because these windows can be closed by other means.
     ''' </summary>
-    Private Sub mnHelp_DropDownOpening(sender As Object, e As EventArgs)
+    Private Sub mnHelp_DropDownOpening(sender As Object, e As EventArgs) Handles mnHelp.DropDownOpening
         ToolStripMenu_ShortCut.Checked = frmShortcutList.Instance.Visible
         ToolStripMenu_Version.Checked = frmVersion.Instance.Visible
     End Sub
 
-    Private Sub mnRemote_DropDownOpening(sender As Object, e As EventArgs)
+    Private Sub mnRemote_DropDownOpening(sender As Object, e As EventArgs) Handles mnRemote.DropDownOpening
         RemoteArcFailedRecover.Checked = frmErrorTraject.Instance.Visible
     End Sub
 
@@ -404,7 +404,7 @@ Partial Public Class frmView
         Next
     End Sub
 
-    Private Sub ToolStripMenuItem_AirCut_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem_AirCut_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_AirCut.Click
         ' Toggles the trajectory window: a second click closes it.
         If frmTraject.Instance.Visible Then
             frmTraject.Instance.Close()
@@ -425,7 +425,7 @@ Partial Public Class frmView
             frmTraject.Instance.Show(Me)
         End If
     End Sub
-    Private Sub ToolStripMenu_Help_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenu_Help_Click(sender As Object, e As EventArgs) Handles ToolStripMenu_Help.Click
         ' The relative name is resolved against the current working directory. Process.Start
         ' opens the file with the shell's default handler.
         If (File.Exists("help-JP.pdf")) Then
@@ -435,13 +435,13 @@ Partial Public Class frmView
     ''' <summary>
     ''' Only opens the version window; it never closes it.
     ''' </summary>
-    Private Sub ToolStripMenu_Version_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenu_Version_Click(sender As Object, e As EventArgs) Handles ToolStripMenu_Version.Click
         If (frmVersion.Instance.Visible = False) Then
             frmVersion.Instance.Show()
         End If
     End Sub
 
-    Private Sub ToolStripMenu_ShortCut_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenu_ShortCut_Click(sender As Object, e As EventArgs) Handles ToolStripMenu_ShortCut.Click, ShortCut.Click
         Dim visible As Boolean = frmShortcutList.Instance.Visible
 
         If (visible) Then
@@ -453,7 +453,7 @@ Partial Public Class frmView
     ''' <summary>
     ''' The emulator item is enabled by IsEmulatorMenuEnable each time the menu opens.
     ''' </summary>
-    Private Sub mnTest_DropDownOpened(sender As Object, e As EventArgs)
+    Private Sub mnTest_DropDownOpened(sender As Object, e As EventArgs) Handles mnTest.DropDownOpened
         ToolStripMenuItem_EmulatorExe.Checked = frmEmulator.Instance.Visible
         ToolStripMenuItem_EmulatorExe.Enabled = IsEmulatorMenuEnable()
 

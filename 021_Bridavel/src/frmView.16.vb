@@ -8,7 +8,7 @@ Partial Public Class frmView
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub mnTest_DispWeldSolid_Click(sender As Object, e As EventArgs)
+    Private Sub mnTest_DispWeldSolid_Click(sender As Object, e As EventArgs) Handles mnTest_DispWeldSolid.Click
 
         Dim bk1 As Block
         For Each bk1 In Model1.Blocks
@@ -51,7 +51,7 @@ Partial Public Class frmView
     End Sub
 
 
-    Private Sub _mnSubDisp_10_Click(sender As Object, e As EventArgs)
+    Private Sub _mnSubDisp_10_Click(sender As Object, e As EventArgs) Handles _mnSubDisp_10.Click
         ' Marking is read with Boolean.Parse, so it must hold "True" or "False" text.
         g_RegData.Marking = Not Boolean.Parse(g_RegData.Marking)
         SetMarksVisble()
@@ -79,7 +79,7 @@ Partial Public Class frmView
         Next
     End Sub
 
-    Private Sub ToolStripMenuItem_ToolPath_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem_ToolPath_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_weldToolPath.Click, ToolStripMenuItem_cutToolPath.Click, ToolStripMenuItem_preColCheck.Click
 
         If g_RobotKinematic(g_CommRobot, 1) Is Nothing Then
             Return

@@ -267,7 +267,7 @@ Partial Public Class frmView
     ''' Double-click handler. Left creates and selects, right deletes. Shift, Ctrl and Alt choose
     ''' the joint-mark kind, and a held combination acts on each matching kind.
     ''' </summary>
-    Private Sub Model1_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Model1_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Model1.MouseDoubleClick
         Dim b As Eyeshot.Control.ToolBarButton
         ' Toolbar rectangles are in control coordinates and are moved to screen coordinates to
         ' match Cursor.Position. A double-click inside a button, excluding its edges, is ignored.

@@ -185,7 +185,7 @@ Partial Public Class frmView
       Return m_SearchTouched(iRobot)
     End Get
   End Property
-  Private m_Layer(6) As Boolean
+  Friend m_Layer(6) As Boolean
   Public Property JobEdit() As Boolean
     Get
       Return m_bJobEdit
@@ -239,7 +239,7 @@ Partial Public Class frmView
   Private m_RbtNo As Integer = 0
   Private m_Mount As Integer = 0 '0:ﾌﾛｱﾑﾝﾄ 1:ｳｫｰﾙﾏｳﾝﾄ 2:ﾀﾋﾟｵｶﾑﾑﾝﾄ
   Private m_Block_list As New List(Of devDept.Eyeshot.Block)
-  Private m_BlockRef_list As New List(Of devDept.Eyeshot.Entities.BlockReference)
+  Friend m_BlockRef_list As New List(Of devDept.Eyeshot.Entities.BlockReference)
   Private m_BlockRef_Translist As New List(Of devDept.Geometry.Transformation)
 
   Private m_BlockRef_list2 As New List(Of devDept.Eyeshot.Entities.BlockReference)
@@ -249,7 +249,7 @@ Partial Public Class frmView
 
   Private m_Parents As New List(Of String)
 
-  Private Structure MarkData
+  Friend Structure MarkData
     Dim Prev As Entities.Joint
     Dim Last As Entities.Joint
     Dim Prev2 As Entities.Joint
@@ -258,22 +258,30 @@ Partial Public Class frmView
     Dim JointNo2 As Integer
 
     Dim PrevList As List(Of Entities.Joint)
+
+    ' the joint mark itself: entity, position and direction in its block, world transform of that block
+    Dim Entity As Entities.Entity
+    Dim posi As Point3D
+    Dim vec As Vector3D
+    Dim fullTrans As Transformation
+    Dim Exist As Boolean
+    Dim OnRobot As Boolean
   End Structure
   Private m_markList As New List(Of Entities.Joint)
   ''' <summary>
   ''' Six mark slots, indexed separately from the four robot arrays.
   ''' </summary>
-  Private m_JointMark(5) As MarkData
+  Friend m_JointMark(5) As MarkData
   Private m_bEdge As Boolean = False
   Private m_bArrowXYZ As Boolean = False
   Private m_EdgeParent As String = ""
-  Private m_EdgeList As New List(Of Object)
-  Private m_V1s As New List(Of Vector3D)
-  Private m_V2s As New List(Of Vector3D)
-  Private m_V3s As New List(Of Vector3D)
-  Private m_V1List As New List(Of Object)
-  Private m_V2List As New List(Of Object)
-  Private m_V3List As New List(Of Object)
+  Friend m_EdgeList As New List(Of Object)
+  Friend m_V1s As New List(Of Vector3D)
+  Friend m_V2s As New List(Of Vector3D)
+  Friend m_V3s As New List(Of Vector3D)
+  Friend m_V1List As New List(Of Object)
+  Friend m_V2List As New List(Of Object)
+  Friend m_V3List As New List(Of Object)
   Private MousePlist As New List(Of Double)
 #Region " Menu Item defined "
   Public WithEvents _mnSubDisp_13 As System.Windows.Forms.ToolStripMenuItem
@@ -299,12 +307,12 @@ Partial Public Class frmView
   ''' These per-robot arrays hold four robots at indexes 0 to 3. RNo in getOffsetSouchiMatrix is
   ''' 1-based instead.
   ''' </summary>
-  Private m_rbtOffsetMatrix(3) As devDept.Geometry.Transformation
+  Friend m_rbtOffsetMatrix(3) As devDept.Geometry.Transformation
   Private m_weldTorchBlock(3) As devDept.Eyeshot.Block
   Private m_wireMesh(3) As devDept.Eyeshot.Entities.Mesh
   Private m_wireTipAsBasicPosture As Point3D = New Point3D
   Private m_ArcSphere(3) As devDept.Eyeshot.Entities.Mesh
-  Private m_Cone(3) As CCone
+  Friend m_Cone(3) As CCone
   Private m_Grids(5) As devDept.Eyeshot.Control.Grid
   Private m_ToolMenuItems(3, 7) As ToolStripMenuItem
   Dim m_JobEditMenuItemRobots(3) As ToolStripMenuItem

@@ -407,7 +407,7 @@ Partial Public Class frmView
     End Sub
 
 
-    Private Sub Model1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Model1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Model1.KeyDown
 
         Dim Result As Integer
 

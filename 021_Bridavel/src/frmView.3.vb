@@ -587,7 +587,7 @@ Partial Public Class frmView
         '----------------------------------------------------------
         'データクリア処理
         '----------------------------------------------------------
-        ClearData()
+        frmInfo.Instance.ClearData()
 
         ' No robot is marked for display until the loaded data enables it.
         For RbtIndex As Integer = 0 To 3

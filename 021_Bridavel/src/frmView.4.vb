@@ -8,9 +8,6 @@ Imports Bridavel.WindowsApplication1
 Partial Public Class frmView
     Inherits System.Windows.Forms.Form
 
-    Private Const WM_SETREDRAW As Integer = &HB
-    Private Const WM_PAINT As Integer = &HF
-
 #Region "Convert StationData"
 
 #Region "Entity Data Convert"

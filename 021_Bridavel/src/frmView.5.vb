@@ -17,9 +17,6 @@ Imports System.Text
 Partial Public Class frmView
     Inherits Form
 
-    Private Const WM_SETREDRAW As Integer = 11
-    Private Const WM_PAINT As Integer = 15
-
     ''' <summary>
     ''' Type 0 reads into robot roots with forceCLSN set; Type 1 reads into work roots. Each header
     ''' line closes the meshes gathered since the previous one into one mesh under

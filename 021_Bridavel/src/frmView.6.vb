@@ -18,12 +18,6 @@ Imports System.Drawing.Printing
 Partial Public Class frmView
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Windows message numbers for WM_SETREDRAW and WM_PAINT.
-    ''' </summary>
-    Private Const WM_SETREDRAW As Integer = 11
-    Private Const WM_PAINT As Integer = 15
-
     'CSV形式の部品図を使用する、Followerログイン用
 
     '部品図別

@@ -51,7 +51,7 @@ Partial Public Class frmView
         Next
     End Sub
 
-    Private Sub _mnSubDisp_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubDisp_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_0.Click
         Dim bVisible As Boolean = frmInfo.Instance.Visible
         If (bVisible = True) Then
             frmInfo.Instance.Close()
@@ -72,7 +72,7 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Sub _mnSubDisp_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubDisp_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_1.Click
         Dim bVisible As Boolean = frmSetting.Instance.Visible
         If (bVisible = True) Then
             frmSetting.Instance.Close()
@@ -81,7 +81,7 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Sub _mnSubDisp_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubDisp_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_12.Click
         Dim bVisible As Boolean = frmToolPara.Instance.Visible
         If (bVisible = True) Then
             frmToolPara.Instance.Close()
@@ -90,7 +90,7 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Sub _mnSubDisp_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubDisp_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_2.Click
         Dim bVisible As Boolean = frmCapture.Instance.Visible
         If (bVisible = True) Then
             frmCapture.Instance.Close()
@@ -99,7 +99,7 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Sub _mnSubDisp_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubDisp_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_5.Click
         ' The panel cannot be opened in remote mode.
         If (g_RegData.RemoteMode = "True") Then
             MessageBox.Show(My.Resources.ResourceManager.GetString("FF_View_23"))
@@ -115,7 +115,7 @@ Partial Public Class frmView
             If RunningRobotNoList.Count > 0 Then
                 Dim RobotNo As Integer
                 For RobotNo = 0 To 3
-                    frmPannel.Instance.Item(RobotNo) = RunningRobotNoList.Contains(RobotNo)
+                    frmPannel.Instance.ShowRobot(RobotNo) = RunningRobotNoList.Contains(RobotNo)
                 Next
 
                 Dim editmode As Boolean = If(JobModeSw.Mode = JobModeSwitch.ModeEnum.JobEdit, False, True)
@@ -123,7 +123,7 @@ Partial Public Class frmView
             Else
                 Dim RobotNo As Integer
                 For RobotNo = 0 To 3
-                    frmPannel.Instance.Item(RobotNo) = True
+                    frmPannel.Instance.ShowRobot(RobotNo) = True
                 Next
                 frmPannel.Instance.SetEnable(True)
             End If
@@ -133,7 +133,7 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         UpDateInfo()
         If (Not m_bRender) Then
             Exit Sub

@@ -164,11 +164,11 @@ Partial Public Class frmView
 
     End Function
 
-    Private Sub model1_WorkCompleted(ByVal sender As Object, ByVal e As devDept.WorkCompletedEventArgs)
+    Private Sub model1_WorkCompleted(ByVal sender As Object, ByVal e As devDept.WorkCompletedEventArgs) Handles Model1.WorkCompleted
 
     End Sub
 
-    Private Sub model2_WorkCompleted(ByVal sender As Object, ByVal e As WorkCompletedEventArgs)
+    Private Sub model2_WorkCompleted(ByVal sender As Object, ByVal e As WorkCompletedEventArgs) Handles Model2.WorkCompleted
 
     End Sub
 
@@ -225,7 +225,7 @@ Partial Public Class frmView
 
         Dim idx As Integer = 0
         Dim p_data_byte As Byte
-        Dim sb As New Text.StringBuilder
+        Dim sb As New System.Text.StringBuilder
         Do
             p_data_byte = m_accessor.ReadByte(idx)
             If p_data_byte = 0 Then Exit Do
@@ -456,7 +456,7 @@ Partial Public Class frmView
         Next
     End Sub
 
-    Private Sub TimConn_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TimConn_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimConn_0.Tick, TimConn_1.Tick, TimConn_2.Tick, TimConn_3.Tick
 
         Dim r_no As Short
 

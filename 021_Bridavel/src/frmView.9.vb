@@ -25,7 +25,7 @@ Partial Public Class frmView
     End Sub
 
 
-    Private Sub ClearLine(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ClearLine(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinePlot.Click
 
         Dim i As Integer
         If Not LinePlot.Checked = True Then
@@ -44,7 +44,7 @@ Partial Public Class frmView
     End Sub
 
     'top
-    Private Sub wireframe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub wireframe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rendered_flg.Click, Shade_flg.Click, Wireframe_flg.Click
 
         Dim i As Integer
 
@@ -202,7 +202,7 @@ Partial Public Class frmView
     End Function
 
 
-    Private Sub ShowCdModel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowCdModel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowCdModel.Click
         ' Model2 is shown or hidden only when Model1 holds at least one BlockReference.
         For Each en As Entities.Entity In Model1.Entities
             If TypeOf en Is BlockReference Then
@@ -216,7 +216,7 @@ Partial Public Class frmView
         setMouseModel2()
     End Sub
 
-    Public Sub mnSubPopup_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Public Sub mnSubPopup_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _mnSubPopup_0.Click, _mnSubPopup_2.Click, _mnSubPopup_3.Click, _mnSubPopup_4.Click, _mnSubPopup_5.Click, _mnSubPopup_6.Click, _mnSubPopup_7.Click, _mnSubPopup_8.Click, _mnSubPopup_9.Click, _mnSubPopup_10.Click, _mnSubPopup_11.Click, _mnSubPopup_13.Click, _mnSubPopup_14.Click, _mnSubPopup_15.Click, _mnSubPopup_17.Click, _mnSubPopup_19.Click
 
         Dim Index As Short = -1
         ' Any active error handler is turned off; errors here propagate to the caller.
@@ -322,7 +322,7 @@ Partial Public Class frmView
 
     End Sub
 
-    Private Sub _mnSubLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _mnSubLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubLayer_0.Click, _mnSubLayer_1.Click, _mnSubLayer_2.Click, _mnSubLayer_3.Click, _mnSubLayer_4.Click, _mnSubLayer_5.Click
         Dim menu1 As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Dim Index As Integer = -99
         Dim Instatus As Boolean = False

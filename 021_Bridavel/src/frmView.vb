@@ -258,15 +258,12 @@ Partial Public Class frmView
 
     Public cameraEnt As Line
 
-    Public m_RulerCurrent() As BlockReference
-
     ''' <summary>
     ''' Point is a structure and defaults to (0, 0). An unset value therefore cannot be told apart
     ''' from a press at the top-left corner of the control.
     ''' </summary>
     Public MouseDownPosi As Point
 
-    Public m_CamMode As String
     ''' <summary>
     ''' This field holds MouseButtons.None until a button press is stored.
     ''' </summary>

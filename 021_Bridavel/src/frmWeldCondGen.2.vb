@@ -55,7 +55,7 @@ Partial Public Class frmWeldCondGen
     ''' <summary>
     ''' Correction factor per welding method; CMT is 0.0, unlike the other methods.
     ''' </summary>
-    ReadOnly SpatterLossCorrect As New Dictionary(Of FacilitiesInformationSettingData.WeldingMethod, Double) From
+    Friend ReadOnly SpatterLossCorrect As New Dictionary(Of FacilitiesInformationSettingData.WeldingMethod, Double) From
                 {
                     {FacilitiesInformationSettingData.WeldingMethod.CO2, 0.936},
                     {FacilitiesInformationSettingData.WeldingMethod.MAG, 0.953},
@@ -66,7 +66,7 @@ Partial Public Class frmWeldCondGen
     ''' <summary>
     ''' Only DownWard and Horizon have entries; any other position finds no key here.
     ''' </summary>
-    ReadOnly ExcessLossCorrect As New Dictionary(Of WeldingPosition, Double) From
+    Friend ReadOnly ExcessLossCorrect As New Dictionary(Of WeldingPosition, Double) From
                 {
                     {WeldingPosition.DownWard, 0.0},
                     {WeldingPosition.Horizon, 0.22}
@@ -133,9 +133,9 @@ Partial Public Class frmWeldCondGen
     ' 生成条件値
     Public Property WeldingConditionDataList As New List(Of WeldingConditionData)
     ' 溶接電流最大値
-    Private Property CommandCurrentMax As Integer = 0
+    Public Property CommandCurrentMax As Integer = 0
     ' 溶接電流最小値
-    Private Property CommandCurrentMin As Integer = 0
+    Public Property CommandCurrentMin As Integer = 0
 
     ' ジョブエディット画面情報
     ' 選択ジョブ

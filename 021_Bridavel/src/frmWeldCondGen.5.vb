@@ -416,7 +416,7 @@ Partial Public Class frmWeldCondGen
 	''' Returns default arc-sensor and crater values for the joint and position, with any non-blank
 	''' user setting overriding each field. Returning Nothing yields a tuple of all zeros.
 	''' </summary>
-	Private Function GetCalcParameter(ByVal jointShape As JointShape, ByVal weldingPosition As WeldingPosition) As (Integer, Integer, Integer, Integer, Integer, Double, Double)
+	Private Function GetCalcParameter(ByVal jointShape As JointShape, ByVal weldingPosition As WeldingPosition) As (X_Target_Value As Integer, X_Correction_Value As Integer, Z_Target_Value As Integer, Z_Correction_Value As Integer, Craterl_Current_Value As Integer, Craterl_Voltage_Value As Double, Craterl_Time As Double)
 
 		Dim arcSensorXAim As Integer = 0
 		Dim arcSensorXCorrection As Integer = 0

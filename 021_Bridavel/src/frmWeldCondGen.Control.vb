@@ -220,7 +220,7 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
 
                     ' Pulse is refused. The check runs on the first pass of each layer, before any
                     ' row for that layer is added.
-                    If FS.GetWeldingMethod(SampleNumber) = FacilitiesInformationSettingData.WeldingMethod.pulse Then
+                    If FS.GetWeldingMethod(SampleNumber) = FacilitiesInformationSettingData.WeldingMethod.PMAG Then
 
                         WeldingConditionDataList.Clear()
                         ButtonJobOutput.Enabled = False
@@ -305,8 +305,8 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
                                 ' entry throws KeyNotFoundException.
                                 Dim sampleCndte = HeatInputLimitReferenceConditions(dbUpBound)
 
-                                Dim AMP As Double = sampleCndte.Amp
-                                Dim VoL As Double = sampleCndte.Vol
+                                Dim AMP As Double = sampleCndte.Item1
+                                Dim VoL As Double = sampleCndte.Item2
                                 Dim AreaRefer As Double = sampleCndte.Item3
                                 'cm2
 

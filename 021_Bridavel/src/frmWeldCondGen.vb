@@ -5,14 +5,6 @@ Partial Public Class frmWeldCondGen
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer
 
-    Dim WeldingConditionDataList As List(Of WeldingConditionData)
-
-    ''' <summary>
-    ''' Both stay 0 until assigned, so a range check run before that accepts only 0.
-    ''' </summary>
-    Public CommandCurrentMax As Integer
-    Public CommandCurrentMin As Integer
-
     Private m_JobEditForm As FrmMain
 
     Private Const mc_FliletHorizonMinSize As Integer = 30
@@ -29,8 +21,8 @@ Partial Public Class frmWeldCondGen
     Public m_WeldingPos As WeldingPosition
 
     ''' <summary>
-    ''' This is Nothing until a list is created, so reading it first throws NullReferenceException.
+    ''' One bead area per generated pass, in the order of WeldingConditionDataList.
     ''' </summary>
-    Public m_AstList As List(Of Double)
+    Public m_AstList As New List(Of Double)
 
 End Class

@@ -247,7 +247,7 @@ Public Class frmWeldingCondition
         DataGridView.Rows.Clear()
 
         Dim rowCount As Integer = 0
-        For Each Data In WeldingConditionDataList
+        For Each Data As WeldingConditionData In WeldingConditionDataList
 
             DataGridView.Rows.Add()
 
@@ -905,7 +905,7 @@ Public Class frmWeldingCondition
     ''' </summary>
     Public Sub DataListRefresh()
         Dim rowCount As Integer = 0
-        For Each Data In WeldingConditionDataList
+        For Each Data As WeldingConditionData In WeldingConditionDataList
 
             Dim column As Integer = 0
             If WeldCondGenSettingData.Instance.LayerCountDisplay Then

@@ -240,6 +240,219 @@ Module mdModelCommon
 
     End Function
 
+    ''' <summary>
+    ''' Default entity data of an entity of the given kind (enKind): the 48 comma fields of enEnty,
+    ''' kind in field 3, opaque alpha, empty name, every other field 0.
+    ''' </summary>
+    Public Function iniEntitydata(ByVal kind As Integer) As String
+        Dim d(enEnty.m33) As String
+        For i As Integer = 0 To d.Length - 1
+            d(i) = "0"
+        Next
+        d(enEnty.name) = ""
+        d(enEnty.kind) = kind.ToString
+        d(enEnty.alpha) = "1.0"
+        Return String.Join(",", d)
+    End Function
+
+    ''' <summary>
+    ''' Block name from the first four fields of bname and the lowest last field not yet used in
+    ''' blocks, starting at 0.
+    ''' </summary>
+    Public Function UniqueBlockName(blocks As BlockKeyedCollection, bname As String) As String
+        Dim tmp() As String = bname.Split("_"c)
+        Dim i As Integer = 0
+        Do
+            Dim strName As String = tmp(0) & "_" & tmp(1) & "_" & tmp(2) & "_" & tmp(3) & "_" & i.ToString
+            If Not blocks.Contains(strName) Then Return strName
+            i += 1
+        Loop
+    End Function
+
+    ''' <summary>
+    ''' Motion of an axis block reference at value: with kind 1 (field 3) a turn of value degrees
+    ''' about the axis at fields 13-18 (stored X, Z, Y), with kind 2, 9 or 11 a slide of value mm
+    ''' along it; otherwise none.
+    ''' </summary>
+    Public Function AxisMotion(data As String, value As Double) As Transformation
+        Dim motion As New Transformation(1.0)
+        Dim d() As String = data.Split(","c)
+        If d.Length < 19 OrElse value = 0 Then Return motion
+        Dim vec As New Vector3D(CDbl(d(16)), CDbl(d(18)), CDbl(d(17)))
+        Select Case d(3)
+            Case "1"
+                motion.Rotation(Utility.DegToRad(value), vec, New Point3D(CDbl(d(13)), CDbl(d(15)), CDbl(d(14))))
+            Case "2", "9", "11"
+                vec.Normalize()
+                motion.Translation(vec * value)
+        End Select
+        Return motion
+    End Function
+
+    ''' <summary>Shows progress text and value on frmProgress.</summary>
+    Public Sub RefreshProgressBar(text As String, value As Integer)
+        With frmProgress.Instance
+            .Label1.Text = text
+            .ProgressBar1.Value = Math.Max(.ProgressBar1.Minimum, Math.Min(.ProgressBar1.Maximum, value))
+            .Refresh()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' World transformation of an entity whose holding blocks are parents (innermost first): the
+    ''' transformations of the references to those blocks, outermost applied last.
+    ''' </summary>
+    Public Function ParentsMatrix(design As Eyeshot.Control.Design, parents As List(Of String)) As Transformation
+        Dim mat As New Transformation(1.0)
+        For Each p As String In parents
+            For Each blk As Block In design.Blocks
+                For Each ent As Entity In blk.Entities
+                    Dim br As BlockReference = TryCast(ent, BlockReference)
+                    If br IsNot Nothing AndAlso br.BlockName = p Then mat = br.Transformation * mat
+                Next
+            Next
+        Next
+        Return mat
+    End Function
+
+    ''' <summary>
+    ''' Fills the collision model dst from src: the same blocks with their block references and
+    ''' meshes (meshes grown by expandSize mm on every side); robots stay at the top level, the
+    ''' work goes under the reference "work_root".
+    ''' </summary>
+    Public Sub BuildCollisionModel(src As Eyeshot.Control.Design, dst As Eyeshot.Control.Design, expandSize As Double)
+        dst.Entities.Clear()
+        dst.Blocks.Clear()
+        Dim workRoot As New Block("work_root")
+        For Each blk As Block In src.Blocks
+            If blk.Name = "RootBlock" Then Continue For
+            Dim nb As New Block(blk.Name)
+            For Each ent As Entity In blk.Entities
+                If TypeOf ent Is BlockReference Then
+                    nb.Entities.Add(CType(ent.Clone, Entity))
+                ElseIf TypeOf ent Is Mesh Then
+                    Dim m As Mesh = CType(ent.Clone, Mesh)
+                    If expandSize > 0 Then ExpandMesh(m, expandSize)
+                    nb.Entities.Add(m)
+                End If
+            Next
+            dst.Blocks.Add(nb)
+        Next
+        For Each ent As Entity In src.Entities
+            If TypeOf ent Is BlockReference Then
+                If DirectCast(ent, BlockReference).BlockName.StartsWith("1_") Then
+                    workRoot.Entities.Add(CType(ent.Clone, Entity))
+                Else
+                    dst.Entities.Add(CType(ent.Clone, Entity))
+                End If
+            End If
+        Next
+        dst.Blocks.Add(workRoot)
+        dst.Entities.Add(New BlockReference("work_root"))
+    End Sub
+
+    ''' <summary>Grows a mesh by size on every side of its bounding box, about the box centre.</summary>
+    Private Sub ExpandMesh(m As Mesh, size As Double)
+        Dim mn(2), mx(2) As Double
+        BoxOf(m.Vertices, mn, mx)
+        For Each v As Point3D In m.Vertices
+            v.X = Grow(v.X, mn(0), mx(0), size)
+            v.Y = Grow(v.Y, mn(1), mx(1), size)
+            v.Z = Grow(v.Z, mn(2), mx(2), size)
+        Next
+    End Sub
+
+    Private Function Grow(x As Double, mn As Double, mx As Double, size As Double) As Double
+        If mx <= mn Then Return x
+        Dim c As Double = (mn + mx) / 2
+        Return c + (x - c) * (mx - mn + 2 * size) / (mx - mn)
+    End Function
+
+    ''' <summary>
+    ''' True when two meshes, given by their triangles and world vertices, cross: their boxes
+    ''' overlap and an edge of a triangle of one passes through a triangle of the other.
+    ''' </summary>
+    Public Function MeshesTouch(a As Mesh, va() As Point3D, b As Mesh, vb() As Point3D) As Boolean
+        If va Is Nothing OrElse vb Is Nothing OrElse va.Length = 0 OrElse vb.Length = 0 Then Return False
+        Dim amin(2), amax(2), bmin(2), bmax(2) As Double
+        BoxOf(va, amin, amax)
+        BoxOf(vb, bmin, bmax)
+        For k As Integer = 0 To 2
+            If amax(k) < bmin(k) OrElse bmax(k) < amin(k) Then Return False
+        Next
+        Return EdgesCross(a, va, b, vb) OrElse EdgesCross(b, vb, a, va)
+    End Function
+
+    Private Sub BoxOf(v() As Point3D, mn() As Double, mx() As Double)
+        For k As Integer = 0 To 2
+            mn(k) = Double.MaxValue : mx(k) = Double.MinValue
+        Next
+        For Each p As Point3D In v
+            mn(0) = Math.Min(mn(0), p.X) : mx(0) = Math.Max(mx(0), p.X)
+            mn(1) = Math.Min(mn(1), p.Y) : mx(1) = Math.Max(mx(1), p.Y)
+            mn(2) = Math.Min(mn(2), p.Z) : mx(2) = Math.Max(mx(2), p.Z)
+        Next
+    End Sub
+
+    Private Function EdgesCross(a As Mesh, va() As Point3D, b As Mesh, vb() As Point3D) As Boolean
+        For Each ta As IndexTriangle In a.Triangles
+            Dim e() As Point3D = {va(ta.V1), va(ta.V2), va(ta.V3)}
+            For Each tb As IndexTriangle In b.Triangles
+                For k As Integer = 0 To 2
+                    If SegmentHitsTriangle(e(k), e((k + 1) Mod 3), vb(tb.V1), vb(tb.V2), vb(tb.V3)) Then Return True
+                Next
+            Next
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Segment p0-p1 against triangle a-b-c (Möller–Trumbore).</summary>
+    Private Function SegmentHitsTriangle(p0 As Point3D, p1 As Point3D, a As Point3D, b As Point3D, c As Point3D) As Boolean
+        Dim dx As Double = p1.X - p0.X, dy As Double = p1.Y - p0.Y, dz As Double = p1.Z - p0.Z
+        Dim e1x As Double = b.X - a.X, e1y As Double = b.Y - a.Y, e1z As Double = b.Z - a.Z
+        Dim e2x As Double = c.X - a.X, e2y As Double = c.Y - a.Y, e2z As Double = c.Z - a.Z
+        Dim px As Double = dy * e2z - dz * e2y, py As Double = dz * e2x - dx * e2z, pz As Double = dx * e2y - dy * e2x
+        Dim det As Double = e1x * px + e1y * py + e1z * pz
+        If Math.Abs(det) < 0.000000001 Then Return False
+        Dim tx As Double = p0.X - a.X, ty As Double = p0.Y - a.Y, tz As Double = p0.Z - a.Z
+        Dim u As Double = (tx * px + ty * py + tz * pz) / det
+        If u < 0 OrElse u > 1 Then Return False
+        Dim qx As Double = ty * e1z - tz * e1y, qy As Double = tz * e1x - tx * e1z, qz As Double = tx * e1y - ty * e1x
+        Dim v As Double = (dx * qx + dy * qy + dz * qz) / det
+        If v < 0 OrElse u + v > 1 Then Return False
+        Dim t As Double = (e2x * qx + e2y * qy + e2z * qz) / det
+        Return t >= 0 AndAlso t <= 1
+    End Function
+
+    ''' <summary>
+    ''' Turns the tool frame nVec (n, o, a) the shortest way until its approach vector points along
+    ''' iVec. fnVec gets the turned frame and angle its Euler angles (a, b, c as UserUtility.cvtoe).
+    ''' The vectors come, and go back, with Y and Z swapped.
+    ''' </summary>
+    Public Sub GetEuler(nVec() As Vector3D, iVec As Vector3D, ByRef fnVec() As Vector3D, ByRef angle() As Single)
+        Dim a As Vector3D = CType(nVec(2).Clone, Vector3D)
+        a.Normalize()
+        Dim target As Vector3D = CType(iVec.Clone, Vector3D)
+        target.Normalize()
+        Dim axis As Vector3D = Vector3D.Cross(a, target)
+        Dim rot As New Transformation(1.0)
+        If axis.Length > 0.000000001 Then
+            rot.Rotation(Math.Atan2(axis.Length, Vector3D.Dot(a, target)), axis, Point3D.Origin)
+        ElseIf Vector3D.Dot(a, target) < 0 Then
+            rot.Rotation(Math.PI, CType(nVec(0).Clone, Vector3D), Point3D.Origin)
+        End If
+        ReDim fnVec(2)
+        For i As Integer = 0 To 2
+            fnVec(i) = CType(nVec(i).Clone, Vector3D)
+            fnVec(i).TransformBy(rot)
+        Next
+        Dim eul As New Point3D
+        UserUtility.cvtoe(New Vector3D(fnVec(0).X, fnVec(0).Z, fnVec(0).Y), New Vector3D(fnVec(1).X, fnVec(1).Z, fnVec(1).Y),
+                          New Vector3D(fnVec(2).X, fnVec(2).Z, fnVec(2).Y), eul)
+        ReDim angle(2)
+        angle(0) = CSng(eul.X) : angle(1) = CSng(eul.Y) : angle(2) = CSng(eul.Z)
+    End Sub
+
     Public Sub MarkIni(model As WindowsApplication1.MyModel, ByRef marklist As List(Of Joint), Optional keepColor As Boolean = False)
 
 

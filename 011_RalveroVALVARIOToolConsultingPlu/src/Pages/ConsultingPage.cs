@@ -1,11 +1,9 @@
-using Ralvero.Common.Courier;
 using Ralvero.Common.Data;
 using Ralvero.Common.Data.EPPlus;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.ToolConsultings;
-using Ralvero.VALVARIO.ToolConsultingPlugin.Datas;
 using Ralvero.VALVARIO.ToolConsultingPlugin.Properties;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using OfficeOpenXml;

@@ -1,5 +1,4 @@
 using Ralvero.VALVARIO.KMLib.ToolConsultings;
-using Ralvero.VALVARIO.ToolConsultingPlugin.Controls;
 using System;
 using System.Windows.Forms;
 

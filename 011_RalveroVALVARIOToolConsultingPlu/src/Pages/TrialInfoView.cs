@@ -9,14 +9,12 @@ using Ralvero.Common.UI;
 
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Panes;
 using Ralvero.VALVARIO.KMLib.ToolConsultings;
-using Ralvero.VALVARIO.ToolConsultingPlugin.Guis;
 using Ralvero.VALVARIO.ViewerPluginBase;
 
 using OfficeOpenXml;
 
-using ViewerPlugin;
+using static Ralvero.VALVARIO.ToolConsultingPlugin.ViewerPlugin;
 
 #endregion
 

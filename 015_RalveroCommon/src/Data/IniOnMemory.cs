@@ -4,8 +4,6 @@ using System.IO;
 using System.Linq;
 using System.Text;
 
-using ZYX.Common.Extension;
-using ZYX.Common.IO;
 
 namespace Ralvero.Common.Data
 {

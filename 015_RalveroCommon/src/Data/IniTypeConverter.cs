@@ -1,7 +1,5 @@
 using System;
 
-using ZYX.Common.Extension;
-using ZYX.Common.IO;
 
 namespace Ralvero.Common.Data
 {

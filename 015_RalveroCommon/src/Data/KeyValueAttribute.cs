@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Reflection;
 
-using ZYX.Common.IO;
 
 namespace Ralvero.Common.Data
 {

@@ -3,7 +3,6 @@ using System.Linq;
 using System.ComponentModel;
 using System.Globalization;
 
-using ZYX.Common.Extension;
 
 namespace Ralvero.Common.Data
 {

@@ -1,9 +1,6 @@
 using Ralvero.Common.Data;
-using Ralvero.Common.Log;
 using Ralvero.Common.UI;
-using Ralvero.Common.Windows;
-using Ralvero.VALVARIO.KMV.Program;
-using VALVARIO.KMV;
+using static Ralvero.VALVARIO.KMV.Program;
 using System;
 using System.Linq;
 using System.Windows.Forms;

@@ -1,5 +1,4 @@
 using Ralvero.Common.Data;
-using Ralvero.Common.Log;
 using System;
 using System.Linq.Expressions;
 

@@ -7,15 +7,9 @@ using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
-using Ralvero.VALVARIO.KMLib.CalcTask;
-using Ralvero.VALVARIO.KMLib.CC;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Mach;
-using Ralvero.VALVARIO.KMLib.Mach.Param;
 using Ralvero.VALVARIO.KMLib.Work;
-using Ralvero.VALVARIO.KMMPP;
 using Ralvero.VALVARIO.KMV.LoadEqualizeFuncs;
-using Ralvero.Math;
 using Steema.TeeChart.Styles;
 
 namespace Ralvero.VALVARIO.KMV.Controls

@@ -1,6 +1,5 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Debug;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using System;

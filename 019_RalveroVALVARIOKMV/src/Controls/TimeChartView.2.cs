@@ -4,10 +4,7 @@ using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Operation;
-using Ralvero.VALVARIO.KMLib.Operation.Setting;
 using Ralvero.VALVARIO.KMLib.TimeChartFuncs;
-using Ralvero.VALVARIO.KMViewer.Properties;
-using Ralvero.VALVARIO.KMViewerLib;
 using Steema.TeeChart;
 
 namespace Ralvero.VALVARIO.KMV.Controls

@@ -1,9 +1,6 @@
-using Ralvero.Common.CsvReportFile;
 using Ralvero.Common.Data;
-using Ralvero.Common.Windows;
 using Ralvero.VALVARIO.KMLib;
-using Ralvero.VALVARIO.KMV.ModeRadars;
-using Ralvero.VALVARIO.KMV.Program;
+using static Ralvero.VALVARIO.KMV.Program;
 using GalleVio;
 using GalleVio.AzureDb;
 using GalleVio.AzureDb.Plugin;

@@ -1,8 +1,6 @@
 using Ionic.Zip;
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.NTControls;
-using Ralvero.Common.Pdf;
 using Ralvero.Common.UI;
 using System;
 using System.Collections.Generic;
@@ -14,7 +12,6 @@ using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Configs;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.Common.Data.Linq;
 using Ralvero.VALVARIO.KMLib.Forms;
 
 namespace Ralvero.VALVARIO.KMV.Forms

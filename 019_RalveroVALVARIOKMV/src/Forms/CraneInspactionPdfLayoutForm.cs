@@ -1,7 +1,6 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using SelsarenMicsClient;
 using GalleVio.CraneInspections;
 using GalleVio.Storages;
 using GalleVio.Tags;

@@ -7,7 +7,6 @@ using System.Windows.Forms;
 using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.KMV.Util;
 using Ralvero.VALVARIO.KMV.DataSources;
 using GalleVio;
 using GalleVio.SqlServerModel;
@@ -15,8 +14,6 @@ using GalleVio.WcfClass;
 using GalleVio.AzureDb;
 using GalleVio.AzureDb.SearchConditions;
 using Ralvero.VALVARIO.KMV.Controls;
-using Ralvero.VALVARIO.KMV.Columns;
-using Ralvero.Common.HistoryData;
 
 namespace Ralvero.VALVARIO.KMV.Forms
 {

@@ -10,15 +10,10 @@ using System.Windows.Forms;
 
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Util;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMV.DataSources;
-using Ralvero.VALVARIO.KMV.Entities;
-using Ralvero.VALVARIO.KMV.Columns;
 using Ralvero.VALVARIO.KMV.Forms;
-using Ralvero.VALVARIO.KMV.Models;
 
-using KomMicsClient.GuiComponent;
 using GalleVio;
 using GalleVio.AzureDb;
 using GalleVio.AzureDb.SearchConditions;

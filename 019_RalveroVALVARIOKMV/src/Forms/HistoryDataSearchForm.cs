@@ -9,7 +9,6 @@ using Ralvero.VALVARIO.KMLib.ShareConfigs;
 using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMV.DataSources;
-using Ralvero.VALVARIO.KMV.Enums;
 using Ralvero.VALVARIO.KMV.HistoryDataSearches;
 using Ralvero.VALVARIO.KMVL.AppDashboards;
 using Ralvero.VALVARIO.KMVL.DataColumns;

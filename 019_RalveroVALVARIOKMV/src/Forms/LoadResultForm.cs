@@ -1,7 +1,4 @@
-using Ralvero.Common.Controls;
 using Ralvero.Common.Data;
-using Ralvero.Common.Forms;
-using Ralvero.Common.Logging;
 using Ralvero.Common.UI;
 using System;
 using System.Collections.Generic;
@@ -11,16 +8,11 @@ using System.Linq;
 using System.Windows.Forms;
 using KMLib2 = Ralvero.VALVARIO.KMLib;
 using KMV2 = Ralvero.VALVARIO.KMV;
-using KMVBase = Ralvero.VALVARIO.KMViewerLib;
-using MMon = Ralvero.VALVARIO.KMLib.MultiMonitors;
-using Mon = Ralvero.VALVARIO.KMLib.MonitorClientCtrl;
-using V2 = Ralvero.VALVARIO.KMViewerLib;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMLib.AppDashBoards;
 using Ralvero.VALVARIO.KMV.LoadResultForms;
-using Ralvero.Common.Data.Json;
 
 namespace Ralvero.VALVARIO.KMV.Forms
 {

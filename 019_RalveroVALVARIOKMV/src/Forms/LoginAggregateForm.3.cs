@@ -1,9 +1,7 @@
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.Insite;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMV.Properties;
-using Ralvero.CALBERO.KommicsClientPipe;
 using GalleVio;
 using Steema.TeeChart.Tools;
 using System;

@@ -1,10 +1,8 @@
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Controls.ControlTools;
 using Ralvero.VALVARIO.KMLib.Forms;
 using System;
 using System.Windows.Forms;
-using LANG = Program.ResStr;
 
 namespace Ralvero.VALVARIO.KMV.Forms
 {
@@ -30,7 +28,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
             dlg.mcPositionEditConfigCtrl1.TargetMc = mcInfo;
             dlg.ShowDialogAndDispose(owner);
         }
-        private static string ResStr(int no) => LANG.Get("McPositionEditForm", no);
+        private static string ResStr(int no) => Program.ResStr.Get("McPositionEditForm", no);
 
         private void McPositionEditForm_Load(object sender, EventArgs e)
         {

@@ -9,16 +9,12 @@ using System.Xml.Serialization;
 using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.KLib.DataBase;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.MachinedIf;
 using Ralvero.VALVARIO.KMLib.ToolRelated;
-using Ralvero.VALVARIO.KMLib.Utils.Xml;
 using Ralvero.VALVARIO.KMLib.Work;
 using GalleVio;
-using SelsarenMicsProtocol;
 using ActionEventArgs = Ralvero.Common.Data.ActionEventArgs;
 
 namespace Ralvero.VALVARIO.KMV.Forms

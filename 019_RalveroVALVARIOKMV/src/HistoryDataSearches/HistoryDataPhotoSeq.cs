@@ -1,11 +1,8 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Language;
-using Ralvero.Common.OS;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMV.DataSources;
-using KomMicsClient;
 using GalleVio.ServiceArgses;
 using OfficeOpenXml;
 using System;

@@ -1,6 +1,5 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Language;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.DataSearchs;
 using Ralvero.VALVARIO.KMV.Forms;

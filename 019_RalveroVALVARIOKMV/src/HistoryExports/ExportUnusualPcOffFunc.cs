@@ -1,4 +1,3 @@
-using LANG = Program.ResStr;
 using Ralvero.Common.Data;
 using GalleVio.AzureDb.SearchConditions;
 using GalleVio.AzureDb;
@@ -81,6 +80,6 @@ namespace Ralvero.VALVARIO.KMV.HistoryExports
             return header;
         }
 
-        private static string ResStr(int no) => LANG.Get("ExportUnusualPcOffFunc", no);
+        private static string ResStr(int no) => Program.ResStr.Get("ExportUnusualPcOffFunc", no);
     }
 }

@@ -4,7 +4,6 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.IO;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Mc;
 using Ralvero.VALVARIO.KMLib.Work;

@@ -10,7 +10,6 @@ using Ralvero.Common.Data.EPPlus;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.CycleTimeAnalysis;
 using Ralvero.VALVARIO.KMV.DataSources;
-using Ralvero.VALVARIO.KMV.UI;
 using GalleVio.AzureDb;
 using OfficeOpenXml;
 using OfficeOpenXml.Style;

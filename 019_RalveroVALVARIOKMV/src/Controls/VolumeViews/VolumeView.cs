@@ -8,12 +8,9 @@ using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Work;
-using Ralvero.VALVARIO.KMV.Controls.GraphLimit;
-using Ralvero.VALVARIO.KMV.LoadResultOutputFuncs;
 using Ralvero.VALVARIO.KMV.Properties;
 using GalleVio.LoadViews;
 using Steema.TeeChart.Styles;
-using SELSAREN_MICS_ViewerLib.Controls;
 using Steema.TeeChart;
 using System.Runtime;
 

@@ -6,16 +6,13 @@ using System.Threading;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.Common.Data.EPPlus;
-using Ralvero.Common.DispUnit;
 using Ralvero.VALVARIO.KMLib;
-using Ralvero.VALVARIO.KMLib.LogMessageMethods;
 using Ralvero.VALVARIO.KMLib.Operation;
 using Ralvero.VALVARIO.KMLib.Work;
 using GalleVio.AzureDb;
 using OfficeOpenXml;
 using GalleVio;
 using static Ralvero.VALVARIO.KMV.Program;
-using Ralvero.Common.XLib.Forms.Dlg;
 
 namespace Ralvero.VALVARIO.KMV.Controls.VolumeViews
 {

@@ -1,6 +1,5 @@
 using System.Collections.Generic;
 using Ralvero.Common.Data;
-using Ralvero.Common.Drawing;
 
 namespace Ralvero.VALVARIO.KMV.DataSources.InpcMeasurements
 {

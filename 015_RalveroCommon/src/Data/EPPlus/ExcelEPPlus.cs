@@ -1,0 +1,53 @@
+using System;
+using System.IO;
+using OfficeOpenXml;
+
+namespace Ralvero.Common.Data.EPPlus
+{
+    /// <summary>
+    /// Excel ブックの書き出し (EPPlus): the work fills a workbook, which is then saved to the path.
+    /// The workbook starts from the template when one is given (it may be the path itself, to
+    /// update a file in place), else as a new book with one sheet.
+    /// </summary>
+    public static class ExcelEPPlus
+    {
+        public static bool Write(string path, System.Action<ExcelWorkbook> write) => Write(path, "", true, null, write);
+
+        public static bool Write(string path, string templatePath, System.Action<ExcelWorkbook> write) => Write(path, templatePath, true, null, write);
+
+        /// <param name="overwrite">false fails when the file exists (and is not the template).</param>
+        /// <param name="cancel">checked before saving: a cancel leaves the file unwritten.</param>
+        public static bool Write(string path, string templatePath, bool overwrite, ICancellationPending cancel, System.Action<ExcelWorkbook> write)
+        {
+            try
+            {
+                if (overwrite.Not() && File.Exists(path) && string.Equals(Path.GetFullPath(path), FullPathOrEmpty(templatePath), StringComparison.OrdinalIgnoreCase).Not())
+                {
+                    throw new IOException("File exists. " + path);
+                }
+
+                using (var package = templatePath.IsNullOrEmpty() || File.Exists(templatePath).Not()
+                    ? new ExcelPackage()
+                    : new ExcelPackage(new MemoryStream(File.ReadAllBytes(templatePath))))
+                {
+                    if (package.Workbook.Worksheets.Count == 0) { package.Workbook.Worksheets.Add("Sheet1"); }
+                    write(package.Workbook);
+                    if (cancel != null && cancel.CancellationPending) { return false; }
+
+                    var dir = Path.GetDirectoryName(Path.GetFullPath(path));
+                    if (dir.IsNullOrEmpty().Not()) { Directory.CreateDirectory(dir); }
+                    File.WriteAllBytes(path, package.GetAsByteArray());
+                }
+                return true;
+            }
+            catch (Exception ex)
+            {
+                if (Err.Common.IsCancel(ex)) { return false; }
+                Err.Common.SetErr(ex);
+                return false;
+            }
+        }
+
+        static string FullPathOrEmpty(string path) => path.IsNullOrEmpty() ? "" : Path.GetFullPath(path);
+    }
+}

@@ -1,0 +1,63 @@
+using System;
+using System.Collections;
+using System.Linq;
+using System.Reflection;
+
+namespace Ralvero.Common
+{
+    public static class ObjectMixIn
+    {
+        /// <summary>値による分岐を始めます (the static form of value.Switch())</summary>
+        public static SwitchResult<TValue> Switch<TValue>(TValue value) => new SwitchResult<TValue>(value);
+    }
+}
+
+namespace Ralvero.Common.Data
+{
+    public static class ObjectMixIn
+    {
+        /// <summary>値による分岐を始めます: value.Switch().Case(a, ...).Case(b, ...).Default(...)</summary>
+        public static SwitchResult<TValue> Switch<TValue>(this TValue value) => new SwitchResult<TValue>(value);
+
+        /// <summary>The value, or a cancel (leaving the job) when it is null (e.g. a dialog closed without choosing).</summary>
+        public static T IfNullThenCancel<T>(this T value) where T : class
+        {
+            if (value == null) { Err.Common.ThrowCancel(); }
+            return value;
+        }
+
+        /// <summary>値が候補のどれかと等しいか</summary>
+        public static bool EqualsAny<T>(this T value, params T[] candidates) => candidates.Any(x => Equals(value, x));
+
+        public static T? ToNullable<T>(this T value) where T : struct => value;
+
+        /// <summary>値が既定値 (default) か</summary>
+        public static bool IsDefault<T>(this T value) => Equals(value, default(T));
+
+        /// <summary>Replaces a value by another through the setter, and runs changed, when they differ.</summary>
+        public static void Set<T>(this T current, T value, System.Action<T> setter, System.Action changed)
+        {
+            if (Equals(current, value)) { return; }
+            setter(value);
+            changed?.Invoke();
+        }
+
+        /// <summary>"Name=Value Name=Value ..." of the object's public properties (for logs).</summary>
+        public static string GetDump(this object obj)
+        {
+            if (obj == null) { return "null"; }
+            var type = obj.GetType();
+            if (type.IsPrimitive || obj is string || obj is Enum || obj is DateTime || obj is decimal) { return obj.ToString(); }
+            if (obj is IEnumerable items) { return "[" + string.Join(",", items.Cast<object>().Select(x => x?.ToString() ?? "null")) + "]"; }
+            return string.Join(" ", type.GetProperties(BindingFlags.Public | BindingFlags.Instance)
+                .Where(p => p.GetIndexParameters().Length == 0)
+                .Select(p =>
+                {
+                    object v;
+                    try { v = p.GetValue(obj); }
+                    catch (Exception) { v = "?"; }
+                    return p.Name + "=" + (v is IEnumerable e && (v is string).Not() ? "[" + string.Join(",", e.Cast<object>()) + "]" : v?.ToString() ?? "null");
+                }));
+        }
+    }
+}

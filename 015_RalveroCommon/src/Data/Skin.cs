@@ -1,0 +1,400 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.Drawing;
+using System.Runtime.ExceptionServices;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using Ralvero.Common.UI;
+
+namespace Ralvero.Common.Data
+{
+    /// <summary>Handed to a Skin.Log body: lines added here are logged with the title.</summary>
+    public class SkinLogArgs
+    {
+        internal SkinLogArgs(string title) { Title = title; }
+
+        public string Title { get; }
+
+        public void AddLog(string msg) => Data.Log.Add(Title, msg, false);
+    }
+
+    /// <summary>Handed to a progress body: the text shown.</summary>
+    public class SkinProgressArgs
+    {
+        internal SkinProgressArgs(string message) { Message = message; }
+
+        public string Message { get; set; }
+    }
+
+    /// <summary>Handed to a cancelable progress body: the text shown, and whether Cancel was pressed.</summary>
+    public class SkinCancelableProgressArgs : ICancellationPending
+    {
+        internal SkinCancelableProgressArgs(string message) { Message = message; }
+
+        /// <summary>The text the progress window shows; the body may change it while it runs.</summary>
+        public string Message { get; set; }
+
+        public bool CancellationPending { get; internal set; }
+
+        public bool cancellationPending => CancellationPending;
+
+        public void Cancel() => CancellationPending = true;
+
+        /// <summary>How far the work is (0 to 100, shown after the message).</summary>
+        public double Percentage { get; private set; } = -1;
+
+        public void SetPercentage(double percent) => Percentage = percent;
+    }
+
+    /// <summary>
+    /// 処理の外枠: progress windows, error handling, logging and locking around a piece of work.
+    /// </summary>
+    public static class Skin
+    {
+        #region Progress
+
+        static int _ProgressDisableCount;
+
+        /// <summary>True while a message box or the like asks progress windows to stay hidden.</summary>
+        internal static bool ProgressDisabled => Volatile.Read(ref _ProgressDisableCount) > 0;
+
+        /// <summary>A window can be shown only on a thread that runs a message loop.</summary>
+        static bool CanShowWindow => Application.MessageLoop && ProgressDisabled.Not();
+
+        /// <summary>Runs the work on this thread, showing the message in a small window meanwhile.</summary>
+        public static void Progress(string msg, Action action) => Progress(msg, () => { action(); return true; });
+
+        public static void Progress(string msg, Action<SkinProgressArgs> action, int showDelayMsec = 0)
+            => Progress(msg, () => { action(new SkinProgressArgs(msg)); return true; });
+
+        public static T Progress<T>(string msg, Func<SkinProgressArgs, T> func)
+            => Progress(msg, () => func(new SkinProgressArgs(msg)));
+
+        public static T Progress<T>(string msg, Func<T> func)
+        {
+            if (CanShowWindow.Not()) { return func(); }
+
+            using (var form = new SkinProgressForm(msg, null))
+            {
+                form.Show();
+                form.Refresh();
+                return func();
+            }
+        }
+
+        /// <summary>Hides progress windows while the action runs (a modal box shows over them).</summary>
+        public static void ProgressDisable(Action action)
+        {
+            Interlocked.Increment(ref _ProgressDisableCount);
+            try { action(); }
+            finally { Interlocked.Decrement(ref _ProgressDisableCount); }
+        }
+
+        /// <summary>
+        /// Runs the work on a worker thread under a window with a Cancel button; Cancel sets
+        /// CancellationPending, and the call returns when the work ends.
+        /// </summary>
+        public static void CancelableProgress(string msg, Action<SkinCancelableProgressArgs> action)
+            => CancelableProgress(msg, 0, action);
+
+        public static void CancelableProgress(string msg, int showDelayMsec, Action<SkinCancelableProgressArgs> action)
+            => RunCancelable(msg, showDelayMsec, false, x => { action(x); return true; });
+
+        public static T CancelableProgress<T>(string msg, Func<SkinCancelableProgressArgs, T> func)
+            => RunCancelable(msg, 0, false, func);
+
+        /// <summary>As CancelableProgress, but Cancel returns at once and leaves the work running.</summary>
+        public static void ForcedCancelableProgress(string msg, Action<SkinCancelableProgressArgs> action)
+            => RunCancelable(msg, 0, true, x => { action(x); return true; });
+
+        public static T ForcedCancelableProgress<T>(string msg, Func<SkinCancelableProgressArgs, T> func)
+            => RunCancelable(msg, 0, true, func);
+
+        static T RunCancelable<T>(string msg, int showDelayMsec, bool forced, Func<SkinCancelableProgressArgs, T> func)
+        {
+            var args = new SkinCancelableProgressArgs(msg);
+            if (CanShowWindow.Not()) { return func(args); }
+
+            var task = Task.Run(() => func(args));
+            if (showDelayMsec > 0) { task.Wait(showDelayMsec); }
+            if (task.IsCompleted.Not())
+            {
+                using (var form = new SkinProgressForm(msg, args) { Work = task, Forced = forced })
+                {
+                    form.ShowDialog();
+                }
+            }
+
+            if (forced && args.CancellationPending && task.IsCompleted.Not())
+            {
+                // The work goes on by itself; its failure is only logged.
+                task.ContinueWith(t => Data.Log.Add(t.Exception), TaskContinuationOptions.OnlyOnFaulted);
+                return default;
+            }
+            return Wait(task);
+        }
+
+        static T Wait<T>(Task<T> task)
+        {
+            try
+            {
+                return task.Result;
+            }
+            catch (AggregateException ex) when (ex.InnerExceptions.Count == 1)
+            {
+                ExceptionDispatchInfo.Capture(ex.InnerException).Throw();
+                throw;
+            }
+        }
+
+        #endregion
+
+        #region Async
+
+        public static Task Async(Action action) => Task.Run(() => Run(action));
+
+        public static Task<T> Async<T>(Func<T> func) => Task.Run(() => Run(func));
+
+        static void Run(Action action)
+        {
+            try { action(); }
+            catch (Exception ex) { Data.Log.Add(ex); throw; }
+        }
+
+        static T Run<T>(Func<T> func)
+        {
+            try { return func(); }
+            catch (Exception ex) { Data.Log.Add(ex); throw; }
+        }
+
+        #endregion
+
+        #region Exception
+
+        /// <summary>Runs the work; an error is logged and shown in a message box (a cancel is silent). True when no error.</summary>
+        public static bool ExceptionMsg(Action action)
+        {
+            try
+            {
+                action();
+                return true;
+            }
+            catch (Exception ex)
+            {
+                if (Err.Common.IsCancel(ex)) { return false; }
+                Err.Common.SetErr(ex);
+                ShowErr(ex);
+                return false;
+            }
+        }
+
+        internal static void ShowErr(Exception ex)
+        {
+            var inner = ex;
+            while (inner is AggregateException ae && ae.InnerExceptions.Count == 1) { inner = ae.InnerException; }
+            MsgBox.Show(inner.Message, null, MsgBoxButtons.OK, MessageBoxIcon.Error);
+        }
+
+        /// <summary>Runs the work; an error is logged and kept as the last error. True when no error.</summary>
+        public static bool ExceptionResult(Action action)
+        {
+            try
+            {
+                action();
+                return true;
+            }
+            catch (Exception ex)
+            {
+                if (Err.Common.IsCancel(ex).Not()) { Err.Common.SetErr(ex); }
+                return false;
+            }
+        }
+
+        /// <summary>Runs the work; IsSuccess tells whether it ran without error, Value holds its result.</summary>
+        public static ExceptionResult<T> ExceptionResult<T>(Func<T> func)
+        {
+            try
+            {
+                return new ExceptionResult<T>(func(), null);
+            }
+            catch (Exception ex)
+            {
+                if (Err.Common.IsCancel(ex).Not()) { Err.Common.SetErr(ex); }
+                return new ExceptionResult<T>(default, ex);
+            }
+        }
+
+        /// <summary>Runs the work and ignores any error.</summary>
+        public static void ExceptionIgnore(Action action)
+        {
+            try { action(); }
+            catch (Exception) { }
+        }
+
+        /// <summary>Returns the value, or the type's default when the work fails.</summary>
+        public static T ExceptionIgnore<T>(Func<T> func)
+        {
+            try { return func(); }
+            catch (Exception) { return default; }
+        }
+
+        /// <summary>Runs the work; an error is only logged.</summary>
+        public static void ExceptionLog(Action action)
+        {
+            try { action(); }
+            catch (Exception ex) { Data.Log.Add(ex); }
+        }
+
+        /// <summary>Tries the work up to count times; the last failure is thrown.</summary>
+        public static void Retry(int count, Action action)
+        {
+            for (int i = 1; ; i++)
+            {
+                try
+                {
+                    action();
+                    return;
+                }
+                catch (Exception ex) when (i < count && Err.Common.IsCancel(ex).Not())
+                {
+                    Data.Log.Add("Retry " + i, ex);
+                }
+            }
+        }
+
+        #endregion
+
+        #region Log
+
+        /// <summary>Logs the start, the end and the time taken of a piece of work.</summary>
+        public static void Log(string title, Action action) => Log(title, "", () => { action(); return true; });
+
+        public static void Log(string title, Action<SkinLogArgs> action, int unused = 0)
+            => Log(title, "", () => { action(new SkinLogArgs(title)); return true; });
+
+        public static void Log(string title, string msg, Action action) => Log(title, msg, () => { action(); return true; });
+
+        public static T Log<T>(string title, Func<T> func) => Log(title, "", func);
+
+        public static T Log<T>(string title, string msg, Func<T> func)
+        {
+            var sw = Stopwatch.StartNew();
+            Data.Log.Add(title, "Start " + msg, false);
+            try
+            {
+                var ret = func();
+                Data.Log.Add(title, $"End {sw.ElapsedMilliseconds}ms", false);
+                return ret;
+            }
+            catch (Exception ex)
+            {
+                Data.Log.Add(title, $"Error {sw.ElapsedMilliseconds}ms {ex.Message}", false);
+                throw;
+            }
+        }
+
+        #endregion
+
+        #region Lock
+
+        static readonly Dictionary<object, object> _Locks = new Dictionary<object, object>();
+
+        /// <summary>Runs the work unless another thread is running work under the same key. True when it ran.</summary>
+        public static bool TryLock(object key, Action action)
+        {
+            object lockObj;
+            lock (_Locks)
+            {
+                if (_Locks.TryGetValue(key, out lockObj).Not())
+                {
+                    lockObj = key is string ? new object() : key;
+                    _Locks.Add(key, lockObj);
+                }
+            }
+
+            if (System.Threading.Monitor.TryEnter(lockObj).Not()) { return false; }
+            try
+            {
+                action();
+                return true;
+            }
+            finally
+            {
+                System.Threading.Monitor.Exit(lockObj);
+            }
+        }
+
+        #endregion
+
+        /// <summary>Runs the work with a DisposableManager whose items are disposed afterwards.</summary>
+        public static void Dispose(Action<DisposableManager> action)
+        {
+            using (var dis = new DisposableManager())
+            {
+                action(dis);
+            }
+        }
+    }
+
+    /// <summary>The window Skin shows while work runs.</summary>
+    internal class SkinProgressForm : Form
+    {
+        readonly Label _Label;
+        readonly SkinCancelableProgressArgs _Args;
+        readonly System.Windows.Forms.Timer _Timer;
+
+        public Task Work { get; set; }
+        public bool Forced { get; set; }
+
+        public SkinProgressForm(string msg, SkinCancelableProgressArgs args)
+        {
+            _Args = args;
+            FormBorderStyle = FormBorderStyle.FixedSingle;
+            ControlBox = false;
+            ShowInTaskbar = false;
+            StartPosition = FormStartPosition.CenterScreen;
+            TopMost = true;
+            ClientSize = new Size(360, args == null ? 80 : 120);
+            BackColor = Color.White;
+
+            _Label = new Label { Text = msg, Dock = DockStyle.Top, Height = 44, TextAlign = ContentAlignment.MiddleCenter };
+            var bar = new ProgressBar { Style = ProgressBarStyle.Marquee, Dock = DockStyle.Top, Height = 18 };
+            Controls.Add(bar);
+            Controls.Add(_Label);
+            if (args != null)
+            {
+                var cancel = new Button { Text = "Cancel", Width = 100, Height = 30, Location = new Point(130, 78) };
+                cancel.Click += (s, e) => { _Args.Cancel(); cancel.Enabled = false; };
+                Controls.Add(cancel);
+            }
+
+            _Timer = new System.Windows.Forms.Timer { Interval = 50 };
+            _Timer.Tick += Timer_Tick;
+            _Timer.Start();
+        }
+
+        void Timer_Tick(object sender, EventArgs e)
+        {
+            if (_Args != null)
+            {
+                var text = _Args.Percentage >= 0 ? $"{_Args.Message} ({_Args.Percentage:0}%)" : _Args.Message;
+                if (_Label.Text != text) { _Label.Text = text; }
+            }
+            Opacity = Skin.ProgressDisabled ? 0 : 1;
+            if (Work == null) { return; }
+            if (Work.IsCompleted || (Forced && _Args.CancellationPending))
+            {
+                _Timer.Stop();
+                Close();
+            }
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing) { _Timer.Dispose(); }
+            base.Dispose(disposing);
+        }
+    }
+}

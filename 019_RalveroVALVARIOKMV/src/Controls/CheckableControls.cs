@@ -1,0 +1,279 @@
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using Ralvero.Common.Data;
+using Ralvero.VALVARIO.KMLib;
+using Ralvero.VALVARIO.KMLib.Controls;
+
+namespace Ralvero.VALVARIO.KMV.Controls
+{
+	/// <summary>
+	/// A group of search controls under a title with a check box: the check box tells whether the
+	/// group's condition applies.
+	/// </summary>
+	public class CheckablePanel : Panel
+	{
+		private readonly CheckBox chkTitle = new CheckBox { Dock = DockStyle.Top, Height = 24, Font = new Font(SystemFonts.DefaultFont, FontStyle.Bold) };
+		protected readonly Panel body = new Panel { Dock = DockStyle.Top, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
+
+		public CheckablePanel()
+		{
+			AutoSize = true;
+			AutoSizeMode = AutoSizeMode.GrowAndShrink;
+			base.Controls.Add(body);
+			base.Controls.Add(chkTitle);
+			chkTitle.CheckedChanged += (_, _) => TitleCheckedChanged(this, EventArgs.Empty);
+		}
+
+		public event EventHandler TitleCheckedChanged = delegate { };
+
+		[Browsable(true), EditorBrowsable(EditorBrowsableState.Always)]
+		public override string Text
+		{
+			get => chkTitle.Text;
+			set => chkTitle.Text = value;
+		}
+
+		public bool TitleChecked
+		{
+			get => chkTitle.Checked;
+			set => chkTitle.Checked = value;
+		}
+
+		/// <summary>Without the check box the title is only a caption.</summary>
+		public bool TitleCheckBoxVisible
+		{
+			get => chkTitle.AutoCheck;
+			set
+			{
+				chkTitle.AutoCheck = value;
+				chkTitle.Appearance = value ? Appearance.Normal : Appearance.Button;
+				chkTitle.FlatStyle = value ? FlatStyle.Standard : FlatStyle.Flat;
+				chkTitle.FlatAppearance.BorderSize = 0;
+			}
+		}
+
+		/// <summary>What the group holds (controls the designer adds go under the title).</summary>
+		public new ControlCollection Controls => body.Controls;
+	}
+
+	/// <summary>A checkable list of strings picked with a button (the owner supplies the picking).</summary>
+	public class CheckableStringsSelectCtrl : CheckablePanel
+	{
+		private readonly Label lblItems = new Label { Dock = DockStyle.Fill, AutoEllipsis = true };
+		private readonly KmButton btnSelect = new KmButton { Dock = DockStyle.Right, Width = 60, Text = "..." };
+		private List<string> items = new List<string>();
+
+		public CheckableStringsSelectCtrl()
+		{
+			var row = new Panel { Dock = DockStyle.Top, Height = 28 };
+			row.Controls.Add(lblItems);
+			row.Controls.Add(btnSelect);
+			Controls.Add(row);
+			btnSelect.Click += (_, _) =>
+			{
+				var picked = SelectItemsFunc?.Invoke();
+				if (picked != null)
+				{
+					SetItems(picked);
+					TitleChecked = true;
+				}
+			};
+		}
+
+		/// <summary>Lets the user pick the strings (null: cancelled).</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public Func<List<string>> SelectItemsFunc { get; set; }
+
+		public List<string> GetItems() => items.ToList();
+
+		public void SetItems(IEnumerable<string> values)
+		{
+			items = values?.ToList() ?? new List<string>();
+			lblItems.Text = string.Join(", ", items);
+		}
+	}
+
+	/// <summary>A checkable choice of machines.</summary>
+	public class CheckableMcSelectCtrl : CheckablePanel
+	{
+		private readonly Label lblItems = new Label { Dock = DockStyle.Fill, AutoEllipsis = true };
+		private readonly KmButton btnSelect = new KmButton { Dock = DockStyle.Right, Width = 60, Text = "..." };
+		private List<MachineInfo> mcInfos = new List<MachineInfo>();
+
+		public CheckableMcSelectCtrl()
+		{
+			var row = new Panel { Dock = DockStyle.Top, Height = 28 };
+			row.Controls.Add(lblItems);
+			row.Controls.Add(btnSelect);
+			Controls.Add(row);
+			btnSelect.Click += (_, _) =>
+			{
+				var all = GetMcInfosFunc?.Invoke() ?? Program.DbManager.GetMcList();
+				var picked = all.SelectItems(FindForm(), mcInfos, false, int.MaxValue, true, null);
+				McInfos = picked;
+				TitleChecked = true;
+			};
+		}
+
+		/// <summary>The machines to choose from (default: all the user can see).</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public Func<List<MachineInfo>> GetMcInfosFunc { get; set; }
+
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public List<MachineInfo> McInfos
+		{
+			get => mcInfos.ToList();
+			set
+			{
+				mcInfos = value?.ToList() ?? new List<MachineInfo>();
+				lblItems.Text = string.Join(", ", mcInfos.Select(x => x.Name));
+			}
+		}
+	}
+
+	/// <summary>A checkable range of numbers (from–to).</summary>
+	public class CheckableRangeCtrl : CheckablePanel
+	{
+		private readonly NumericUpDown numMin = new NumericUpDown { Dock = DockStyle.Left, Width = 110, DecimalPlaces = 3, Minimum = decimal.MinValue, Maximum = decimal.MaxValue };
+		private readonly NumericUpDown numMax = new NumericUpDown { Dock = DockStyle.Left, Width = 110, DecimalPlaces = 3, Minimum = decimal.MinValue, Maximum = decimal.MaxValue };
+
+		public CheckableRangeCtrl()
+		{
+			var row = new Panel { Dock = DockStyle.Top, Height = 28 };
+			row.Controls.Add(numMax);
+			row.Controls.Add(new Label { Text = "～", Dock = DockStyle.Left, Width = 24, TextAlign = ContentAlignment.MiddleCenter });
+			row.Controls.Add(numMin);
+			Controls.Add(row);
+		}
+
+		public void SetValue(double min, double max, Range<double> range)
+		{
+			SetLimits((decimal)range.Min, (decimal)range.Max, 3);
+			numMin.Value = Clamp((decimal)min);
+			numMax.Value = Clamp((decimal)max);
+		}
+
+		public void SetValue(int min, int max, Range<int> range)
+		{
+			SetLimits(range.Min, range.Max, 0);
+			numMin.Value = Clamp(min);
+			numMax.Value = Clamp(max);
+		}
+
+		public (double Min, double Max) GetValue() => ((double)numMin.Value, (double)numMax.Value);
+
+		private void SetLimits(decimal min, decimal max, int decimals)
+		{
+			foreach (var n in new[] { numMin, numMax })
+			{
+				n.Minimum = min;
+				n.Maximum = max;
+				n.DecimalPlaces = decimals;
+			}
+		}
+
+		private decimal Clamp(decimal v) => Math.Min(numMin.Maximum, Math.Max(numMin.Minimum, v));
+	}
+
+	/// <summary>A checkable period (from–to dates).</summary>
+	public class CheckableDateRangeCtrl : CheckablePanel
+	{
+		private readonly DateTimePicker dtpFrom = new DateTimePicker { Dock = DockStyle.Left, Width = 130, Format = DateTimePickerFormat.Short };
+		private readonly DateTimePicker dtpTo = new DateTimePicker { Dock = DockStyle.Left, Width = 130, Format = DateTimePickerFormat.Short };
+
+		public CheckableDateRangeCtrl()
+		{
+			var row = new Panel { Dock = DockStyle.Top, Height = 28 };
+			row.Controls.Add(dtpTo);
+			row.Controls.Add(new Label { Text = "～", Dock = DockStyle.Left, Width = 24, TextAlign = ContentAlignment.MiddleCenter });
+			row.Controls.Add(dtpFrom);
+			Controls.Add(row);
+			TitleChecked = true;
+		}
+
+		/// <summary>The earliest date offered.</summary>
+		public DateTime Min
+		{
+			get => dtpFrom.MinDate;
+			set => dtpFrom.MinDate = dtpTo.MinDate = value;
+		}
+
+		public void SetValue(DateTime from, DateTime to)
+		{
+			dtpFrom.Value = from < dtpFrom.MinDate ? dtpFrom.MinDate : from;
+			dtpTo.Value = to < dtpTo.MinDate ? dtpTo.MinDate : to;
+		}
+
+		public (DateTime From, DateTime To) GetValue() => (dtpFrom.Value.Date, dtpTo.Value.Date);
+	}
+
+	/// <summary>A checkable choice of items from a list.</summary>
+	public class CheckableItemSelectCtrl : CheckableStringsSelectCtrl
+	{
+	}
+
+	/// <summary>A checkable list of check boxes.</summary>
+	public class CheckableCheckedListBox : CheckablePanel
+	{
+		private readonly CheckedListBox list = new CheckedListBox { Dock = DockStyle.Top, CheckOnClick = true, IntegralHeight = false, Height = 80 };
+
+		public CheckableCheckedListBox()
+		{
+			Controls.Add(list);
+		}
+
+		public CheckedListBox.ObjectCollection Items => list.Items;
+
+		public List<string> GetCheckedItems() => list.CheckedItems.Cast<object>().Select(x => x.ToString()).ToList();
+
+		public void SetCheckedItems(IEnumerable<string> items)
+		{
+			var set = new HashSet<string>(items ?? Enumerable.Empty<string>());
+			for (var i = 0; i < list.Items.Count; i++) list.SetItemChecked(i, set.Contains(list.Items[i].ToString()));
+		}
+	}
+
+	/// <summary>The process before or after a stop (process name and work), as a search condition.</summary>
+	public class ProcessForProcessStopSearchCtrl : CheckableStringsSelectCtrl
+	{
+	}
+
+	/// <summary>Page numbers of a result list; a click changes the page.</summary>
+	public class PageSelector : FlowLayoutPanel
+	{
+		private int pageCount = 1;
+		private int currentPage;
+
+		/// <summary>Called with the page (0-based) the user picked.</summary>
+		public Action<int> ChangePage { get; set; }
+
+		/// <summary>Clicks are ignored (while a page loads).</summary>
+		public bool IgnoreClick { get; set; }
+
+		public int MaxDisplayPageNum { get; set; } = 5;
+
+		/// <summary>Shows the pages (count) with the current one marked.</summary>
+		public void SetPages(int count, int current)
+		{
+			pageCount = Math.Max(1, count);
+			currentPage = Math.Min(Math.Max(0, current), pageCount - 1);
+			Controls.Clear();
+			var first = Math.Max(0, Math.Min(currentPage - MaxDisplayPageNum / 2, pageCount - MaxDisplayPageNum));
+			for (var i = first; i < Math.Min(pageCount, first + MaxDisplayPageNum); i++)
+			{
+				var page = i;
+				var b = new LinkLabel { Text = (i + 1).ToString(), AutoSize = true, Enabled = i != currentPage };
+				b.LinkClicked += (_, _) =>
+				{
+					if (IgnoreClick) return;
+					ChangePage?.Invoke(page);
+				};
+				Controls.Add(b);
+			}
+		}
+	}
+}

@@ -1,0 +1,213 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Reflection;
+using GalleVio;
+using GalleVio.AzureDb;
+using GalleVio.SqlServerModel;
+using Ralvero.VALVARIO.KMLib;
+using Ralvero.VALVARIO.KMLib.ToolRelated;
+
+namespace Ralvero.VALVARIO.KMV.DataSources
+{
+	/// <summary>A history row that belongs to a machine.</summary>
+	public interface IMcColumns
+	{
+		string McId { get; }
+	}
+
+	/// <summary>A history row of a process (opens its cut result).</summary>
+	public interface IProcessColumns : IMcColumns
+	{
+		DateTime ProcessBeginDate { get; }
+	}
+
+	/// <summary>A history row that carries power-meter values.</summary>
+	public interface IWattMeterColumns
+	{
+		int WattMeterChCount { get; }
+	}
+
+	/// <summary>
+	/// Turns the server's history records into grid rows (same-named properties are copied) and
+	/// holds the texts the rows share.
+	/// </summary>
+	public static class CommonColumns
+	{
+		/// <summary>Copies the properties of the record that the row has too.</summary>
+		public static TColumns Copy<TColumns>(object source) where TColumns : new()
+		{
+			var ret = new TColumns();
+			if (source == null) return ret;
+			var props = typeof(TColumns).GetProperties(BindingFlags.Public | BindingFlags.Instance).Where(x => x.CanWrite).ToDictionary(x => x.Name);
+			foreach (var p in source.GetType().GetProperties(BindingFlags.Public | BindingFlags.Instance).Where(x => x.CanRead && x.GetIndexParameters().Length == 0))
+			{
+				if (props.TryGetValue(p.Name, out var dest) && dest.PropertyType.IsAssignableFrom(p.PropertyType))
+				{
+					dest.SetValue(ret, p.GetValue(source));
+				}
+			}
+			return ret;
+		}
+
+		public static AlarmColumns ToColumns(Alarm source) => Copy<AlarmColumns>(source);
+		public static AggregateColumns ToColumns(Aggregate source) => Copy<AggregateColumns>(source);
+		public static ProcessPauseColumns ToColumns(ProcessPause source) => Copy<ProcessPauseColumns>(source);
+		public static ProcessEndColumns ToColumns(ProcessEnd source) => Copy<ProcessEndColumns>(source);
+		public static MeasStartEndColumns ToColumns(MeasStartEnd source) => Copy<MeasStartEndColumns>(source);
+
+		/// <summary>Texts of the cutting roughness values (by value).</summary>
+		public static string[] CuttingRoughnessStrings => Texts(nameof(CommonColumns), 1, 4);
+
+		/// <summary>Texts of the ways a cut ended (by value).</summary>
+		public static string[] CutEndTypeStrings => Texts(nameof(CommonColumns), 11, 4);
+
+		/// <summary>"○" for true, "" for false, "-" when unknown.</summary>
+		public static string ToTF(bool? value) => value == null ? "-" : value.Value ? "○" : "";
+
+		private static string[] Texts(string section, int first, int count)
+			=> Enumerable.Range(first, count).Select(i => Program.ResStr.Get(section, i)).ToArray();
+	}
+
+	public class AlarmColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime AlarmStartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime? AlarmEndDate { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string AlarmNo { get; set; } = "";
+		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string AlarmMessage { get; set; } = "";
+	}
+
+	public class AggregateColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm")] public DateTime AggregateFrom { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm")] public DateTime AggregateTo { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+	}
+
+	public class ProcessEndColumns : ColumnsBase, IProcessColumns, IWattMeterColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime EndDate { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string ProcessName { get; set; } = "";
+		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string WorkPartsNo { get; set; } = "";
+		[GridDisplay(Resource = 6, ColumnOrder = 6)] public string WorkPartsName { get; set; } = "";
+		[GridDisplay(Resource = 7, ColumnOrder = 7)] public string Material { get; set; } = "";
+		[GridDisplay(Resource = 8, ColumnOrder = 8)] public string MainPrgNo { get; set; } = "";
+		[GridDisplay(Resource = 9, ColumnOrder = 9, IsDetail = true)] public string Country { get; set; } = "";
+		[GridDisplay(Resource = 10, ColumnOrder = 10, IsDetail = true)] public string Company { get; set; } = "";
+		[GridDisplay(Resource = 11, ColumnOrder = 11, IsDetail = true)] public string Factory { get; set; } = "";
+		[GridDisplay(Resource = 12, ColumnOrder = 12, IsDetail = true)] public string Building { get; set; } = "";
+		[GridDisplay(Resource = 13, ColumnOrder = 13, IsDetail = true)] public string LineName { get; set; } = "";
+		[GridDisplay(Resource = 14, ColumnOrder = 14, IsDetail = true)] public string EquipmentName { get; set; } = "";
+		[GridDisplay(Resource = 15, ColumnOrder = 15, IsDetail = true)] public string EquipmentType { get; set; } = "";
+		public int WattMeterChCount { get; set; }
+
+		public DateTime ProcessBeginDate => StartDate;
+
+		/// <summary>The process (machine, work, program) of the row.</summary>
+		public PipeProcessInfo GetProcessInfo() => CommonColumns.Copy<PipeProcessInfo>(this);
+
+		/// <summary>The machine of the row (the fields the row carries).</summary>
+		public MachineInfo CreateMachineInfo() => CommonColumns.Copy<MachineInfo>(this);
+	}
+
+	public class ProcessStartColumns : ColumnsBase, IProcessColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string ProcessName { get; set; } = "";
+		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string WorkPartsNo { get; set; } = "";
+		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string MainPrgNo { get; set; } = "";
+
+		public DateTime ProcessBeginDate => StartDate;
+
+		/// <summary>The row as a process-end row (for what process ends offer).</summary>
+		public ProcessEndColumns ToEndColmuns() => CommonColumns.Copy<ProcessEndColumns>(this);
+	}
+
+	public class ProcessStopColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime EndDate { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+	}
+
+	public class MeasStartEndColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime EndDate { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+	}
+
+	public class PhotoColumns : ColumnsBase, IMcColumns
+	{
+		public static Tools ToolInfos { get; set; } = new Tools();
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime Date { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string Id { get; set; } = "";
+		public bool IsDriveRecorder { get; set; }
+	}
+
+	public class AiAlarmColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime EndDate { get; set; }
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string LearningResultName { get; set; } = "";
+		[GridDisplay(Resource = 5, ColumnOrder = 5)] public int LearningResultNo { get; set; }
+		public string LearningResultId { get; set; } = "";
+	}
+
+	public class ConsumableChangeColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime Date { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+		public string Id { get; set; } = "";
+	}
+
+	public class CraneInspectionColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime Date { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+
+		/// <summary>The inspection record the row shows.</summary>
+		public GalleVio.CraneInspections.CraneInspection Soruce { get; set; } = new GalleVio.CraneInspections.CraneInspection();
+	}
+
+	public class CuttingCondition2Columns : ColumnsBase, IProcessColumns
+	{
+		public static Tools ToolInfos { get; set; } = new Tools();
+		public static List<WorkMaterial> WorkMaterials { get; set; } = new List<WorkMaterial>();
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime ProcessBeginDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string ToolNo { get; set; } = "";
+	}
+
+	public class ToolingColumns : ColumnsBase, IMcColumns
+	{
+		public static Tools ToolInfos { get; set; } = new Tools();
+		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+
+	public class HobColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+
+	public class ProcessRecordColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+
+	public class McIndicatorDataColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+
+	public class WeldingConditionColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+}

@@ -1,0 +1,104 @@
+using System;
+using System.Collections.Generic;
+using System.Runtime.Serialization;
+
+namespace GalleVio.AzureDb
+{
+    /// <summary>加工終了</summary>
+    [DataContract]
+    public class ProcessEnd
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime StartDate { get; set; }
+        [DataMember] public DateTime EndDate { get; set; }
+        [DataMember] public string ProcessName { get; set; } = "";
+        [DataMember] public string WorkPartsNo { get; set; } = "";
+        [DataMember] public string WorkPartsName { get; set; } = "";
+        [DataMember] public string MainPrgNo { get; set; } = "";
+        [DataMember] public double? CycleTime { get; set; }
+        [DataMember] public double CutTime { get; set; }
+        [DataMember] public int CommentCount { get; set; }
+        [DataMember] public int SystemNo { get; set; }
+        [DataMember] public string EquipmentName { get; set; } = "";
+        [DataMember] public string LineName { get; set; } = "";
+        [DataMember] public string Building { get; set; } = "";
+        [DataMember] public string Factory { get; set; } = "";
+        [DataMember] public string Company { get; set; } = "";
+        [DataMember] public string Country { get; set; } = "";
+        [DataMember] public string WorkId { get; set; } = "";
+    }
+
+    /// <summary>加工開始</summary>
+    [DataContract]
+    public class ProcessStart
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime StartDate { get; set; }
+    }
+
+    /// <summary>PCの異常終了</summary>
+    [DataContract]
+    public class UnusualPcOff
+    {
+        [DataMember] public DateTime LocalDate { get; set; }
+        [DataMember] public string AppName { get; set; } = "";
+        [DataMember] public string Version { get; set; } = "";
+        [DataMember] public string PcName { get; set; } = "";
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public string Country { get; set; } = "";
+        [DataMember] public string Company { get; set; } = "";
+        [DataMember] public string Factory { get; set; } = "";
+        [DataMember] public string Building { get; set; } = "";
+        [DataMember] public string LineName { get; set; } = "";
+        [DataMember] public string EquipmentName { get; set; } = "";
+        [DataMember] public string ClientIpAddress { get; set; } = "";
+        [DataMember] public string ControllerNameWithGui { get; set; } = "";
+        [DataMember] public string McType { get; set; } = "";
+        [DataMember] public string FocusType { get; set; } = "";
+        [DataMember] public string CncType { get; set; } = "";
+        [DataMember] public string CncSeries { get; set; } = "";
+        [DataMember] public string CncSubVer { get; set; } = "";
+        [DataMember] public string CncCommType { get; set; } = "";
+        [DataMember] public string PcManufacture { get; set; } = "";
+        [DataMember] public string PcModel { get; set; } = "";
+        [DataMember] public string PcSkuNumber { get; set; } = "";
+        [DataMember] public string PcOsVersion { get; set; } = "";
+        [DataMember] public string TotalUsageTimeStr { get; set; } = "";
+        /// <summary>何が起きたか</summary>
+        [DataMember] public GalleVio.Enums.UnusualPcOffEventType EventType { get; set; }
+        /// <summary>サーバーへのつなぎ方</summary>
+        [DataMember] public GalleVio.Enums.ServerConnectionType ServerConnectionType { get; set; }
+    }
+
+    /// <summary>消耗品・予備品情報</summary>
+    [DataContract]
+    public class ExpendablePartsInfo
+    {
+        [DataMember] public string Id { get; set; } = "";
+        [DataMember] public string UserId { get; set; } = "";
+        [DataMember] public string Country { get; set; } = "";
+        [DataMember] public string Company { get; set; } = "";
+        [DataMember] public string Factory { get; set; } = "";
+        /// <summary>通貨記号の既定値</summary>
+        public const string DefaultCurrencySymbol = "¥";
+
+        [DataMember] public string CurrencySymbol { get; set; } = "";
+        [DataMember] public string WarehouseManagerMailAddress { get; set; } = "";
+        [DataMember] public List<string> ComplementaryMcIds { get; set; } = new List<string>();
+        [DataMember] public string SpecPdfFileId { get; set; } = "";
+        [DataMember] public string SpecPdfFileName { get; set; } = "";
+        [DataMember] public DateTime LastEditedDate { get; set; }
+        [DataMember] public bool IsFullStock { get; set; }
+        [DataMember] public bool IsEmptyStock { get; set; }
+
+        /// <summary>userId が登録した消耗品か</summary>
+        public bool IsSameUser(string userId) => string.Equals(UserId, userId, StringComparison.OrdinalIgnoreCase);
+    }
+
+    /// <summary>加工停止の集計</summary>
+    [DataContract]
+    public class AggregateProcessStop
+    {
+        [DataMember] public string McId { get; set; } = "";
+    }
+}

@@ -1,0 +1,61 @@
+using System;
+using System.Collections.Generic;
+
+namespace GalleVio.AzureDb.SearchConditions
+{
+    /// <summary>機械IDで絞り込める検索条件</summary>
+    public interface IMcIdSelectableCondition
+    {
+        bool McIdFilterEnabled { get; }
+        List<string> SelectedMcIdList { get; }
+    }
+
+    /// <summary>期間で絞り込む検索条件</summary>
+    public interface IDateRangeCondition
+    {
+        DateTime FromDate { get; set; }
+        DateTime ToDate { get; set; }
+    }
+
+    /// <summary>列で並べ替える検索条件</summary>
+    public interface ISortableCondition
+    {
+        string SortColumn { get; set; }
+        bool Acending { get; set; }
+    }
+
+    /// <summary>品番で絞り込める検索条件</summary>
+    public interface IWorkPartsNoCondition
+    {
+        bool WorkPartsNoFilterEnabled { get; }
+        List<string> SelectedWorkPartsNoList { get; }
+    }
+
+    /// <summary>工程名で絞り込める検索条件</summary>
+    public interface IProcessNameCondition
+    {
+        bool ProcessNameFilterEnabled { get; }
+        List<string> SelectedProcessNameList { get; }
+    }
+
+    /// <summary>履歴エクスポートに使える検索条件</summary>
+    public interface IHistoryExportCondition
+    {
+    }
+}
+
+namespace GalleVio.AzureDb.SearchConditions.Plugin
+{
+    /// <summary>加工終了の検索条件(プラグイン用)</summary>
+    public interface IProcessEndSearchCondition
+    {
+    }
+}
+
+namespace GalleVio.AzureDb.Plugin
+{
+    /// <summary>加工終了(プラグイン用)</summary>
+    public interface IProcessEnd
+    {
+    }
+}

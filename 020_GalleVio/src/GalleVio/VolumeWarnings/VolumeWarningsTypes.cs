@@ -1,0 +1,7 @@
+using System.Runtime.Serialization;
+
+namespace GalleVio.VolumeWarnings
+{
+    // Data contracts of the central server that this tree only passes through (no member is read or set here).
+    [DataContract] public class VolumeWarning { }
+}

@@ -1,0 +1,35 @@
+using System.Runtime.Serialization;
+using Ralvero.VALVARIO.KMLib.Enums;
+
+namespace Ralvero.VALVARIO.KMLib.Work
+{
+    /// <summary>
+    /// One trend of a cut result, as the server lists them for a machine.
+    /// </summary>
+    [DataContract]
+    public class CutResultTrendInfo
+    {
+        public CutResultTrendInfo()
+        {
+        }
+
+        public CutResultTrendInfo(CutResultTrendType type)
+        {
+            TrendType = type;
+        }
+
+        /// <summary>トレンド種別(種別のないトレンドはnull)</summary>
+        [DataMember]
+        public CutResultTrendType? TrendType { get; set; }
+
+        /// <summary>単位付きの名前</summary>
+        [DataMember]
+        public string NameWithUnit { get; set; } = "";
+
+        /// <summary>異常値を示すトレンドか</summary>
+        [DataMember]
+        public bool IsAbnormalValue { get; set; }
+
+        public override string ToString() => NameWithUnit;
+    }
+}

@@ -1,0 +1,34 @@
+Imports devDept.Eyeshot
+
+''' <summary>
+''' Single window of the CAD editor and its undo snapshots.
+''' </summary>
+Partial Public Class frmEditCAD
+    Inherits System.Windows.Forms.Form
+
+    Public Shared ReadOnly Property Instance() As frmEditCAD
+        Get
+            If _instance Is Nothing OrElse _instance.IsDisposed Then
+                _instance = New frmEditCAD()
+            End If
+            Return _instance
+        End Get
+    End Property
+
+    Public Sub New()
+        InitializeComponent()
+        back_up = New List(Of BlockKeyedCollection)
+    End Sub
+
+    ''' <summary>Keeps a copy of the model's blocks as the newest undo step (later steps are dropped).</summary>
+    Private Sub back_upmodel()
+        If back_up_index < back_up.Count Then back_up.RemoveRange(back_up_index, back_up.Count - back_up_index)
+        Dim copy As New BlockKeyedCollection
+        For Each b As Block In Model1.Blocks
+            copy.Add(CType(b.Clone, Block))
+        Next
+        back_up.Add(copy)
+        back_up_index = back_up.Count
+        ChangeFlg = True
+    End Sub
+End Class

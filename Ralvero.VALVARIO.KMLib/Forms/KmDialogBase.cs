@@ -1,0 +1,66 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using Ralvero.Common.UI;
+using Ralvero.VALVARIO.KMLib.Controls;
+
+namespace Ralvero.VALVARIO.KMLib.Forms
+{
+	/// <summary>
+	/// Base of the viewer's dialogs: a main panel that fills the dialog and a button row (pnlMenu)
+	/// along its bottom, where each dialog puts its own buttons.
+	/// </summary>
+	public class KmDialogBase : FormEx
+	{
+		protected PanelEx pnlMain;
+		protected LinerPanel pnlMenu;
+		protected PanelEx pnlTool;
+
+		public KmDialogBase()
+		{
+			pnlMain = new PanelEx { Dock = DockStyle.Fill, Name = "pnlMain", BackColor = Gui.BackColor };
+			pnlTool = new PanelEx { Dock = DockStyle.Top, Name = "pnlTool", Height = 0 };
+			pnlMenu = new LinerPanel { Dock = DockStyle.Bottom, Name = "pnlMenu", Height = 40 };
+			Controls.Add(pnlMain);
+			Controls.Add(pnlTool);
+			Controls.Add(pnlMenu);
+			FormBorderStyle = FormBorderStyle.FixedDialog;
+			MaximizeBox = false;
+			MinimizeBox = false;
+			ShowInTaskbar = false;
+			StartPosition = FormStartPosition.CenterParent;
+			BackColor = Gui.BackColor;
+		}
+
+		/// <summary>The main area (for windows built in code).</summary>
+		public Panel MainPanel => pnlMain;
+
+		/// <summary>Adds an OK and a Cancel button (OK always allowed).</summary>
+		public void AddButtons() => AddOkCancelButtons(() => true);
+
+		/// <summary>
+		/// Adds an OK and a Cancel button to the button row; OK closes with DialogResult.OK when
+		/// <paramref name="canOk"/> allows it.
+		/// </summary>
+		protected void AddOkCancelButtons(Func<bool> canOk)
+		{
+			var btnCancel = new KmButton { Text = "Cancel", Dock = DockStyle.Right, Width = 100 };
+			var btnOk = new KmButton { Text = "OK", Dock = DockStyle.Right, Width = 100 };
+			btnOk.Click += (_, _) =>
+			{
+				if (!canOk()) return;
+				DialogResult = DialogResult.OK;
+				Close();
+			};
+			btnCancel.Click += (_, _) =>
+			{
+				DialogResult = DialogResult.Cancel;
+				Close();
+			};
+			pnlMenu.Controls.Add(btnOk);
+			pnlMenu.Controls.Add(btnCancel);
+			AcceptButton = btnOk;
+			CancelButton = btnCancel;
+		}
+	}
+}

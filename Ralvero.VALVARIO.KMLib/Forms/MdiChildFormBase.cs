@@ -1,0 +1,96 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using Ralvero.Common.Data;
+using Ralvero.Common.UI;
+using Ralvero.VALVARIO.KMLib.Controls;
+
+namespace Ralvero.VALVARIO.KMLib.Forms
+{
+	/// <summary>
+	/// What the viewer records about an open child window: its title in Japanese, the time it was
+	/// active, and whether its use goes into the usage history.
+	/// </summary>
+	public class MdiChildFormExInfo
+	{
+		public string TextJp { get; set; } = "";
+		public TimeSpan ActiveTime { get; set; }
+		public bool UsageHistorySupport { get; set; } = true;
+	}
+
+	/// <summary>
+	/// Base of the viewer's app windows (MDI children). The layout: a tool bar along the top
+	/// (pnlTool), the main area (pnlMain), a bottom bar (pnlBottom) and, on the right, a settings
+	/// panel (pnlConfig) with its title and its own tool bar (pnlConfigTool).
+	/// </summary>
+	public class MdiChildFormBase : FormEx
+	{
+		protected PanelEx pnlTool;
+		protected PanelEx pnlMain;
+		protected PanelEx pnlBottom;
+		protected PanelEx pnlConfig;
+		protected PanelEx pnlConfigTool;
+		protected LinerPanel pnlMenu;
+		private readonly Label lblConfigTitle;
+		private readonly Splitter configSplitter;
+
+		public MdiChildFormBase()
+		{
+			pnlMain = new PanelEx { Dock = DockStyle.Fill, Name = "pnlMain", BackColor = Gui.BackColor };
+			pnlTool = new PanelEx { Dock = DockStyle.Top, Name = "pnlTool", Height = 34 };
+			pnlBottom = new PanelEx { Dock = DockStyle.Bottom, Name = "pnlBottom", Height = 0 };
+			pnlMenu = new LinerPanel { Dock = DockStyle.Bottom, Name = "pnlMenu", Height = 0 };
+			pnlConfig = new PanelEx { Dock = DockStyle.Right, Name = "pnlConfig", Width = 300, AutoScroll = true };
+			pnlConfigTool = new PanelEx { Dock = DockStyle.Top, Name = "pnlConfigTool", Height = 40 };
+			lblConfigTitle = new Label { Dock = DockStyle.Top, Height = 28, TextAlign = ContentAlignment.MiddleLeft, Font = new Font(Font, FontStyle.Bold) };
+			configSplitter = new Splitter { Dock = DockStyle.Right, Width = 4 };
+			pnlConfig.Controls.Add(pnlConfigTool);
+			pnlConfig.Controls.Add(lblConfigTitle);
+			Controls.Add(pnlMain);
+			Controls.Add(configSplitter);
+			Controls.Add(pnlConfig);
+			Controls.Add(pnlTool);
+			Controls.Add(pnlMenu);
+			Controls.Add(pnlBottom);
+			BackColor = Gui.BackColor;
+		}
+
+		/// <summary>Fixed id of the menu entry that opens this window ("" when none).</summary>
+		public virtual string MenuId => "";
+
+		public MdiChildFormExInfo ExInfo { get; } = new MdiChildFormExInfo();
+
+		/// <summary>Where the window keeps its per-user values (the app's, or a dashboard's).</summary>
+		public Ralvero.Common.Func<AppValuesConfig> AppValuesFunc { get; set; }
+
+		public string ConfigTitle
+		{
+			get => lblConfigTitle.Text;
+			set => lblConfigTitle.Text = value;
+		}
+
+		public int ConfigPanelWidth
+		{
+			get => pnlConfig.Width;
+			set => pnlConfig.Width = value;
+		}
+
+		public int ConfigToolPanelHeight
+		{
+			get => pnlConfigTool.Height;
+			set => pnlConfigTool.Height = value;
+		}
+
+		public bool ToolPanelVisible
+		{
+			get => pnlTool.Visible;
+			set => pnlTool.Visible = value;
+		}
+
+		public bool ConfigPanelVisible
+		{
+			get => pnlConfig.Visible;
+			set => pnlConfig.Visible = configSplitter.Visible = value;
+		}
+	}
+}
