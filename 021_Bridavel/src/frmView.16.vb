@@ -112,6 +112,12 @@ Partial Public Class frmView
 
 
     Private Sub _mnSubTool_Click(sender As Object, e As EventArgs) Handles _
+        _mnSubTool_RB1_Tool1.Click, _mnSubTool_RB1_Tool2.Click, _mnSubTool_RB1_Tool3.Click, _mnSubTool_RB1_Tool4.Click, _
+        _mnSubTool_RB1_Tool5.Click, _mnSubTool_RB1_Tool6.Click, _mnSubTool_RB1_Tool7.Click, _mnSubTool_RB1_Tool8.Click, _
+        _mnSubTool_RB2_Tool1.Click, _mnSubTool_RB2_Tool2.Click, _mnSubTool_RB2_Tool3.Click, _mnSubTool_RB2_Tool4.Click, _
+        _mnSubTool_RB2_Tool5.Click, _mnSubTool_RB2_Tool6.Click, _mnSubTool_RB2_Tool7.Click, _mnSubTool_RB2_Tool8.Click, _
+        _mnSubTool_RB3_Tool1.Click, _mnSubTool_RB3_Tool2.Click, _mnSubTool_RB3_Tool3.Click, _mnSubTool_RB3_Tool4.Click, _
+        _mnSubTool_RB3_Tool5.Click, _mnSubTool_RB3_Tool6.Click, _mnSubTool_RB3_Tool7.Click, _mnSubTool_RB3_Tool8.Click, _
         _mnSubTool_RB4_Tool1.Click, _mnSubTool_RB4_Tool2.Click, _mnSubTool_RB4_Tool3.Click, _
         _mnSubTool_RB4_Tool4.Click, _mnSubTool_RB4_Tool5.Click, _mnSubTool_RB4_Tool6.Click, _
         _mnSubTool_RB4_Tool7.Click, _mnSubTool_RB4_Tool8.Click

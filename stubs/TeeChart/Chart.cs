@@ -500,6 +500,7 @@ namespace Steema.TeeChart
 
         public TChart Parent => _Owner;
         public Graphics3D Graphics => _Owner.LastGraphics ?? new Graphics3D(_Owner.CreateGraphics(), _Owner);
+        public Graphics3D Graphics3D => Graphics;
         public Axes Axes => _Owner.Axes;
         public SeriesCollection Series => _Owner.Series;
         public Rectangle ChartRect => _Owner.ChartRect;

@@ -22,7 +22,9 @@ Public Class JobEditorTests
     Public Sub New()
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Assert.True(Bridavel.ClsEditorMgr.Instance.ReadJobDef())
+        ' The English definitions, as the program loads them for an English culture.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
     End Sub
 
     ''' <summary>A robot job folder with jobs 1..Count made by the text job import (joint 6 of job n at 60 + n).</summary>

@@ -107,6 +107,14 @@ namespace Ralvero.Common.Data
     /// <summary>名前の同じプロパティの値を写す</summary>
     public static class NameBasedConverter
     {
+        /// <summary>A new T holding the values of src's properties of the same names.</summary>
+        public static T Clone<T>(object src) where T : new()
+        {
+            var ret = new T();
+            Copy(src, ret);
+            return ret;
+        }
+
         public static void Copy(object src, object dest)
         {
             var props = dest.GetType().GetProperties(BindingFlags.Public | BindingFlags.Instance)

@@ -173,6 +173,12 @@ namespace Ralvero.Common.Data
         }
     }
 
+    public static class ExceptionMixIn
+    {
+        /// <summary>Keeps the error as the last one (and logs it).</summary>
+        public static void SetErr(this Exception ex) => Err.Common.SetErr(ex);
+    }
+
     /// <summary>Runs the action when disposed (using (new DisposeAction(...)) { ... }).</summary>
     public sealed class DisposeAction : IDisposable
     {
@@ -250,16 +256,16 @@ namespace Ralvero.Common.Data
 
         public LanguageSet(T jp, T en)
         {
-            JP = jp;
-            EN = en;
+            Jp = jp;
+            En = en;
         }
 
-        public T JP { get; set; }
-        public T EN { get; set; }
+        public T Jp { get; set; }
+        public T En { get; set; }
 
         public T Value => Get(ResString.Language);
 
-        public T Get(string language) => language == ResString.English ? EN : JP;
+        public T Get(string language) => language == ResString.English ? En : Jp;
 
         public override string ToString() => Value?.ToString() ?? "";
     }

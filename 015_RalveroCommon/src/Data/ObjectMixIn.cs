@@ -29,6 +29,9 @@ namespace Ralvero.Common.Data
         /// <summary>値が候補のどれかと等しいか</summary>
         public static bool EqualsAny<T>(this T value, params T[] candidates) => candidates.Any(x => Equals(value, x));
 
+        /// <summary>A new T holding the values of the object's properties of the same names.</summary>
+        public static T Clone<T>(this object src) where T : new() => NameBasedConverter.Clone<T>(src);
+
         public static T? ToNullable<T>(this T value) where T : struct => value;
 
         /// <summary>値が既定値 (default) か</summary>

@@ -116,11 +116,27 @@ namespace Ralvero.Common.UI
 
         public bool WordWrap { get; set; } = true;
 
+        /// <summary>Second colour of the text gradient (Empty: plain ForeColor).</summary>
+        public Color ForeColor2 { get; set; } = Color.Empty;
+
         protected override void OnPaint(PaintEventArgs e)
         {
-            if (ShadowColor.IsEmpty || ShadowColor.A == 0)
+            if ((ShadowColor.IsEmpty || ShadowColor.A == 0) && ForeColor2.IsEmpty)
             {
                 base.OnPaint(e);
+                return;
+            }
+            if (ForeColor2.IsEmpty.Not())
+            {
+                using (var b = new System.Drawing.Drawing2D.LinearGradientBrush(ClientRectangle.Width > 0 && ClientRectangle.Height > 0 ? ClientRectangle : new Rectangle(0, 0, 1, 1), ForeColor, ForeColor2, GradientMode))
+                using (var fmt = new StringFormat { Alignment = StringAlignment.Near })
+                {
+                    if (ShadowColor.IsEmpty.Not() && ShadowColor.A > 0)
+                    {
+                        using (var sb = new SolidBrush(ShadowColor)) { e.Graphics.DrawString(Text, Font, sb, new RectangleF(ShadowOffset.X, ShadowOffset.Y, Width, Height), fmt); }
+                    }
+                    e.Graphics.DrawString(Text, Font, b, new RectangleF(0, 0, Width, Height), fmt);
+                }
                 return;
             }
             var flags = TextFormatFlagsFor(TextAlign) | (WordWrap ? TextFormatFlags.WordBreak : TextFormatFlags.SingleLine);

@@ -154,6 +154,8 @@ namespace Ralvero.Common.UI
 
         public static bool IsNotOk(this DialogResult result) => result.IsOk().Not();
 
+        public static bool IsCancel(this DialogResult result) => result == DialogResult.Cancel || result == DialogResult.No || result == DialogResult.Abort || result == DialogResult.None;
+
         /// <summary>Leaves the job (a cancel) unless the result is OK.</summary>
         public static void IfNotOkThenCancel(this DialogResult result)
         {
@@ -165,6 +167,12 @@ namespace Ralvero.Common.UI
     {
         /// <summary>描画したときの幅</summary>
         public static int PreferredWidth(this Font font, string text) => TextRenderer.MeasureText(text, font).Width;
+
+        /// <summary>描画したときの大きさ</summary>
+        public static Size PreferredSize(this Font font, string text) => TextRenderer.MeasureText(text, font);
+
+        /// <summary>The widest of the texts.</summary>
+        public static int MaxPreferredWidth(this Font font, IEnumerable<string> texts) => texts.Select(x => font.PreferredWidth(x)).DefaultIfEmpty(0).Max();
 
         /// <summary>描画したときの高さ</summary>
         public static int PreferredHeight(this Font font, string text) => TextRenderer.MeasureText(text, font).Height;

@@ -88,6 +88,24 @@ namespace Ralvero.Common.UI
             else { AutoResizeColumns(mode); }
         }
 
+        readonly Dictionary<Point, Size> _Spans = new Dictionary<Point, Size>();
+
+        /// <summary>Draws the cell (col, row) over width x height cells.</summary>
+        public void SetSpan(int col, int row, int width, int height)
+        {
+            _Spans[new Point(col, row)] = new Size(Math.Max(width, 1), Math.Max(height, 1));
+            Invalidate();
+        }
+
+        KeyValuePair<Point, Size>? SpanOf(int col, int row)
+        {
+            foreach (var s in _Spans)
+            {
+                if (col >= s.Key.X && col < s.Key.X + s.Value.Width && row >= s.Key.Y && row < s.Key.Y + s.Value.Height) { return s; }
+            }
+            return null;
+        }
+
         /// <summary>Runs the drawing with print colours (white, black text, no selection shown), then restores them.</summary>
         public void RefreshForPrint(System.Action draw)
         {
@@ -244,6 +262,25 @@ namespace Ralvero.Common.UI
 
         protected override void OnCellPainting(DataGridViewCellPaintingEventArgs e)
         {
+            var span = e.RowIndex >= 0 && e.ColumnIndex >= 0 ? SpanOf(e.ColumnIndex, e.RowIndex) : null;
+            if (span.HasValue)
+            {
+                var origin = span.Value.Key;
+                var r = GetCellDisplayRectangle(origin.X, origin.Y, false);
+                for (int c = 1; c < span.Value.Value.Width && origin.X + c < ColumnCount; c++) { r.Width += Columns[origin.X + c].Width; }
+                for (int w = 1; w < span.Value.Value.Height && origin.Y + w < RowCount; w++) { r.Height += Rows[origin.Y + w].Height; }
+                if (r.Width > 0 && r.Height > 0)
+                {
+                    var cell = this[origin.X, origin.Y];
+                    var style = cell.InheritedStyle;
+                    using (var b = new SolidBrush(style.BackColor)) { e.Graphics.FillRectangle(b, r); }
+                    using (var p = new Pen(GridColor)) { e.Graphics.DrawRectangle(p, r.X - 1, r.Y - 1, r.Width, r.Height); }
+                    TextRenderer.DrawText(e.Graphics, cell.FormattedValue?.ToString() ?? "", style.Font ?? Font, r, style.ForeColor,
+                        LinerPanel.Flags((ContentAlignment)(int)style.Alignment));
+                }
+                e.Handled = true;
+                return;
+            }
             if (HideSelection && Focused.Not() && e.RowIndex >= 0)
             {
                 e.CellStyle.SelectionBackColor = e.CellStyle.BackColor;
@@ -334,13 +371,56 @@ namespace Ralvero.Common.UI
     {
         public DataGridViewNumericColumn()
         {
+            CellTemplate = new DataGridViewNumericCell();
             DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
-            ValueType = typeof(double);
+        }
+    }
+
+    /// <summary>数値のセル: an entered value is kept inside its range.</summary>
+    public class DataGridViewNumericCell : DataGridViewTextBoxCell
+    {
+        decimal? _Min;
+        decimal? _Max;
+
+        public void SetRange<T>(Range<T> range) where T : struct, IComparable<T>
+        {
+            _Min = Convert.ToDecimal(range.Min);
+            _Max = Convert.ToDecimal(range.Max);
+        }
+
+        public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, System.ComponentModel.TypeConverter formattedValueTypeConverter, System.ComponentModel.TypeConverter valueTypeConverter)
+        {
+            var text = formattedValue?.ToString() ?? "";
+            if (text.TryToDecimal(out var d))
+            {
+                if (_Min.HasValue && d < _Min.Value) { d = _Min.Value; }
+                if (_Max.HasValue && d > _Max.Value) { d = _Max.Value; }
+                return ValueType == typeof(string) || ValueType == null ? (object)d.ToString(System.Globalization.CultureInfo.InvariantCulture) : Convert.ChangeType(d, ValueType);
+            }
+            return base.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter);
+        }
+
+        public override object Clone()
+        {
+            var c = (DataGridViewNumericCell)base.Clone();
+            c._Min = _Min;
+            c._Max = _Max;
+            return c;
         }
     }
 
     public static class DataGridViewMixIn
     {
+        /// <summary>One row per item from row offset on (rows before it stay); fill writes each row.</summary>
+        public static void RefreshRows<T>(this DataGridView dgv, IEnumerable<T> items, int offset, System.Action<DataGridViewRow, T> fill)
+        {
+            var list = items.ToList();
+            dgv.RowCount = offset + list.Count;
+            for (int i = 0; i < list.Count; i++) { fill(dgv.Rows[offset + i], list[i]); }
+        }
+
+        public static void RefreshRows<T>(this DataGridView dgv, IEnumerable<T> items, System.Action<DataGridViewRow, T> fill) => dgv.RefreshRows(items, 0, fill);
+
         /// <summary>foreach over every cell, row by row.</summary>
         public static IEnumerator<DataGridViewCell> GetEnumerator(this DataGridView dgv)
             => dgv.Rows.Cast<DataGridViewRow>().SelectMany(r => r.Cells.Cast<DataGridViewCell>()).GetEnumerator();
@@ -366,16 +446,69 @@ namespace Ralvero.Common.UI
 
     public static class DataGridViewCellMixIn
     {
+        public static DataGridViewTextBoxCell AsText(this DataGridViewCell cell) => (DataGridViewTextBoxCell)cell;
+
+        public static DataGridViewNumericCell AsNumeric(this DataGridViewCell cell) => (DataGridViewNumericCell)cell;
+
+        public static DataGridViewCheckBoxCell AsCheck(this DataGridViewCell cell) => (DataGridViewCheckBoxCell)cell;
+
+        public static void SetReadOnly(this DataGridViewCell cell, bool readOnly) => cell.ReadOnly = readOnly;
+
+        /// <summary>
+        /// Joins the cell with the width x height cells right of and below it (a DataGridViewEx
+        /// draws them as one cell with the text aligned so).
+        /// </summary>
+        public static void SetSpan(this DataGridViewCell cell, int width, int height, ContentAlignment align)
+        {
+            cell.Style.Alignment = (DataGridViewContentAlignment)(int)align;
+            (cell.DataGridView as DataGridViewEx)?.SetSpan(cell.ColumnIndex, cell.RowIndex, width, height);
+        }
+
+        /// <summary>The selected item (unwrapped), or default.</summary>
+        public static T SelectedItem<T>(this DataGridViewComboBoxCell cell)
+        {
+            foreach (var item in cell.Items)
+            {
+                if (item is Nameable<T> n && Equals(n.Name, cell.Value)) { return n.Value; }
+            }
+            return cell.Value is T t ? t : default;
+        }
+
+        /// <summary>Selects the item equal to value.</summary>
+        public static void SelectItem<T>(this DataGridViewComboBoxCell cell, T value)
+        {
+            foreach (var item in cell.Items)
+            {
+                if (item is Nameable<T> n && Equals(n.Value, value))
+                {
+                    cell.Value = n.Name;
+                    return;
+                }
+            }
+            cell.Value = value;
+        }
+
+        /// <summary>Fills the list; each item shows as name(item).</summary>
+        public static void Set<T>(this DataGridViewComboBoxCell.ObjectCollection items, IEnumerable<T> values, System.Func<T, string> name)
+        {
+            items.Clear();
+            items.AddRange(values.Select(x => (object)name(x)).ToArray());
+        }
+
+        /// <summary>The column's cell in the row.</summary>
+        public static DataGridViewCell Cell(this DataGridViewColumn col, int row) => col.DataGridView.Rows[row].Cells[col.Index];
         public static DataGridViewComboBoxCell AsCombo(this DataGridViewCell cell) => (DataGridViewComboBoxCell)cell;
 
         public static DataGridViewCheckBoxExColumn AsCheckEx(this DataGridViewCell cell) => (DataGridViewCheckBoxExColumn)cell.OwningColumn;
 
         /// <summary>Selects the combo item equal to value (the value itself when no item is).</summary>
-        public static void SelectItem(this DataGridViewComboBoxCell cell, object value) => cell.Value = value;
     }
 
     public static class DataGridViewCellStyleMixIn
     {
+        /// <summary>背景色 (選択時も同じ) and a text colour that reads on it.</summary>
+        public static void SetColors(this DataGridViewCellStyle style, Color back) => style.SetColors(back, back.BackToFore());
+
         public static void SetColors(this DataGridViewCellStyle style, Color back, Color fore)
         {
             style.SetBackColors(back);

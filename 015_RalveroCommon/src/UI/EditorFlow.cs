@@ -24,9 +24,24 @@ namespace Ralvero.Common.UI
 
         public T Config { get; }
 
-        public void ConfigToCtl() => _ConfigToCtls.ForEach(x => x());
+        bool _Break;
 
-        public void CtlToConfig() => _CtlToConfigs.ForEach(x => x());
+        public void ConfigToCtl() => Run(_ConfigToCtls);
+
+        public void CtlToConfig() => Run(_CtlToConfigs);
+
+        void Run(List<System.Action> steps)
+        {
+            _Break = false;
+            foreach (var step in steps)
+            {
+                if (_Break) { break; }
+                step();
+            }
+        }
+
+        /// <summary>Stops the steps of the run in progress (e.g. when there is nothing to show).</summary>
+        public void Break() => _Break = true;
 
         public void AddConfigToCtl(Action action) => _ConfigToCtls.Add(() => action());
 

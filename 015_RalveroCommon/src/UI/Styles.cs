@@ -3,8 +3,8 @@ namespace Ralvero.Common.UI
     /// <summary>ButtonEx / CheckBoxEx の見た目</summary>
     public enum ButtonStyle
     {
-        Normal, Default, Standard, Classic, Button, Flat, Light, White, Blue, Brush, Command,
-        Image, Text, Reflection, Vertical, Notbatai,
+        Normal, Default, Standard, Classic, Button, Flat, Light, White, Blue, Brush, Brush30_10_10, Command,
+        Image, Text, Text22, Reflection, Vertical, Notbatai,
     }
 
     /// <summary>ButtonEx の背景画像の大きさ</summary>
@@ -16,7 +16,7 @@ namespace Ralvero.Common.UI
     /// <summary>Caption の見た目</summary>
     public enum CaptionStyle
     {
-        Normal, Default, Level, Panel, Small,
+        Normal, Default, Level, Level4, Panel, Panel_Title, Small, Small_Title,
     }
 
     /// <summary>BoolBox の見た目</summary>

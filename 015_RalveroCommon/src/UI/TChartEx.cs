@@ -66,25 +66,44 @@ namespace Ralvero.Common.UI
 
         public Series AddDummy() => AddDummySeries();
 
+        /// <summary>Sets the chart up for 3D graphs (drawn flat here: the depth axis is shown as the legend of values).</summary>
+        public void Init3D()
+        {
+            Aspect.View3D = true;
+            Aspect.Orthogonal = false;
+            Legend.Visible = false;
+            Axes.Depth.Visible = true;
+        }
+
+        /// <summary>An empty surface, so a 3D chart draws its axes before there is data.</summary>
+        public Series AddDummy3DSeries()
+        {
+            var s = new Surface { ShowInLegend = false, Title = "" };
+            Series.Add(s);
+            return s;
+        }
+
         static void Fill(Series s, IList xs, IList ys)
         {
             s.Add(xs, ys);
         }
 
-        public Line AddLineSeries(IList xs, IList ys, Color color)
+        public FastLine AddLineSeries(IList xs, IList ys, Color color)
         {
-            var s = new Line { Color = color };
+            var s = new FastLine { Color = color };
             Fill(s, xs, ys);
             Series.Add(s);
             return s;
         }
 
         /// <summary>Same as AddLineSeries (any list of numbers or dates).</summary>
-        public Line AddAnyLineSeries(IList xs, IList ys, Color color) => AddLineSeries(xs, ys, color);
+        public FastLine AddAnyLineSeries(IList xs, IList ys, Color color) => AddLineSeries(xs, ys, color);
 
         public Line AddLineAndPointsSeries(IList xs, IList ys, Color color)
         {
-            var s = AddLineSeries(xs, ys, color);
+            var s = new Line { Color = color };
+            Fill(s, xs, ys);
+            Series.Add(s);
             s.Pointer.Visible = true;
             s.Pointer.Style = PointerStyles.Circle;
             s.Pointer.HorizSize = 2;
@@ -375,6 +394,8 @@ namespace Ralvero.Common.UI
 
     public static class SeriesMixIn
     {
+        public static T TagOrDefault<T>(this Series series, T def = default) => series.Tag is T t ? t : def;
+
         /// <summary>Shows NaN values as gaps.</summary>
         public static void SetNullIfNaN(this Series series)
         {
@@ -386,6 +407,20 @@ namespace Ralvero.Common.UI
                     series.Colors[i] = Color.Transparent;
                 }
             }
+        }
+    }
+
+    public static class ZoomMixIn
+    {
+        /// <summary>The program's zoom settings: drag with the left button, a dashed frame, no animation.</summary>
+        public static void SetParam(this Zoom zoom)
+        {
+            zoom.Allow = true;
+            zoom.Animated = false;
+            zoom.History = true;
+            zoom.MinPixels = 16;
+            zoom.Pen.Color = Color.Black;
+            zoom.Brush.Visible = false;
         }
     }
 

@@ -51,3 +51,17 @@ namespace Ralvero.Common.Data.EPPlus
         static string FullPathOrEmpty(string path) => path.IsNullOrEmpty() ? "" : Path.GetFullPath(path);
     }
 }
+
+namespace Ralvero.Common.Data.EPPlus
+{
+    public static class ExcelWorksheetMixIn
+    {
+        /// <summary>Writes a value into the cell (row and col from 1); a header cell is bold.</summary>
+        public static void WriteCell(this ExcelWorksheet sheet, int row, int col, object value, bool isHeader = false)
+        {
+            var cell = sheet.Cells[row, col];
+            cell.Value = value;
+            if (isHeader) { cell.Style.Font.Bold = true; }
+        }
+    }
+}

@@ -1,0 +1,52 @@
+''' <summary>
+''' Mouse handling of the view's model and the File menu.
+''' </summary>
+Partial Public Class frmView
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Model1_MouseDownView(sender As Object, e As MouseEventArgs) Handles Model1.MouseDown
+        MouseDownPosi = e.Location
+        m_MouseDownbtn = e.Button
+        m_CursorPos = e.Location
+        If e.Button = MouseButtons.Left Then
+            If w_on Then w_drag = True
+            If h_on Then h_drag = True
+            ToolBarClick()
+        End If
+    End Sub
+
+    Private Sub Model1_MouseMoveView(sender As Object, e As MouseEventArgs) Handles Model1.MouseMove
+        m_CursorPos = e.Location
+        Model1_MouseMove(e)
+    End Sub
+
+    ''' <summary>
+    ''' Ends a splitter drag; a right click that did not move the view opens the pop-up menu at
+    ''' the cursor (its moves and marks act on that point).
+    ''' </summary>
+    Private Sub Model1_MouseUpView(sender As Object, e As MouseEventArgs) Handles Model1.MouseUp
+        m_MouseDownbtn = MouseButtons.None
+        If w_drag OrElse h_drag Then
+            w_drag = False
+            h_drag = False
+            Resize_viewport()
+            Return
+        End If
+        L_MouseUP()
+        If e.Button = MouseButtons.Right AndAlso Math.Abs(e.X - MouseDownPosi.X) + Math.Abs(e.Y - MouseDownPosi.Y) < 4 Then
+            m_CursorPos = e.Location
+            _PopupMenu.Show(Model1, e.Location)
+        End If
+    End Sub
+
+    ''' <summary>File, save marks: writes TMP\model1.MARK and the package.</summary>
+    Private Sub _mnSubFile_0_Click(sender As Object, e As EventArgs) Handles _mnSubFile_0.Click
+        UserUtility.MarkSave(Model1.Blocks)
+        g_ModelPath.bMark = False
+        If frmRbtWorkCnv.Instance.ReZipCreate("") Then g_ModelPath.bEdit = False
+    End Sub
+
+    Private Sub _mnSubFile_5_Click(sender As Object, e As EventArgs) Handles _mnSubFile_5.Click
+        Me.Close()
+    End Sub
+End Class
