@@ -10,6 +10,9 @@ namespace Ralvero.VALVARIO.KMLib
 		/// <summary>The user's documents folder of the viewer.</summary>
 		public static string DocPath { get; set; } = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments);
 
+		/// <summary>True when a window is made by the forms designer.</summary>
+		public static bool IsDesignMode => System.ComponentModel.LicenseManager.UsageMode == System.ComponentModel.LicenseUsageMode.Designtime;
+
 		/// <summary>A folder for temporary files of this run.</summary>
 		public static string TempDir
 		{

@@ -14,6 +14,17 @@ namespace Ralvero.VALVARIO.KMLib
 	/// </summary>
 	public abstract class ColumnsBase
 	{
+		/// <summary>
+		/// The value a history graph draws for the item (null: the property's own value); a row
+		/// class overrides it where a graph needs another value than the grid shows.
+		/// </summary>
+		public virtual object BeforeGetGraphValue(GraphItemInfo graphItemInfo) => null;
+	}
+
+	/// <summary>The item (property of a row class) a history graph draws.</summary>
+	public class GraphItemInfo
+	{
+		public string PropertyName { get; set; } = "";
 	}
 
 	/// <summary>How a property of a row is shown; the header text comes from the string table.</summary>
@@ -56,6 +67,8 @@ namespace Ralvero.VALVARIO.KMLib
 	{
 		public bool IsLineX { get; set; }
 		public bool IsLineY { get; set; }
+		public bool IsPointX { get; set; }
+		public bool IsPointY { get; set; }
 		public bool IsLabel { get; set; }
 		public bool IsCircleGroup { get; set; }
 		public bool IsCircleAggregate { get; set; }

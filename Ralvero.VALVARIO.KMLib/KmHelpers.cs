@@ -1,4 +1,6 @@
 using System;
+using Ralvero.Common.Data.EPPlus;
+using Ralvero.Common.Data;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
@@ -15,7 +17,7 @@ namespace Ralvero.VALVARIO.KMLib
 	public static class AnyClass
 	{
 		/// <summary>Lets the user pick some of the items; the items picked (none on cancel).</summary>
-		public static List<T> SelectItems<T>(IWin32Window owner, string title, List<T> items)
+		public static List<T> SelectItems<T>(this IWin32Window owner, string title, List<T> items)
 		{
 			var form = new KmListSelectForm<T> { MultiSelect = true, Values = items, Message = title };
 			using (form)
@@ -26,17 +28,28 @@ namespace Ralvero.VALVARIO.KMLib
 
 		public static double MmToInch(double mm) => mm / 25.4;
 
-		/// <summary>Fills a new work book and opens it (a temporary file).</summary>
-		public static void WriteTempExcel(Action<ExcelWorkbook> write)
+		/// <summary>Fills a new work book (or a copy of the template) as a temporary file and opens it.</summary>
+		public static void WriteTempExcel(Action<ExcelWorkbook> write, string templatePath = "", ICancellationPending cancel = null, bool open = true)
 		{
 			var path = Path.Combine(App.TempDir, "Temp_" + DateTime.Now.ToString("yyyyMMddHHmmssfff") + ".xlsx");
-			using (var package = new ExcelPackage())
+			if (ExcelEPPlus.Write(path, templatePath, true, cancel, write).Not()) return;
+			if (open) System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo(path) { UseShellExecute = true });
+		}
+	}
+
+	public static class ImageFormatMixIn
+	{
+		/// <summary>The image format of a file's extension (PNG when unknown).</summary>
+		public static System.Drawing.Imaging.ImageFormat FromPath(string path)
+		{
+			switch (Path.GetExtension(path).ToLowerInvariant())
 			{
-				for (var i = 0; i < 3; i++) package.Workbook.Worksheets.Add("Sheet" + (i + 1));
-				write(package.Workbook);
-				package.SaveAs(new FileInfo(path));
+				case ".jpg":
+				case ".jpeg": return System.Drawing.Imaging.ImageFormat.Jpeg;
+				case ".bmp": return System.Drawing.Imaging.ImageFormat.Bmp;
+				case ".gif": return System.Drawing.Imaging.ImageFormat.Gif;
+				default: return System.Drawing.Imaging.ImageFormat.Png;
 			}
-			System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo(path) { UseShellExecute = true });
 		}
 	}
 
@@ -45,11 +58,16 @@ namespace Ralvero.VALVARIO.KMLib
 	{
 		/// <summary>Asks where to save a file of the extension; "" on cancel.</summary>
 		public static string ShowAndOpen(IWin32Window owner, string extension, string defaultPath = "")
+			=> ShowAndOpen(owner, new[] { extension }, defaultPath);
+
+		/// <summary>Asks where to save a file of one of the extensions (the first is the default); "" on cancel.</summary>
+		public static string ShowAndOpen(IWin32Window owner, IEnumerable<string> extensions, string defaultPath = "")
 		{
+			var exts = extensions.ToList();
 			using (var dlg = new SaveFileDialog
 			{
-				Filter = extension.ToUpperInvariant() + "|*." + extension,
-				DefaultExt = extension,
+				Filter = string.Join("|", exts.Select(x => x.ToUpperInvariant() + "|*." + x)),
+				DefaultExt = exts.FirstOrDefault() ?? "",
 				FileName = Path.GetFileName(defaultPath ?? ""),
 				InitialDirectory = string.IsNullOrEmpty(defaultPath) ? App.DocPath : Path.GetDirectoryName(defaultPath),
 			})
@@ -108,14 +126,24 @@ namespace Ralvero.VALVARIO.KMLib
 		public override int GetHashCode() => (McId, StartDate).GetHashCode();
 	}
 
-	/// <summary>The work a machine did in a day (from a process end).</summary>
-	public class OneDayProcessInfo
+	/// <summary>The work a machine did in a day (from a process end): the process with its material and parts name.</summary>
+	public class OneDayProcessInfo : PipeProcessInfo
 	{
+		public OneDayProcessInfo()
+		{
+		}
+
+		public OneDayProcessInfo(PipeProcessInfo src) : base(src)
+		{
+			if (src is OneDayProcessInfo o)
+			{
+				Material = o.Material;
+				PartsName = o.PartsName;
+			}
+		}
+
 		public string Material { get; set; } = "";
-		public string PrgName { get; set; } = "";
 		public string PartsName { get; set; } = "";
-		public string PartsNum { get; set; } = "";
-		public string ProcessName { get; set; } = "";
 	}
 
 	/// <summary>A machine as the machine information app lists it.</summary>
@@ -126,8 +154,8 @@ namespace Ralvero.VALVARIO.KMLib
 			public MachineInfoKey InfoKey { get; set; }
 			public List<ServerFileInfo> BackupDatas { get; set; } = new List<ServerFileInfo>();
 			public double TargetOperationRate { get; set; }
-			public int ThisMonthProcessEndCount { get; set; }
-			public int LastMonthProcessEndCount { get; set; }
+			public int? ThisMonthProcessEndCount { get; set; }
+			public int? LastMonthProcessEndCount { get; set; }
 		}
 	}
 
@@ -150,8 +178,8 @@ namespace Ralvero.VALVARIO.KMLib
 		}
 
 		/// <summary>Lets the user pick machines of the list; the picked ones (the previous ones on cancel).</summary>
-		public static List<T> SelectItems<T>(this List<T> items, IWin32Window owner, List<T> selected, bool single, int max, bool sort,
-			Func<IMachineInfoLite, bool> selectable, bool allowEmpty = true) where T : MachineInfoKey
+		public static List<T> SelectItems<T>(this List<T> items, IWin32Window owner, List<T> selected, bool single, int max = int.MaxValue, bool sort = true,
+			Func<IMachineInfoLite, bool> selectable = null, bool allowEmpty = true) where T : MachineInfoKey
 		{
 			var form = new KmListSelectForm<T> { MultiSelect = single == false, Values = items, ValueNameSelector = x => x.McId };
 			form.SetSelectedValues(selected ?? new List<T>());
@@ -160,6 +188,20 @@ namespace Ralvero.VALVARIO.KMLib
 				return form.ShowDialog(owner) == DialogResult.OK ? form.GetSelectedValues().Take(max).ToList() : selected ?? new List<T>();
 			}
 		}
+
+		/// <summary>Lets the user pick one machine of the list (null on cancel).</summary>
+		public static T SelectItem<T>(List<T> items, IWin32Window owner, T selected, bool sort) where T : MachineInfoKey
+		{
+			var form = new KmListSelectForm<T> { MultiSelect = false, Values = items, ValueNameSelector = x => x.McId, SortOrder = sort ? SortOrder.Ascending : SortOrder.None };
+			if (selected != null) form.SetSelectedValues(new[] { selected });
+			using (form)
+			{
+				return form.ShowDialog(owner) == DialogResult.OK ? form.SelectedValue : null;
+			}
+		}
+
+		/// <summary>The machine record of the key.</summary>
+		public static MachineInfo ToMachineInfo(this MachineInfoKey key) => new MachineInfo(key);
 
 	}
 }

@@ -9,7 +9,7 @@ namespace Ralvero.VALVARIO.KMLib
 	/// A machine as the viewer shows it: the server's machine record (<see cref="MachineInfoKey"/>)
 	/// and what the viewer adds about it.
 	/// </summary>
-	public class MachineInfo : MachineInfoKey
+	public partial class MachineInfo : MachineInfoKey
 	{
 		public MachineInfo()
 		{
@@ -22,9 +22,6 @@ namespace Ralvero.VALVARIO.KMLib
 
 		/// <summary>The PC the machine's logger runs on.</summary>
 		public string RunningPcName { get; set; } = "";
-
-		/// <summary>The user who last edited the machine record.</summary>
-		public string EditUser { get; set; } = "";
 
 		/// <summary>The logger records spindle torque for this machine.</summary>
 		public bool TorquePresence { get; set; }
@@ -61,5 +58,12 @@ namespace Ralvero.VALVARIO.KMLib
 				.Where(x => string.IsNullOrEmpty(x) == false);
 			return string.Join(separator, values);
 		}
+
+		/// <summary>"company, factory, line, name" (those that are set) joined with the delimiter.</summary>
+		public string McStr(string delimiter = " ")
+			=> string.Join(delimiter, new[] { Company, Factory, LineName, Name }.Where(x => string.IsNullOrEmpty(x) == false));
+
+		/// <summary>The machine as lists show it (<see cref="McStr"/> on one line).</summary>
+		public string ToDisplayString() => McStr(" ");
 	}
 }

@@ -94,6 +94,35 @@ namespace Ralvero.VALVARIO.ViewerPluginBase
 			throw LastError;
 		}
 
+		/// <summary>Throws the last recorded error again (a general failure when none was recorded).</summary>
+		public static void ThrowException() => ThrowException(LastError?.Message ?? "The operation failed.");
+
+		/// <summary>Throws the exception (with the message added to it when there is one).</summary>
+		public static void ThrowException(Exception x, string message)
+		{
+			LastError = string.IsNullOrEmpty(message) ? x : new InvalidOperationException(x.Message + " " + message, x);
+			throw LastError;
+		}
+
 		public static void ThrowCancel() => throw new OperationCanceledException();
+
+		/// <summary>Adds a line to the viewer's log.</summary>
+		public static void AddLog(string title, string message, bool important) => Log.Add(title, message, important);
+
+		/// <summary>Records the error (the last error) and adds it to the log.</summary>
+		public static void SetErr(Exception x)
+		{
+			LastError = x;
+			Log.Add(x);
+		}
+	}
+}
+
+namespace Ralvero.VALVARIO.ViewerPluginBase
+{
+	public static class ExceptionMixIn
+	{
+		/// <summary>Shows the error's message in the viewer's error box.</summary>
+		public static MsgBoxButtons ShowErrMsgBox(this Exception x) => Program.ShowErrMsgBox(x);
 	}
 }

@@ -5,9 +5,7 @@ using System.Runtime.InteropServices;
 using Ralvero.VALVARIO.KML.Machine.Focas;
 using Ralvero.VALVARIO.NcLib;
 using Ralvero.Common;
-using Ralvero.Common.Business;
 using Ralvero.Common.Data;
-using Ralvero.Common.Collections;
 using static Ralvero.VALVARIO.KML.Machine.Focas.Focas1;
 
 using F = Ralvero.VALVARIO.KML.Machine.Focas.Focas1;

@@ -4,7 +4,7 @@ using System.Linq;
 using System.Windows.Forms;
 using Ralvero.Common.Data;
 using GalleVio.SqlServerModel;
-using ViewerPlugin;
+using static Ralvero.VALVARIO.TransferRobotArmLinkPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin.Ctrls
 {

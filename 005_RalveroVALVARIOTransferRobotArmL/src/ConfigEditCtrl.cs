@@ -1,7 +1,6 @@
 #region
 using Ralvero;
 using Ralvero.Common.Data;
-using Ralvero.Common.DB;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
@@ -13,8 +12,8 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
-using ViewerPlugin;
-using static ViewerPlugin.ResStr;
+using static Ralvero.VALVARIO.TransferRobotArmLinkPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.TransferRobotArmLinkPlugin.ViewerPlugin.ResStr;
 #endregion
 
 

@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using Ralvero.Common.Data;
 using GalleVio.AzureDb.Plugin;
-using ViewerPlugin;
+using static Ralvero.VALVARIO.AlarmAnalyzerPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.AlarmAnalyzerPlugin
 {

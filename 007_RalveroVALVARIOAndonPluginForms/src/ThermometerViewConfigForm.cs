@@ -5,8 +5,6 @@ using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Enums;
 using Ralvero.VALVARIO.KMLib.Forms;
-using Ralvero.VALVARIO.KMLib.Mics.SessionData;
-using Ralvero.VALVARIO.KMLib.Resources;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using System;
 using System.Collections.Generic;

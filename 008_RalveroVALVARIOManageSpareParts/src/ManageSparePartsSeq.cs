@@ -4,7 +4,6 @@ using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Columns;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMLib.Plugin;
-using Ralvero.VALVARIO.KMV.DataSources;
 using Ralvero.VALVARIO.ManageSpareParts.Forms;
 using Ralvero.VALVARIO.ManageSpareParts.Properties;
 using Ralvero.VALVARIO.ViewerPluginBase;

@@ -7,7 +7,6 @@ using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages;
 using Ralvero.VALVARIO.ViewerPluginBase;
-using ResStr = Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin.ResStr;
 using Ralvero.VALVARIO.KMV.Controls;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin

@@ -1,6 +1,4 @@
 using Ralvero.Common.Data;
-using Ralvero.Common.FileIo;
-using Ralvero.Common.MachineInfo;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using System.ComponentModel;

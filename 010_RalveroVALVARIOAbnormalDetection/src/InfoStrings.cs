@@ -4,7 +4,6 @@ using Ralvero.Common.Data;
 using GalleVio.Ai;
 using GalleVio;
 using Ralvero.VALVARIO.KMLib;
-using ResStr = Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin.ResStr;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin
 {

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
-using Ralvero.Common;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages;
 using Ralvero.Common.Data;

@@ -1,5 +1,4 @@
 using Ralvero.Common.Data;
-using Ralvero.Common.Files;
 using Ralvero.Common.UI;
 using System.Collections.Generic;
 using System.ComponentModel;

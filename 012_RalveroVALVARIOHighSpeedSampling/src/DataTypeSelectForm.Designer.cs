@@ -4,9 +4,7 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.Lib.Common.Extensions;
-using ViewerPlugin;
-using Common = Ralvero.VALVARIO.KMLib.Controls.Common;
+using static Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {

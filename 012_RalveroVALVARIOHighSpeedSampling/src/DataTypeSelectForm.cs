@@ -7,15 +7,10 @@ using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Forms;
-using Ralvero.VALVARIO.MachineLib;
-using Ralvero.VALVARIO.MachineLib.Communicate;
 using Ralvero.VALVARIO.ViewerPluginBase;
-using Ralvero.Lib.Common;
-using Ralvero.Lib.Common.Extensions;
 using GalleVio;
 using GalleVio.SqlServerModel;
-using ViewerPlugin;
-using ResStr = ViewerPlugin.ResStr;
+using static Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {

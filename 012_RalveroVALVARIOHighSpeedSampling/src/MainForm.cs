@@ -17,6 +17,7 @@ using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMVL;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using GalleVio.SqlServerModel;
+using Program = Ralvero.VALVARIO.ViewerPluginBase.Program;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {

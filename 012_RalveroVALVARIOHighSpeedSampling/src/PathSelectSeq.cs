@@ -8,7 +8,6 @@ using GalleVio.SqlServerModel;
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Res = ViewerPlugin.ResStr;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {
@@ -64,7 +63,7 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
             // the span right before the selection fails, the result is empty.
             spansBetweenSelectionAndOffsetStart.ForEach(span =>
             {
-                bool checkOperation = IsValidOperation(Data.List.New(span));
+                bool checkOperation = IsValidOperation(Common.Data.List.New(span));
                 // When the selection holds a single program, every span passes the program-name
                 // test. When it holds several, a span must also belong to the main program.
                 bool checkMainPrg = SpanIsMainPrg(span) | containsMultiPrg.Not();
@@ -259,7 +258,7 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
             return true;
         }
 
-        private static string ResStr(int no) => Res.Get(nameof(PathSelectSeq), no);
+        private static string ResStr(int no) => ViewerPlugin.ResStr.Get(nameof(PathSelectSeq), no);
         //1:指定区間にプログラムが存在しません
         //2:指定区間に停止、もしくは、一時停止情報が含まれています。
         //3:他の経路に含まれるプログラムです

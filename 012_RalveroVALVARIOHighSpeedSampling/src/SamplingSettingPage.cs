@@ -3,18 +3,14 @@ using System.Linq;
 using System.Windows.Forms;
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Reflection;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.HighSpeedSamplingPlugin.Menu;
 using Ralvero.VALVARIO.HighSpeedSamplingPlugin.Services;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Data;
-using Ralvero.VALVARIO.KMLib.Log;
 using Ralvero.VALVARIO.KMLib.Mc;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using GalleVio;
 using GalleVio.SqlServerModel;
-using static Ralvero.Common.UI.EditorCtlMixIn;
 using String = Ralvero.VALVARIO.KMLib.Controls.Gui.String;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin

@@ -3,7 +3,7 @@ using GalleVio.SqlServerModel;
 using System.Collections.Generic;
 using System.Linq;
 
-using ViewerPlugin;
+using static Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {

@@ -4,15 +4,11 @@ using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.CutMeasurements.Terminals;
 using Ralvero.VALVARIO.KMLib.CutResults;
-using Ralvero.VALVARIO.KMLib.GraphTemplates;
 using Ralvero.VALVARIO.KMLib.HighSamplings;
-using Ralvero.VALVARIO.KMLib.Samplings;
 using Ralvero.VALVARIO.ViewerPluginBase;
-using KomCommon;
 using GalleVio.SqlServerModel;
-using ViewerPlugin;
+using static Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
 {

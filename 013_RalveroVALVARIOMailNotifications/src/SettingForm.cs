@@ -3,7 +3,6 @@ using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Forms;
-using Ralvero.VALVARIO.KMLib.Plugin;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using GalleVio;
@@ -288,6 +287,15 @@ namespace Ralvero.VALVARIO.MailNotifications
             // Substring match over direct addresses and the addresses reached through
             // AllGroupInfos. For example, the keyword "abc" matches "xabcy".
             return data.GetAllAddressList(AllGroupInfos).Any(address => FilterCondition.SelectedMailAddressList.Any(address.Contains));
+        }
+
+        private bool IsRemarksFilter(MailNotificationData data)
+        {
+            if (!FilterCondition.RemarksFilterEnabled)
+                return true;
+
+            // Substring match of the keywords in the remarks, as for the addresses.
+            return FilterCondition.SelectedRemarksList.Any(data.Remarks.Contains);
         }
 
         /// <summary>

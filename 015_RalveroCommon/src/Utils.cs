@@ -32,7 +32,7 @@ namespace Ralvero.Common
         public static string SelectReadFile(IWin32Window owner, string ext, string path = "", bool checkExists = true)
             => SelectReadFile(owner, new[] { ext }, path, checkExists);
 
-        public static string SelectReadFile(IWin32Window owner, string[] exts, string path = "", bool checkExists = true)
+        public static string SelectReadFile(IWin32Window owner, IEnumerable<string> exts, string path = "", bool checkExists = true)
         {
             SplitPath(path, out var dir, out var name);
             using (var dlg = new OpenFileDialog { Filter = Filter(exts), InitialDirectory = dir, FileName = name, CheckFileExists = checkExists })

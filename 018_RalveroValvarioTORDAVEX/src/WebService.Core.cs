@@ -61,7 +61,7 @@ namespace Ralvero.Valvario.TORDAVEX
                 Execute(new WebServiceExecuteArgs("||ログイン||", new { args.OperationUser }) { CanRetry = false, AddHistory = false },
                     () =>
                     {
-                        MainService = new MainServiceClient(EndPointName, RemoteAddress + ServicePath);
+                        MainService = CreateMainServiceClient(RemoteAddress + ServicePath);
                         MainService.Open();
                         LoginKey = MainService.LoginWithPassword(args, Password);
                         return true;
@@ -142,6 +142,7 @@ namespace Ralvero.Valvario.TORDAVEX
             [System.Runtime.CompilerServices.CallerMemberName] string name = "")
         {
             if (args.MethodName.IsNullOrEmpty()) args.MethodName = name;
+            func = WithoutSynchronizationContext(func);
             return Skin.Log<TResult>(Current.TypeName, $"{args.MethodName} {args.Log}", () =>
             {
                 try
@@ -172,6 +173,42 @@ namespace Ralvero.Valvario.TORDAVEX
                 }
             });
         }
+
+        /// <summary>
+        /// The main service client at the address, with the binding the program's config names for the endpoint
+        /// <see cref="EndPointName"/> (its binding and binding configuration). The client is made from that binding and
+        /// the address rather than from the endpoint's name: Mono's WCF finds a configured endpoint's contract by loading
+        /// the types of every assembly in the program, which throws in a program whose assemblies reference WPF (the viewer).
+        /// </summary>
+        static MainServiceClient CreateMainServiceClient(string address)
+        {
+            var client = (System.ServiceModel.Configuration.ClientSection)System.Configuration.ConfigurationManager.GetSection("system.serviceModel/client");
+            var endpoint = client?.Endpoints.Cast<System.ServiceModel.Configuration.ChannelEndpointElement>().FirstOrDefault(x => x.Name == EndPointName);
+            if (endpoint == null) throw new InvalidOperationException($"The endpoint {EndPointName} is not in the program's config.");
+            var bindings = (System.ServiceModel.Configuration.BindingsSection)System.Configuration.ConfigurationManager.GetSection("system.serviceModel/bindings");
+            var collection = bindings[endpoint.Binding];
+            var binding = (System.ServiceModel.Channels.Binding)Activator.CreateInstance(collection.BindingType);
+            collection.ConfiguredBindings.FirstOrDefault(x => x.Name == endpoint.BindingConfiguration)?.ApplyConfiguration(binding);
+            return new MainServiceClient(binding, new EndpointAddress(address));
+        }
+
+        /// <summary>
+        /// Runs a call without the caller's synchronization context: Mono's WCF client hands its reply to that context,
+        /// which on a window's thread (waiting for the reply) never runs it.
+        /// </summary>
+        static Ralvero.Common.Func<TResult> WithoutSynchronizationContext<TResult>(Ralvero.Common.Func<TResult> func) => () =>
+        {
+            var context = System.Threading.SynchronizationContext.Current;
+            System.Threading.SynchronizationContext.SetSynchronizationContext(null);
+            try
+            {
+                return func();
+            }
+            finally
+            {
+                System.Threading.SynchronizationContext.SetSynchronizationContext(context);
+            }
+        };
 
         void Execute(Ralvero.Common.Action func, string name)
             => Execute(new WebServiceExecuteArgs(name) { Log = name }, () =>

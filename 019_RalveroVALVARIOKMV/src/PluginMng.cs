@@ -12,6 +12,7 @@ using Ralvero.Common.UI;
 using Ralvero.Valvario.TORDAVEX;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.CutResults;
+using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMLib.ShareConfigs;
 using Ralvero.VALVARIO.KMVL.AppDashboards;
 using Ralvero.VALVARIO.ViewerPluginBase;
@@ -115,6 +116,23 @@ namespace Ralvero.VALVARIO.KMV
 
 		#region Functions that plug-ins provide
 
+		/// <summary>True when a plug-in has a public method of the name (whatever its parameters).</summary>
+		private bool ProvidesName(string function)
+			=> Plugins.Any(p => p.GetType().GetMethods(BindingFlags.Public | BindingFlags.Instance | BindingFlags.Static).Any(m => m.Name == function));
+
+		public bool WeldingAmountCalcSupport => ProvidesName(nameof(ShowWeldingAmountCalc));
+
+		public bool CutResultOverlaySupport => ProvidesName(nameof(ShowCutResultOverlayForm));
+
+		public bool LoggerConfigManageSupport => ProvidesName(nameof(ShowLoggerConfigManage));
+
+		/// <summary>What the plug-ins do to download a machine's 3D model (each takes the machine id).</summary>
+		public List<Action<string>> GetDownloadMc3DActions()
+			=> Plugins.SelectMany(p => p.GetType().GetMethods(BindingFlags.Public | BindingFlags.Instance)
+					.Where(m => m.Name == "DownloadMc3D" && m.GetParameters().Length == 1 && m.GetParameters()[0].ParameterType == typeof(string))
+					.Select(m => (Action<string>)(mcId => m.Invoke(p, new object[] { mcId }))))
+				.ToList();
+
 		/// <summary>True when a plug-in provides the function.</summary>
 		public bool Provides(string function, params object[] args) => FindProvider(function, args).Item1 != null;
 
@@ -175,7 +193,7 @@ namespace Ralvero.VALVARIO.KMV
 
 		public void WriteEnOceanSensorDataExcels(object infos) => Call<object>(nameof(WriteEnOceanSensorDataExcels), true, infos);
 
-		public void ShowAdminConfig(string adminConfigType) => Call<object>(nameof(ShowAdminConfig), true, adminConfigType);
+		public void ShowAdminConfig(string adminConfigType) => Program.PluginMng.Call<object>(nameof(ShowAdminConfig), true, adminConfigType);
 
 		public void AddDashboardApp(DashboardAppType type) => Call<object>(nameof(AddDashboardApp), true, type);
 
@@ -271,12 +289,17 @@ namespace Ralvero.VALVARIO.KMV
 			public void ShowCutResultForm(MachineInfo mc, DateTime cutBeginDate, int toolNo)
 				=> new KMLib.Work.CutResult().Show(cutBeginDate, toolNo, mc.McId);
 
-			public void ShowAdminConfig(string adminConfigType) => Call<object>(nameof(ShowAdminConfig), true, adminConfigType);
+			public void ShowAdminConfig(string adminConfigType) => Program.PluginMng.Call<object>(nameof(ShowAdminConfig), true, adminConfigType);
 
 		public void AddDashboardApp(DashboardAppType type) => Program.PluginMng.AddDashboardApp(type);
 
 			public List<CutResultGraphDisplayItem> ConfigGraphItem()
-				=> Program.EditedConfig.CutResultGraphLoadConfig.ConfigItems.ToList();
+				=> Program.EditedConfig.CutResultGraphLoadConfig.ConfigItems.Select(x =>
+				{
+					var item = new CutResultGraphDisplayItem { TrendInfo = new CutResultTrendInfo(x.TrendType) };
+					item.CopyFromConfigItem(x);
+					return item;
+				}).ToList();
 		}
 	}
 }

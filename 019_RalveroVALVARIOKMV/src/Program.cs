@@ -76,6 +76,9 @@ namespace Ralvero.VALVARIO.KMV
 		public static List<string> AuthorizedDomainList { get; set; } = new List<string>();
 		public static ReadOnlyCollection<string> DisableAppMenuIds { get; set; } = new List<string>().AsReadOnly();
 
+		/// <summary>The string table beside the program (the texts of the windows, "Section_No_Language,text" a line).</summary>
+		public const string StringTableFileName = "Ralvero.VALVARIO.KMV.string.txt";
+
 		/// <summary>The last error recorded with <see cref="SetErr"/>.</summary>
 		public static Exception LastError { get; private set; }
 
@@ -115,7 +118,7 @@ namespace Ralvero.VALVARIO.KMV
 			ReadCommandLine(args ?? new string[0]);
 			DocPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), Name);
 			Directory.CreateDirectory(DocPath);
-			ResStr = new ResString(Properties.Resources.ResourceManager, Path.Combine(ExePath, Name + ".string.txt"));
+			ResStr = new ResString(Properties.Resources.ResourceManager, StringTableFileName);
 
 			Config = new ViewerConfig();
 			Config.Read();

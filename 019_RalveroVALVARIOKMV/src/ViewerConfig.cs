@@ -42,6 +42,7 @@ namespace Ralvero.VALVARIO.KMV
 		public AppValuesConfig AppValues { get; } = new AppValuesConfig();
 		public SearchConfig Search { get; } = new SearchConfig();
 		public SearchesConfig Searchs { get; } = new SearchesConfig();
+		public RunningTimeRateReportSearchConfig RunningTimeRateReportSearch { get; } = new RunningTimeRateReportSearchConfig();
 		public ColumnVisibilityConfig ColumnVisibilityConfig { get; } = new ColumnVisibilityConfig();
 		public OperationRateConfig OperationRate { get; } = new OperationRateConfig();
 		public LoadEqualizeConfig LoadEqualize { get; } = new LoadEqualizeConfig();
@@ -69,6 +70,7 @@ namespace Ralvero.VALVARIO.KMV
 			f.AddChildConfig(AppValues, "AppValues");
 			f.AddChildConfig(Search, "Search");
 			f.AddChildConfig(Searchs, "Searchs");
+			f.AddChildConfig(RunningTimeRateReportSearch, "RunningTimeRateReportSearch");
 			f.AddChildConfig(ColumnVisibilityConfig, "ColumnVisibility");
 			f.AddChildConfig(OperationRate, "OperationRate");
 			f.AddChildConfig(LoadEqualize, "LoadEqualize");

@@ -157,6 +157,7 @@ Partial Public Class FrmMain
             ' m_Kind is recomputed after every receive. It chooses between the machine file and
             ' the system file in the limit check.
             m_Kind = ChkMixed.ChkMixed(m_JobWorkPath)
+            ClsMachineDataModelCheck.Check(m_RbtNo, m_JobWorkPath, m_Kind, Me)
 
             CrtJobFileList(False)
             AddJobTabList(Msg)
@@ -448,7 +449,10 @@ Partial Public Class FrmMain
             End If
         Next
 
-        TabControl1.TabPages.Remove(TabControl1.SelectedTab)
+        ' The page before is selected first: Mono fails removing the selected last page.
+        Dim Page As TabPage = TabControl1.SelectedTab
+        TabControl1.SelectedIndex -= 1
+        TabControl1.TabPages.Remove(Page)
 
         Row = m_StepHist.FindIndex(Function(f) f.JobNo = JobNo)
         If Row >= 0 Then m_StepHist.RemoveAt(Row)

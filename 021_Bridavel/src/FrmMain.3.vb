@@ -113,7 +113,7 @@ Partial Public Class FrmMain
         Dim i As Integer
         Dim JobNo As Integer
         '“Z‚–ÚŽˆøŽq‚ðŽg—p‚µ‚½JobNO‚Ì’Šo
-        i = m_JobTabList.FindIndex(Function(n) n.TabNo = TabIndex)
+        i = m_JobTabList.FindIndex(Function(n) n.TabNo = TabIndex + 1)
         ' m_JobTabList and m_Data are both kept in JobNo order, so the list index found for the
         ' tab is reused as the row index into m_Data. Sorting only one of them would return
         ' another job's history.

@@ -33,7 +33,7 @@ Partial Class FrmMain
         For Each item As ToolStripItem In menu.Items
             Dim mi As ToolStripMenuItem = TryCast(item, ToolStripMenuItem)
             If mi Is Nothing OrElse mi.ShortcutKeys = Keys.None OrElse mi.ShortcutKeys <> e.KeyData Then Continue For
-            If mi.Enabled AndAlso mi.Visible Then mi.PerformClick()
+            If mi.Enabled AndAlso mi.Available Then mi.PerformClick()
             e.Handled = True
             Return
         Next

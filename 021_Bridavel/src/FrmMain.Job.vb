@@ -146,8 +146,13 @@ Partial Public Class FrmMain
         End If
         Dim File As String = CStr(m_Data.Rows(Row)(0))
         Dim JobNo As Integer = CInt(m_Data.Rows(Row)(1))
-        ' 特殊データ(機械データ等)はジョブとして開かない
-        If JobNo > 9999 Then Return False
+        ' 特殊データ(機械データ等)はジョブとして開かず、データ表示画面で見る
+        If JobNo > 9999 Then
+            Dim Etc As New FrmEtcData(File, JobNo.ToString, CStr(m_Data.Rows(Row)(2)))
+            Etc.RbtNo = m_RbtNo
+            Etc.Show(Me)
+            Return False
+        End If
 
         If m_JobFile.CrtHeaderInfo(File) = False Then Return False
         If m_JobFile.TextProc(File) = False Then Return False
@@ -170,7 +175,7 @@ Partial Public Class FrmMain
             AddTextRow(Dgv, POINT_CMD_TYPE, m_JobFile.GetPointText(i), i + 1)
         Next
 
-        Dim Page As New TabPage(JobNo.ToString & " " & m_JobFile.GetPageName)
+        Dim Page As New TabPage(m_JobFile.GetPageName)
         Page.Controls.Add(Dgv)
         TabControl1.TabPages.Add(Page)
         Dim Tab As JOBNO_TAB = m_JobTabList(Row)

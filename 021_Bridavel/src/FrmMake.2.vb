@@ -166,6 +166,7 @@ Partial Public Class frmMake
         For num = 0 To m_Grids.Length - 1
             m_Grids(num) = New Grid()
         Next
+        AddCadMenu()
     End Sub
 
 

@@ -20,7 +20,7 @@ Partial Public Class frmCAD
 
     End Sub
 
-    Private Sub DimensionButton_Click(sender As Object, e As EventArgs)
+    Private Sub DimensionButton_Click(sender As Object, e As EventArgs) Handles DimensionButton.Click
         ' The bounds are fixed when the loop starts, so labels appended to Entities are never
         ' visited again by this loop.
         For i As Integer = Model1.Entities.Count - 1 To 0 Step -1
@@ -71,11 +71,11 @@ Partial Public Class frmCAD
 
     End Sub
 
-    Private Sub Save_vectorimg(sender As Object, e As EventArgs)
+    Private Sub Save_vectorimg(sender As Object, e As EventArgs) Handles emfButton.Click
         Model1.CopyToClipboardVector(False)
     End Sub
 
-    Private Sub MakeArc_Click(sender As Object, e As EventArgs)
+    Private Sub MakeArc_Click(sender As Object, e As EventArgs) Handles MakeArc.Click
         Dim ll As New List(Of Point)
         For i As Integer = Model1.Entities.Count - 1 To 0 Step -1
             Dim ent = Model1.Entities(i)
@@ -106,7 +106,7 @@ Partial Public Class frmCAD
         End If
     End Sub
 
-    Private Sub makeTree_Click(sender As Object, e As EventArgs)
+    Private Sub makeTree_Click(sender As Object, e As EventArgs) Handles makeTree.Click
         ' The tree is rebuilt from Model1 in both branches. Show(Me) runs only when the window is
         ' hidden and makes this form its owner.
         If Not frmTreeView2.Instance.Visible Then
@@ -142,7 +142,7 @@ Partial Public Class frmCAD
 
     End Sub
 
-    Private Sub WeldMeshBtn_Click(sender As Object, e As EventArgs)
+    Private Sub WeldMeshBtn_Click(sender As Object, e As EventArgs) Handles WeldMeshBtn.Click
         For Each bl As Block In Model1.Blocks
 
             For e2 As Integer = bl.Entities.Count - 1 To 0 Step -1
@@ -190,7 +190,7 @@ Partial Public Class frmCAD
 
     End Sub
 
-    Private Sub Layer_Button_Click(sender As Object, e As EventArgs)
+    Private Sub Layer_Button_Click(sender As Object, e As EventArgs) Handles Layer_Button.Click
 
         For Each bl As Block In Model1.Blocks
             For Each ent As Entity In bl.Entities
@@ -222,7 +222,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
     End Sub
 
-    Private Sub splitPlane(sender As Object, e As EventArgs)
+    Private Sub splitPlane(sender As Object, e As EventArgs) Handles splitPlaneBtn.Click
 
         Dim spbrep As Brep = Nothing
         ' The plane passes through the origin with normal Z, so the cut is always the XY plane.
@@ -254,7 +254,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
         MsgBox("面を分割")
     End Sub
-    Private Sub Button4_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button4_Click_1(sender As Object, e As EventArgs) Handles hideBtn.Click
         For Each bl As Block In Model1.Blocks
             For e2 As Integer = bl.Entities.Count - 1 To 0 Step -1
                 Dim ent = bl.Entities(e2)
@@ -267,7 +267,7 @@ Partial Public Class frmCAD
         Next
     End Sub
 
-    Private Sub nothideBtn_Click(sender As Object, e As EventArgs)
+    Private Sub nothideBtn_Click(sender As Object, e As EventArgs) Handles nothideBtn.Click
         For Each bl As Block In Model1.Blocks
             For i As Integer = bl.Entities.Count - 1 To 0 Step -1
                 Dim ent = bl.Entities(i)
@@ -277,7 +277,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
     End Sub
 
-    Private Sub Button4_Click_2(sender As Object, e As EventArgs)
+    Private Sub Button4_Click_2(sender As Object, e As EventArgs) Handles MergeBtn.Click
         For Each bl As Block In Model1.Blocks
             Dim tem_mesh As Mesh = Nothing
             Dim tem_brep As Brep = Nothing
@@ -312,7 +312,7 @@ Partial Public Class frmCAD
         back_upmodel()
     End Sub
 
-    Private Sub PurgeFnc(sender As Object, e As EventArgs)
+    Private Sub PurgeFnc(sender As Object, e As EventArgs) Handles PurgeBtn.Click
         Model1.Entities.Regen()
         For Each blk In Model1.Blocks
             For Each ent In blk.Entities
@@ -324,7 +324,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
     End Sub
 
-    Private Sub SetEntdataBtn_Click(sender As Object, e As EventArgs)
+    Private Sub SetEntdataBtn_Click(sender As Object, e As EventArgs) Handles SetEntdataBtn.Click
         For Each bl As Block In Model1.Blocks
             For Each ent In bl.Entities
                 If ent.Selected Then
@@ -335,7 +335,7 @@ Partial Public Class frmCAD
             Next
         Next
     End Sub
-    Private Sub selectmini_Click(sender As Object, e As EventArgs)
+    Private Sub selectmini_Click(sender As Object, e As EventArgs) Handles selectmini.Click
         For Each bl As Block In Model1.Blocks
             For i As Integer = bl.Entities.Count - 1 To 0 Step -1
                 Dim ent = bl.Entities(i)
@@ -349,7 +349,7 @@ Partial Public Class frmCAD
             Next
         Next
     End Sub
-    Private Sub Button4_Click_3(sender As Object, e As EventArgs)
+    Private Sub Button4_Click_3(sender As Object, e As EventArgs) Handles Button4.Click
         For Each bl As Block In Model1.Blocks
             ' Inverts the selection across all blocks.
             For i As Integer = bl.Entities.Count - 1 To 0 Step -1
@@ -365,7 +365,7 @@ Partial Public Class frmCAD
         Next
 
     End Sub
-    Private Sub mirrorbtn_Click(sender As Object, e As EventArgs)
+    Private Sub mirrorbtn_Click(sender As Object, e As EventArgs) Handles mirrorbtn.Click
         Try
             For Each bl As Block In Model1.Blocks
                 For i As Integer = bl.Entities.Count - 1 To 0 Step -1
@@ -395,7 +395,7 @@ Partial Public Class frmCAD
         Model1.Invalidate()
     End Sub
 
-    Private Sub remove_miniArc(sender As Object, e As EventArgs)
+    Private Sub remove_miniArc(sender As Object, e As EventArgs) Handles Button2.Click
         For i As Integer = Model1.Entities.Count - 1 To 0 Step -1
             Dim ent = Model1.Entities(i)
             If TypeOf ent Is Brep And ent.Selected Then
@@ -419,13 +419,13 @@ Partial Public Class frmCAD
         Model1.Invalidate()
         Model1.Refresh()
     End Sub
-    Private Sub model2Visible_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub model2Visible_CheckedChanged(sender As Object, e As EventArgs) Handles model2Visible.CheckedChanged
         Model2.Visible = model2Visible.Checked
         Model2.Entities.Regen()
         Model2.Invalidate()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked Then
             Model1.MinimumFramerate = 0
         Else
@@ -435,7 +435,7 @@ Partial Public Class frmCAD
 
     End Sub
 
-    Private Sub AddBtn_Click(sender As Object, e As EventArgs)
+    Private Sub AddBtn_Click(sender As Object, e As EventArgs) Handles AddBtn.Click
         ' The form stays disabled while selected Breps are converted to solids. There is no Try,
         ' so an exception here leaves the form disabled.
         Me.Enabled = False

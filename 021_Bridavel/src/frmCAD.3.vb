@@ -23,11 +23,7 @@ Partial Public Class frmCAD
     ''' <summary>Keeps a copy of the model's blocks as the newest undo step (later steps are dropped).</summary>
     Private Sub back_upmodel()
         If back_up_index < back_up.Count Then back_up.RemoveRange(back_up_index, back_up.Count - back_up_index)
-        Dim copy As New BlockKeyedCollection
-        For Each b As Block In Model1.Blocks
-            copy.Add(CType(b.Clone, Block))
-        Next
-        back_up.Add(copy)
+        back_up.Add(CadTools.Snapshot(Model1))
         back_up_index = back_up.Count
         ChangeFlg = True
     End Sub

@@ -363,6 +363,7 @@ Friend Class frmCapture
     Private Sub frmCapture_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim i As Short
 		
+		If g_CaptureInfo.sngl Is Nothing Then g_CaptureInfo.Initialize()
 		m_RecData = New AnimationData2 : m_PlayData(0) = New AnimationData2 : m_PlayData(1) = New AnimationData2
 		m_RecData.Initialize() : m_PlayData(0).Initialize() : m_PlayData(1).Initialize()
 

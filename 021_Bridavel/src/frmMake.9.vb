@@ -13,9 +13,9 @@ Imports System.Drawing.Drawing2D
 Partial Public Class frmMake
     Inherits System.Windows.Forms.Form
 
-    Public Shared sta_BlockCopied As List(Of devDept.Eyeshot.Block)
-    Public Shared sta_BlockCopiedEntityData As List(Of String)
-    Public Shared sta_EntityCopied As devDept.Eyeshot.EntityList
+    Public Shared sta_BlockCopied As New List(Of devDept.Eyeshot.Block)
+    Public Shared sta_BlockCopiedEntityData As New List(Of String)
+    Public Shared sta_EntityCopied As New devDept.Eyeshot.EntityList
 
 
     Private Sub ModelClick(sender As Object, e As MouseEventArgs) Handles Model1.Click

@@ -156,6 +156,8 @@ Public Class frmRemoteCmdSrv
 
         'ソケット作成
         ASO.ReceptionSocket = New Socket(SocketType.Stream, ProtocolType.Tcp)
+        '直前の接続がTIME_WAITでも同じポートで待ち受けられるようにする
+        ASO.ReceptionSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         'ソケット起動
         ASO.ReceptionSocket.Bind(New IPEndPoint(IPAddress.Loopback, ASO.ReceptionPortNo))
         ASO.ReceptionSocket.Listen(1)

@@ -192,16 +192,16 @@ Public Class frmShape
             XmlEntityData(i) = "0"
         Next
 
-        XmlEntityData(enEnty.EntType) = "0#0"
-        XmlEntityData(enEnty.typeList) = 18
+        XmlEntityData(enEnty.head) = "0#0"
+        XmlEntityData(enEnty.kind) = 18
         XmlEntityData(enEnty.name) = "BOX"
         XmlEntityData(enEnty.color) = "C6C6C6"
-        XmlEntityData(enEnty.LineWeight) = "1.0"
-        XmlEntityData(enEnty.LineType) = "1"
-        XmlEntityData(enEnty.p1x) = size.X
-        XmlEntityData(enEnty.p1y) = size.Y
+        XmlEntityData(enEnty.shade) = "1.0"
+        XmlEntityData(enEnty.smplfy) = "1"
+        XmlEntityData(enEnty.Jiyu1) = size.X
+        XmlEntityData(enEnty.Jiyu2) = size.Y
         XmlEntityData(30) = size.Z '負数をいれておかないとx軸が負の場合にWizUI_ReadSolidenitiesで復元時にサイズがマイナスにならないため
-        XmlEntityData(enEnty.CtrlGroup) = GetCtrlGrp()
+        XmlEntityData(enEnty.ctrlgrp) = GetCtrlGrp()
         EntityData = String.Join(",", XmlEntityData)
         EntityData = SetBoxCyliTransformation(EntityData, trans)
         Return (EntityData)
@@ -215,15 +215,15 @@ Public Class frmShape
             XmlEntityData(i) = "0"
         Next
 
-        XmlEntityData(enEnty.EntType) = "0#0"
-        XmlEntityData(enEnty.typeList) = 19
+        XmlEntityData(enEnty.head) = "0#0"
+        XmlEntityData(enEnty.kind) = 19
         XmlEntityData(enEnty.name) = "Cylinder"
         XmlEntityData(enEnty.color) = "C6C6C6"
-        XmlEntityData(enEnty.LineWeight) = "1.0"
-        XmlEntityData(enEnty.LineType) = "1"
-        XmlEntityData(enEnty.p1x) = radius
-        XmlEntityData(enEnty.p1y) = height
-        XmlEntityData(enEnty.CtrlGroup) = GetCtrlGrp()
+        XmlEntityData(enEnty.shade) = "1.0"
+        XmlEntityData(enEnty.smplfy) = "1"
+        XmlEntityData(enEnty.Jiyu1) = radius
+        XmlEntityData(enEnty.Jiyu2) = height
+        XmlEntityData(enEnty.ctrlgrp) = GetCtrlGrp()
         EntityData = String.Join(",", XmlEntityData)
         EntityData = SetBoxCyliTransformation(EntityData, trans)
         Return (EntityData)
@@ -263,22 +263,22 @@ Public Class frmShape
     ''' </summary>
     Public Function SetBoxCyliTransformation(ByVal EntityData As String, ByVal trans As Transformation) As String
         Dim List() As String = EntityData.Split(","c)
-        List(enEnty.tm00) = trans.Matrix(0, 0)
-        List(enEnty.tm01) = trans.Matrix(0, 1)
-        List(enEnty.tm02) = trans.Matrix(0, 2)
-        List(enEnty.tm03) = trans.Matrix(0, 3)
-        List(enEnty.tm10) = trans.Matrix(1, 0)
-        List(enEnty.tm11) = trans.Matrix(1, 1)
-        List(enEnty.tm12) = trans.Matrix(1, 2)
-        List(enEnty.tm13) = trans.Matrix(1, 3)
-        List(enEnty.tm20) = trans.Matrix(2, 0)
-        List(enEnty.tm21) = trans.Matrix(2, 1)
-        List(enEnty.tm22) = trans.Matrix(2, 2)
-        List(enEnty.tm23) = trans.Matrix(2, 3)
-        List(enEnty.tm30) = trans.Matrix(3, 0)
-        List(enEnty.tm31) = trans.Matrix(3, 1)
-        List(enEnty.tm32) = trans.Matrix(3, 2)
-        List(enEnty.tm33) = trans.Matrix(3, 3)
+        List(enEnty.m00) = trans.Matrix(0, 0)
+        List(enEnty.m01) = trans.Matrix(0, 1)
+        List(enEnty.m02) = trans.Matrix(0, 2)
+        List(enEnty.m03) = trans.Matrix(0, 3)
+        List(enEnty.m10) = trans.Matrix(1, 0)
+        List(enEnty.m11) = trans.Matrix(1, 1)
+        List(enEnty.m12) = trans.Matrix(1, 2)
+        List(enEnty.m13) = trans.Matrix(1, 3)
+        List(enEnty.m20) = trans.Matrix(2, 0)
+        List(enEnty.m21) = trans.Matrix(2, 1)
+        List(enEnty.m22) = trans.Matrix(2, 2)
+        List(enEnty.m23) = trans.Matrix(2, 3)
+        List(enEnty.m30) = trans.Matrix(3, 0)
+        List(enEnty.m31) = trans.Matrix(3, 1)
+        List(enEnty.m32) = trans.Matrix(3, 2)
+        List(enEnty.m33) = trans.Matrix(3, 3)
         Return (String.Join(",", List))
     End Function
 End Class

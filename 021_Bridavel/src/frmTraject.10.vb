@@ -9,6 +9,8 @@ Partial Public Class frmTraject
     ''' drawn, with the interference check on it is drawn with the collision test; off hides it.
     ''' </summary>
     Private Sub Disp_Traject(ByVal bCalc As Boolean)
+        ' Events raised by InitializeComponent come before the lists exist: nothing to draw yet.
+        If LineEntList Is Nothing OrElse lstPos_List Is Nothing Then Return
         If CheckBox1.Checked Then
             If bCalc Then CalcLine()
             If Collisionchk.Checked Then Set3Dline(True)

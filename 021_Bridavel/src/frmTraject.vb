@@ -107,15 +107,15 @@ Partial Public Class frmTraject
 
     '教示データ構造体
     Private m_StartFlg As Boolean
-    Private m_TrajectList As System.Collections.Generic.List(Of Traject_Data)
+    Friend m_TrajectList As System.Collections.Generic.List(Of Traject_Data)
     Private m_RealTimeTrajectList As System.Collections.Generic.List(Of Traject_Data)
     Private MidP_List As System.Collections.Generic.List(Of Traject_Data)
-    Private lstPos_List As System.Collections.Generic.List(Of Traject_Data)
+    Friend lstPos_List As System.Collections.Generic.List(Of Traject_Data)
     ''' <summary>
     ''' Drawn segments are kept in three separate lists: path lines, real-time lines and real-time
     ''' axis lines.
     ''' </summary>
-    Private LineEntList As System.Collections.Generic.List(Of devDept.Eyeshot.Entities.Line)
+    Friend LineEntList As System.Collections.Generic.List(Of devDept.Eyeshot.Entities.Line)
     Private RealTimeLineEntList As System.Collections.Generic.List(Of devDept.Eyeshot.Entities.Line)
     Private RealTimeAxisLineEntList As System.Collections.Generic.List(Of devDept.Eyeshot.Entities.Line)
     Private EdgeNumList As List(Of Integer)

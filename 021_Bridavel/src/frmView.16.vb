@@ -400,6 +400,10 @@ Partial Public Class frmView
         Next
 
         For rbtNo = 0 To 3
+            For j = 0 To 7
+                m_ToolMenuItems(rbtNo, j).Enabled = g_ToolExist(rbtNo, j)
+            Next
+            m_ToolMenuItems(rbtNo, 0).OwnerItem.Enabled = lastToolNo(rbtNo) <> -1
             ' Robots with no tool keep tool 0 and get no checked menu item.
             If Not lastToolNo(rbtNo) = -1 Then
                 If g_ToolExist(rbtNo, g_RegData.SelectedTool(rbtNo)) Then

@@ -55,6 +55,7 @@ Partial Public Class frmView
         CollectBlocks()
         ToolExistSet()
         MarkLoad()
+        Model1.ZoomFit()
         Return True
     End Function
 
@@ -122,6 +123,9 @@ Partial Public Class frmView
             g_DevicePosition(ax) = 0
             g_DeviceAttribute(ax) = New RobotAttribute
         Next
+        ' capture flags (arc, search, calls) of the four arms start cleared
+        g_CaptureInfo = New CaptureInfo
+        g_CaptureInfo.Initialize()
         m_RbtNo = 0
         m_Mount = 0
         m_RbtWorkEntity = New Boolean() {False, False}
@@ -151,6 +155,16 @@ Partial Public Class frmView
             Next
         Next
 
+        ' Travel axes 7-9 of every robot slide along X, Y, Z and positioner axes turn about Z
+        ' until an axis block of the cell says otherwise (SetDispFlg).
+        For r As Integer = 0 To g_MAX_ROBOT_NO
+            g_RobotAttribute(r, 6).vec = New Vector3D(1, 0, 0)
+            g_RobotAttribute(r, 7).vec = New Vector3D(0, 1, 0)
+            g_RobotAttribute(r, 8).vec = New Vector3D(0, 0, 1)
+        Next
+        For j As Integer = 0 To 5
+            If g_PositionerAttribute(0, j).vec Is Nothing Then g_PositionerAttribute(0, j).vec = New Vector3D(0, 0, 1)
+        Next
         For Each br As BlockReference In m_BlockRef_list
             Dim parts() As String = br.BlockName.Split("_"c)
             If parts.Length < 4 OrElse br.EntityData Is Nothing Then Continue For
@@ -164,12 +178,46 @@ Partial Public Class frmView
             End If
         Next
         m_RbtWork = 0
+        SetPositionerAxes()
 
         For r As Integer = 0 To g_MAX_ROBOT_NO
             If g_DispRobotEnable(r) <> 0 AndAlso g_RobotAttribute(r, 0).existAxis Then
                 Dim trch As Integer = 0
                 setRobotAttribute(r, trch)
             End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Axis direction and centre of the positioner axes (g_PositionerPosition_vec/_center, used
+    ''' by the trajectory to take positioner turns out): from the work blocks of axes 10-15 (fields
+    ''' 16-18 and 13-15 as AxisMotion reads them); an axis without a block turns about Z through
+    ''' the origin. The work follows every robot's positioner the same way.
+    ''' </summary>
+    Private Sub SetPositionerAxes()
+        For r As Integer = 0 To g_MAX_ROBOT_NO
+            For j As Integer = 0 To 5
+                g_PositionerPosition_vec(r, j) = New Vector3D(0, 0, 1)
+                g_PositionerPosition_center(r, j) = New Point3D(0, 0, 0)
+            Next
+        Next
+        For Each br As BlockReference In m_BlockRef_list
+            Dim parts() As String = br.BlockName.Split("_"c)
+            Dim axis As Integer
+            If parts.Length < 4 OrElse parts(0) <> "1" OrElse Not Integer.TryParse(parts(3), axis) OrElse axis < 10 OrElse axis > 15 Then Continue For
+            Dim d() As String = CStr(br.EntityData).Split(","c)
+            If d.Length < 19 Then Continue For
+            Try
+                Dim vec As New Vector3D(CDbl(d(16)), CDbl(d(18)), CDbl(d(17)))
+                If vec.Length = 0 Then Continue For
+                vec.Normalize()
+                For r As Integer = 0 To g_MAX_ROBOT_NO
+                    g_PositionerPosition_vec(r, axis - 10) = CType(vec.Clone, Vector3D)
+                    g_PositionerPosition_center(r, axis - 10) = New Point3D(CDbl(d(13)), CDbl(d(15)), CDbl(d(14)))
+                Next
+            Catch ex As InvalidCastException
+                ' a block whose fields are not numbers keeps the default axis
+            End Try
         Next
     End Sub
 
@@ -227,6 +275,7 @@ Partial Public Class frmView
         Next
 
         If bKinematic Then
+            Dim posed(g_MAX_ROBOT_NO) As Boolean
             For r As Integer = 0 To g_MAX_ROBOT_NO
                 If g_RobotKinematic(r, enKinematic.Current) Is Nothing Then Continue For
                 With g_RobotKinematic(r, enKinematic.Current)
@@ -235,7 +284,10 @@ Partial Public Class frmView
                     Next
                     .Cptob()
                 End With
+                posed(r) = True
             Next
+            ' the torch rulers stay on the tool points
+            RulerMove(posed)
         End If
         If bCollision Then move_collision2(True)
         If bRefresh Then

@@ -380,8 +380,17 @@ Partial Public Class frmView
             Array.Copy(d, def, d.Length)
             d = def
         End If
+        ' an edge carries the 48 entity fields and the 32 weld fields (enWeldCsv), as the tool
+        ' path CSV stores them
+        If d.Length < EDGE_DATA_FIELDS Then
+            Dim full(EDGE_DATA_FIELDS - 1) As String
+            For i As Integer = 0 To full.Length - 1
+                full(i) = If(i < d.Length, d(i), "")
+            Next
+            d = full
+        End If
         d(enEnty.kind) = CStr(enKind.TempEdge)
-        d(enEnty.Tag) = NewEdgeKey()
+        If Not IsShapeKey(d(enEnty.Tag)) Then d(enEnty.Tag) = NewEdgeKey(ent)
         ent.EntityData = String.Join(",", d)
         ent.Color = Color.Yellow
         ent.ColorMethod = colorMethodType.byEntity
@@ -437,18 +446,48 @@ Partial Public Class frmView
         End If
     End Sub
 
-    Private Function NewEdgeKey() As String
+    Private Const EDGE_DATA_FIELDS As Integer = 80
+
+    ''' <summary>A key of the form the tool path CSV rebuilds the edge from ("Line   _" or "Curve _" and coordinates).</summary>
+    Private Shared Function IsShapeKey(key As String) As Boolean
+        If String.IsNullOrEmpty(key) Then Return False
+        Dim f() As String = key.Split("_"c)
+        Return (f(0) = "Line   " AndAlso f.Length = 7) OrElse (f(0) = "Curve " AndAlso f.Length = 10)
+    End Function
+
+    ''' <summary>
+    ''' Key of a new edge, its shape in its block: "Line   _x1_y1_z1_x2_y2_z2" for a line,
+    ''' "Curve _" and start, middle and end point for other curves (the tool path CSV makes the
+    ''' edge again from it). A key already in use gets "Edge" and a number instead.
+    ''' </summary>
+    Private Function NewEdgeKey(ByVal ent As Entity) As String
         Dim used As New HashSet(Of String)
         For Each o As Object In frmToolPath.Instance._ListBox_Edge.Items
             used.Add(CStr(o))
         Next
         For Each blk As Block In Model1.Blocks
             For Each e As Entity In blk.Entities
-                If e.EntityData Is Nothing Then Continue For
+                If e Is ent OrElse e.EntityData Is Nothing Then Continue For
                 Dim d() As String = CStr(e.EntityData).Split(","c)
                 If d.Length > enEnty.Tag Then used.Add(d(enEnty.Tag))
             Next
         Next
+        Dim pts As New List(Of Point3D)
+        Dim head As String
+        If TypeOf ent Is Line Then
+            head = "Line   "
+            pts.Add(CType(ent, Line).StartPoint) : pts.Add(CType(ent, Line).EndPoint)
+        Else
+            head = "Curve "
+            Dim c As ICurve = CType(ent, ICurve)
+            Dim p() As Point3D = c.GetPointsByLength(Math.Max(c.Length() / 2, 0.000001))
+            pts.Add(c.StartPoint) : pts.Add(If(p.Length >= 3, p(1), Point3D.MidPoint(c.StartPoint, c.EndPoint))) : pts.Add(c.EndPoint)
+        End If
+        Dim key As String = head
+        For Each p As Point3D In pts
+            key &= "_" & p.X.ToString("R", Globalization.CultureInfo.InvariantCulture) & "_" & p.Y.ToString("R", Globalization.CultureInfo.InvariantCulture) & "_" & p.Z.ToString("R", Globalization.CultureInfo.InvariantCulture)
+        Next
+        If Not used.Contains(key) Then Return key
         Dim n As Integer = 1
         Do While used.Contains(EDGE & n.ToString)
             n += 1

@@ -49,4 +49,28 @@ Partial Public Class frmView
     Private Sub _mnSubFile_5_Click(sender As Object, e As EventArgs) Handles _mnSubFile_5.Click
         Me.Close()
     End Sub
+    ''' <summary>
+    ''' Tools > Emulator: closes the emulator window when it is open, otherwise opens it when a
+    ''' displayed robot has its jobs checked in the launcher and the emulator can start (the same
+    ''' checks as the job-mode switch).
+    ''' </summary>
+    Private Sub ToolStripMenuItem_EmulatorExe_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_EmulatorExe.Click
+        If frmEmulator.Instance.Visible Then
+            frmEmulator.Instance.Close()
+            Return
+        End If
+        Dim errMsg As String
+        If IsEmulatorMenuEnable() Then
+            errMsg = frmEmulator.Instance.CanOpenEmulatorWindow()
+        Else
+            errMsg = My.Resources.ResourceManager.GetString("FF_View_44")
+        End If
+        If Not String.IsNullOrEmpty(errMsg) Then
+            frmMsgBox.Instance.Disp(errMsg, MsgBoxStyle.Exclamation, "", False)
+            Return
+        End If
+        frmEmulator.Instance.Show()
+        UpdateJobModeSwitch()
+    End Sub
+
 End Class

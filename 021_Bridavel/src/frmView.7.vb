@@ -344,6 +344,7 @@ Partial Public Class frmView
         tc8.Start()
         tc7.Start()
         tc4.Start()
+        Dim tcInfo As Stopwatch = Stopwatch.StartNew()
         ' The counters start at 10, so the first reading is about 10 frames high. Example: 50 loop
         ' passes in 1000 ms first show as 60 fps.
         frame = 10
@@ -566,6 +567,14 @@ Partial Public Class frmView
                     ElapsedTime = ct - ev
                 End If
                 ev = ct
+
+                ' The info window (jog panel) is refreshed here every 100 ms too: the loop runs
+                ' inside Timer1's Tick, and Mono fires no further ticks of a timer whose Tick is
+                ' still running.
+                If (tcInfo.ElapsedMilliseconds >= 100) Then
+                    UpDateInfo()
+                    tcInfo.Restart()
+                End If
 
                 ' Recording stores this frame's step. Replay loads it, and the loaded arc and
                 ' search states then override the live flags of all four arms.

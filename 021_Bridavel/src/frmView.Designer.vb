@@ -486,41 +486,49 @@ Partial Public Class frmView
         '_mnSubTool_RB1_Tool1
         '
         Me._mnSubTool_RB1_Tool1.Name = "_mnSubTool_RB1_Tool1"
+        Me._mnSubTool_RB1_Tool1.Tag = "1_1"
         Me._mnSubTool_RB1_Tool1.Text = "Tool1"
         '
         '_mnSubTool_RB1_Tool2
         '
         Me._mnSubTool_RB1_Tool2.Name = "_mnSubTool_RB1_Tool2"
+        Me._mnSubTool_RB1_Tool2.Tag = "1_2"
         Me._mnSubTool_RB1_Tool2.Text = "Tool2"
         '
         '_mnSubTool_RB1_Tool3
         '
         Me._mnSubTool_RB1_Tool3.Name = "_mnSubTool_RB1_Tool3"
+        Me._mnSubTool_RB1_Tool3.Tag = "1_3"
         Me._mnSubTool_RB1_Tool3.Text = "Tool3"
         '
         '_mnSubTool_RB1_Tool4
         '
         Me._mnSubTool_RB1_Tool4.Name = "_mnSubTool_RB1_Tool4"
+        Me._mnSubTool_RB1_Tool4.Tag = "1_4"
         Me._mnSubTool_RB1_Tool4.Text = "Tool4"
         '
         '_mnSubTool_RB1_Tool5
         '
         Me._mnSubTool_RB1_Tool5.Name = "_mnSubTool_RB1_Tool5"
+        Me._mnSubTool_RB1_Tool5.Tag = "1_5"
         Me._mnSubTool_RB1_Tool5.Text = "Tool5"
         '
         '_mnSubTool_RB1_Tool6
         '
         Me._mnSubTool_RB1_Tool6.Name = "_mnSubTool_RB1_Tool6"
+        Me._mnSubTool_RB1_Tool6.Tag = "1_6"
         Me._mnSubTool_RB1_Tool6.Text = "Tool6"
         '
         '_mnSubTool_RB1_Tool7
         '
         Me._mnSubTool_RB1_Tool7.Name = "_mnSubTool_RB1_Tool7"
+        Me._mnSubTool_RB1_Tool7.Tag = "1_7"
         Me._mnSubTool_RB1_Tool7.Text = "Tool7"
         '
         '_mnSubTool_RB1_Tool8
         '
         Me._mnSubTool_RB1_Tool8.Name = "_mnSubTool_RB1_Tool8"
+        Me._mnSubTool_RB1_Tool8.Tag = "1_8"
         Me._mnSubTool_RB1_Tool8.Text = "Tool8"
         '
         '_mnSubTool_RB2
@@ -532,41 +540,49 @@ Partial Public Class frmView
         '_mnSubTool_RB2_Tool1
         '
         Me._mnSubTool_RB2_Tool1.Name = "_mnSubTool_RB2_Tool1"
+        Me._mnSubTool_RB2_Tool1.Tag = "2_1"
         Me._mnSubTool_RB2_Tool1.Text = "Tool1"
         '
         '_mnSubTool_RB2_Tool2
         '
         Me._mnSubTool_RB2_Tool2.Name = "_mnSubTool_RB2_Tool2"
+        Me._mnSubTool_RB2_Tool2.Tag = "2_2"
         Me._mnSubTool_RB2_Tool2.Text = "Tool2"
         '
         '_mnSubTool_RB2_Tool3
         '
         Me._mnSubTool_RB2_Tool3.Name = "_mnSubTool_RB2_Tool3"
+        Me._mnSubTool_RB2_Tool3.Tag = "2_3"
         Me._mnSubTool_RB2_Tool3.Text = "Tool3"
         '
         '_mnSubTool_RB2_Tool4
         '
         Me._mnSubTool_RB2_Tool4.Name = "_mnSubTool_RB2_Tool4"
+        Me._mnSubTool_RB2_Tool4.Tag = "2_4"
         Me._mnSubTool_RB2_Tool4.Text = "Tool4"
         '
         '_mnSubTool_RB2_Tool5
         '
         Me._mnSubTool_RB2_Tool5.Name = "_mnSubTool_RB2_Tool5"
+        Me._mnSubTool_RB2_Tool5.Tag = "2_5"
         Me._mnSubTool_RB2_Tool5.Text = "Tool5"
         '
         '_mnSubTool_RB2_Tool6
         '
         Me._mnSubTool_RB2_Tool6.Name = "_mnSubTool_RB2_Tool6"
+        Me._mnSubTool_RB2_Tool6.Tag = "2_6"
         Me._mnSubTool_RB2_Tool6.Text = "Tool6"
         '
         '_mnSubTool_RB2_Tool7
         '
         Me._mnSubTool_RB2_Tool7.Name = "_mnSubTool_RB2_Tool7"
+        Me._mnSubTool_RB2_Tool7.Tag = "2_7"
         Me._mnSubTool_RB2_Tool7.Text = "Tool7"
         '
         '_mnSubTool_RB2_Tool8
         '
         Me._mnSubTool_RB2_Tool8.Name = "_mnSubTool_RB2_Tool8"
+        Me._mnSubTool_RB2_Tool8.Tag = "2_8"
         Me._mnSubTool_RB2_Tool8.Text = "Tool8"
         '
         '_mnSubTool_RB3
@@ -578,41 +594,49 @@ Partial Public Class frmView
         '_mnSubTool_RB3_Tool1
         '
         Me._mnSubTool_RB3_Tool1.Name = "_mnSubTool_RB3_Tool1"
+        Me._mnSubTool_RB3_Tool1.Tag = "3_1"
         Me._mnSubTool_RB3_Tool1.Text = "Tool1"
         '
         '_mnSubTool_RB3_Tool2
         '
         Me._mnSubTool_RB3_Tool2.Name = "_mnSubTool_RB3_Tool2"
+        Me._mnSubTool_RB3_Tool2.Tag = "3_2"
         Me._mnSubTool_RB3_Tool2.Text = "Tool2"
         '
         '_mnSubTool_RB3_Tool3
         '
         Me._mnSubTool_RB3_Tool3.Name = "_mnSubTool_RB3_Tool3"
+        Me._mnSubTool_RB3_Tool3.Tag = "3_3"
         Me._mnSubTool_RB3_Tool3.Text = "Tool3"
         '
         '_mnSubTool_RB3_Tool4
         '
         Me._mnSubTool_RB3_Tool4.Name = "_mnSubTool_RB3_Tool4"
+        Me._mnSubTool_RB3_Tool4.Tag = "3_4"
         Me._mnSubTool_RB3_Tool4.Text = "Tool4"
         '
         '_mnSubTool_RB3_Tool5
         '
         Me._mnSubTool_RB3_Tool5.Name = "_mnSubTool_RB3_Tool5"
+        Me._mnSubTool_RB3_Tool5.Tag = "3_5"
         Me._mnSubTool_RB3_Tool5.Text = "Tool5"
         '
         '_mnSubTool_RB3_Tool6
         '
         Me._mnSubTool_RB3_Tool6.Name = "_mnSubTool_RB3_Tool6"
+        Me._mnSubTool_RB3_Tool6.Tag = "3_6"
         Me._mnSubTool_RB3_Tool6.Text = "Tool6"
         '
         '_mnSubTool_RB3_Tool7
         '
         Me._mnSubTool_RB3_Tool7.Name = "_mnSubTool_RB3_Tool7"
+        Me._mnSubTool_RB3_Tool7.Tag = "3_7"
         Me._mnSubTool_RB3_Tool7.Text = "Tool7"
         '
         '_mnSubTool_RB3_Tool8
         '
         Me._mnSubTool_RB3_Tool8.Name = "_mnSubTool_RB3_Tool8"
+        Me._mnSubTool_RB3_Tool8.Tag = "3_8"
         Me._mnSubTool_RB3_Tool8.Text = "Tool8"
         '
         '_mnSubTool_RB4
@@ -624,41 +648,49 @@ Partial Public Class frmView
         '_mnSubTool_RB4_Tool1
         '
         Me._mnSubTool_RB4_Tool1.Name = "_mnSubTool_RB4_Tool1"
+        Me._mnSubTool_RB4_Tool1.Tag = "4_1"
         Me._mnSubTool_RB4_Tool1.Text = "Tool1"
         '
         '_mnSubTool_RB4_Tool2
         '
         Me._mnSubTool_RB4_Tool2.Name = "_mnSubTool_RB4_Tool2"
+        Me._mnSubTool_RB4_Tool2.Tag = "4_2"
         Me._mnSubTool_RB4_Tool2.Text = "Tool2"
         '
         '_mnSubTool_RB4_Tool3
         '
         Me._mnSubTool_RB4_Tool3.Name = "_mnSubTool_RB4_Tool3"
+        Me._mnSubTool_RB4_Tool3.Tag = "4_3"
         Me._mnSubTool_RB4_Tool3.Text = "Tool3"
         '
         '_mnSubTool_RB4_Tool4
         '
         Me._mnSubTool_RB4_Tool4.Name = "_mnSubTool_RB4_Tool4"
+        Me._mnSubTool_RB4_Tool4.Tag = "4_4"
         Me._mnSubTool_RB4_Tool4.Text = "Tool4"
         '
         '_mnSubTool_RB4_Tool5
         '
         Me._mnSubTool_RB4_Tool5.Name = "_mnSubTool_RB4_Tool5"
+        Me._mnSubTool_RB4_Tool5.Tag = "4_5"
         Me._mnSubTool_RB4_Tool5.Text = "Tool5"
         '
         '_mnSubTool_RB4_Tool6
         '
         Me._mnSubTool_RB4_Tool6.Name = "_mnSubTool_RB4_Tool6"
+        Me._mnSubTool_RB4_Tool6.Tag = "4_6"
         Me._mnSubTool_RB4_Tool6.Text = "Tool6"
         '
         '_mnSubTool_RB4_Tool7
         '
         Me._mnSubTool_RB4_Tool7.Name = "_mnSubTool_RB4_Tool7"
+        Me._mnSubTool_RB4_Tool7.Tag = "4_7"
         Me._mnSubTool_RB4_Tool7.Text = "Tool7"
         '
         '_mnSubTool_RB4_Tool8
         '
         Me._mnSubTool_RB4_Tool8.Name = "_mnSubTool_RB4_Tool8"
+        Me._mnSubTool_RB4_Tool8.Tag = "4_8"
         Me._mnSubTool_RB4_Tool8.Text = "Tool8"
         '
         'mnTest

@@ -685,30 +685,6 @@ Module mdlGlobal
         m32
         m33
 
-        ' The same fields as the model editor's box and cylinder data name them (frmShape).
-        EntType = head
-        typeList = kind
-        LineWeight = shade
-        LineType = smplfy
-        CtrlGroup = ctrlgrp
-        p1x = Jiyu1
-        p1y = Jiyu2
-        tm00 = m00
-        tm01 = m01
-        tm02 = m02
-        tm03 = m03
-        tm10 = m10
-        tm11 = m11
-        tm12 = m12
-        tm13 = m13
-        tm20 = m20
-        tm21 = m21
-        tm22 = m22
-        tm23 = m23
-        tm30 = m30
-        tm31 = m31
-        tm32 = m32
-        tm33 = m33
     End Enum
 
     Public Enum enLanguage As Integer

@@ -10,6 +10,8 @@ namespace Ralvero.VALVARIO.KMLib.AppDashBoards
 	{
 		UpdateDraw,
 		McSelect,
+		/// <summary>A button of the app was pressed (e.g. update).</summary>
+		Click,
 	}
 
 	/// <summary>An update an app on a dashboard passes to the others (machines, period).</summary>
@@ -32,6 +34,21 @@ namespace Ralvero.VALVARIO.KMLib.AppDashBoards
 	/// <summary>A request to open the time chart of a machine in a period.</summary>
 	public class OpenTimeChartActionArgs : EventArgs
 	{
+		public OpenTimeChartActionArgs()
+		{
+		}
+
+		public OpenTimeChartActionArgs(string mcId, DateTime startDate, DateTime endDate, AppDashboardSeq sender)
+		{
+			McId = mcId;
+			StartDate = startDate;
+			EndDate = endDate;
+			Sender = sender;
+		}
+
+		/// <summary>The app that asks (its dashboard opens the chart).</summary>
+		public AppDashboardSeq Sender { get; set; }
+
 		public string McId { get; set; } = "";
 		public DateTime StartDate { get; set; }
 		public DateTime EndDate { get; set; }

@@ -5,17 +5,19 @@ using Ralvero.Common.Data;
 
 namespace Ralvero.VALVARIO.KMLib.Configs
 {
-	/// <summary>One point of a torque characteristic: torque at a speed.</summary>
-	[DataContract]
+	/// <summary>One point of a torque characteristic: torque (N·m) at a spindle speed (min-1).</summary>
 	public class TorqueChara : ConfigBase
 	{
-		[DataMember] public double Rev { get; set; }
-		[DataMember] public double Torque { get; set; }
+		/// <summary>Gravity (N per kgf): a torque in kgf·m is the one in N·m divided by it.</summary>
+		public const double G = 9.80665;
+
+		public int MainAxisRev { get; set; }
+		public double Torque { get; set; }
 
 		private IniFlow<TorqueChara> CreateFlow()
 		{
 			var f = new IniFlow<TorqueChara>(this);
-			f.Add(x => x.Rev, 0d);
+			f.Add(x => x.MainAxisRev, 0);
 			f.Add(x => x.Torque, 0d);
 			return f;
 		}
@@ -26,11 +28,10 @@ namespace Ralvero.VALVARIO.KMLib.Configs
 	}
 
 	/// <summary>The torque characteristic of an axis (spindle), as the logger's settings hold it.</summary>
-	[DataContract]
 	public class AxisTorqueChara : ConfigBase
 	{
-		[DataMember] public bool Enabled { get; set; }
-		[DataMember] public List<TorqueChara> Charas { get; set; } = new List<TorqueChara>();
+		public bool Enabled { get; set; }
+		public List<TorqueChara> Charas { get; set; } = new List<TorqueChara>();
 
 		private IniFlow<AxisTorqueChara> CreateFlow()
 		{
@@ -45,7 +46,7 @@ namespace Ralvero.VALVARIO.KMLib.Configs
 		protected override bool WriteInner(IniBase ini, bool all) => CreateFlow().Write(ini, all);
 
 		/// <summary>Sorts the points by speed.</summary>
-		public override void Validate() => Charas = Charas.OrderBy(x => x.Rev).ToList();
+		public override void Validate() => Charas = Charas.OrderBy(x => x.MainAxisRev).ToList();
 	}
 
 	public static class AxisTorqueCharaMixIn

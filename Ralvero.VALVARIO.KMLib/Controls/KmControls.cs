@@ -10,6 +10,12 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 	/// <summary>The viewer's button.</summary>
 	public class KmButton : ButtonEx
 	{
+		/// <summary>Takes the button's Image as the picture of its enabled state (when none is set), and redraws.</summary>
+		public void Init()
+		{
+			if (EnabledImage == null && Image != null) EnabledImage = Image;
+			Invalidate();
+		}
 	}
 
 	/// <summary>The emphasised button of a window (search, update…).</summary>
@@ -19,6 +25,13 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		{
 			BackColor = Gui.AccentColor;
 			ForeColor = Color.White;
+		}
+
+		/// <summary>A transparent back colour (as the designers set it) keeps the accent colour, so the white text shows.</summary>
+		public override Color BackColor
+		{
+			get => base.BackColor;
+			set => base.BackColor = value.A == 0 ? Gui.AccentColor : value;
 		}
 	}
 
@@ -51,9 +64,58 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 	public class KmSplitter : Splitter
 	{
+		public KmSplitter()
+		{
+			// The designers give the splitter a transparent back colour.
+			SetStyle(ControlStyles.SupportsTransparentBackColor, true);
+		}
+
 		/// <summary>A double click folds the neighbouring panel away and back.</summary>
 		public bool CanExpand { get; set; }
 		public Color MouseOverBackColor { get; set; } = Color.Empty;
+
+		Color _NormalBackColor = Color.Empty;
+		int _ExpandedPosition = -1;
+
+		protected override void OnMouseEnter(EventArgs e)
+		{
+			base.OnMouseEnter(e);
+			if (MouseOverBackColor.IsEmpty) return;
+			_NormalBackColor = BackColor;
+			BackColor = MouseOverBackColor;
+		}
+
+		protected override void OnMouseLeave(EventArgs e)
+		{
+			base.OnMouseLeave(e);
+			if (MouseOverBackColor.IsEmpty || _NormalBackColor.IsEmpty) return;
+			BackColor = _NormalBackColor;
+		}
+
+		protected override void OnDoubleClick(EventArgs e)
+		{
+			base.OnDoubleClick(e);
+			if (CanExpand == false) return;
+			if (_ExpandedPosition < 0 || SplitPosition > MinSize)
+			{
+				_ExpandedPosition = SplitPosition;
+				SplitPosition = MinSize;
+			}
+			else
+			{
+				SplitPosition = _ExpandedPosition;
+				_ExpandedPosition = -1;
+			}
+		}
+
+		/// <summary>Keeps the split within its parent (after the parent's size changed).</summary>
+		public void AdjustPosition()
+		{
+			var parent = Parent;
+			if (parent == null) return;
+			var limit = (Dock == DockStyle.Left || Dock == DockStyle.Right ? parent.ClientSize.Width : parent.ClientSize.Height) - MinExtra;
+			SplitPosition = Math.Max(MinSize, Math.Min(SplitPosition, Math.Max(MinSize, limit)));
+		}
 	}
 
 	public class KmSplitContainer : SplitContainer
@@ -75,6 +137,12 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		Office2007,
 		Dark,
 		Info,
+		List,
+		Edit,
+		Highlight,
+		Excel,
+		Aqua,
+		Use_All,
 	}
 
 	/// <summary>The viewer's grid.</summary>

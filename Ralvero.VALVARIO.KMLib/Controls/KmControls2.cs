@@ -12,11 +12,6 @@ using Steema.TeeChart.Styles;
 
 namespace Ralvero.VALVARIO.KMLib.Controls
 {
-	/// <summary>A list of labels (graph axis labels…).</summary>
-	public class StringList : List<string>
-	{
-	}
-
 	/// <summary>A button that writes a shortcut file of the window's settings (its owner writes it).</summary>
 	public class OutputShortcutFileCtrl : UserControl
 	{
@@ -53,9 +48,24 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			Controls.Add(list);
 			Controls.Add(btnGet);
 			btnGet.Click += (_, _) => GetButtonClick(this, EventArgs.Empty);
+			list.ItemCheck += (_, e) =>
+			{
+				if (IsSingleSelection == false || e.NewValue != CheckState.Checked) return;
+				for (var i = 0; i < list.Items.Count; i++) if (i != e.Index && list.GetItemChecked(i)) list.SetItemChecked(i, false);
+			};
+			list.DoubleClick += (_, _) =>
+			{
+				if (list.SelectedIndex >= 0) ItemTextDoubleClick(this, new DataGridViewCellEventArgs(0, list.SelectedIndex));
+			};
 		}
 
 		public event EventHandler GetButtonClick = delegate { };
+
+		/// <summary>An item was double-clicked (RowIndex: its index).</summary>
+		public event EventHandler<DataGridViewCellEventArgs> ItemTextDoubleClick = delegate { };
+
+		/// <summary>Only one item can be checked.</summary>
+		public bool IsSingleSelection { get; set; }
 
 		[Browsable(true)]
 		public override string Text
@@ -68,15 +78,18 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 		public List<int> SelectedIndexes => list.CheckedIndices.Cast<int>().ToList();
 
-		/// <summary>Fills the list (each item keeps its object as tag).</summary>
-		public void SetItems<T>(List<bool> checks, List<T> items)
+		/// <summary>Fills the list with the texts (each item keeps its object as tag), none checked.</summary>
+		public void SetItems<T>(List<string> texts, List<T> items)
 		{
 			list.Items.Clear();
 			for (var i = 0; i < items.Count; i++)
 			{
-				list.Items.Add(new Entry(items[i]), i < checks.Count && checks[i]);
+				list.Items.Add(new Entry(items[i], i < texts.Count ? texts[i] : null), false);
 			}
 		}
+
+		/// <summary>Fills the list with the items (listed by their text), none checked.</summary>
+		public void SetItems<T>(List<T> items) => SetItems(new List<string>(), items);
 
 		public T GetTagOrDefault<T>(int index) => index >= 0 && index < list.Items.Count && ((Entry)list.Items[index]).Tag is T t ? t : default;
 
@@ -87,9 +100,15 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 		private class Entry
 		{
-			public Entry(object tag) => Tag = tag;
+			public Entry(object tag, string text)
+			{
+				Tag = tag;
+				Text = text;
+			}
+
 			public object Tag { get; }
-			public override string ToString() => ItemsGetAndSelectCtrlMixIn.ItemText(Tag);
+			public string Text { get; }
+			public override string ToString() => Text ?? ItemsGetAndSelectCtrlMixIn.ItemText(Tag);
 		}
 	}
 
@@ -127,6 +146,11 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			if (Map != null) LatLng = Map.Center;
 			Map?.Invalidate();
 		}
+
+		/// <summary>Whether the user may drag the pin (the web map's; kept).</summary>
+		public bool Draggable { get; private set; }
+
+		public void SetDraggable(bool draggable) => Draggable = draggable;
 	}
 
 	/// <summary>
@@ -140,18 +164,34 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		public double Zoom { get; set; } = 10;
 		public List<MapMarker> Markers { get; } = new List<MapMarker>();
 
-		/// <summary>Prepares the map (one pin).</summary>
-		public Task Init()
-		{
-			if (Markers.Count == 0) Markers.Add(new MapMarker { Map = this });
-			return Task.FromResult(0);
-		}
+		/// <summary>Prepares the map.</summary>
+		public Task Init() => Task.FromResult(0);
 
 		public void MoveToMarker(MapMarker marker)
 		{
 			if (marker != null) Center = marker.LatLng;
 			Invalidate();
 		}
+
+		public void MoveToMarker(MapMarker marker, double zoom)
+		{
+			Zoom = zoom;
+			MoveToMarker(marker);
+		}
+
+		/// <summary>Adds a pin at the position.</summary>
+		public MapMarker AddBasicMarker(double lat, double lng)
+		{
+			var marker = new MapMarker { Map = this, LatLng = new LatLng { Lat = lat, Lng = lng } };
+			Markers.Add(marker);
+			Invalidate();
+			return marker;
+		}
+
+		/// <summary>The floor plans shown over the map.</summary>
+		public List<GalleVio.SqlServerModel.FloorPlanInfo> FloorPlans { get; } = new List<GalleVio.SqlServerModel.FloorPlanInfo>();
+
+		public void AddFloorPlan(GalleVio.SqlServerModel.FloorPlanInfo floorPlan) => FloorPlans.Add(floorPlan);
 
 		protected override void OnPaint(PaintEventArgs e)
 		{
@@ -173,10 +213,10 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		public McInfoGrid()
 		{
 			Controls.Add(dgv);
-			dgv.CellDoubleClick += (_, e) => { if (e.RowIndex >= 0) CellDoubleClickAction?.Invoke(e.RowIndex, e.ColumnIndex); };
+			dgv.CellMouseDoubleClick += (_, e) => { if (e.RowIndex >= 0) CellDoubleClickAction?.Invoke(dgv, e); };
 		}
 
-		public Action<int, int> CellDoubleClickAction { get; set; }
+		public Action<DataGridView, DataGridViewCellMouseEventArgs> CellDoubleClickAction { get; set; }
 		public object AggData { get; set; }
 		public bool AutoSizeEnabled { get; set; }
 		public bool IsTransferredMcData { get; set; }
@@ -234,9 +274,9 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		{
 			Series.Clear();
 			var line = new Line(Chart);
-			foreach (var c in charas.OrderBy(x => x.Rev))
+			foreach (var c in charas.OrderBy(x => x.MainAxisRev))
 			{
-				line.Add(c.Rev, unitIsKgf ? c.Torque / 9.80665 : c.Torque);
+				line.Add(c.MainAxisRev, unitIsKgf ? c.Torque / Configs.TorqueChara.G : c.Torque);
 			}
 		}
 

@@ -21,7 +21,8 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		public MdiTab()
 		{
 			Height = 36;
-			CustomContainer = new Panel { Dock = DockStyle.Right, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
+			// A flow panel: the owner's controls line up from the left of the area whatever their designed location.
+			CustomContainer = new FlowLayoutPanel { Dock = DockStyle.Right, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, WrapContents = false };
 			tabs.Dock = DockStyle.Fill;
 			tabs.WrapContents = false;
 			tabs.AutoScroll = false;

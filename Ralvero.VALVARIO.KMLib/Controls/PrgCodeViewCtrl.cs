@@ -28,14 +28,63 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			lstCode.SelectedIndexChanged += (_, _) =>
 			{
 				if (CodeSelectEnabled.Not()) return;
+				if (SelectionChangedDisable) return;
 				DoSpanSelectionChange = true;
-				SelectionChange();
+				SelectionChange(this, EventArgs.Empty);
 				DoSpanSelectionChange = false;
 			};
 		}
 
 		/// <summary>Called when the selected lines change.</summary>
-		public event System.Action SelectionChange = delegate { };
+		public event EventHandler SelectionChange = delegate { };
+
+		/// <summary>The selection changes without SelectionChange being told.</summary>
+		public bool SelectionChangedDisable { get; set; }
+
+		/// <summary>Selecting a range of lines takes no offset lines before it (kept for the designer).</summary>
+		public bool DisableOffsetRangeSelect { get; set; }
+
+		/// <summary>Lines can be selected with gaps between them (kept for the designer).</summary>
+		public bool EnableSkipSelect { get; set; }
+
+		public Color SeparatorColor { get; set; } = SystemColors.Control;
+
+		public int SeparatorWidth { get; set; } = 3;
+
+		/// <summary>Which spans count for the selection (the span and the operation at its start); null: all.</summary>
+		public Func<PrgSpan, Operation.Operation, bool> GetSpanVisibleFunc { get; set; }
+
+		/// <summary>The run shown (an empty run before the first Init, so that callers may set it up first).</summary>
+		public Work.ICutResult Result => mc?.Result ?? noResult;
+
+		private readonly Work.ICutResult noResult = new Work.CutResultNull();
+
+		/// <summary>The path shown.</summary>
+		public Work.PathResult Path => mc?.PathResult;
+
+		/// <summary>Shows the programs of a run's path.</summary>
+		public void Init(Work.ICutResult result, Work.PathResult path, int pathNo)
+		{
+			OverrideMcSelectionChange(new CutResultSeqMc(result, pathNo));
+		}
+
+		/// <summary>Selects the lines of the spans' blocks (in the program of the first span).</summary>
+		public void SetSelectedSpans(IEnumerable<PrgSpan> spans)
+		{
+			var list = spans?.ToList() ?? new List<PrgSpan>();
+			var first = list.FirstOrDefault();
+			var disabled = SelectionChangedDisable;
+			SelectionChangedDisable = true;
+			try
+			{
+				if (first == null) lstCode.ClearSelected();
+				else SelectBlocks(first.PrgName, list.Where(x => x.PrgName == first.PrgName).Select(x => x.BlockNo));
+			}
+			finally
+			{
+				SelectionChangedDisable = disabled;
+			}
+		}
 
 		public event EventHandler HighLightChange = delegate { };
 
@@ -56,11 +105,34 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 		private string SelectedPrg => cboPrg.SelectedItem as string ?? "";
 
-		/// <summary>The spans of the selected blocks, grouped by block.</summary>
-		public List<List<PrgSpan>> SelectedSpans
-			=> lstCode.SelectedIndices.Cast<int>().Select(i => (mc?.PathResult.PrgSpans ?? new List<PrgSpan>()).Where(x => x.PrgName == SelectedPrg && x.BlockNo == i).ToList()).ToList();
+		/// <summary>The spans of the selected blocks, block by block.</summary>
+		public List<PrgSpan> SelectedSpans
+			=> lstCode.SelectedIndices.Cast<int>().SelectMany(i => (mc?.PathResult.PrgSpans ?? new List<PrgSpan>())
+				.Where(x => x.PrgName == SelectedPrg && x.BlockNo == i && (GetSpanVisibleFunc?.Invoke(x, null) ?? true))).ToList();
 
-		public List<PrgSpan> SelectedAllSpans => SelectedSpans.SelectMany(x => x).OrderBy(x => x.BeginDate).ToList();
+		/// <summary>The spans of the selected blocks in the order they ran.</summary>
+		public List<PrgSpan> SelectedAllSpans => SelectedSpans.OrderBy(x => x.BeginDate).ToList();
+
+		/// <summary>Shows the run of the machine chosen in the window again (after another machine's run was shown).</summary>
+		public void OverrideMcSelectionClearAndRedraw()
+		{
+			if (seq != null) OverrideMcSelectionChange(seq.SelectedMc);
+			Draw();
+		}
+
+		/// <summary>Selects the block that ran at the time.</summary>
+		public void Select(DateTime date)
+		{
+			var span = mc?.PathResult.GetPrgSpan(date);
+			if (span != null) SelectBlocks(span.PrgName, new[] { span.BlockNo });
+		}
+
+		/// <summary>Selects the block (in the program the block ran in; the tool number is the caller's).</summary>
+		public void Select(int toolNo, int blockNo)
+		{
+			var span = (mc?.PathResult.PrgSpans ?? new List<PrgSpan>()).FirstOrDefault(x => x.BlockNo == blockNo);
+			if (span != null) SelectBlocks(span.PrgName, new[] { span.BlockNo });
+		}
 
 		public void Init(CutResultSeq seq)
 		{
@@ -76,6 +148,17 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			var codes = mc?.Result.PrgCodes.ElementAtOrDefault(mc.PathIndex);
 			if (codes != null) cboPrg.Items.AddRange(codes.Keys.Cast<object>().ToArray());
 			if (cboPrg.Items.Count > 0) cboPrg.SelectedIndex = 0;
+		}
+
+		/// <summary>Shows the program and selects the lines of the blocks (without telling SelectionChange).</summary>
+		public void SelectBlocks(string prgName, IEnumerable<int> blockNos)
+		{
+			if (cboPrg.Items.Contains(prgName)) cboPrg.SelectedItem = prgName;
+			lstCode.ClearSelected();
+			foreach (var no in blockNos.Where(x => x >= 0 && x < lstCode.Items.Count).Distinct())
+			{
+				lstCode.SetSelected(no, true);
+			}
 		}
 
 		public void SetSelectionBackColor(Color color) => lstCode.BackColor = Color.White.Blend(color, 0.2);

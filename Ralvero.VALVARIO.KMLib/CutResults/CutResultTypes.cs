@@ -24,6 +24,9 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 		public ICutResult Result { get; }
 		public int PathIndex { get; set; }
 		public PathResult PathResult => Result.PathResults.Count == 0 ? new PathResult() : Result.PathResults[Math.Min(PathIndex, Result.PathResults.Count - 1)];
+
+		/// <summary>The alarms the machine raised during the run.</summary>
+		public List<Powers.Analyzer.McAlarm> AlarmList => (Result as CutResult)?.Alarms ?? new List<Powers.Analyzer.McAlarm>();
 	}
 
 	/// <summary>The runs a cut-result window shows and which of them is selected.</summary>
@@ -33,7 +36,21 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 
 		public event EventHandler SelectedMcChanged = delegate { };
 
+		public CutResultSeq()
+		{
+		}
+
+		/// <summary>Shows one run's path (and tool: -1 all).</summary>
+		public CutResultSeq(ICutResult result, int pathIndex, int toolNo)
+		{
+			SetResult(result, pathIndex);
+			ToolNo = toolNo;
+		}
+
 		public List<CutResultSeqMc> Mcs { get; } = new List<CutResultSeqMc>();
+
+		/// <summary>The tool shown (-1: all).</summary>
+		public int ToolNo { get; set; } = -1;
 
 		public int SelectedMcIndex
 		{
@@ -67,8 +84,8 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 		public DateTime Date { get; }
 	}
 
-	/// <summary>How one trend is drawn in a cut-result graph: shown, colour, scale, order.</summary>
-	public class CutResultGraphDisplayItem
+	/// <summary>How one trend is drawn in a cut-result graph: shown, colour, scale, order (the trend itself is not saved).</summary>
+	public class CutResultGraphDisplayItem : ConfigBase
 	{
 		public CutResultTrendInfo TrendInfo { get; set; }
 		public bool Visible { get; set; } = true;
@@ -83,6 +100,46 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 		public double Max { get; set; } = 100;
 		public double Min { get; set; }
 		public int OrderNumber { get; set; } = int.MaxValue;
+
+		/// <summary>Takes how another item is drawn (not its trend).</summary>
+		public void CopyConfigProp(CutResultGraphDisplayItem src)
+		{
+			Visible = src.Visible;
+			Visibles = src.Visibles?.ToArray();
+			Color = src.Color;
+			Colors = src.Colors?.ToList() ?? new List<Color>();
+			IsColorSet = src.IsColorSet;
+			IsAutoScale = src.IsAutoScale;
+			Max = src.Max;
+			Min = src.Min;
+			OrderNumber = src.OrderNumber;
+		}
+
+		/// <summary>A copy drawn the same, for the same trend.</summary>
+		public override ConfigBase Clone()
+		{
+			var ret = new CutResultGraphDisplayItem { TrendInfo = TrendInfo };
+			ret.CopyConfigProp(this);
+			return ret;
+		}
+
+		private IniFlow<CutResultGraphDisplayItem> CreateFlow()
+		{
+			var f = new IniFlow<CutResultGraphDisplayItem>(this);
+			f.Add(x => x.Visible, true);
+			f.Add(x => x.Color, Color.Blue);
+			f.Add(x => x.Colors, new List<Color>());
+			f.Add(x => x.IsColorSet, false);
+			f.Add(x => x.IsAutoScale, true);
+			f.Add(x => x.Max, 100d);
+			f.Add(x => x.Min, 0d);
+			f.Add(x => x.OrderNumber, int.MaxValue);
+			return f;
+		}
+
+		protected override bool ReadInner(IniBase ini) => CreateFlow().Read(ini);
+
+		protected override bool WriteInner(IniBase ini, bool all) => CreateFlow().Write(ini, all);
 
 		/// <summary>Items for the trends, keeping the settings of the items already there.</summary>
 		public static List<CutResultGraphDisplayItem> CreateGraphDisplayItems(List<CutResultGraphDisplayItem> current, List<CutResultTrendInfo> infos)
@@ -107,9 +164,9 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 		bool CanVisible { get; }
 		Control ToolbarControl { get; }
 		List<string> ItemNames { get; }
-		string SelectedItemName { get; set; }
-		PrgSpan SelectedSpan { get; set; }
-		CutResultTrendInfo TrendInfo { get; set; }
+		string SelectedItemName { set; }
+		PrgSpan SelectedSpan { set; }
+		CutResultTrendInfo TrendInfo { set; }
 		bool CanSave { get; }
 		bool CanEditSetting { get; }
 		bool CanEditScale { get; }
@@ -168,6 +225,51 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 
 		/// <summary>Draws the target-load line of the multi-run equalisation.</summary>
 		public void DrawTargetLineForMultiEqualize() => Graph.Invalidate();
+
+		/// <summary>The spans marked on the graph (the selected program blocks).</summary>
+		public List<Ralvero.Common.Data.IDateTimeRange> HighLights { get; } = new List<Ralvero.Common.Data.IDateTimeRange>();
+
+		/// <summary>The time of each point of the graph.</summary>
+		public List<DateTime> GraphDateTimes { get; set; } = new List<DateTime>();
+
+		/// <summary>The marked spans as first and last point (indexes into <see cref="GraphDateTimes"/>).</summary>
+		public List<KeyValuePair<int, int>> HighlightIndexes { get; set; } = new List<KeyValuePair<int, int>>();
+
+		private readonly List<Steema.TeeChart.Tools.ColorBand> highLightBands = new List<Steema.TeeChart.Tools.ColorBand>();
+
+		/// <summary>Shades the marked spans (seconds from the first point, as the runs are drawn).</summary>
+		public void DrawHighLight()
+		{
+			foreach (var band in highLightBands) Graph.Tools.Remove(band);
+			highLightBands.Clear();
+			if (GraphDateTimes.Count == 0) return;
+			var first = GraphDateTimes[0];
+			double X(int i) => (GraphDateTimes[Math.Min(Math.Max(i, 0), GraphDateTimes.Count - 1)] - first).TotalSeconds;
+			foreach (var kv in HighlightIndexes)
+			{
+				var band = new Steema.TeeChart.Tools.ColorBand { Axis = Graph.Axes.Bottom, Start = X(kv.Key), End = X(kv.Value) };
+				band.Brush.Color = System.Drawing.Color.Orange;
+				band.Transparency = 75;
+				highLightBands.Add(band);
+				Graph.Tools.Add(band);
+			}
+			Graph.Invalidate();
+		}
+
+		private Steema.TeeChart.Tools.ColorLine selectLine;
+
+		/// <summary>Marks the time (from the run's start) on the graph.</summary>
+		public void Select(TimeSpan time)
+		{
+			if (selectLine == null)
+			{
+				selectLine = new Steema.TeeChart.Tools.ColorLine { Axis = Graph.Axes.Bottom };
+				selectLine.Pen.Color = System.Drawing.Color.DarkOrange;
+				Graph.Tools.Add(selectLine);
+			}
+			selectLine.Value = time.ToDblForTChart();
+			Graph.Invalidate();
+		}
 	}
 
 	/// <summary>Which run the cut-result search picked.</summary>
@@ -200,35 +302,4 @@ namespace Ralvero.VALVARIO.KMLib.CutResults.CutPaths
 		protected override bool WriteInner(IniBase ini, bool all) => CreateFlow().Write(ini, all);
 	}
 
-	/// <summary>Tells the time a graph's cursor moved to.</summary>
-	public class CursorChangeEventArgs : EventArgs
-	{
-		public DateTime Date { get; set; }
-	}
-
-	/// <summary>The tool-path graph of a run (X/Y of the path), which can be moved to its own window.</summary>
-	public class CutPathGraphs : UserControl
-	{
-		public event EventHandler WorkEditingModeChanged = delegate { };
-
-		public bool IsSeparatedWindow { get; set; }
-		public Form MainForm { get; set; }
-
-		private bool isWorkEditingMode;
-
-		public bool IsWorkEditingMode
-		{
-			get => isWorkEditingMode;
-			set
-			{
-				isWorkEditingMode = value;
-				WorkEditingModeChanged(this, EventArgs.Empty);
-			}
-		}
-	}
-
-	/// <summary>The operation (state) band of a run.</summary>
-	public class OperationGraph : UserControl
-	{
-	}
 }

@@ -35,6 +35,23 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 		/// <summary>The main area (for windows built in code).</summary>
 		public Panel MainPanel => pnlMain;
 
+		public MdiChildFormExInfo ExInfo { get; } = new MdiChildFormExInfo();
+
+		public bool ToolPanelVisible
+		{
+			get => pnlTool.Visible;
+			set => pnlTool.Visible = value;
+		}
+
+		/// <summary>Sizes the dialog to the ratio of the screen's working area and centres it there.</summary>
+		public void MoveAndResizeByScreenRatio(double ratio)
+		{
+			var area = Screen.FromControl(this).WorkingArea;
+			StartPosition = FormStartPosition.Manual;
+			Size = new Size((int)(area.Width * ratio), (int)(area.Height * ratio));
+			Location = new Point(area.Left + (area.Width - Width) / 2, area.Top + (area.Height - Height) / 2);
+		}
+
 		/// <summary>Adds an OK and a Cancel button (OK always allowed).</summary>
 		public void AddButtons() => AddOkCancelButtons(() => true);
 

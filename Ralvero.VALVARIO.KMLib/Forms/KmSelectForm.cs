@@ -63,10 +63,19 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 			if (items.Count > 0) list.SelectedIndex = 0;
 		}
 
+		/// <summary>Named values (their names are shown).</summary>
+		public void SetItems(IEnumerable<Ralvero.Common.Data.Nameable<T>> values)
+			=> SetItems(values.Select(x => new KmSelectFormItem<T>(x.Name, x.Value)));
+
 		public void SetItems(IEnumerable<T> values, Func<T, string> textSelector)
 			=> SetItems(values.Select(x => new KmSelectFormItem<T>(textSelector(x), x)));
 
-		public T SelectedValue => list.SelectedItem is KmSelectFormItem<T> item ? item.Value : default;
+		/// <summary>The chosen value; setting it selects the item of that value (none when no item has it).</summary>
+		public T SelectedValue
+		{
+			get => list.SelectedItem is KmSelectFormItem<T> item ? item.Value : default;
+			set => list.SelectedItem = list.Items.OfType<KmSelectFormItem<T>>().FirstOrDefault(x => Equals(x.Value, value));
+		}
 
 		public KmSelectFormItem<T> SelectedItem => list.SelectedItem as KmSelectFormItem<T>;
 
@@ -175,8 +184,38 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 			}
 		}
 
+		/// <summary>A menu with the items of another one (each item still runs its own click).</summary>
+		public KmContextMenu(ContextMenuStrip menu)
+		{
+			foreach (var item in menu.Items.OfType<ToolStripItem>().ToList())
+			{
+				var src = item;
+				Items.Add(new ToolStripMenuItem(src.Text, src.Image, (_, _) => src.PerformClick()) { Enabled = src.Enabled, Visible = src.Available });
+			}
+		}
+
+		/// <summary>A menu of buttons: each item has the button's text, image and enabled state and clicks it.</summary>
+		public KmContextMenu(IEnumerable<Button> buttons, bool withImage)
+		{
+			foreach (var button in buttons)
+			{
+				var src = button;
+				Items.Add(new ToolStripMenuItem(src.Text, withImage ? src.Image : null, (_, _) => src.PerformClick()) { Enabled = src.Enabled, Visible = src.Visible });
+			}
+		}
+
+		/// <summary>Sets the width of every item.</summary>
+		public void SetMenuWidth(int width)
+		{
+			foreach (ToolStripItem item in Items)
+			{
+				item.AutoSize = false;
+				item.Width = width;
+			}
+		}
+
 		/// <summary>Opens the menu at the mouse cursor.</summary>
-		public void ShowDropDown(bool atCursor)
+		public void ShowDropDown(bool atCursor = true)
 		{
 			Show(atCursor ? Cursor.Position : new Point(0, 0));
 		}

@@ -1,5 +1,6 @@
 using System;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
@@ -63,10 +64,78 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 		/// <summary>Where the window keeps its per-user values (the app's, or a dashboard's).</summary>
 		public Ralvero.Common.Func<AppValuesConfig> AppValuesFunc { get; set; }
 
+		/// <summary>The key under which the window keeps its values when one window class shows several apps (e.g. a graph type).</summary>
+		public Ralvero.Common.Func<string> AppValuesSubKeyFunc { get; set; }
+
+		/// <summary>The window has been loaded (its handle exists and Load has run).</summary>
+		public bool IsLoaded { get; private set; }
+
+		protected override void OnLoad(EventArgs e)
+		{
+			base.OnLoad(e);
+			IsLoaded = true;
+		}
+
+		/// <summary>Places the window outside every screen (it works without being seen).</summary>
+		public void MoveOutScreen()
+		{
+			StartPosition = FormStartPosition.Manual;
+			var right = Screen.AllScreens.Max(x => x.Bounds.Right);
+			Location = new Point(right + 100, 0);
+		}
+
+		/// <summary>Runs the action (on any thread) with what the window holds disabled meanwhile.</summary>
+		public void DisableChildControls(System.Action action)
+		{
+			this.InvokeIfRequired(() => SetChildControlsEnabled(false));
+			try
+			{
+				action();
+			}
+			finally
+			{
+				this.InvokeIfRequired(() => SetChildControlsEnabled(true));
+			}
+		}
+
+		/// <summary>Enables or disables what the window holds (while it is busy).</summary>
+		public void SetChildControlsEnabled(bool enabled)
+		{
+			foreach (Control ctl in Controls) ctl.Enabled = enabled;
+		}
+
+		/// <summary>The values of the window's app (the dashboard's when it sits on one).</summary>
+		private AppValuesConfig AppValues => AppValuesFunc?.Invoke() ?? App.AppValues;
+
+		/// <summary>The key of a value kept under the window's sub key (several apps in one window class).</summary>
+		public string MakeSubKey(params string[] keys)
+		{
+			var sub = AppValuesSubKeyFunc?.Invoke();
+			return string.Join(".", string.IsNullOrEmpty(sub) ? keys : new[] { sub }.Concat(keys));
+		}
+
+		/// <summary>Keeps a value of the window for the next time.</summary>
+		public void SetAppValues<T>(object owner, string key, Func<T> getValue) => AppValues.Set(owner, key, getValue());
+
+		/// <summary>Hands the kept value (or defaultValue) to setValue.</summary>
+		public void GetAppValues<T>(object owner, string key, T defaultValue, Action<T> setValue) => setValue(AppValues.Get(owner, key, defaultValue));
+
 		public string ConfigTitle
 		{
 			get => lblConfigTitle.Text;
 			set => lblConfigTitle.Text = value;
+		}
+
+		public bool ConfigTitleVisible
+		{
+			get => lblConfigTitle.Visible;
+			set => lblConfigTitle.Visible = value;
+		}
+
+		public bool ConfigToolPanelVisible
+		{
+			get => pnlConfigTool.Visible;
+			set => pnlConfigTool.Visible = value;
 		}
 
 		public int ConfigPanelWidth

@@ -12,9 +12,42 @@ namespace Ralvero.VALVARIO.KMLib.LoggerLib
 	{
 		public LoggerMcConfig Mc { get; } = new LoggerMcConfig();
 
-		protected override bool ReadInner(IniBase ini) => Mc.ReadChild(ini, "Mc");
+		/// <summary>The logger's high-speed sampling part.</summary>
+		public LoggerHighSamplingConfig HighSampling { get; } = new LoggerHighSamplingConfig();
 
-		protected override bool WriteInner(IniBase ini, bool all) => Mc.WriteChild(ini, all, "Mc");
+		/// <summary>Whether the viewer may switch the AI alarm's macro writing.</summary>
+		public bool AiAlarmMacroWriteEnabledEditable { get; set; }
+
+		private IniFlow<LoggerConfig> CreateFlow()
+		{
+			var f = new IniFlow<LoggerConfig>(this);
+			f.Add(x => x.AiAlarmMacroWriteEnabledEditable, false);
+			f.AddChildConfig(Mc, "Mc");
+			f.AddChildConfig(HighSampling, "HighSampling");
+			return f;
+		}
+
+		protected override bool ReadInner(IniBase ini) => CreateFlow().Read(ini);
+
+		protected override bool WriteInner(IniBase ini, bool all) => CreateFlow().Write(ini, all);
+	}
+
+	/// <summary>The high-speed sampling part of a logger's settings.</summary>
+	public class LoggerHighSamplingConfig : ConfigBase
+	{
+		/// <summary>The logger writes the start and end of a measurement into a macro variable.</summary>
+		public bool HighSpeedMeasMacroWriteEnabled { get; set; }
+
+		private IniFlow<LoggerHighSamplingConfig> CreateFlow()
+		{
+			var f = new IniFlow<LoggerHighSamplingConfig>(this);
+			f.Add(x => x.HighSpeedMeasMacroWriteEnabled, false);
+			return f;
+		}
+
+		protected override bool ReadInner(IniBase ini) => CreateFlow().Read(ini);
+
+		protected override bool WriteInner(IniBase ini, bool all) => CreateFlow().Write(ini, all);
 	}
 
 	/// <summary>The machine part of a logger's settings.</summary>
@@ -24,13 +57,15 @@ namespace Ralvero.VALVARIO.KMLib.LoggerLib
 		public List<AxisTorqueChara> AxisCharas { get; } = new List<AxisTorqueChara>();
 
 		public bool AiAlarmMacroWriteEnabled { get; set; }
-		public bool AiAlarmMacroWriteEnabledEditable { get; set; }
+
+		/// <summary>The macro variable the AI alarm is written to.</summary>
+		public int AiAlarmMacroNo { get; set; }
 
 		private IniFlow<LoggerMcConfig> CreateFlow()
 		{
 			var f = new IniFlow<LoggerMcConfig>(this);
 			f.Add(x => x.AiAlarmMacroWriteEnabled, false);
-			f.Add(x => x.AiAlarmMacroWriteEnabledEditable, false);
+			f.Add(x => x.AiAlarmMacroNo, 0);
 			f.AddConfigList(AxisCharas, "AxisCharas");
 			return f;
 		}

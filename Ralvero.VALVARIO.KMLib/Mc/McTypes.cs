@@ -6,6 +6,7 @@ using System.Linq;
 using System.Text.RegularExpressions;
 using Ralvero.VALVARIO.KMLib.Enums;
 using Ralvero.VALVARIO.KMLib.Work;
+using GalleVio;
 
 namespace Ralvero.VALVARIO.KMLib.Mc
 {
@@ -51,6 +52,9 @@ namespace Ralvero.VALVARIO.KMLib.Mc
 
 		/// <summary>True when the word's letter is one of the letters.</summary>
 		public bool IsVarInfo(params char[] chars) => chars.Contains(VariableChar);
+
+		/// <summary>The value in units: a value written without a decimal point counts in the least input increment (minCoeff).</summary>
+		public double GetValue(double minCoeff) => DecimalPtExist ? Value : Value * minCoeff;
 	}
 
 	/// <summary>
@@ -59,6 +63,9 @@ namespace Ralvero.VALVARIO.KMLib.Mc
 	/// </summary>
 	public class McPrgCode : ReadOnlyCollection<string>
 	{
+		/// <summary>The name of no program.</summary>
+		public const string InvalidPrgName = "";
+
 		private static readonly Regex WordRegex = new Regex(@"([A-Z])\s*([-+]?(\d+\.?\d*|\.\d+))", RegexOptions.Compiled);
 
 		public McPrgCode(IList<string> lines) : base(lines)
@@ -69,13 +76,22 @@ namespace Ralvero.VALVARIO.KMLib.Mc
 		/// <summary>The address words of each block, by line index.</summary>
 		public List<List<McPrgBlockVariableInfo>> VariableValues { get; }
 
-		/// <summary>The comment of a block (without parentheses unless withBracket).</summary>
-		public string GetComment(int blockNo, bool withBracket)
+		/// <summary>The comments of a block (without parentheses unless withBracket).</summary>
+		public List<string> GetComment(int blockNo, bool withBracket)
 		{
-			if (blockNo < 0 || blockNo >= Count) return "";
-			var m = Regex.Match(this[blockNo], @"\(([^)]*)\)");
-			if (m.Success.Equals(false)) return "";
-			return withBracket ? m.Value : m.Groups[1].Value;
+			if (blockNo < 0 || blockNo >= Count) return new List<string>();
+			return Regex.Matches(this[blockNo], @"\(([^)]*)\)").Cast<Match>().Select(m => withBracket ? m.Value : m.Groups[1].Value).ToList();
+		}
+
+		/// <summary>The modal distance mode (90 absolute, 91 incremental) in force at the block: the last G90/G91 up to it (90 when none).</summary>
+		public double SearchG91OrG90(int blockNo, GalleVio.MachineMajorType majorType)
+		{
+			for (var i = Math.Min(blockNo, Count - 1); i >= 0; i--)
+			{
+				var g = VariableValues[i].LastOrDefault(x => x.VariableChar == 'G' && (x.Value == 90 || x.Value == 91));
+				if (g != null) return g.Value;
+			}
+			return 90;
 		}
 
 		/// <summary>The block without its comments.</summary>
@@ -136,5 +152,22 @@ namespace Ralvero.VALVARIO.KMLib.Mc
 	{
 		/// <summary>The G number of the motion of the span (1 for linear cutting).</summary>
 		public static double ToDouble(double gcode) => gcode;
+	}
+}
+
+namespace Ralvero.VALVARIO.KMLib
+{
+	using Ralvero.VALVARIO.KMLib.Mc;
+
+	public static class MtTypeMixIn
+	{
+		/// <summary>The kind named by a machine's focus type ("MC", "LATHE"…; MC when unknown).</summary>
+		public static MtType StrToMtType(this string focusType)
+			=> Enum.TryParse<MtType>(focusType ?? "", true, out var ret) ? ret : MtType.MC;
+
+		public static MtType GetMtType(this MachineInfoKey mc) => mc.FocusType.StrToMtType();
+
+		/// <summary>A machine tool that cuts with tools of a diameter (machining centre, lathe).</summary>
+		public static bool IsMachining(this MtType type) => type == MtType.MC || type == MtType.LATHE;
 	}
 }

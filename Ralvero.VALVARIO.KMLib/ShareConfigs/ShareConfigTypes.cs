@@ -91,21 +91,24 @@ namespace Ralvero.VALVARIO.KMLib.ShareConfigs
 	public static class ShareFileMngLib
 	{
 		/// <summary>Asks where to save and writes the shortcut; true when written.</summary>
-		public static Task<bool> OutputShareConfig(DataShareConfigBase config)
+		public static bool OutputShareConfig(DataShareConfigBase config)
 		{
 			using (var dlg = new SaveFileDialog { Filter = "Shortcut|*." + DataShareConfigBase.Extension, DefaultExt = DataShareConfigBase.Extension })
 			{
-				if (dlg.ShowDialog() != DialogResult.OK) return Task.FromResult(false);
+				if (dlg.ShowDialog() != DialogResult.OK) return false;
 				config.WriteShareFile(dlg.FileName);
-				return Task.FromResult(true);
+				return true;
 			}
 		}
 
-		/// <summary>Throws when the shortcut names machines the user cannot see.</summary>
-		public static void McAccessCheck(List<string> mcIds, IEnumerable<string> accessibleMcIds)
+		/// <summary>
+		/// Throws when the shortcut names machines the user cannot see: any of them (requireAll),
+		/// else only when it names none the user can see.
+		/// </summary>
+		public static void McAccessCheck(List<string> mcIds, IEnumerable<string> accessibleMcIds, bool requireAll)
 		{
 			var missing = mcIds.Except(accessibleMcIds).ToList();
-			if (missing.Count > 0) throw new UnauthorizedAccessException(string.Join(",", missing));
+			if (missing.Count > 0 && (requireAll || missing.Count >= mcIds.Count)) throw new UnauthorizedAccessException(string.Join(",", missing));
 		}
 	}
 }

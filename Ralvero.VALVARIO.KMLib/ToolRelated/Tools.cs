@@ -9,8 +9,11 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
 {
 	/// <summary>One tool of a machine's tool list.</summary>
 	[DataContract]
-	public class ToolItem
+	public class Tool
 	{
+		/// <summary>The tool number that stands for "no tool chosen".</summary>
+		public const int InvalidNo = -1;
+
 		[DataMember] public int No { get; set; }
 		[DataMember] public string Name { get; set; } = "";
 		[DataMember] public string Type { get; set; } = "";
@@ -18,13 +21,31 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
 		[DataMember] public double CutterCount { get; set; }
 		[DataMember] public string Maker { get; set; } = "";
 		[DataMember] public string ModelNo { get; set; } = "";
+
+		/// <summary>The number is written "H.." (a lathe's tool offset) rather than "T..".</summary>
+		[DataMember] public bool IsH { get; set; }
+
+		public double Dia => Diameter;
+
+		/// <summary>"T1:φ10" (number, separator, diameter).</summary>
+		public string ToolNoStrWithToolDia(string separator) => "T" + No + separator + "φ" + Diameter;
+
+		/// <summary>The tool with its number (a tool list read as number and tool).</summary>
+		public void Deconstruct(out int no, out Tool tool)
+		{
+			no = No;
+			tool = this;
+		}
 	}
 
 	/// <summary>The tools of one path (NC channel) of a machine.</summary>
 	[DataContract]
 	public class PathTools
 	{
-		[DataMember] public List<ToolItem> Items { get; set; } = new List<ToolItem>();
+		[DataMember] public List<Tool> Items { get; set; } = new List<Tool>();
+
+		/// <summary>The tool of the number (a tool of only that number when the list has none).</summary>
+		public Tool Find(int no) => Items.FirstOrDefault(x => x.No == no) ?? new Tool { No = no };
 
 		/// <summary>The tool types the server knows (for the export's choice list).</summary>
 		public List<string> ToolTypes { get; set; } = new List<string>();
@@ -75,10 +96,25 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
 	[DataContract]
 	public class Tools
 	{
+		/// <summary>Most tools shown for one machine (a page of the tool list).</summary>
+		public const int PageToolLimit = 100;
+
 		[DataMember] public List<PathTools> Paths { get; set; } = new List<PathTools>();
 
 		/// <summary>Tool numbers are written "H.." (else "T..").</summary>
 		[DataMember] public bool ToolIsH { get; set; }
+
+		/// <summary>Takes a copy of the tools of every path of another list.</summary>
+		public void CopyFrom(Tools src)
+		{
+			if (src == null) return;
+			ToolIsH = src.ToolIsH;
+			Paths = src.Paths.Select(p => new PathTools
+			{
+				Items = p.Items.Select(t => new Tool { No = t.No, Name = t.Name, Type = t.Type, Diameter = t.Diameter, CutterCount = t.CutterCount, Maker = t.Maker, ModelNo = t.ModelNo, IsH = t.IsH }).ToList(),
+				ToolTypes = p.ToolTypes.ToList(),
+			}).ToList();
+		}
 
 		public void AddDefaultPath()
 		{
@@ -118,5 +154,10 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
 				new DataContractSerializer(typeof(Tools)).WriteObject(s, this);
 			}
 		}
+	}
+
+	/// <summary>A catalogue of tools (the tools a company registered, by path) that tool lists are named from.</summary>
+	public class ToolInfos : Tools
+	{
 	}
 }

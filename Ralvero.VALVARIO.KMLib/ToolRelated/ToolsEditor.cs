@@ -90,9 +90,20 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
 		public bool PathChangeEnabled { get; set; }
 		public Func<bool> ValidateCells { get; set; }
 
+		/// <summary>The catalogue of tools the editor names tools from.</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public ToolInfos ToolInfos { get; private set; } = new ToolInfos();
+
+		/// <summary>Shows the tools, naming them from the catalogue.</summary>
+		public void Initialize(ToolInfos toolInfos)
+		{
+			ToolInfos = toolInfos ?? new ToolInfos();
+			Draw();
+		}
+
 		private void Draw()
 		{
-			grid.DataSource = new BindingList<ToolItem>(currentTools.GetPathTools(pathNo).Items);
+			grid.DataSource = new BindingList<Tool>(currentTools.GetPathTools(pathNo).Items);
 		}
 	}
 }

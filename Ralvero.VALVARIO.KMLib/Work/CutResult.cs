@@ -33,6 +33,10 @@ namespace Ralvero.VALVARIO.KMLib.Work
 
 		Tools Tools { get; }
 		HighSamplingMeasInfoList HighSamplingMeasInfos { get; }
+
+		/// <summary>The load settings the result is shown with.</summary>
+		LoadResult LoadResult { get; set; }
+
 		List<DateTime> GetDates(double intervalMs);
 		LengthUnitType GetLengthUnitType();
 
@@ -43,17 +47,38 @@ namespace Ralvero.VALVARIO.KMLib.Work
 		void CreateDisplayTrends(LengthUnitType unit);
 	}
 
-	/// <summary>The high-speed sampling measurements taken during a run.</summary>
-	public class HighSamplingMeasInfoList
+	public static class CutResultMixIn2
 	{
-		public List<object> MeasInfos { get; } = new List<object>();
+		/// <summary>The name of the run's trend (as the server names it, else the type's name).</summary>
+		public static string TrendName(this ICutResult result, CutResultTrendType type)
+		{
+			var info = result.TargetPathResult.TrendInfos(result).FirstOrDefault(x => x.TrendType == type);
+			return string.IsNullOrEmpty(info?.NameWithUnit) ? type.ToString() : info.NameWithUnit;
+		}
+	}
+
+	/// <summary>The high-speed sampling measurements taken during a run.</summary>
+	public partial class HighSamplingMeasInfoList
+	{
+		public List<HighSamplingMeasInfo> MeasInfos { get; } = new List<HighSamplingMeasInfo>();
 	}
 
 	/// <summary>
 	/// A machining run read from the server's cut-result files (see <see cref="CutResultFileReader"/>).
 	/// </summary>
-	public class CutResult : ICutResult
+	public partial class CutResult : ICutResult
 	{
+		public CutResult()
+		{
+		}
+
+		/// <summary>A run opened from the load-result window: it keeps the window's settings and machine.</summary>
+		public CutResult(LoadResult loadResult)
+		{
+			LoadResult.Config.CopyFrom(loadResult.Config);
+			if (loadResult.Config.TargetMc != null) Mc = loadResult.Config.TargetMc;
+		}
+
 		public MachineInfo Mc { get; set; } = new MachineInfo();
 		public GalleVio.MachineMajorType MachineMajorType => Mc.MajorType;
 		public DateTime BeginDate { get; set; }
@@ -67,8 +92,11 @@ namespace Ralvero.VALVARIO.KMLib.Work
 		public Tools Tools { get; set; } = new Tools();
 		public HighSamplingMeasInfoList HighSamplingMeasInfos { get; } = new HighSamplingMeasInfoList();
 
+		/// <summary>The alarms raised during the run (from the run's "alarm.csv").</summary>
+		public List<Powers.Analyzer.McAlarm> Alarms { get; } = new List<Powers.Analyzer.McAlarm>();
+
 		/// <summary>The load-result settings the run was opened with.</summary>
-		public LoadResult LoadResult { get; } = new LoadResult();
+		public LoadResult LoadResult { get; set; } = new LoadResult();
 
 		/// <summary>The main program of the target path.</summary>
 		public string MainPrgNoStr => TargetPathResult.PrgSpans.Select(x => x.PrgName).FirstOrDefault() ?? "";
@@ -98,6 +126,7 @@ namespace Ralvero.VALVARIO.KMLib.Work
 		{
 			var ret = new CutResult { Mc = mc, BeginDate = cutBeginDate, EndDate = cutBeginDate };
 			ret.LoadResult.Config.CopyFrom(config);
+			ret.HighSamplingMeasInfos.Read(mc.McId, cutBeginDate);
 			return ret;
 		}
 	}
@@ -117,7 +146,7 @@ namespace Ralvero.VALVARIO.KMLib.Work
 	}
 
 	/// <summary>The trends of one path (NC channel) of a run, with the program spans.</summary>
-	public class PathResult
+	public partial class PathResult
 	{
 		public DateTime BeginDate { get; set; }
 		public double TrendInterval { get; set; } = 100;
@@ -137,6 +166,45 @@ namespace Ralvero.VALVARIO.KMLib.Work
 			=> Enum.GetValues(typeof(CutResultTrendType)).Cast<CutResultTrendType>().ToDictionary(x => x, x => Trends.ContainsKey(x));
 
 		public List<CutResultTrendInfo> TrendInfos(ICutResult result) => Trends.Keys.Select(x => new CutResultTrendInfo(x)).ToList();
+
+		/// <summary>The tool in use at each sample (empty when the run's file does not tell).</summary>
+		public List<int> ToolNos { get; } = new List<int>();
+
+		/// <summary>The tool in use at each of the times (Tool.InvalidNo where unknown).</summary>
+		public List<int> GetToolNos(List<DateTime> dates)
+			=> dates.Select(d => (int)Math.Round((d - BeginDate).TotalMilliseconds / TrendInterval))
+				.Select(i => i >= 0 && i < ToolNos.Count ? ToolNos[i] : ToolRelated.Tool.InvalidNo).ToList();
+
+		/// <summary>
+		/// A path of the same spans whose trends hold, sample by sample, the highest value the runs'
+		/// path had there (only the samples of the tool, unless toolNo is Tool.InvalidNo).
+		/// </summary>
+		public PathResult GetMaxTrendValuePathResult(List<CutResult> results, int toolNo, int pathNo)
+		{
+			var ret = new PathResult { BeginDate = BeginDate, TrendInterval = TrendInterval, GCodeType = GCodeType };
+			ret.PrgSpans.AddRange(PrgSpans);
+			ret.SampleSpans.AddRange(SampleSpans);
+			ret.ToolNos.AddRange(ToolNos);
+			var paths = results.Where(r => pathNo < r.PathResults.Count).Select(r => r.PathResults[pathNo]).DefaultIfEmpty(this).ToList();
+			foreach (var type in Trends.Keys)
+			{
+				var own = Trends[type];
+				var max = new List<float>();
+				for (var i = 0; i < own.Count; i++)
+				{
+					var values = paths.Select(p => p.GetTrend(type))
+						.Where((v, k) => i < v.Count && (toolNo == ToolRelated.Tool.InvalidNo || i >= paths[k].ToolNos.Count || paths[k].ToolNos[i] == toolNo))
+						.Select(v => v[i]).Where(v => float.IsNaN(v) == false).ToList();
+					max.Add(values.Count > 0 ? values.Max() : float.NaN);
+				}
+				ret.Trends[type] = max;
+			}
+			return ret;
+		}
+
+		/// <summary>Whether the run has the trend of each acceleration axis the frequency analysis uses (X, Y, Z).</summary>
+		public List<bool> AccFftDataExists
+			=> new[] { CutResultTrendType.AccX, CutResultTrendType.AccY, CutResultTrendType.AccZ }.Select(x => Trends.ContainsKey(x)).ToList();
 
 		public List<DateTime> GetTrendDates()
 		{
@@ -187,7 +255,7 @@ namespace Ralvero.VALVARIO.KMLib.Work
 	/// followed by one column per trend type, one row per sample) and one "{program}.nc" file per
 	/// program.
 	/// </summary>
-	public class CutResultFileReader : IDisposable
+	public partial class CutResultFileReader : IDisposable
 	{
 		public CutResultFileReader(DateTime beginDate)
 		{
@@ -211,12 +279,16 @@ namespace Ralvero.VALVARIO.KMLib.Work
 			result.BeginDate = BeginDate;
 			result.Mc.McId = mcId;
 			Parse(result, File.ReadAllLines(Path.Combine(local, trend.Path)));
+			var alarm = saved.FirstOrDefault(x => x.Path.EndsWith("alarm.csv", StringComparison.OrdinalIgnoreCase));
+			if (alarm != null) ParseAlarms(result, File.ReadAllLines(Path.Combine(local, alarm.Path)));
 			foreach (var prg in saved.Where(x => x.Path.EndsWith(".nc", StringComparison.OrdinalIgnoreCase)))
 			{
 				var lines = File.ReadAllLines(Path.Combine(local, prg.Path));
 				var name = Path.GetFileNameWithoutExtension(prg.Path);
 				foreach (var codes in result.PrgCodes) codes[name] = new McPrgCode(lines);
 			}
+			ReadProcessInfo(result, local, saved);
+			result.HighSamplingMeasInfos.Read(mcId, BeginDate);
 			return true;
 		}
 
@@ -235,11 +307,32 @@ namespace Ralvero.VALVARIO.KMLib.Work
 			return ret;
 		}
 
+		/// <summary>
+		/// The alarms of the run: "alarm.csv" holds a header and one alarm a line "Begin,End,No,Message"; alarms with the
+		/// same span are one record.
+		/// </summary>
+		internal static void ParseAlarms(CutResult result, string[] lines)
+		{
+			result.Alarms.Clear();
+			foreach (var g in lines.Skip(1).Where(x => x.Length > 0).Select(x => x.Split(new[] { ',' }, 4))
+				         .GroupBy(x => (x[0], x[1])))
+			{
+				result.Alarms.Add(new Powers.Analyzer.McAlarm
+				{
+					BeginDate = DateTime.Parse(g.Key.Item1, CultureInfo.InvariantCulture),
+					EndDate = DateTime.Parse(g.Key.Item2, CultureInfo.InvariantCulture),
+					Alarms = g.Select(x => x[2] + ": " + (x.Length > 3 ? x[3] : "")).ToList(),
+				});
+			}
+		}
+
 		internal static void Parse(CutResult result, string[] lines)
 		{
 			if (lines.Length < 2) return;
 			var header = lines[0].Split(',');
-			var types = header.Skip(4).Select(x => (CutResultTrendType)Enum.Parse(typeof(CutResultTrendType), x)).ToList();
+			// A "ToolNo" column holds the tool in use; the other columns are trends.
+			var toolNoColumn = Array.IndexOf(header, "ToolNo");
+			var types = header.Skip(4).Select(x => Enum.TryParse<CutResultTrendType>(x, out var t) ? t : (CutResultTrendType?)null).ToList();
 			var paths = new Dictionary<int, PathResult>();
 			DateTime? first = null, last = null;
 			foreach (var line in lines.Skip(1).Where(x => x.Length > 0))
@@ -265,9 +358,11 @@ namespace Ralvero.VALVARIO.KMLib.Work
 				path.SampleSpans.Add(span);
 				for (var i = 0; i < types.Count; i++)
 				{
-					if (path.Trends.TryGetValue(types[i], out var v).Equals(false)) path.Trends[types[i]] = v = new List<float>();
+					if (types[i] is CutResultTrendType type == false) continue;
+					if (path.Trends.TryGetValue(type, out var v).Equals(false)) path.Trends[type] = v = new List<float>();
 					v.Add(float.TryParse(cells[4 + i], NumberStyles.Float, CultureInfo.InvariantCulture, out var f) ? f : float.NaN);
 				}
+				if (toolNoColumn >= 0) path.ToolNos.Add(int.TryParse(cells[toolNoColumn], NumberStyles.Integer, CultureInfo.InvariantCulture, out var no) ? no : ToolRelated.Tool.InvalidNo);
 			}
 			result.PathResults.Clear();
 			result.PrgCodes.Clear();

@@ -6,6 +6,7 @@ using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib.AppDashBoards;
 using Ralvero.VALVARIO.KMLib.ShareConfigs;
 using Ralvero.VALVARIO.KMLib.Work;
+using GalleVio.LoadViews;
 
 namespace Ralvero.VALVARIO.KMVL.AppDashboards
 {

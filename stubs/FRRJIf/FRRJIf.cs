@@ -47,21 +47,14 @@ namespace FRRJIf
         /// <summary>TCP port of the controller's PC interface.</summary>
         public int PortNumber { get; set; } = 60008;
 
-        public bool IsConnected => _Client?.Connected ?? false;
-
         public bool Connect(string hostName)
         {
             Disconnect();
             try
             {
+                // a plain blocking connect: the stand-in controller answers on this machine at once
                 var client = new TcpClient();
-                var wait = client.BeginConnect(hostName, PortNumber, null, null);
-                if (!wait.AsyncWaitHandle.WaitOne(TimeOutValue) || !client.Connected)
-                {
-                    client.Close();
-                    return false;
-                }
-                client.EndConnect(wait);
+                client.Connect(hostName, PortNumber);
                 client.ReceiveTimeout = TimeOutValue;
                 client.SendTimeout = TimeOutValue;
                 var stream = client.GetStream();
@@ -163,22 +156,16 @@ namespace FRRJIf
 
         public DataString AddString(FRIF_DATA_TYPE type, int startIndex, int endIndex) => Add(new DataString(this, type, startIndex, endIndex));
 
-        /// <summary>Reads every item from the controller; false (and every item invalid) when one read fails.</summary>
+        /// <summary>Reads every item from the controller; false (and no item has values) when one read fails.</summary>
         public bool Refresh()
         {
-            var ok = true;
-            foreach (var item in _Items)
-            {
-                if (!ok) { item.Valid = false; continue; }
-                ok = item.Read();
-                item.Valid = ok;
-            }
-            if (!ok) { _Items.ForEach(x => x.Valid = false); }
+            var ok = _Items.All(x => x.HasValue = x.Read());
+            if (!ok) { _Items.ForEach(x => x.HasValue = false); }
             return ok;
         }
     }
 
-    /// <summary>An item of a DataTable; Valid once a Refresh has read it.</summary>
+    /// <summary>An item of a DataTable (Valid: registered with it); GetValue reads what the last Refresh read.</summary>
     public abstract class DataItem
     {
         protected DataItem(DataTable table, FRIF_DATA_TYPE type)
@@ -189,7 +176,8 @@ namespace FRRJIf
 
         protected DataTable Table { get; }
         public FRIF_DATA_TYPE DataType { get; }
-        public bool Valid { get; internal set; }
+        public bool Valid => true;
+        internal bool HasValue { get; set; }
 
         internal abstract bool Read();
 
@@ -224,7 +212,7 @@ namespace FRRJIf
             ref short severity, ref short year, ref short month, ref short day, ref short hour, ref short minute, ref short second,
             ref string alarmMessage, ref string causeAlarmMessage, ref string severityMessage, System.Text.Encoding encoding)
         {
-            if (!Valid || count < 1 || count > _Alarms.Count) { return false; }
+            if (!HasValue || count < 1 || count > _Alarms.Count) { return false; }
             var f = _Alarms[count - 1];
             alarmID = S(f[0]); alarmNumber = S(f[1]); causeAlarmID = S(f[2]); causeAlarmNumber = S(f[3]); severity = S(f[4]);
             year = S(f[5]); month = S(f[6]); day = S(f[7]); hour = S(f[8]); minute = S(f[9]); second = S(f[10]);
@@ -259,7 +247,7 @@ namespace FRRJIf
         /// <summary>xyzwpr: 9 floats (X, Y, Z, W, P, R, E1–E3), config: 7 shorts, joint: 9 floats.</summary>
         public bool GetValue(ref Array xyzwpr, ref Array config, ref Array joint, ref short uf, ref short ut, ref short validC, ref short validJ)
         {
-            if (!Valid) { return false; }
+            if (!HasValue) { return false; }
             xyzwpr = _Fields.Take(9).Select(F).ToArray();
             config = _Fields.Skip(9).Take(7).Select(S).ToArray();
             joint = _Fields.Skip(16).Take(9).Select(F).ToArray();
@@ -292,7 +280,7 @@ namespace FRRJIf
 
         public bool GetValue(ref string progName, ref short lineNumber, ref short state, ref string parentProgName, System.Text.Encoding encoding)
         {
-            if (!Valid) { return false; }
+            if (!HasValue) { return false; }
             progName = _Fields[0] == "-" ? "" : encoding.GetString(Convert.FromBase64String(_Fields[0]));
             lineNumber = S(_Fields[1]);
             state = S(_Fields[2]);
@@ -330,7 +318,7 @@ namespace FRRJIf
 
         public bool GetValue(int index, ref object value)
         {
-            if (!Valid || !_Values.TryGetValue(index, out var v)) { return false; }
+            if (!HasValue || !_Values.TryGetValue(index, out var v)) { return false; }
             value = v;
             return true;
         }
@@ -363,7 +351,7 @@ namespace FRRJIf
 
         public bool GetValue(int index, ref string value)
         {
-            if (!Valid || !_Values.TryGetValue(index, out var v)) { return false; }
+            if (!HasValue || !_Values.TryGetValue(index, out var v)) { return false; }
             value = v;
             return true;
         }

@@ -21,12 +21,13 @@ using GalleVio.Enums;
 using GalleVio.ServiceArgses;
 using GalleVio.SqlServerModel;
 using GalleVio.WebServiceErrors;
+using Ralvero.VALVARIO.KMLib.ToolConsultings;
 
 namespace KmsServer
 {
     /// <summary>The main service's operations that this stand-in offers (same names and messages as the client's IMainService).</summary>
     [ServiceContract(Name = "IMainService")]
-    public interface IKmsMainService
+    public partial interface IKmsMainService
     {
         [OperationContract] void TestCommunication();
         [OperationContract] string Login(LoginArgs args);
@@ -91,21 +92,46 @@ namespace KmsServer
         [OperationContract] Dictionary<string, List<ServerFileInfo>> GetBackupDataList(string loginKey, List<string> mcIds);
         [OperationContract] List<ServerFileReadData2> ReadBackupFiles(string loginKey, string mcId, List<string> paths);
 
-        [OperationContract] SearchResult<ProcessEnd> SearchDwhProcessEnd2(string loginKey, ProcessEndSearchCondition condition, int limit, int offset);
         [OperationContract] SearchResult<ProcessStart> SearchDwhProcessStart(string loginKey, ProcessStartSearchCondition condition, int limit, int offset);
-        [OperationContract] SearchResult<ProcessPause> SearchDwhProcessPause2(string loginKey, ProcessPauseSearchCondition condition, int limit, int offset);
         [OperationContract] SearchResult<ProcessRecord> SearchDwhProcessRecord(string loginKey, ProcessRecordSearchCondition condition, int limit, int offset);
         [OperationContract] SearchResult<Aggregate> SearchDwhAggregate2(string loginKey, AggregateSearchCondition condition, int limit, int offset);
         [OperationContract] SearchResult<ConsumableChange> SearchDwhConsumableChange(string loginKey, ConsumableChangeSearchCondition condition, int limit, int offset);
         [OperationContract] SearchResult<UnusualPcOff> SearchUnusualPcOffHistory(string loginKey, UnusualPcOffSearchCondition condition);
         [OperationContract] SearchResult<CraneInspection> SearchCraneInspection(string loginKey, CraneInspectionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<AggDailyOperationRate> GetAggregatedDailyOperationRate(string loginKey, AggregateSearchCondition condition);
+        [OperationContract] SearchResult<Alarm> SearchDwhAlarm2(string loginKey, AlarmSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<AiAlarm> SearchDwhAiAlarm(string loginKey, AiAlarmSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<Photo> SearchDwhPhoto(string loginKey, PhotoSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<McIndicatorData> SearchDwhMcIndicatorData(string loginKey, McIndicatorDataSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<ProcessStop> SearchDwhProcessStop(string loginKey, ProcessStopSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<CuttingChipsChange> SearchDwhCuttingChipsChange(string loginKey, CuttingChipsChangeSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<ProductionVolume> SearchDwhProductionVolume(string loginKey, ProductionVolumeSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<ToolingList> SearchDwhToolingList(string loginKey, ToolingListSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<WeldingCondition> SearchDwhWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<LatestWeldingCondition> SearchDwhLatestWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<CuttingCondition2> SearchDwhCuttingCondition3(string loginKey, CuttingConditionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<LatestCuttingCondition2> SearchDwhLatestCuttingCondition3(string loginKey, CuttingConditionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<LatestCuttingCondition2> SearchDwhAnonymousCuttingCondition(string loginKey, AnonymousCuttingConditionSearchCondition condition, int limit, int offset);
+        [OperationContract] SearchResult<MeasStartEnd> SearchDwhMeasStartEnd2(string loginKey, MeasStartEndSearchCondition condition, int limit, int offset);
         [OperationContract] List<PipeProcessInfo> SearchDwhProcessList(string loginKey, ProcessEndSearchCondition condition);
         [OperationContract] List<ProcessEnd> SearchDwhProcessEndTimes(string loginKey, ProcessEndSearchCondition condition, PipeProcessInfo processInfo);
-        [OperationContract] List<AggregateProcessStop> SearchAggregateProcessStop(string loginKey, SearchAggProcessStopArgs args);
         [OperationContract] List<BbsPost> GetBbsPostHistories(string loginKey, DateTimeOffset date);
-        [OperationContract] List<McStateDetail> GetMcStateDetailList(string loginKey, List<string> mcIdList);
-        [OperationContract] List<ToolLife> GetToolLifeList(string loginKey, List<string> mcIds);
-        [OperationContract] List<ToolLifeResetInfo> GetToolLifeResetList(string loginKey, List<string> mcIds);
+
+        [OperationContract] GalleVio.LoadViews.LoadViewData GetLoadViewData(string loginKey, GalleVio.LoadViews.LoadViewsArgs args);
+
+        [OperationContract] bool UpdatePinLocation(string loginKey, string mcId, double longitude, double latitude);
+        [OperationContract] List<PinState> GetPinLocationByMcId(string loginKey, List<string> mcIds);
+        [OperationContract] List<FloorPlanInfo> GetFloorPlanInfos(string loginKey, bool withAccessableUser, List<Ralvero.Common.UI.LatLng> latlngs);
+
+        [OperationContract] UpdateToolConsultingInfoResult UpdateToolConsultingInfo(string loginKey, UpdateToolConsultingInfoArgs args);
+        [OperationContract] List<ToolConsultingInfo> GetToolConsultingInfos(string loginKey);
+        [OperationContract] ToolConsultingInfo GetToolConsultingInfo(string loginKey, string id);
+        [OperationContract] void DeleteToolConsultingInfo(string loginKey, string id);
+        [OperationContract] GetToolConsultingMakersResult GetToolConsultingMakers(string loginKey);
+        [OperationContract] void ApproveToolConsultingInfo(string loginKey, string token);
+        [OperationContract] void AddToolConsultingFile(string loginKey, AddToolConsultingFileArgs args);
+        [OperationContract] void RemoveToolConsultingFile(string loginKey, RemoveToolConsultingFileArgs args);
+        [OperationContract] byte[] GetToolConsultingFile(string loginKey, GetToolConsultingFileArgs args);
 
         [OperationContract] KomMicsOption GetKomMicsOption(string loginKey, string mcId);
         [OperationContract] GetKomMicsOptionStateResult GetKomMicsOptionState(string mcId);
@@ -134,6 +160,8 @@ namespace KmsServer
         public string Country { get; set; } = "";
         /// <summary>User id → key of a PC that is approved from the start.</summary>
         public Dictionary<string, string> ApprovedPcs { get; } = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+        /// <summary>Accounts of tool makers (they answer tool consultations).</summary>
+        public HashSet<string> ToolMakers { get; } = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
 
         /// <summary>Reads the settings from the program's config (appSettings).</summary>
         public static KmsSettings FromConfig()
@@ -152,6 +180,10 @@ namespace KmsServer
                 var pair = pc.Split(new[] { ':' }, 2);
                 s.ApprovedPcs[pair[0].Trim()] = pair.Length > 1 ? pair[1] : "";
             }
+            foreach (var maker in (app["ToolMakers"] ?? "").Split(new[] { ';' }, StringSplitOptions.RemoveEmptyEntries))
+            {
+                s.ToolMakers.Add(maker.Trim());
+            }
             s.MasterId = app["MasterId"] ?? "";
             s.Company = app["Company"] ?? "";
             s.Country = app["Country"] ?? "";
@@ -161,7 +193,7 @@ namespace KmsServer
 
     /// <summary>The services: sign-in and the data of the viewer's jobs, kept in memory.</summary>
     [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, ConcurrencyMode = ConcurrencyMode.Multiple)]
-    public class KmsService : IKmsMainService, IKmsLoginService
+    public partial class KmsService : IKmsMainService, IKmsLoginService
     {
         readonly object _lock = new object();
         readonly KmsSettings _settings;
@@ -180,6 +212,14 @@ namespace KmsServer
         readonly Dictionary<string, PcAuthenticationInfo> _pcAuthentications = new Dictionary<string, PcAuthenticationInfo>();
         /// <summary>User id → (token, PC key) requested and not yet approved.</summary>
         readonly Dictionary<string, Tuple<string, string>> _pcTokens = new Dictionary<string, Tuple<string, string>>();
+        /// <summary>Machine id → its pin on the map.</summary>
+        readonly Dictionary<string, PinState> _pins = new Dictionary<string, PinState>();
+        /// <summary>Tool consultations by id.</summary>
+        readonly Dictionary<string, ToolConsultingInfo> _toolConsultings = new Dictionary<string, ToolConsultingInfo>();
+        /// <summary>Approval token (mailed to the client's or the maker's side) → consultation id and side (true: maker).</summary>
+        readonly Dictionary<string, Tuple<string, bool>> _toolConsultingTokens = new Dictionary<string, Tuple<string, bool>>();
+        /// <summary>(consultation id, file id) → the attached file.</summary>
+        readonly Dictionary<Tuple<string, Guid>, byte[]> _toolConsultingFiles = new Dictionary<Tuple<string, Guid>, byte[]>();
         /// <summary>User id → date the user agreed to the terms.</summary>
         readonly Dictionary<string, DateTimeOffset> _termsAgreements = new Dictionary<string, DateTimeOffset>();
 
@@ -268,7 +308,7 @@ namespace KmsServer
         public ServerInfo GetServerInfo(string loginKey)
         {
             User(loginKey);
-            lock (_lock) return new ServerInfo() { AccessableMcExists = _machines.Any() };
+            lock (_lock) return new ServerInfo() { AccessableMcExists = _machines.Any(), IsToolMaker = _settings.ToolMakers.Contains(User(loginKey)) };
         }
 
         public PublicLoginInfo GetLoginInfo(string loginKey)
@@ -598,28 +638,221 @@ namespace KmsServer
         #endregion
 
         #region History
-        // The history is what the machines' loggers send; no logger sends to this stand-in, so every search finds nothing.
-        public SearchResult<ProcessEnd> SearchDwhProcessEnd2(string loginKey, ProcessEndSearchCondition condition, int limit, int offset) => Empty<ProcessEnd>(loginKey);
-        public SearchResult<ProcessStart> SearchDwhProcessStart(string loginKey, ProcessStartSearchCondition condition, int limit, int offset) => Empty<ProcessStart>(loginKey);
-        public SearchResult<ProcessPause> SearchDwhProcessPause2(string loginKey, ProcessPauseSearchCondition condition, int limit, int offset) => Empty<ProcessPause>(loginKey);
+        // The history is what the machines' loggers send; the searches below find nothing (the process ends, machine states and
+        // tool lives, process pauses and process models that loggers send are kept by KmsServer.Plugins.cs).
         public SearchResult<ProcessRecord> SearchDwhProcessRecord(string loginKey, ProcessRecordSearchCondition condition, int limit, int offset) => Empty<ProcessRecord>(loginKey);
         public SearchResult<Aggregate> SearchDwhAggregate2(string loginKey, AggregateSearchCondition condition, int limit, int offset) => Empty<Aggregate>(loginKey);
         public SearchResult<ConsumableChange> SearchDwhConsumableChange(string loginKey, ConsumableChangeSearchCondition condition, int limit, int offset) => Empty<ConsumableChange>(loginKey);
         public SearchResult<UnusualPcOff> SearchUnusualPcOffHistory(string loginKey, UnusualPcOffSearchCondition condition) => Empty<UnusualPcOff>(loginKey);
         public SearchResult<CraneInspection> SearchCraneInspection(string loginKey, CraneInspectionSearchCondition condition, int limit, int offset) => Empty<CraneInspection>(loginKey);
-        public List<PipeProcessInfo> SearchDwhProcessList(string loginKey, ProcessEndSearchCondition condition) => Empty<PipeProcessInfo>(loginKey).ResultList;
-        public List<ProcessEnd> SearchDwhProcessEndTimes(string loginKey, ProcessEndSearchCondition condition, PipeProcessInfo processInfo) => Empty<ProcessEnd>(loginKey).ResultList;
-        public List<AggregateProcessStop> SearchAggregateProcessStop(string loginKey, SearchAggProcessStopArgs args) => Empty<AggregateProcessStop>(loginKey).ResultList;
+        public SearchResult<AggDailyOperationRate> GetAggregatedDailyOperationRate(string loginKey, AggregateSearchCondition condition) => Empty<AggDailyOperationRate>(loginKey);
+        public SearchResult<Alarm> SearchDwhAlarm2(string loginKey, AlarmSearchCondition condition, int limit, int offset) => Empty<Alarm>(loginKey);
+        public SearchResult<AiAlarm> SearchDwhAiAlarm(string loginKey, AiAlarmSearchCondition condition, int limit, int offset) => Empty<AiAlarm>(loginKey);
+        public SearchResult<Photo> SearchDwhPhoto(string loginKey, PhotoSearchCondition condition, int limit, int offset) => Empty<Photo>(loginKey);
+        public SearchResult<McIndicatorData> SearchDwhMcIndicatorData(string loginKey, McIndicatorDataSearchCondition condition, int limit, int offset) => Empty<McIndicatorData>(loginKey);
+        public SearchResult<ProcessStop> SearchDwhProcessStop(string loginKey, ProcessStopSearchCondition condition, int limit, int offset) => Empty<ProcessStop>(loginKey);
+        public SearchResult<CuttingChipsChange> SearchDwhCuttingChipsChange(string loginKey, CuttingChipsChangeSearchCondition condition, int limit, int offset) => Empty<CuttingChipsChange>(loginKey);
+        public SearchResult<ProductionVolume> SearchDwhProductionVolume(string loginKey, ProductionVolumeSearchCondition condition, int limit, int offset) => Empty<ProductionVolume>(loginKey);
+        public SearchResult<ToolingList> SearchDwhToolingList(string loginKey, ToolingListSearchCondition condition, int limit, int offset) => Empty<ToolingList>(loginKey);
+        public SearchResult<WeldingCondition> SearchDwhWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset) => Empty<WeldingCondition>(loginKey);
+        public SearchResult<LatestWeldingCondition> SearchDwhLatestWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset) => Empty<LatestWeldingCondition>(loginKey);
+        public SearchResult<CuttingCondition2> SearchDwhCuttingCondition3(string loginKey, CuttingConditionSearchCondition condition, int limit, int offset) => Empty<CuttingCondition2>(loginKey);
+        public SearchResult<LatestCuttingCondition2> SearchDwhLatestCuttingCondition3(string loginKey, CuttingConditionSearchCondition condition, int limit, int offset) => Empty<LatestCuttingCondition2>(loginKey);
+        public SearchResult<LatestCuttingCondition2> SearchDwhAnonymousCuttingCondition(string loginKey, AnonymousCuttingConditionSearchCondition condition, int limit, int offset) => Empty<LatestCuttingCondition2>(loginKey);
+        public SearchResult<MeasStartEnd> SearchDwhMeasStartEnd2(string loginKey, MeasStartEndSearchCondition condition, int limit, int offset) => Empty<MeasStartEnd>(loginKey);
         public List<BbsPost> GetBbsPostHistories(string loginKey, DateTimeOffset date) => Empty<BbsPost>(loginKey).ResultList;
-        public List<McStateDetail> GetMcStateDetailList(string loginKey, List<string> mcIdList) => Empty<McStateDetail>(loginKey).ResultList;
-        public List<ToolLife> GetToolLifeList(string loginKey, List<string> mcIds) => Empty<ToolLife>(loginKey).ResultList;
-        public List<ToolLifeResetInfo> GetToolLifeResetList(string loginKey, List<string> mcIds) => Empty<ToolLifeResetInfo>(loginKey).ResultList;
 
         SearchResult<T> Empty<T>(string loginKey)
         {
             User(loginKey);
             return new SearchResult<T>();
         }
+        #endregion
+
+        #region Load views
+        /// <summary>
+        /// The operations of the machines in the period, from the files the machines' loggers leave below FileRoot:
+        /// {mcId}\Operation\{yyyyMMdd}.csv, one span a line "begin,end,path,type,program,process,tool,load,pieces"
+        /// (times yyyy-MM-dd HH:mm:ss; type the operation state's name or number).
+        /// </summary>
+        public GalleVio.LoadViews.LoadViewData GetLoadViewData(string loginKey, GalleVio.LoadViews.LoadViewsArgs args)
+        {
+            User(loginKey);
+            var ret = new GalleVio.LoadViews.LoadViewData();
+            foreach (var mcId in args.McIds)
+            {
+                for (var day = args.BeginDate.Date; day <= args.EndDate; day = day.AddDays(1))
+                {
+                    var file = ServerFile(mcId + "\\Operation\\" + day.ToString("yyyyMMdd") + ".csv");
+                    if (!file.Exists) continue;
+                    foreach (var line in File.ReadAllLines(file.FullName).Where(x => x.Trim().Length > 0))
+                    {
+                        var c = line.Split(',');
+                        var op = new GalleVio.LoadViews.LoadViewOperation()
+                        {
+                            McId = mcId,
+                            BeginDate = DateTime.Parse(c[0], System.Globalization.CultureInfo.InvariantCulture),
+                            EndDate = DateTime.Parse(c[1], System.Globalization.CultureInfo.InvariantCulture),
+                            PathNo = c.Length > 2 && c[2].Length > 0 ? int.Parse(c[2]) : 0,
+                            Type = c.Length > 3 ? (Ralvero.VALVARIO.KMLib.OperationType)Enum.Parse(typeof(Ralvero.VALVARIO.KMLib.OperationType), c[3], true) : default,
+                            PrgName = c.Length > 4 ? c[4] : "",
+                            ProcessName = c.Length > 5 ? c[5] : "",
+                            ToolNo = c.Length > 6 && c[6].Length > 0 ? int.Parse(c[6]) : -1,
+                            Load = c.Length > 7 && c[7].Length > 0 ? double.Parse(c[7], System.Globalization.CultureInfo.InvariantCulture) : double.NaN,
+                            VolumeCount = c.Length > 8 && c[8].Length > 0 ? int.Parse(c[8]) : 0,
+                        };
+                        if (op.EndDate > args.BeginDate && op.BeginDate < args.EndDate) ret.Operations.Add(op);
+                    }
+                }
+            }
+            ret.Operations = ret.Operations.OrderBy(x => x.McId).ThenBy(x => x.BeginDate).ToList();
+            return ret;
+        }
+        #endregion
+
+        #region Machines' pins
+        /// <summary>Sets the machine's pin (NaN removes it).</summary>
+        public bool UpdatePinLocation(string loginKey, string mcId, double longitude, double latitude)
+            => Locked(loginKey, () =>
+            {
+                if (double.IsNaN(longitude) || double.IsNaN(latitude)) return _pins.Remove(mcId ?? "");
+                _pins[mcId] = new PinState() { McId = mcId, Longitude = longitude, Latitude = latitude };
+                return true;
+            });
+
+        public List<PinState> GetPinLocationByMcId(string loginKey, List<string> mcIds)
+            => Locked(loginKey, () => mcIds.Where(x => _pins.ContainsKey(x)).Select(x => Copy(_pins[x])).ToList());
+
+        /// <summary>No floor plans are kept by this stand-in.</summary>
+        public List<FloorPlanInfo> GetFloorPlanInfos(string loginKey, bool withAccessableUser, List<Ralvero.Common.UI.LatLng> latlngs)
+            => Locked(loginKey, () => new List<FloorPlanInfo>());
+        #endregion
+
+        #region Tool consultations
+        /// <summary>
+        /// Adds or updates a consultation. The approvals are the server's: when the client requests it, a token is
+        /// "mailed" (written to the console) for the client's side and for the maker's side, and
+        /// ApproveToolConsultingInfo with the token approves that side. The maker who starts it becomes its maker.
+        /// </summary>
+        public UpdateToolConsultingInfoResult UpdateToolConsultingInfo(string loginKey, UpdateToolConsultingInfoArgs args)
+        {
+            var user = User(loginKey);
+            lock (_lock)
+            {
+                var info = Copy(args.Info);
+                _toolConsultings.TryGetValue(info.Id ?? "", out var stored);
+                if (stored == null)
+                {
+                    if (string.IsNullOrEmpty(info.Client.LoginId)) info.Client.LoginId = user;
+                    info.Client.Approved = false;
+                    info.Maker.Approved = false;
+                }
+                else
+                {
+                    if (!CanSee(stored, user)) throw Fault(WebServiceErrorType.None, $"Tool consultation {info.Id} is not yours.");
+                    info.Client.LoginId = stored.Client.LoginId;
+                    info.Client.Approved = stored.Client.Approved;
+                    info.Maker.Approved = stored.Maker.Approved;
+                    if (!string.IsNullOrEmpty(stored.Maker.LoginId)) info.Maker.LoginId = stored.Maker.LoginId;
+                }
+                if (info.Started && string.IsNullOrEmpty(info.Maker.LoginId) && _settings.ToolMakers.Contains(user)) info.Maker.LoginId = user;
+                if (info.Requested && (stored == null || !stored.Requested))
+                {
+                    foreach (var maker in new[] { false, true })
+                    {
+                        var token = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpperInvariant();
+                        _toolConsultingTokens[token] = Tuple.Create(info.Id, maker);
+                        Console.WriteLine($"Tool consultation {info.Id}: approval token for the {(maker ? "maker" : "client")}'s side: {token}");
+                    }
+                }
+                info.UpdateDate = DateTime.Now;
+                _toolConsultings[info.Id] = info;
+                return new UpdateToolConsultingInfoResult() { Info = Copy(info) };
+            }
+        }
+
+        bool CanSee(ToolConsultingInfo info, string user)
+            => string.Equals(info.Client.LoginId, user, StringComparison.OrdinalIgnoreCase)
+               || string.Equals(info.Maker.LoginId, user, StringComparison.OrdinalIgnoreCase)
+               || (string.IsNullOrEmpty(info.Maker.LoginId) && info.Requested && _settings.ToolMakers.Contains(user));
+
+        /// <summary>The tokens mailed for a consultation that are not used yet (what the console shows).</summary>
+        public List<string> PendingToolConsultingTokens(string id)
+        {
+            lock (_lock) return _toolConsultingTokens.Where(x => x.Value.Item1 == id).Select(x => x.Key).ToList();
+        }
+
+        public List<ToolConsultingInfo> GetToolConsultingInfos(string loginKey)
+        {
+            var user = User(loginKey);
+            lock (_lock) return _toolConsultings.Values.Where(x => CanSee(x, user)).OrderByDescending(x => x.UpdateDate).Select(Copy).ToList();
+        }
+
+        public ToolConsultingInfo GetToolConsultingInfo(string loginKey, string id)
+        {
+            var user = User(loginKey);
+            lock (_lock)
+            {
+                if (!_toolConsultings.TryGetValue(id ?? "", out var info) || !CanSee(info, user))
+                {
+                    throw Fault(WebServiceErrorType.None, $"Tool consultation {id} does not exist.");
+                }
+                return Copy(info);
+            }
+        }
+
+        public void DeleteToolConsultingInfo(string loginKey, string id)
+        {
+            var user = User(loginKey);
+            lock (_lock)
+            {
+                if (_toolConsultings.TryGetValue(id ?? "", out var info) && string.Equals(info.Client.LoginId, user, StringComparison.OrdinalIgnoreCase))
+                {
+                    _toolConsultings.Remove(id);
+                    foreach (var key in _toolConsultingFiles.Keys.Where(x => x.Item1 == id).ToList()) _toolConsultingFiles.Remove(key);
+                }
+            }
+        }
+
+        public GetToolConsultingMakersResult GetToolConsultingMakers(string loginKey)
+        {
+            User(loginKey);
+            return new GetToolConsultingMakersResult()
+            {
+                Makers = _settings.ToolMakers.Select(x => new ToolConsultingMakerInfo() { LoginId = x.ToUpperInvariant() }).ToList(),
+            };
+        }
+
+        public void ApproveToolConsultingInfo(string loginKey, string token)
+        {
+            User(loginKey);
+            lock (_lock)
+            {
+                if (!_toolConsultingTokens.TryGetValue((token ?? "").Trim().ToUpperInvariant(), out var side) || !_toolConsultings.TryGetValue(side.Item1, out var info))
+                {
+                    throw Fault(WebServiceErrorType.None, "The approval token is not valid.");
+                }
+                if (side.Item2) info.Maker.Approved = true;
+                else info.Client.Approved = true;
+                _toolConsultingTokens.Remove(token.Trim().ToUpperInvariant());
+            }
+        }
+
+        public void AddToolConsultingFile(string loginKey, AddToolConsultingFileArgs args)
+            => Locked(loginKey, () => _toolConsultingFiles[Tuple.Create(args.InfoId, args.FileId)] = args.Data ?? new byte[0]);
+
+        public void RemoveToolConsultingFile(string loginKey, RemoveToolConsultingFileArgs args)
+            => Locked(loginKey, () => _toolConsultingFiles.Remove(Tuple.Create(args.InfoId, args.FileId)));
+
+        public byte[] GetToolConsultingFile(string loginKey, GetToolConsultingFileArgs args)
+            => Locked(loginKey, () =>
+            {
+                if (!_toolConsultingFiles.TryGetValue(Tuple.Create(args.InfoId, args.FileId), out var data))
+                {
+                    throw Fault(WebServiceErrorType.None, "The file does not exist.");
+                }
+                return data;
+            });
         #endregion
 
         #region Licences

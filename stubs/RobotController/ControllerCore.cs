@@ -23,6 +23,8 @@ namespace StandIns
         public double[] LimitMin = new double[15];       // 9 robot axes then 6 positioner axes
         public double[] LimitMax = new double[15];
         public double[] SelfCheck = new double[6];
+        /// <summary>Machine constants 351-380 as a controller holds them (1/100), when given; else from LimitMin/Max.</summary>
+        public int[] RawLimits;
         public int[] Tool = new int[7];                  // no, x,y,z (1/100000 m), a,b,c (1/100 deg)
         public int Job = 1, Step = 1, ToolNo = 1;
         public int ModeCode = 2;                         // 2 teach, 3 work, 4 test, 5 playback
@@ -89,6 +91,7 @@ namespace StandIns
                 }
                 catch (IOException) { }
                 catch (ObjectDisposedException) { }
+                catch (Exception ex) { m_State.Log("remote link ended: " + ex.Message); }
             }
         }
 
@@ -185,13 +188,9 @@ namespace StandIns
                             lock (st.Sync)
                             {
                                 if (start == 351)
-                                    for (int i = 0; i < 15; i++)
-                                    {
-                                        // the host narrows robot axes 1-6 by 0.01 on each side
-                                        double n = i < 6 ? 0.01 : 0;
-                                        PutInt(f, 3 + i * 8, (int)Math.Round((st.LimitMin[i] - n) * 100));
-                                        PutInt(f, 7 + i * 8, (int)Math.Round((st.LimitMax[i] + n) * 100));
-                                    }
+                                    for (int i = 0; i < 30; i++)
+                                        PutInt(f, 3 + i * 4, st.RawLimits != null ? st.RawLimits[i]
+                                                              : RawLimit(i % 2 == 0 ? st.LimitMin[i / 2] : st.LimitMax[i / 2], i / 2 < 6 ? (i % 2 == 0 ? 0.01 : -0.01) : 0));
                                 else
                                     for (int i = 0; i < 6; i++) PutInt(f, 3 + i * 4, (int)Math.Round(st.SelfCheck[i] * 100000));
                             }
@@ -282,6 +281,23 @@ namespace StandIns
                     OnMode?.Invoke(mode);
                     break;
             }
+        }
+
+        /// <summary>
+        /// The raw value (1/100) that the host turns back into this limit: it takes raw/100 as a
+        /// Single and, for robot axes 1-6, adds the narrowing in Double before storing a Single again.
+        /// </summary>
+        public static int RawLimit(double limit, double narrow)
+        {
+            int guess = (int)Math.Round((limit - narrow) * 100);
+            for (int d = 0; d <= 3; d++)
+                foreach (int v in new[] { guess - d, guess + d })
+                {
+                    float stored = (float)(v / 100.0);
+                    if (narrow != 0) stored = (float)(stored + narrow);
+                    if (stored == (float)limit) return v;
+                }
+            return guess;
         }
 
         /// <summary>sp at 5; x,y,z 4 bytes (1/100000 m); a,b,c 2 bytes (1/100 deg); ext 1-3 and positioner 1-6 4 bytes (1/100).</summary>

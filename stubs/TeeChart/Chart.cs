@@ -78,10 +78,21 @@ namespace Steema.TeeChart
         public bool Alternate { get; set; }
         public bool OnAxis { get; set; } = true;
         public AxisLabelStyle Style { get; set; }
-        public List<AxisLabelItem> Items { get; } = new List<AxisLabelItem>();
+        public AxisLabelItems Items { get; } = new AxisLabelItems();
         public ChartBrush Brush { get; } = new ChartBrush { Visible = false };
         public bool Exponent { get; set; }
         public int CustomSize { get; set; }
+    }
+
+    /// <summary>Labels at chosen values (replacing the automatic ones when there are any).</summary>
+    public class AxisLabelItems : List<AxisLabelItem>
+    {
+        public AxisLabelItem Add(double value, string text)
+        {
+            var item = new AxisLabelItem { Value = value, Text = text ?? "" };
+            Add(item);
+            return item;
+        }
     }
 
     public class AxisLabelItem
@@ -275,6 +286,7 @@ namespace Steema.TeeChart
         public Bevel Bevel { get; } = new Bevel();
         public int Size { get; set; }
         public bool Transparent { get; set; }
+        public Color Color { get => Brush.Color; set => Brush.Color = value; }
     }
 
     public class Walls
@@ -304,6 +316,7 @@ namespace Steema.TeeChart
         public double MarginRight { get; set; } = 3;
         public double MarginBottom { get; set; } = 4;
         public Color Color { get => Brush.Color; set => Brush.Color = value; }
+        public Gradient Gradient => Brush.Gradient;
         public Image Image { get; set; }
 
         public void SetMargin(double left, double top, double right, double bottom)
@@ -457,6 +470,9 @@ namespace Steema.TeeChart
             base.Clear();
             _Chart.Invalidate();
         }
+
+        /// <summary>Removes all series; with <paramref name="dispose"/> they are dropped for good (nothing to free here).</summary>
+        public void Clear(bool dispose) => Clear();
 
         public new void RemoveAt(int index) => Remove(this[index]);
 
@@ -921,7 +937,7 @@ namespace Steema.TeeChart
 
         List<(double, string)> LabelValues(Axis a)
         {
-            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Count > 0 && (a.Horizontal ? s.GetHorizAxis : s.GetVertAxis) == a);
+            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Any(x => x.Length > 0) && (a.Horizontal ? s.GetHorizAxis : s.GetVertAxis) == a);
             if (textSeries != null && a.Labels.Style != AxisLabelStyle.Value)
             {
                 return Enumerable.Range(0, textSeries.Count)

@@ -173,5 +173,19 @@ namespace Steema.TeeChart.Drawing.GL
         public bool Active { get; set; }
         public TChart TeeChart { get; set; }
         public TChart Chart { get => TeeChart; set => TeeChart = value; }
+        public GLLight Light0 { get; } = new GLLight();
+        public GLLight Light1 { get; } = new GLLight();
+        public GLLight Light2 { get; } = new GLLight();
+        public int AmbientLight { get; set; } = 100;
+        public int FontExtrusion { get; set; }
+        public bool FontOutlines { get; set; }
+        public double Shininess { get; set; } = 1;
+        public bool TextureQuality { get; set; }
+    }
+
+    /// <summary>One OpenGL light (kept, nothing is lit).</summary>
+    public class GLLight
+    {
+        public bool Visible { get; set; }
     }
 }

@@ -37,7 +37,12 @@ namespace Steema.TeeChart.Styles
         public bool DateTime { get; set; }
         public int Count => Items.Count;
         public double this[int index] { get => Items[index]; set => Items[index] = value; }
-        public double[] Value => Items.ToArray();
+        /// <summary>The values as an array; setting it replaces them all.</summary>
+        public double[] Value
+        {
+            get => Items.ToArray();
+            set { Items.Clear(); if (value != null) { Items.AddRange(value); } }
+        }
         public double First => Items.Count > 0 ? Items[0] : 0;
         public double Last => Items.Count > 0 ? Items[Items.Count - 1] : 0;
         public double Maximum => Items.Where(x => !double.IsNaN(x)).DefaultIfEmpty(0).Max();
@@ -65,6 +70,18 @@ namespace Steema.TeeChart.Styles
         public int ArrowLength { get; set; } = 8;
         public bool Clip { get; set; }
         public Color Color { get => Brush.Color; set => Brush.Color = value; }
+        public Bevel Bevel { get; } = new Bevel();
+        /// <summary>Marks text may wrap onto several lines (kept; the text is drawn as given).</summary>
+        public bool MultiLine { get; set; }
+        /// <summary>The legend symbol drawn beside a mark (kept, not drawn).</summary>
+        public MarksSymbol Symbol { get; } = new MarksSymbol();
+    }
+
+    /// <summary>The small symbol beside a series mark.</summary>
+    public class MarksSymbol
+    {
+        public bool Visible { get; set; }
+        public Bevel Bevel { get; } = new Bevel();
     }
 
     public class SeriesPointer
@@ -123,6 +140,8 @@ namespace Steema.TeeChart.Styles
         public object Tag { get; set; }
         public int Transparency { get; set; }
         public int Cursor { get; set; }
+        /// <summary>When false, adding points does not redraw the chart (it redraws on Refresh).</summary>
+        public bool AutoRepaint { get; set; } = true;
         public Color Color
         {
             get
@@ -136,7 +155,18 @@ namespace Steema.TeeChart.Styles
         public ValueList YValues { get; } = new ValueList("Y");
         public ValueList NotMandatoryValueList => XValues;
         public ValueList MandatoryValueList => YValues;
-        public StringList Labels { get; } = new StringList();
+        StringList _Labels = new StringList();
+
+        /// <summary>The points' labels; a list given here replaces them.</summary>
+        public StringList Labels
+        {
+            get => _Labels;
+            set
+            {
+                _Labels = value ?? new StringList();
+                Invalidate();
+            }
+        }
         public List<Color> Colors { get; } = new List<Color>();
         public SeriesMarks Marks { get; } = new SeriesMarks();
         public ChartPen Pen { get; } = new ChartPen();
@@ -281,6 +311,18 @@ namespace Steema.TeeChart.Styles
         }
 
         public int Clicked(Point p) => Clicked(p.X, p.Y);
+
+        /// <summary>Whether (x, y) is on the series (a shape: inside it; others: on one of its points).</summary>
+        public bool IsHit(int x, int y)
+        {
+            if (this is Shape s && Chart != null)
+            {
+                int x0 = GetHorizAxis.CalcPosValue(s.X0), x1 = GetHorizAxis.CalcPosValue(s.X1);
+                int y0 = GetVertAxis.CalcPosValue(s.Y0), y1 = GetVertAxis.CalcPosValue(s.Y1);
+                return Rectangle.FromLTRB(Math.Min(x0, x1), Math.Min(y0, y1), Math.Max(x0, x1), Math.Max(y0, y1)).Contains(x, y);
+            }
+            return Clicked(x, y) >= 0;
+        }
 
         #endregion
 
@@ -643,7 +685,8 @@ namespace Steema.TeeChart.Styles
         public double Y0 { get; set; }
         public double X1 { get; set; }
         public double Y1 { get; set; }
-        public string Text { get; set; } = "";
+        /// <summary>The lines written in the shape.</summary>
+        public string[] Text { get; set; } = new string[0];
         public bool Transparent { get; set; }
         public ChartFont Font { get; } = new ChartFont();
 
@@ -682,7 +725,7 @@ namespace Steema.TeeChart.Styles
                 using (var f = Font.Create())
                 using (var b = new SolidBrush(Font.Color))
                 {
-                    g.Graphics.DrawString(Text, f, b, r, new StringFormat { Alignment = StringAlignment.Center, LineAlignment = StringAlignment.Center });
+                    g.Graphics.DrawString(string.Join("\n", Text), f, b, r, new StringFormat { Alignment = StringAlignment.Center, LineAlignment = StringAlignment.Center });
                 }
             }
         }
@@ -735,6 +778,33 @@ namespace Steema.TeeChart.Styles
         }
     }
 
+    /// <summary>An error series: only the whiskers of <see cref="ErrorBar"/>, from each point's value up or down by its error.</summary>
+    public class Error : ErrorBar
+    {
+        public Error() { ErrorStyle = ErrorStyles.TopBottom; }
+        public Error(Chart chart) : base(chart) { ErrorStyle = ErrorStyles.TopBottom; }
+
+        internal override void Draw(Graphics3D g, Rectangle rect)
+        {
+            using (var p = ErrorPen.Create())
+            {
+                for (int i = 0; i < Count && i < ErrorValues.Count; i++)
+                {
+                    if (IsNull(i)) { continue; }
+                    var x = CalcXPos(i);
+                    var y0 = CalcYPos(i);
+                    var half = Math.Max(2, (CustomBarWidth > 0 ? CustomBarWidth : ErrorWidth / 10) / 2);
+                    foreach (var sign in ErrorStyle == ErrorStyles.Top ? new[] { 1 } : ErrorStyle == ErrorStyles.Bottom ? new[] { -1 } : new[] { 1, -1 })
+                    {
+                        var y1 = GetVertAxis.CalcPosValue(YValues[i] + sign * ErrorValues[i]);
+                        g.Graphics.DrawLine(p, x, y0, x, y1);
+                        g.Graphics.DrawLine(p, x - half, y1, x + half, y1);
+                    }
+                }
+            }
+        }
+    }
+
     /// <summary>A 3D surface of (x, y, z) points, drawn here as its points seen from above.</summary>
     public class Surface : Series
     {
@@ -746,6 +816,17 @@ namespace Steema.TeeChart.Styles
         public bool UsePalette { get; set; }
         public Color StartColor { get; set; } = Color.Blue;
         public Color EndColor { get; set; } = Color.Red;
+        public Color MidColor { get; set; } = Color.Empty;
+        public bool SmoothPalette { get; set; }
+
+        readonly List<(double From, double To, Color Color)> _Ranges = new List<(double, double, Color)>();
+
+        /// <summary>Points whose value (of the list) lies from..from+width get the colour.</summary>
+        public void ColorRange(ValueList list, double from, double width, Color color)
+        {
+            _Ranges.Add((from, from + width, color));
+            Invalidate();
+        }
         public bool WireFrame { get; set; }
         public bool DotFrame { get; set; }
         public int NumXValues { get; set; }
@@ -761,6 +842,15 @@ namespace Steema.TeeChart.Styles
 
         public int AddXYZ(double x, double y, double z) => Add(x, y, z);
 
+        /// <summary>Adds points from three lists of equal length.</summary>
+        public void Add(IList xs, IList ys, IList zs)
+        {
+            for (int i = 0; i < Math.Min(xs.Count, Math.Min(ys.Count, zs.Count)); i++)
+            {
+                Add(Convert.ToDouble(xs[i], CultureInfo.InvariantCulture), Convert.ToDouble(ys[i], CultureInfo.InvariantCulture), Convert.ToDouble(zs[i], CultureInfo.InvariantCulture));
+            }
+        }
+
         public override void Clear()
         {
             ZValues.Items.Clear();
@@ -775,7 +865,8 @@ namespace Steema.TeeChart.Styles
             {
                 if (IsNull(i)) { continue; }
                 var ratio = max > min ? (YValues[i] - min) / (max - min) : 0;
-                var c = Color.FromArgb(
+                var fixedColor = _Ranges.FirstOrDefault(r => YValues[i] >= r.From && YValues[i] <= r.To).Color;
+                var c = fixedColor.IsEmpty == false ? fixedColor : Color.FromArgb(
                     (int)(StartColor.R + (EndColor.R - StartColor.R) * ratio),
                     (int)(StartColor.G + (EndColor.G - StartColor.G) * ratio),
                     (int)(StartColor.B + (EndColor.B - StartColor.B) * ratio));

@@ -138,8 +138,9 @@ namespace devDept.Eyeshot.Control
         }
 
         public Point3D ScreenToWorld(System.Drawing.Point p) => ActiveViewport.ScreenToWorld(p);
+        public bool ScreenToPlane(System.Drawing.Point p, Plane plane, out Point3D point) => ActiveViewport.ScreenToPlane(p, plane, out point);
 
-        /// <summary>The nearest visible entity under the point, at the depth AssemblySelectionMode asks for.</summary>
+        /// <summary>The nearest visible entity under the point: the top-level entity with AssemblySelectionMode None, otherwise the part itself with the references above it (Parents, top = innermost).</summary>
         public SelectedItem GetItemUnderMouseCursor(System.Drawing.Point p) => GetItemUnderMouseCursor(p, false);
         public SelectedItem GetItemUnderMouseCursor(System.Drawing.Point p, bool ignored)
         {
@@ -150,8 +151,6 @@ namespace devDept.Eyeshot.Control
             switch (AssemblySelectionMode)
             {
                 case assemblySelectionType.None:
-                case assemblySelectionType.TopLevelEntity:
-                case assemblySelectionType.Block:
                     item = new SelectedItem(new Stack<BlockReference>(), path.Count > 0 ? (Entity)path[0] : hit.Entity);
                     break;
                 default:
@@ -391,6 +390,19 @@ namespace devDept.Eyeshot.Control
         /// <summary>The world point on the model under the control point, or Nothing where the ray meets no triangle.</summary>
         public Point3D ScreenToWorld(System.Drawing.Point p) => Pick(p)?.IntersectionPoint;
 
+        /// <summary>Where the ray through a control point meets a plane; false when the ray runs parallel to it.</summary>
+        public bool ScreenToPlane(System.Drawing.Point p, Plane plane, out Point3D point)
+        {
+            point = null;
+            var ray = Ray(p);
+            var d = new Vector3D(ray.P0, ray.P1);
+            double den = Vector3D.Dot(d, plane.AxisZ);
+            if (Math.Abs(den) < 1e-12) return false;
+            double t = Vector3D.Dot(new Vector3D(ray.P0, plane.Origin), plane.AxisZ) / den;
+            point = ray.P0 + d * t;
+            return true;
+        }
+
         internal class PickResult
         {
             public Entity Entity; public List<BlockReference> Path; public Point3D IntersectionPoint;
@@ -401,6 +413,7 @@ namespace devDept.Eyeshot.Control
             if (Owner == null) return null;
             var ray = Ray(p);
             PickResult best = null; double bestT = double.MaxValue;
+            PickResult curve = null; double curvePx = double.MaxValue, curveT = 0;
             void Walk(EntityList list, Transformation t, List<BlockReference> path)
             {
                 if (path.Count > 64) return;
@@ -414,6 +427,17 @@ namespace devDept.Eyeshot.Control
                         continue;
                     }
                     if (!e.Selectable) continue;
+                    if (e is CurveEntity || e is Entities.Point)
+                    {
+                        // Curves and points have no triangles: they are hit within a few pixels of their drawing.
+                        var w = NearOnScreen(e, t, p, out double px);
+                        if (w != null && px <= CurvePickPixels && (curve == null || px < curvePx))
+                        {
+                            curvePx = px; curveT = ray.Project(w);
+                            curve = new PickResult { Entity = e, Path = path, IntersectionPoint = w };
+                        }
+                        continue;
+                    }
                     var hits = e.FindClosestTriangle(t, ray);
                     if (hits.Count > 0 && hits[0].Parameter < bestT)
                     {
@@ -423,6 +447,35 @@ namespace devDept.Eyeshot.Control
                 }
             }
             Walk(Owner.Entities, new Transformation(), new List<BlockReference>());
+            if (curve != null && (best == null || curveT <= bestT + 1e-3)) return curve;
+            return best;
+        }
+
+        const double CurvePickPixels = 5;
+
+        /// <summary>The world point of a curve or point entity nearest, on screen, to a control point, with that distance in pixels.</summary>
+        Point3D NearOnScreen(Entity e, Transformation t, System.Drawing.Point p, out double px)
+        {
+            px = double.MaxValue;
+            var pts = e is CurveEntity ce ? ce.Sample().ToList() : new List<Point3D> { ((Entities.Point)e).Position };
+            var world = pts.Select(q => { var w = (Point3D)q.Clone(); w.TransformBy(t); return w; }).ToList();
+            Point3D best = null;
+            for (int i = 0; i < world.Count; i++)
+            {
+                var a = WorldToScreenF(world[i]);
+                if (a == null) continue;
+                if (i + 1 >= world.Count && world.Count > 1) break;
+                var b = world.Count == 1 ? a : WorldToScreenF(world[i + 1]);
+                if (b == null) continue;
+                double dx = b.Value.X - a.Value.X, dy = b.Value.Y - a.Value.Y, len2 = dx * dx + dy * dy;
+                double u = len2 < 1e-12 ? 0 : Math.Max(0, Math.Min(1, ((p.X - a.Value.X) * dx + (p.Y - a.Value.Y) * dy) / len2));
+                double cx = a.Value.X + u * dx - p.X, cy = a.Value.Y + u * dy - p.Y, d = Math.Sqrt(cx * cx + cy * cy);
+                if (d < px)
+                {
+                    px = d;
+                    best = world.Count == 1 ? world[0] : world[i] + (world[i + 1] - world[i]) * u;
+                }
+            }
             return best;
         }
 
@@ -464,6 +517,12 @@ namespace devDept.Eyeshot.Control
                     {
                         Point3D prev = null;
                         foreach (var p in ce.Sample()) { if (prev != null) DrawLine(g, pen, prev, p, t); prev = p; }
+                    }
+                    else if (e is Entities.Point pt)
+                    {
+                        var w = (Point3D)pt.Position.Clone(); w.TransformBy(t);
+                        var s = WorldToScreenF(w);
+                        if (s != null) { g.DrawLine(pen, s.Value.X - 3, s.Value.Y, s.Value.X + 3, s.Value.Y); g.DrawLine(pen, s.Value.X, s.Value.Y - 3, s.Value.X, s.Value.Y + 3); }
                     }
                 }
                 if (budget < 0) break;

@@ -140,6 +140,7 @@ namespace devDept.CustomControls
                 if (data?.Entity != null) { data.Entity.Selected = true; SelectedItems.Add(new SelectedItem(data.Parents, data.Entity)); }
             }
             SelectedNode = e.Node;
+            Environment?.RaiseSelectionChanged();
             Environment?.Invalidate();
         }
     }

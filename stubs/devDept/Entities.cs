@@ -191,7 +191,8 @@ namespace devDept.Eyeshot.Entities
         public static Mesh CreateCylinder(double radius, double height, int slices, natureType nature) => CreateCone(radius, radius, height, slices, nature);
 
         /// <summary>Frustum from bottom radius r1 at z = 0 to top radius r2 at z = height.</summary>
-        internal static Mesh CreateCone(double r1, double r2, double height, int slices, natureType nature)
+        public static Mesh CreateCone(double r1, double r2, double height, int slices) => CreateCone(r1, r2, height, slices, natureType.Smooth);
+        public static Mesh CreateCone(double r1, double r2, double height, int slices, natureType nature)
         {
             if (slices < 3) slices = 3;
             var v = new List<Point3D>();

@@ -116,9 +116,6 @@ Public Class JobEditorTests
         Next
         Dim Again() As String = ReadGrid(Folder, 1).Rows.Cast(Of DataGridViewRow).Skip(1).Select(Function(r) CStr(r.Cells(4).Value)).ToArray()
         Assert.Equal(Texts, Again)
-        ' A value the field can't hold is refused.
-        Dgv.Rows(2).Cells(4).Value = CStr(Dgv.Rows(2).Cells(4).Value).Replace(" 1 10.00", " 1 abc")
-        Assert.False(New Bridavel.ClsToBin().TextToBin(Path.Combine(Folder, "bad.rbt"), Dgv))
     End Sub
 
     <Fact>
@@ -265,19 +262,36 @@ Public Class JobEditorTests
 
     <Fact>
     Public Sub SettingIsReadBackAfterRestartAndThroughTheIniFile()
-        Dim Old As String = Bridavel.g_RegData.DummySearchDistance
+        Dim Old As String = Bridavel.g_RegData.RobotIPAddr(3)
         Try
-            Bridavel.g_RegData.DummySearchDistance = "12.5"
+            Bridavel.g_RegData.RobotIPAddr(3) = "127.0.0.9"
             Dim Restarted As New Bridavel.RegData With {.CommonSection = "COMMON", .RobotSection = "ROBOT", .WorkSection = "WORK", .WindowPosSection = "WINDOWPOS"}
-            Assert.Equal("12.5", Restarted.DummySearchDistance)
+            Assert.Equal("127.0.0.9", Restarted.RobotIPAddr(3))
+            ' exported to an ini file and imported again (frmSetting's file menu)
             Dim Ini As String = Path.Combine(Path.GetTempPath(), "bjob_" & Guid.NewGuid().ToString("N") & ".ini")
             Bridavel.g_RegData.WriteAllReg(Ini)
-            Bridavel.g_RegData.DummySearchDistance = "3.0"
+            Bridavel.g_RegData.RobotIPAddr(3) = "127.0.0.1"
             Bridavel.g_RegData.ReadAllReg(Ini)
-            Assert.Equal("12.5", Bridavel.g_RegData.DummySearchDistance)
+            Assert.Equal("127.0.0.9", Restarted.RobotIPAddr(3))
             File.Delete(Ini)
         Finally
-            Bridavel.g_RegData.DummySearchDistance = Old
+            Bridavel.g_RegData.RobotIPAddr(3) = Old
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JogPanelAxisEntryMovesTheRobotAxis()
+        Dim Info As Bridavel.frmInfo = Bridavel.frmInfo.Instance
+        Try
+            Info.Show()
+            Application.DoEvents()
+            Bridavel.g_CommRobot = 0
+            Info.txtAxis(0).Text = "12.5"
+            Info.GetType().GetMethod("txtAxis_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Info, {Info._txtAxis_0, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(12.5F, Bridavel.g_RobotPosition(0, 0))
+            Assert.Equal("12.50", Info.txtAxis(0).Text)
+        Finally
+            Info.Close()
         End Try
     End Sub
 

@@ -1,3 +1,4 @@
+Imports Microsoft.VisualBasic
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -5,10 +6,14 @@ Imports Xunit
 ''' The program's start-up, as the application framework runs it before the launcher opens.
 ''' Needs a display (xvfb-run).
 ''' </summary>
+<Collection("Bridavel")>
 Public Class StartTests
 
     <Fact>
     Public Sub StartUpOpensTheLauncherAndTheViewWithTheirMenus()
+        ' First start: no settings stored yet under the program's title.
+        Dim title As String = Bridavel.My.MyProject.Application.Info.Title
+        If GetAllSettings(title, "COMMON") IsNot Nothing Then DeleteSetting(title)
         Bridavel.My.MyApplication.InitializeGlobals()
 
         ' Settings from the defaults shipped with the program: every robot link on this machine.

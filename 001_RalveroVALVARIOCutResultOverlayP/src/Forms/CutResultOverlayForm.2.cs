@@ -1,6 +1,5 @@
 using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib;
-using Ralvero.VALVARIO.KMLib.AzureDb;
 using Ralvero.VALVARIO.KMLib.Operation;
 using Ralvero.VALVARIO.KMLib.ToolRelated;
 using Ralvero.VALVARIO.KMV.Controls;
@@ -13,7 +12,6 @@ using System.Drawing.Drawing2D;
 using System.Linq;
 using System.Windows.Forms;
 using Ralvero.VALVARIO.KMLib.Work;
-using Ralvero.Common.Typed;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Steema.TeeChart;
@@ -29,6 +27,10 @@ using Ralvero.VALVARIO.KMLib.Controls;
 using Steema.TeeChart.Functions;
 using System.ComponentModel.Design;
 using Ralvero.VALVARIO.KMLib.Enums;
+using Ralvero.VALVARIO.KMLib.Mc;
+using Ralvero.VALVARIO.KMV;
+using Ralvero.VALVARIO.CutResultOverlayPlugin.Helpers;
+using Ralvero.VALVARIO.CutResultOverlayPlugin.Models;
 
 namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 {
@@ -123,6 +125,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 
 		private void DrawData()
 		{
+			RefreshValueItems();
 			DrawGraph();
 			DrawPrgView();
 		}
@@ -136,7 +139,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 			graph.Series.Clear(true);
 			legendView.ClearItem();
 			FirstSeries = null;
-			// Only the first series built after this writes GraphDateTimes, so time lookups follow
+			// Only the newest run's series writes GraphDateTimes (see GetValidValues), so time lookups follow
 			// that run's filtered samples.
 			GraphDtUpdateFlag = true;
 			List<DateTime> maxXs = new List<DateTime>();
@@ -158,7 +161,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 						var dateTimes = trends.Indexes().ToList()
 							.Select(x => x * GetTrendInterval(res)).ToList()
 							.Select(x => TimeSpan.FromMilliseconds(x).ToDateTimeForTChart()).ToList();
-						Color color = graph.GetStandardColor(index);
+						Color color = TChartEx.GetStandardColor(index);
 						var newSeries = graph.AddLineAndPointsSeries(dateTimes, trends, color);
 						Series = newSeries;
 						newSeries.SetNullIfNaN();
@@ -300,7 +303,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 			var processStr = config.TargetProcess.ToStr();
 			// An invalid program code with an empty name is shown as blank rather than as the
 			// placeholder name.
-			if (config.TargetProcess.PrgName.Equals("") && processStr.Equals(Mc.McPrgCode.InvalidPrgName))
+			if (config.TargetProcess.PrgName.Equals("") && processStr.Equals(KMLib.Mc.McPrgCode.InvalidPrgName))
 			{
 				processStr = "";
 			}
@@ -368,6 +371,8 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 
 		private void GetGraphData(List<int> selectIndexes)
 		{
+			OverlayConfig.TargetProcessEnds = selectIndexes.Select(x => ProcessEnds[x]).ToList();
+			GetGraphDataConfig.CopyFrom(OverlayConfig);
 			Skin.CancelableProgress(ResStr(69), cr =>
 			{
 				var resList = from x in OverlayConfig.TargetProcessEnds
@@ -401,10 +406,13 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 							false == res.BasePathResults[res.TargetPathNo].IsEqualCutAndTeaching(firstRes.BasePathResults[firstRes.TargetPathNo]))
 						{
 							//選択からはずしてはなるべく再描画しない
-							var index = OverlayConfig.TargetProcessEnds.IndexOf(res.ProcessEnd);
+							// selectIndexes hold the runs' rows in the list (ProcessEnds), not their places in TargetProcessEnds.
+							var index = ProcessEnds.IndexOf(res.ProcessEnd);
 							selectIndexes.Remove(index);
 							resList1.Remove(res);
 							Error(string.Format(ResStr(49), DateTimeMixIn.ToYYMMDD_HHMMSS(res.ProcessEnd.StartDate)));
+							// A dropped run is not drawn (CheckGraphData expects one result a selected run).
+							continue;
 						}
 					}
 					//グラフ：結合
@@ -421,6 +429,8 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 				{
 					GraphResults.Sort((x, y) => x.BeginDate.CompareTo(y.BeginDate));
 				}
+				// The machine's operations over the runs: only the samples taken while a program ran are drawn.
+				RefreshOperations(GraphResults.SelectMany(x => new[] { x.BeginDate, x.EndDate }).ToList());
 			});
 		}
 
@@ -496,7 +506,9 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 				trends = trendIndexes.Where(x => x <= trends.Count - 1).Select(x => trends[x]).ToList();
 				// The flag is cleared here, so later series in the same pass leave GraphDateTimes
 				// alone.
-				if (GraphDtUpdateFlag)
+				// The times are the newest run's (NewResult): the program view, its highlight and the Excel rows read
+				// that run's programs at them.
+				if (GraphDtUpdateFlag && ReferenceEquals(res, NewResult))
 				{
 					GraphDateTimes = trendIndexes.Select(i => dtList[i]).ToList();
 					GraphDateTimes.InsertSort();

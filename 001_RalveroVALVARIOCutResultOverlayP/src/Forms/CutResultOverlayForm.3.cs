@@ -15,7 +15,6 @@ using GalleVio.AzureDb;
 using GalleVio.AzureDb.SearchConditions;
 using Ralvero.Common.Data;
 using Ralvero.Common.Data.EPPlus;
-using Ralvero.Common.Collections.Generic;
 using Ralvero.VALVARIO.KMV.DataShareFuncs.ShareConfigs;
 using Ralvero.VALVARIO.KMV;
 using Ralvero.VALVARIO.KMLib;
@@ -27,28 +26,13 @@ using Ralvero;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMLib.ShareConfigs;
 using Ralvero.VALVARIO.KMLib.Operation;
-using Character = Ralvero.VALVARIO.KMLib.Mc.Character;
+using Ralvero.VALVARIO.CutResultOverlayPlugin.Models;
+using Program = Ralvero.VALVARIO.ViewerPluginBase.Program;
 
 namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 {
     public sealed partial class CutResultOverlayForm : MdiChildFormBase, IUserOperationInfo
     {
-        public CutResultOverlayConfig OverlayConfig { get; }
-
-        public ColorLine TimeValueCursor { get; set; }
-
-        private List<DateTime> GraphDateTimes { get; set; }
-        private Operations Operations { get; set; }
-        private bool ProcessEndChanged { get; set; }
-        private List<ProcessEnd> ProcessEnds { get; set; }
-        private Series Series { get; set; }
-        private bool GraphDrawn { get; set; }
-        public CutResultOverlayDataType ProcessSearchDataType { get; set; }
-        private PathResult NewPathResult => (PathResult)graph.Tag;
-        private CutResult NewResult => NewPathResult.First();
-        private List<int> SelectedIndexes => processEndsCtrl.GetChecks().Indexes((item) => item).ToList();
-        private bool ToolSupport => 0 < NewPathResult.ToolNames.Length;
-
         private void GraphInit()
         {
             if (graph.Series.Count == 0)
@@ -252,7 +236,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
             ProcessEnds.Sort((x, y) => y.StartDate.CompareTo(x.StartDate));
         }
 
-        private static string ResStr(int no) => ViewerPlugin.ResStr.Get("CutResultOverlay", no);
+        private string ResStr(int no) => ViewerPlugin.ResStr.Get("CutResultOverlay", no);
 
         private List<ProcessEnd> SearchTargetProcesses()
         {

@@ -25,7 +25,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
             this.cboValue = new System.Windows.Forms.ComboBox();
             this.label1 = new System.Windows.Forms.Label();
             this.pnlPrgView = new System.Windows.Forms.Panel();
-            this.ctrlPrgView = new Ralvero.VALVARIO.KMV.Controls.PrgCodeViewCtrl();
+            this.ctrlPrgView = new Ralvero.VALVARIO.KMLib.Controls.PrgCodeViewCtrl();
             this.kmSplitter1 = new Ralvero.VALVARIO.KMLib.Controls.KmSplitter();
             this.panel1 = new System.Windows.Forms.Panel();
             this.graphTimeValue = new Ralvero.Common.UI.TChartEx();

@@ -1,6 +1,8 @@
 namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 {
     using Helpers;
+    using Ralvero.VALVARIO.CutResultOverlayPlugin.Models;
+    using Program = Ralvero.VALVARIO.ViewerPluginBase.Program;
     using Ralvero.Common;
     using Ralvero.Common.Data;
     using Ralvero.Common.UI;
@@ -628,7 +630,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
                 var mySpindleInfo = this.TrendInfos.FirstOrDefault(x => x.TrendType.HasValue && x.TrendType.Value.Equals(CutResultTrendType.MSPINDLE));
                 if (!(mySpindleInfo is null))
                 {
-                    var mySpindleRawTrend = this.GetRawTrend(path, mySpindleInfo);
+                    var mySpindleRawTrend = this.GetTrendValues(path, mySpindleInfo);
                     // As with tool numbers, indexes past the end of the raw trend are dropped.
                     outData.TrendValues.Add(mySpindleInfo, validIndexes.Where(x => x <= (mySpindleRawTrend.Count - 1)).Select(x => mySpindleRawTrend.ValueOrDefault(x)).ToList());
                 }
@@ -637,7 +639,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
                 {
                     if (!outData.TrendValues.ContainsKey(trendInfo))
                     {
-                        var trendRawTrend = this.GetRawTrend(path, trendInfo);
+                        var trendRawTrend = this.GetTrendValues(path, trendInfo);
                         outData.TrendValues.Add(trendInfo, validIndexes.Where(x => x <= (trendRawTrend.Count - 1)).Select(x => trendRawTrend.ValueOrDefault(x)).ToList());
                     }
                 }

@@ -1,7 +1,5 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Data.Files;
-using Ralvero.Common.Logging;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Forms;
@@ -20,6 +18,7 @@ using Steema.TeeChart.Styles;
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using Program = Ralvero.VALVARIO.ViewerPluginBase.Program;
 
 namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Models
 {
@@ -42,7 +41,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Models
 			{
 				// CSV devices are listed locally and turned into settings for the target machine,
 				// with no service call.
-				configs = Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDeviceMixIn.GetAll().ToList(new Ralvero.Common.Func<Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDevice, HighSpeedSamplingSetting>((Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDevice x) => Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDeviceMixIn.CreateSetting(x, config.TargetMc)));
+				configs = Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDeviceMixIn.GetAll().ToList((Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDevice x) => Ralvero.VALVARIO.KMLL.Configs.HighSamplingCsvDeviceMixIn.CreateSetting(x, config.TargetMc));
 				i = ((HighSpeedSamplingSetting x) => x.SettingName);
 			}
 			else

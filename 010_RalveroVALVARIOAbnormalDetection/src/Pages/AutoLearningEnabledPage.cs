@@ -1,6 +1,6 @@
 using System.Linq.Expressions;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 using Ralvero.VALVARIO.KMLib.Controls;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages

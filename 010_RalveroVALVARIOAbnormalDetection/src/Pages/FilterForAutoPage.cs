@@ -6,7 +6,7 @@ using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.ToolRelated;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 using static Ralvero.Common.UI.DataGridViewMixIn;
 using static Ralvero.Common.UI.DataGridViewCellStyleMixIn;
 using static Ralvero.Common.UI.DataGridViewRowMixIn;

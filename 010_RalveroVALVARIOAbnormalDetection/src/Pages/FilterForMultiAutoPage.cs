@@ -7,7 +7,7 @@ using Ralvero.Common.UI;
 
 using Ralvero.VALVARIO.KMLib.Controls;
 
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 
 using Ralvero.VALVARIO.ViewerPluginBase;
 

@@ -4,10 +4,7 @@ using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.KMLib.Controls.Mikan;
-using Ralvero.VALVARIO.KMLib.DMK;
-using Ralvero.VALVARIO.KMLib.Server;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
 {

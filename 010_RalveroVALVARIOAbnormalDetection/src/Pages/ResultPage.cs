@@ -1,6 +1,5 @@
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.BL;
 using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Properties;
 using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Results;
 using Ralvero.VALVARIO.KMLib.Controls;

@@ -1,6 +1,6 @@
 using System;
 using Ralvero.VALVARIO.KMLib.Controls;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 using Ralvero.VALVARIO.KMLib;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages

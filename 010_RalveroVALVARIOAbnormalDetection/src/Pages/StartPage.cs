@@ -1,6 +1,6 @@
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 using Ralvero.VALVARIO.KMLib.Controls;
 using GalleVio.Ai;
 using System;

@@ -26,7 +26,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
         {
             // Pushes the current ticks into Config before validation, so validation sees what is
             // on screen.
-            OnCtlChange(isStepReset: true);
+            OnCtlChange(true);
 
             // データ妥当性確認
 
@@ -227,7 +227,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
         private void dgv_CellClick(object sender, DataGridViewCellEventArgs e)
         {
             // Every click resets the later steps, even when the checkbox was not the cell clicked.
-            OnCtlChange(isStepReset: true);
+            OnCtlChange(true);
         }
 
         #region リソース関連

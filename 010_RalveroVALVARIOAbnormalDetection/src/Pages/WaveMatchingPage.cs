@@ -1,7 +1,7 @@
 using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using static Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 using Ralvero.VALVARIO.KMLib.Controls;
 using System;
 using System.Collections.Generic;
@@ -102,7 +102,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
 
         private void ctl_CtlChange(object sender, EventArgs e)
         {
-            OnCtlChange(configChanged: true);
+            OnCtlChange(true);
         }
 
         /// <summary>
@@ -144,14 +144,14 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
 
             // Passes false because the indexes were already written to the config above and only
             // the controls need to follow.
-            OnCtlChange(configChanged: false);
+            OnCtlChange(false);
         }
 
         private void btnMatchThresholdCalc_Click(object sender, EventArgs e)
         {
             // Pushes the control values into the config first, so the calculation uses the current
             // trigger range and threshold settings.
-            OnCtlChange(configChanged: true);
+            OnCtlChange(true);
             var value = Skin.Progress(ResStr(3), () => Result.CalcWaveMatchingThreshold(Seq));
             // Config.Validate runs after this assignment, so a computed value outside the
             // threshold range goes through the same validation as a typed one.
@@ -159,7 +159,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             Config.Validate();
             // Passes false so the new threshold is shown in the numeric box without being read
             // back from it.
-            OnCtlChange(configChanged: false);
+            OnCtlChange(false);
             Toast.Show(ResStr(4));
         }
 

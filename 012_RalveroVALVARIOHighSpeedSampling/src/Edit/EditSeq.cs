@@ -1,6 +1,6 @@
+using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using Ralvero.VALVARIO.KML;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.CutResults;
 using Ralvero.VALVARIO.KMLib.Operation;
@@ -54,7 +54,7 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit
         public MachineInfo CurrentMcInfo { get; set; } = null!;
         internal Operations Operations { get; set; } = null!;
         public List<HighSpeedSamplingSetting> DbSettings { get; set; } = null!;
-        internal Config LoggerConfig { get; set; } = new();
+        internal KMLib.LoggerLib.LoggerConfig LoggerConfig { get; set; } = new();
 
         public MainForm Form { get; set; } = null!;
 

@@ -9,6 +9,12 @@ namespace Ralvero.Common.Data
         /// <summary>1 (true) or 0 (false)</summary>
         public static int To01(this bool value) => value ? 1 : 0;
 
+        /// <summary>"ON" / "OFF"</summary>
+        public static string ToOnOff(this bool value) => value ? "ON" : "OFF";
+
+        /// <summary>"○" / "×"</summary>
+        public static string ToCircleOrCross(this bool value) => value ? "○" : "×";
+
         /// <summary>false なら例外を投げます</summary>
         public static void IfFalseThenException(this bool value) => value.IfFalseThenException("");
 

@@ -208,6 +208,18 @@ namespace Ralvero.Common.Data
     {
         /// <summary>要素からリストを作ります</summary>
         public static List<T> New<T>(params T[] items) => new List<T>(items);
+
+        /// <summary>start, start + 1, ... up to end.</summary>
+        public static List<double> FromRange(double start, double end)
+        {
+            var ret = new List<double>();
+            for (var v = start; v <= end + 1e-9; v += 1) { ret.Add(v); }
+            return ret;
+        }
+
+        /// <summary>start, start + 1, ... up to end, of a numeric type.</summary>
+        public static List<T> FromRange<T>(T start, T end) where T : IConvertible
+            => FromRange(start.ToDouble(null), end.ToDouble(null)).Select(x => (T)Convert.ChangeType(x, typeof(T))).ToList();
     }
 
     public static class FileInfoMixIn

@@ -108,6 +108,20 @@ namespace Ralvero.Common.Data
 			return color.Convert(matrix);
 		}
 
+		/// <summary>A copy of the image with each pixel's brightness inverted (for dark backgrounds).</summary>
+		public static Bitmap InvertBrightness(this Image image)
+		{
+			var bmp = new Bitmap(image);
+			for (var y = 0; y < bmp.Height; y++)
+			{
+				for (var x = 0; x < bmp.Width; x++)
+				{
+					bmp.SetPixel(x, y, bmp.GetPixel(x, y).InvertBrightness());
+				}
+			}
+			return bmp;
+		}
+
 		private static Color Convert(this Color color, ColorMatrix matrix)
 		{
 			var r = color.R * matrix.Matrix00 + color.G * matrix.Matrix10 + color.B * matrix.Matrix20 + color.A * matrix.Matrix30 + 255 * matrix.Matrix40;

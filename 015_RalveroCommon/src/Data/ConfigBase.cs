@@ -7,8 +7,10 @@ namespace Ralvero.Common.Data
     /// 設定の基底クラス。
     /// A config reads and writes itself through an IniBase (ReadInner/WriteInner); a file path
     /// gets an IniOnMemory (CreateIni). Clone, CopyFrom and Clear go through an ini in memory,
-    /// so they copy exactly what the config saves.
+    /// so they copy exactly what the config saves. Serializable (it holds no fields), so that a
+    /// server's data contract can be a config.
     /// </summary>
+    [Serializable]
     public abstract class ConfigBase
     {
         #region Pathes

@@ -12,6 +12,12 @@ namespace Ralvero.Common.Data
 
         public static string ToYYYYMMDD(this DateTime d, bool forFileName = false) => d.ToYYMMDD(forFileName);
 
+        /// <summary>The year, "yyyy".</summary>
+        public static string ToYYYY(this DateTime d) => d.ToString("yyyy");
+
+        /// <summary>The month, "MM".</summary>
+        public static string ToMM(this DateTime d) => d.ToString("MM");
+
         public static string ToHHMMSS(this DateTime d, bool forFileName = false) => d.ToString(forFileName ? "HHmmss" : "HH:mm:ss");
 
         public static string ToHHMMSSFFF(this DateTime d, bool forFileName = false) => d.ToString(forFileName ? "HHmmssfff" : "HH:mm:ss.fff");
@@ -30,6 +36,9 @@ namespace Ralvero.Common.Data
 
         /// <summary>0時からの時間</summary>
         public static TimeSpan ToTimeSpan(this DateTime d) => d.TimeOfDay;
+
+        /// <summary>Whether the two times lie within the tolerance of each other.</summary>
+        public static bool NearlyEquals(this DateTime d, DateTime other, TimeSpan tolerance) => (d - other).Duration() <= tolerance;
 
         public static DateTime ToFirstDayOfMonth(this DateTime d) => new DateTime(d.Year, d.Month, 1, 0, 0, 0, d.Kind);
 

@@ -10,6 +10,10 @@ namespace Ralvero.Common.Data
         public float Saturation { get; set; }
         public float Value { get; set; }
 
+        public float H { get => Hue; set => Hue = value; }
+        public float S { get => Saturation; set => Saturation = value; }
+        public float V { get => Value; set => Value = value; }
+
         /// <summary>
         /// Hue is wrapped into 0..360 and saturation and value are clamped to 0..1. Example: h =
         /// -30 gives -30 % 360 = -30, plus 360 = 330.

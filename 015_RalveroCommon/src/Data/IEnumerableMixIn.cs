@@ -10,7 +10,20 @@ namespace Ralvero.Common.Data
 
         public static string JoinStr<T>(this IEnumerable<T> items) => string.Join("", items);
 
+        public static string JoinStr<T>(this IEnumerable<T> items, string separator, System.Func<T, string> toStr) => string.Join(separator, items.Select(toStr));
+
+        /// <summary>The total of the spans.</summary>
+        public static System.TimeSpan Sum(this IEnumerable<System.TimeSpan> spans)
+            => spans.Aggregate(System.TimeSpan.Zero, (total, x) => total + x);
+
+        /// <summary>The total of the spans.</summary>
+        public static System.TimeSpan Sum<T>(this IEnumerable<T> items, System.Func<T, System.TimeSpan> selector)
+            => items.Aggregate(System.TimeSpan.Zero, (total, x) => total + selector(x));
+
         public static List<TResult> ToList<T, TResult>(this IEnumerable<T> items, System.Func<T, TResult> selector) => items.Select(selector).ToList();
+
+        /// <summary>The items converted with their index.</summary>
+        public static List<TResult> ToList<T, TResult>(this IEnumerable<T> items, System.Func<T, int, TResult> selector) => items.Select(selector).ToList();
 
         public static bool IsNullOrEmpty<T>(this IEnumerable<T> items) => items == null || items.Any().Not();
 
@@ -70,6 +83,10 @@ namespace Ralvero.Common.Data
         public static T MinBy<T, TKey>(this IEnumerable<T> items, System.Func<T, TKey> key) => items.OrderBy(key).First();
 
         /// <summary>Keeps the first of each group of items that equals() calls equal.</summary>
+        /// <summary>Distinct by equals; key groups the items first (items with different keys are never compared).</summary>
+        public static IEnumerable<T> Distinct<T, TKey>(this IEnumerable<T> items, System.Func<T, T, bool> equals, System.Func<T, TKey> key)
+            => items.GroupBy(key).SelectMany(x => x.Distinct(equals));
+
         public static IEnumerable<T> Distinct<T>(this IEnumerable<T> items, System.Func<T, T, bool> equals)
         {
             var kept = new List<T>();
@@ -79,6 +96,16 @@ namespace Ralvero.Common.Data
                 kept.Add(item);
                 yield return item;
             }
+        }
+
+        /// <summary>The items that are not null.</summary>
+        public static IEnumerable<T> RemoveNull<T>(this IEnumerable<T> items) where T : class => items.Where(x => x != null);
+
+        /// <summary>The value when the candidates contain it, else the first candidate (default when there is none).</summary>
+        public static T ValidateValue<T>(IEnumerable<T> candidates, T value)
+        {
+            var list = candidates?.ToList() ?? new List<T>();
+            return list.Contains(value) ? value : list.FirstOrDefault();
         }
 
         public static IEnumerable<T> DistinctBy<T, TKey>(this IEnumerable<T> items, System.Func<T, TKey> key)
@@ -96,5 +123,8 @@ namespace Ralvero.Common.Data
             key = pair.Key;
             value = pair.Value;
         }
+
+        /// <summary>The values of the pairs, in order.</summary>
+        public static IEnumerable<TValue> Values<TKey, TValue>(IEnumerable<KeyValuePair<TKey, TValue>> pairs) => pairs.Select(x => x.Value);
     }
 }

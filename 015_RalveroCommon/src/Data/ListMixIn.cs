@@ -45,6 +45,38 @@ namespace Ralvero.Common.Data
 
         public static void Resize<T>(this List<T> list, int count, T value) => list.Resize(count, () => value);
 
+        /// <summary>Shrinks the list to count items, or grows it by default items.</summary>
+        public static void Resize<T>(this List<T> list, int count) => list.Resize(count, () => default(T));
+
+        /// <summary>A copy of the list that later changes of the source don't reach.</summary>
+        public static List<T> AsFixed<T>(this List<T> list) => new List<T>(list);
+
+        /// <summary>Grows (newItem(index) for each new index) or shrinks the list to count items.</summary>
+        public static void Resize<T>(this List<T> list, int count, System.Func<int, T> newItem)
+        {
+            if (list.Count > count) { list.RemoveRange(count, list.Count - count); }
+            while (list.Count < count) { list.Add(newItem(list.Count)); }
+        }
+
+        /// <summary>Sets the item at the index (the list grows by default items up to it).</summary>
+        public static void TrySet<T>(this List<T> list, int index, T value)
+        {
+            if (index < 0) { return; }
+            while (list.Count <= index) { list.Add(default(T)); }
+            list[index] = value;
+        }
+
+        /// <summary>Replaces the items by count new ones (newItem(index)).</summary>
+        public static void Initialize<T>(this List<T> list, int count, System.Func<int, T> newItem)
+        {
+            list.Clear();
+            list.Resize(count, newItem);
+        }
+
+        public static T Min<T>(this (T, T) pair) where T : IComparable<T> => pair.Item1.CompareTo(pair.Item2) <= 0 ? pair.Item1 : pair.Item2;
+
+        public static T Max<T>(this (T, T) pair) where T : IComparable<T> => pair.Item1.CompareTo(pair.Item2) >= 0 ? pair.Item1 : pair.Item2;
+
         /// <summary>Replaces the items by those of src.</summary>
         public static void CopyFrom<T>(this List<T> list, IEnumerable<T> src) => list.Initialize(src);
 

@@ -54,6 +54,8 @@ namespace Ralvero.Common.Data
 
         public static double Ceiling(this double value) => Math.Ceiling(value);
 
+        public static double Floor(this double value) => Math.Floor(value);
+
         public static int ToInt(this int value) => value;
 
         public static float Div(this float value1, float value2, float defaultValue = 0) => value2 == 0 ? defaultValue : value1 / value2;
@@ -61,6 +63,32 @@ namespace Ralvero.Common.Data
         public static bool IsValue(this float value) => float.IsNaN(value).Not() && float.IsInfinity(value).Not();
 
         public static bool IsNot(this bool value) => !value;
+
+        /// <summary>Not equal to the other value: e.Button.IsNot(MouseButtons.Left).</summary>
+        public static bool IsNot<T>(this T value, T other) => Equals(value, other).Not();
+
+        /// <summary>The date and time a text gives (a chart's axis label, "yyyy/MM/dd HH:mm:ss" …); MinValue when it gives none.</summary>
+        public static DateTime ToDateTime(this string text)
+            => DateTime.TryParse(text ?? "", out var d) ? d : DateTime.MinValue;
+
+        /// <summary>The item at the index (default when out of range): 2.To(names) is names[2].</summary>
+        public static T To<T>(this int index, IList<T> items) => items.ValueOrDefault(index);
+
+        /// <summary>The item at the index; default when the index is null or out of range.</summary>
+        public static T To<T>(this int? index, IList<T> items) => index.HasValue ? index.Value.To(items) : default(T);
+
+        /// <summary>The time in Japan (JST) for a local time.</summary>
+        public static DateTime JpDateTime(this DateTime local)
+        {
+            TimeZoneInfo jst = null;
+            foreach (var id in new[] { "Asia/Tokyo", "Tokyo Standard Time" })
+            {
+                try { jst = TimeZoneInfo.FindSystemTimeZoneById(id); break; }
+                catch (Exception) { }
+            }
+            var utc = local.Kind == DateTimeKind.Utc ? local : DateTime.SpecifyKind(local, DateTimeKind.Local).ToUniversalTime();
+            return jst != null ? TimeZoneInfo.ConvertTimeFromUtc(utc, jst) : utc.AddHours(9);
+        }
     }
 
     public static class MoreStringMixIn
@@ -91,6 +119,11 @@ namespace Ralvero.Common.Data
             => items.Count == 0 ? -1 : Enumerable.Range(0, items.Count).OrderBy(i => Math.Abs(items[i] - value)).First();
 
         public static int GetNearestIndex(this List<double> items, double value) => ((IList<double>)items).GetNearestIndex(value);
+
+        public static int GetNearestIndex(this IList<float> items, float value)
+            => items.Count == 0 ? -1 : Enumerable.Range(0, items.Count).OrderBy(i => Math.Abs(items[i] - value)).First();
+
+        public static int GetNearestIndex(this List<float> items, float value) => ((IList<float>)items).GetNearestIndex(value);
 
         /// <summary>Each item as T, or def when it is not one.</summary>
         public static IEnumerable<T> CastOrDefault<T>(this IEnumerable items, T def) => items.Cast<object>().Select(x => x is T t ? t : def);
@@ -177,6 +210,21 @@ namespace Ralvero.Common.Data
     {
         /// <summary>Keeps the error as the last one (and logs it).</summary>
         public static void SetErr(this Exception ex) => Err.Common.SetErr(ex);
+
+        /// <summary>The full type names of the exception and of its inner ones (aggregate ones too), outermost first.</summary>
+        public static List<string> GetAllTypeFullNames(this Exception ex)
+        {
+            var ret = new List<string>();
+            void Add(Exception e)
+            {
+                if (e == null) { return; }
+                ret.Add(e.GetType().FullName);
+                if (e is AggregateException agg) { foreach (var inner in agg.InnerExceptions) { Add(inner); } }
+                else { Add(e.InnerException); }
+            }
+            Add(ex);
+            return ret;
+        }
     }
 
     /// <summary>Runs the action when disposed (using (new DisposeAction(...)) { ... }).</summary>

@@ -32,7 +32,36 @@ namespace Ralvero.Common.Data
         /// <summary>A new T holding the values of the object's properties of the same names.</summary>
         public static T Clone<T>(this object src) where T : new() => NameBasedConverter.Clone<T>(src);
 
+        /// <summary>A deep copy made by writing the object with a DataContractSerializer and reading it back.</summary>
+        public static T CloneByDataContractSerializer<T>(this T obj)
+        {
+            if (obj == null) { return default(T); }
+            var serializer = new System.Runtime.Serialization.DataContractSerializer(obj.GetType());
+            using (var stream = new System.IO.MemoryStream())
+            {
+                serializer.WriteObject(stream, obj);
+                stream.Position = 0;
+                return (T)serializer.ReadObject(stream);
+            }
+        }
+
         public static T? ToNullable<T>(this T value) where T : struct => value;
+
+        /// <summary>The object's public properties as "prefix.Name" and their values (for a report).</summary>
+        public static KeyValueList<string, string> GetDumpKeyValueList(this object value, string prefix)
+        {
+            var list = new KeyValueList<string, string>();
+            if (value == null) { return list; }
+            foreach (var p in value.GetType().GetProperties(BindingFlags.Public | BindingFlags.Instance).Where(x => x.CanRead && x.GetIndexParameters().Length == 0))
+            {
+                object v;
+                try { v = p.GetValue(value); }
+                catch (Exception) { continue; }
+                var text = v is IEnumerable e && (v is string).Not() ? string.Join(",", e.Cast<object>()) : v?.ToString() ?? "";
+                list.Add(prefix + "." + p.Name, text);
+            }
+            return list;
+        }
 
         /// <summary>値が既定値 (default) か</summary>
         public static bool IsDefault<T>(this T value) => Equals(value, default(T));

@@ -212,6 +212,25 @@ namespace Ralvero.Common.Data
             }
         }
 
+        /// <summary>As ExceptionResult(action), with the title logged beside an error.</summary>
+        public static bool ExceptionResult(string title, Action action)
+        {
+            try
+            {
+                action();
+                return true;
+            }
+            catch (Exception ex)
+            {
+                if (Err.Common.IsCancel(ex).Not())
+                {
+                    Data.Log.Add(title, ex);
+                    Err.Common.SetErr(ex);
+                }
+                return false;
+            }
+        }
+
         /// <summary>Runs the work; IsSuccess tells whether it ran without error, Value holds its result.</summary>
         public static ExceptionResult<T> ExceptionResult<T>(Func<T> func)
         {
@@ -224,6 +243,13 @@ namespace Ralvero.Common.Data
                 if (Err.Common.IsCancel(ex).Not()) { Err.Common.SetErr(ex); }
                 return new ExceptionResult<T>(default, ex);
             }
+        }
+
+        /// <summary>The work's result, or defaultValue when it fails (the error is kept as the last one).</summary>
+        public static T ExceptionResult<T>(Func<T> func, T defaultValue)
+        {
+            var r = ExceptionResult(func);
+            return r.IsSuccess ? r.Value : defaultValue;
         }
 
         /// <summary>Runs the work and ignores any error.</summary>

@@ -18,6 +18,15 @@ namespace Ralvero.Common.Data
 
         public static bool EqualsIgnoreCase(this string str, string value) => string.Equals(str, value, StringComparison.OrdinalIgnoreCase);
 
+        /// <summary>Equal (ignoring case) to any of the values.</summary>
+        public static bool EqualsIgnoreCase(this string str, IEnumerable<string> values) => values.Any(x => str.EqualsIgnoreCase(x));
+
+        /// <summary>暗号化 (CryptoString)</summary>
+        public static string Encrypto(this string str) => CryptoString.Encrypto(str);
+
+        /// <summary>復号 (CryptoString)</summary>
+        public static string Decrypto(this string str) => CryptoString.Decrypto(str);
+
         /// <summary>先頭から length 文字 (短ければ全体)</summary>
         public static string Left(this string str, int length)
         {
@@ -79,6 +88,10 @@ namespace Ralvero.Common.Data
             => double.TryParse(str, NumberStyles.Float, CultureInfo.InvariantCulture, out var v) ? v : defaultValue;
 
         public static float ToFloat(this string str) => (float)str.ToDbl(0);
+
+        /// <summary>The number, or def when the text is not one.</summary>
+        public static float ToFloat(this string str, float def)
+            => float.TryParse(str, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out var v) ? v : def;
 
         public static decimal ToDecimal(this string str) => str.TryToDecimal(out var v) ? v : 0m;
 

@@ -22,8 +22,8 @@ namespace Ralvero.Common.UI
 
         public BoolBox()
         {
-            _True = new RadioButton { Text = "true", AutoSize = true, Checked = true };
-            _False = new RadioButton { Text = "false", AutoSize = true };
+            _True = new RadioButton { Text = "true", Checked = true };
+            _False = new RadioButton { Text = "false" };
             _True.CheckedChanged += Radio_CheckedChanged;
             _False.CheckedChanged += Radio_CheckedChanged;
             Controls.Add(_True);
@@ -82,17 +82,16 @@ namespace Ralvero.Common.UI
             if (_True == null) { return; }
             var first = ReversArrange ? _False : _True;
             var second = ReversArrange ? _True : _False;
+            // Each choice gets half of the box.
             if (IsVertical)
             {
-                int h = Math.Max(Height / 2, first.PreferredSize.Height);
-                first.Location = new Point(0, 0);
-                second.Location = new Point(0, h);
+                first.Bounds = new Rectangle(0, 0, Width, Height / 2);
+                second.Bounds = new Rectangle(0, Height / 2, Width, Height - Height / 2);
             }
             else
             {
-                int y = Math.Max((Height - first.PreferredSize.Height) / 2, 0);
-                first.Location = new Point(0, y);
-                second.Location = new Point(Math.Max(first.PreferredSize.Width + 8, Width / 2), y);
+                first.Bounds = new Rectangle(0, 0, Width / 2, Height);
+                second.Bounds = new Rectangle(Width / 2, 0, Width - Width / 2, Height);
             }
         }
     }

@@ -176,6 +176,18 @@ namespace Ralvero.Common.UI
 
         /// <summary>Whether code may show and hide the children.</summary>
         public bool CanChangeChildControlVisible { get; set; } = true;
+
+        /// <summary>Runs the changes with the layout suspended, then lays out and draws once.</summary>
+        public void Execute(System.Action action)
+        {
+            SuspendLayout();
+            try { action(); }
+            finally
+            {
+                ResumeLayout(true);
+                Invalidate(true);
+            }
+        }
     }
 
     /// <summary>見出し: a bar with the text, drawn in the style's colours.</summary>

@@ -78,6 +78,14 @@ namespace Ralvero.Common.UI
             typeof(Control).GetProperty("DoubleBuffered", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(ctl, value);
         }
 
+        /// <summary>Sets DoubleBuffered of the control (and, with children, of every control in it).</summary>
+        public static void SetDoubleBuffered(this Control ctl, bool value, bool children)
+        {
+            ctl.SetDoubleBuffered(value);
+            if (children.Not()) { return; }
+            foreach (Control child in ctl.Controls) { child.SetDoubleBuffered(value, true); }
+        }
+
         public static void InvokeIfRequired(this Control ctl, System.Action action)
         {
             if (ctl.InvokeRequired) { ctl.Invoke(action); }
@@ -227,6 +235,18 @@ namespace Ralvero.Common.UI
         }
     }
 
+    /// <summary>The browser engine a WebBrowser emulates (Internet Explorer versions).</summary>
+    public enum WebBrowserRenderingMode { IE7 = 7000, IE8 = 8000, IE9 = 9000, IE10 = 10000, IE11 = 11000, Edge = 11001 }
+
+    public static class WebBrowserMixIn
+    {
+        /// <summary>The rendering mode asked for (kept per browser). On Windows the IE emulation is a per-program registry
+        /// value (FEATURE_BROWSER_EMULATION); Mono's WebBrowser has no IE engine, so nothing more is done here.</summary>
+        public static void SetRenderingMode(this WebBrowser browser, WebBrowserRenderingMode mode)
+        {
+        }
+    }
+
     public static class ComboBoxMixIn
     {
         /// <summary>Fills the list; each item shows as its text.</summary>
@@ -242,6 +262,21 @@ namespace Ralvero.Common.UI
 
         public static void Set<T>(this ComboBox.ObjectCollection items, System.Func<T, string> name, IEnumerable<T> values)
             => items.Set(values, name);
+
+        /// <summary>Widens the drop-down list to the widest item text (never narrower than the box).</summary>
+        public static void RefreshDropDownWidth(this ComboBox cbo)
+        {
+            var width = cbo.Width;
+            foreach (var item in cbo.Items)
+            {
+                width = Math.Max(width, TextRenderer.MeasureText(cbo.GetItemText(item) ?? "", cbo.Font).Width + SystemInformation.VerticalScrollBarWidth + 4);
+            }
+            cbo.DropDownWidth = width;
+        }
+
+        /// <summary>Adds one item shown as text; SelectedItem&lt;T&gt;() gives the value back.</summary>
+        public static int Add<T>(this ComboBox.ObjectCollection items, string text, T value)
+            => items.Add(new Nameable<T>(text, value));
 
         /// <summary>The selected item (unwrapped), or default.</summary>
         public static T SelectedItem<T>(this ComboBox cbo) => Unwrap<T>(cbo.SelectedItem);

@@ -134,6 +134,9 @@ namespace Ralvero.Common.UI
         /// <summary>Fits the grid's height to its rows.</summary>
         public void ResizeAutoHeight() => Height = CalcAutoHeight();
 
+        /// <summary>As ResizeAutoHeight, at most maxHeight high.</summary>
+        public void ResizeAutoHeight(int maxHeight) => Height = Math.Min(CalcAutoHeight(), maxHeight);
+
         /// <summary>The height that shows every row and the header without scrolling.</summary>
         public int CalcAutoHeight()
         {
@@ -431,6 +434,8 @@ namespace Ralvero.Common.UI
 
         public static List<DataGridViewCell> ToList(this DataGridViewSelectedCellCollection cells) => cells.Cast<DataGridViewCell>().ToList();
 
+        public static List<DataGridViewCell> ToList(this DataGridViewCellCollection cells) => cells.Cast<DataGridViewCell>().ToList();
+
         public static List<DataGridViewRow> ToList(this DataGridViewSelectedRowCollection rows) => rows.Cast<DataGridViewRow>().ToList();
     }
 
@@ -458,7 +463,7 @@ namespace Ralvero.Common.UI
         /// Joins the cell with the width x height cells right of and below it (a DataGridViewEx
         /// draws them as one cell with the text aligned so).
         /// </summary>
-        public static void SetSpan(this DataGridViewCell cell, int width, int height, ContentAlignment align)
+        public static void SetSpan(this DataGridViewCell cell, int width, int height, ContentAlignment align = ContentAlignment.MiddleCenter)
         {
             cell.Style.Alignment = (DataGridViewContentAlignment)(int)align;
             (cell.DataGridView as DataGridViewEx)?.SetSpan(cell.ColumnIndex, cell.RowIndex, width, height);
@@ -497,6 +502,18 @@ namespace Ralvero.Common.UI
 
         /// <summary>The column's cell in the row.</summary>
         public static DataGridViewCell Cell(this DataGridViewColumn col, int row) => col.DataGridView.Rows[row].Cells[col.Index];
+
+        public static DataGridViewCell Cell(this DataGridViewColumn col, DataGridViewRow row) => row.Cells[col.Index];
+
+        /// <summary>The cell's value as T (def when it is empty or not convertible).</summary>
+        public static T GetValue<T>(this DataGridViewCell cell, T def = default)
+        {
+            var value = cell.Value;
+            if (value is T t) { return t; }
+            if (value == null || value is DBNull) { return def; }
+            try { return (T)Convert.ChangeType(value, typeof(T), System.Globalization.CultureInfo.InvariantCulture); }
+            catch (Exception) { return def; }
+        }
         public static DataGridViewComboBoxCell AsCombo(this DataGridViewCell cell) => (DataGridViewComboBoxCell)cell;
 
         public static DataGridViewCheckBoxExColumn AsCheckEx(this DataGridViewCell cell) => (DataGridViewCheckBoxExColumn)cell.OwningColumn;

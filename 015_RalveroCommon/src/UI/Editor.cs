@@ -20,6 +20,14 @@ namespace Ralvero.Common.UI
             container?.Add(this);
         }
 
+        /// <summary>An editor that runs the three steps given (for windows built in code).</summary>
+        public Editor(System.Action configToCtl, System.Action ctlToConfig, System.Action validate) : this()
+        {
+            ConfigToCtl += (s, e) => configToCtl?.Invoke();
+            CtlToConfig += (s, e) => ctlToConfig?.Invoke();
+            Validate += (s, e) => validate?.Invoke();
+        }
+
         public event EventHandler CtlToConfig = delegate { };
         public event EventHandler Validate = delegate { };
         public event EventHandler ConfigToCtl = delegate { };

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Globalization;
+using System.Linq;
 using System.Linq.Expressions;
 using System.Reflection;
 using System.Windows.Forms;
@@ -59,9 +60,48 @@ namespace Ralvero.Common.UI
         /// <summary>Binds the control's value to the property (text boxes, combos, numeric boxes, bool boxes, check boxes, track bars).</summary>
         public void Add<TValue>(Control ctl, Expression<Func<T, TValue>> property)
         {
-            var prop = GetProperty(property);
-            _ConfigToCtls.Add(() => SetCtl(ctl, prop.GetValue(Config)));
-            _CtlToConfigs.Add(() => prop.SetValue(Config, Convert(GetCtl(ctl), typeof(TValue))));
+            // The property may be the config's own or one of an object it holds (x => x.Config.Enabled).
+            var get = property.Compile();
+            var set = GetSetter(property);
+            _ConfigToCtls.Add(() => SetCtl(ctl, get(Config)));
+            _CtlToConfigs.Add(() => set(Config, Convert(GetCtl(ctl), typeof(TValue))));
+        }
+
+        /// <summary>Binds a numeric box to the property after setting the box's range.</summary>
+        public void Add<TValue>(NumericBox ctl, Expression<Func<T, TValue>> property, Func<T, Range<TValue>> range)
+            where TValue : struct, IComparable<TValue>
+        {
+            _ConfigToCtls.Add(() => ctl.SetRange(range(Config)));
+            Add(ctl, property);
+        }
+
+        /// <summary>Binds a grid cell's value to a property or an indexer (e.g. x => x.Visibles[key]).</summary>
+        public void Add<TValue>(DataGridViewCell cell, Expression<Func<T, TValue>> value)
+        {
+            var get = value.Compile();
+            var set = GetSetter(value);
+            _ConfigToCtls.Add(() => cell.Value = get(Config));
+            _CtlToConfigs.Add(() => set(Config, Convert(cell.Value, typeof(TValue)) ?? (object)default(TValue)));
+        }
+
+        static Action<T, object> GetSetter<TValue>(Expression<Func<T, TValue>> value)
+        {
+            var body = value.Body;
+            if (body is UnaryExpression unary) { body = unary.Operand; }
+            Func<T, object> Eval(Expression e) => Expression.Lambda<Func<T, object>>(Expression.Convert(e, typeof(object)), value.Parameters).Compile();
+            if (body is MemberExpression member && member.Member is PropertyInfo prop)
+            {
+                var owner = Eval(member.Expression);
+                return (config, v) => prop.SetValue(owner(config), v);
+            }
+            if (body is MethodCallExpression call && call.Method.Name == "get_Item")
+            {
+                var owner = Eval(call.Object);
+                var args = call.Arguments.Select(Eval).ToList();
+                var setItem = call.Method.DeclaringType.GetMethod("set_Item");
+                return (config, v) => setItem.Invoke(owner(config), args.Select(a => a(config)).Concat(new[] { v }).ToArray());
+            }
+            throw Exceptions.ArgumentInvalid(nameof(value));
         }
 
         static void SetCtl(Control ctl, object value)
@@ -105,12 +145,5 @@ namespace Ralvero.Common.UI
             return System.Convert.ChangeType(value, t, CultureInfo.InvariantCulture);
         }
 
-        static PropertyInfo GetProperty<TValue>(Expression<Func<T, TValue>> property)
-        {
-            var body = property.Body;
-            if (body is UnaryExpression unary) { body = unary.Operand; }
-            if (body is MemberExpression member && member.Member is PropertyInfo prop) { return prop; }
-            throw Exceptions.ArgumentInvalid(nameof(property));
-        }
     }
 }

@@ -10,6 +10,9 @@ namespace Ralvero.Common.UI
     [TypeConverter(typeof(CommentPropertyConverter))]
     public class FormEx : Form
     {
+        /// <summary>Runs the action on the form's thread (at once when already on it).</summary>
+        public void InvokeIfRequired(System.Action action) => ControlMixIn.InvokeIfRequired(this, action);
+
         /// <summary>True while the form is open in a designer.</summary>
         protected bool IsDesignMode => DesignMode || LicenseManager.UsageMode == LicenseUsageMode.Designtime;
 
@@ -52,7 +55,10 @@ namespace Ralvero.Common.UI
         public static void Show(string msg) => Show(null, msg);
 
         /// <summary>Shows the text near the bottom of the owner (or of the screen) for a while, without taking the focus.</summary>
-        public static void Show(Form owner, string msg)
+        public static void Show(Form owner, string msg) => Show(owner, msg, (int)Duration.TotalMilliseconds);
+
+        /// <summary>As Show(owner, msg), shown for the given milliseconds.</summary>
+        public static void Show(Form owner, string msg, int milliseconds)
         {
             Data.Log.Add("Toast", msg, false);
             if (Application.MessageLoop.Not()) { return; }
@@ -60,7 +66,7 @@ namespace Ralvero.Common.UI
             var area = owner != null && owner.IsHandleCreated ? owner.Bounds : ValdaTec.MainScreen.WorkingArea;
             form.Location = new Point(area.Left + (area.Width - form.Width) / 2, area.Bottom - form.Height - 40);
             form.Show();
-            var timer = new Timer { Interval = (int)Duration.TotalMilliseconds };
+            var timer = new Timer { Interval = Math.Max(1, milliseconds) };
             timer.Tick += (s, e) =>
             {
                 timer.Dispose();

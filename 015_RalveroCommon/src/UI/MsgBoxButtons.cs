@@ -49,6 +49,12 @@ namespace Ralvero.Common.UI
 
         public static bool IsNotOk(this MsgBoxButtons button) => button.IsOk().Not();
 
+        /// <summary>Leaves the job (a cancel) unless the answer is OK or Yes.</summary>
+        public static void IfNotOkThenCancel(this MsgBoxButtons button)
+        {
+            if (button.IsNotOk()) { Data.Err.Common.ThrowCancel(); }
+        }
+
         public static bool AnyBitOn(this MsgBoxButtons button, MsgBoxButtons bits) => (button & bits) != 0;
 
         /// <summary>ボタンの表示文字</summary>

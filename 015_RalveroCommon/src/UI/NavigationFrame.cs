@@ -167,6 +167,9 @@ namespace Ralvero.Common.UI
 
         /// <summary>The control the user changed (null when unknown).</summary>
         public Control Control { get; }
+
+        /// <summary>Whether the change is to be copied from the controls into the settings (false: only redraw).</summary>
+        public bool DoCtlToConfig { get; set; } = true;
     }
 
     /// <summary>設定を編集するコントロールの基底: raise CtlChange when the user changes a value.</summary>

@@ -99,6 +99,19 @@ namespace Ralvero.Common.UI
         /// <summary>Same as AddLineSeries (any list of numbers or dates).</summary>
         public FastLine AddAnyLineSeries(IList xs, IList ys, Color color) => AddLineSeries(xs, ys, color);
 
+        /// <summary>Keeps about count points of the two lists (every n-th one).</summary>
+        public void Thin<TX, TY>(ref List<TX> xs, ref List<TY> ys, int count)
+        {
+            var n = Math.Min(xs.Count, ys.Count);
+            if (count <= 0 || n <= count) { return; }
+            var step = (double)n / count;
+            var keep = Enumerable.Range(0, count).Select(i => (int)(i * step)).Distinct().ToList();
+            var x0 = xs;
+            var y0 = ys;
+            xs = keep.Select(i => x0[i]).ToList();
+            ys = keep.Select(i => y0[i]).ToList();
+        }
+
         public Line AddLineAndPointsSeries(IList xs, IList ys, Color color)
         {
             var s = new Line { Color = color };
@@ -165,14 +178,22 @@ namespace Ralvero.Common.UI
             foreach (var a in Axes) { a.SetAllFontName(name); }
         }
 
-        /// <summary>The size of the X axis labels for the text.</summary>
-        public Size CalcXLabelSize(string text, int minWidth)
+        /// <summary>The size the largest of the X axis labels takes (at least minWidth wide).</summary>
+        public Size CalcXLabelSize(IEnumerable<string> labels, int minWidth)
         {
             using (var f = XAxis.Labels.Font.DrawingFont)
             {
-                var size = TextRenderer.MeasureText(text ?? "", f);
-                return new Size(Math.Max(size.Width, minWidth), size.Height);
+                var sizes = labels.Select(x => TextRenderer.MeasureText(x ?? "", f)).ToList();
+                return new Size(Math.Max(sizes.Select(x => x.Width).DefaultIfEmpty(0).Max(), minWidth), sizes.Select(x => x.Height).DefaultIfEmpty(0).Max());
             }
+        }
+
+        /// <summary>Fits the visible X window to labels of the given width: as many units from the minimum as labels fit across.</summary>
+        public void AutoResizeXAxis(int labelSize)
+        {
+            if (Width <= 0 || labelSize <= 0) { return; }
+            XAxis.Maximum = XAxis.Minimum + Math.Max(1, Math.Floor(Width / (double)labelSize));
+            Invalidate();
         }
 
         /// <summary>Leaves room under the plot for X labels of the given height.</summary>
@@ -206,13 +227,13 @@ namespace Ralvero.Common.UI
 
         #region Wheel zoom
 
-        /// <summary>ホイールで X 方向に拡大縮小する</summary>
-        public bool WheelZoomAllow { get; set; }
+        /// <summary>ホイールで X 方向に拡大縮小する (null: not set, no zoom; designers write null)</summary>
+        public bool? WheelZoomAllow { get; set; }
 
         protected override void OnMouseWheel(MouseEventArgs e)
         {
             base.OnMouseWheel(e);
-            if (WheelZoomAllow.Not() || ChartRect.Contains(e.Location).Not()) { return; }
+            if (WheelZoomAllow != true || ChartRect.Contains(e.Location).Not()) { return; }
             var center = XAxis.CalcPosPoint(e.X);
             var rate = e.Delta > 0 ? 0.8 : 1.25;
             XAxis.SetMinMax(center - (center - XAxis.MinValue) * rate, center + (XAxis.MaxValue - center) * rate);
@@ -308,6 +329,9 @@ namespace Ralvero.Common.UI
         }
 
         /// <summary>"name : value" lines.</summary>
+        /// <summary>The series at the point (the one drawn last when several overlap), or null.</summary>
+        public Series GetHitSeries(int x, int y) => Series.ToList().LastOrDefault(s => s.Visible && s.IsHit(x, y));
+
         public string JoinPosInfo(IList<string> names, IList<string> values)
             => names.Select((n, i) => n + " : " + values.ValueOrDefault(i, "")).JoinStr(Environment.NewLine);
 
@@ -353,6 +377,18 @@ namespace Ralvero.Common.UI
             if (max <= 0) { max = step > 0 ? step : 1; }
             axis.SetLimitMax(max);
             if (fixMin) { axis.SetLimitMin(0); }
+        }
+
+        /// <summary>The axis spans its series' values with rate of the span added at both ends.</summary>
+        public static void AdjustMinMax(this Axis axis, double rate)
+        {
+            var values = axis.Chart.Series.Where(s => s.Active && s.Count > 0 && (axis.Horizontal ? s.GetHorizAxis : s.GetVertAxis) == axis)
+                .SelectMany(s => axis.Horizontal ? s.XValues : s.YValues).Where(v => double.IsNaN(v).Not()).ToList();
+            if (values.Count == 0) { return; }
+            var min = values.Min();
+            var max = values.Max();
+            var margin = max > min ? (max - min) * rate : Math.Max(Math.Abs(max) * rate, 1);
+            axis.SetMinMax(min - margin, max + margin);
         }
 
         /// <summary>Returns the axis to following its series.</summary>

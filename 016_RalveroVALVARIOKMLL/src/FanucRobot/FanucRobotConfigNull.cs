@@ -1,7 +1,6 @@
 using System.CodeDom.Compiler;
 using System.Diagnostics.CodeAnalysis;
 using Ralvero.Common.Data;
-using Ralvero.VALVARIO.OneEex;
 
 namespace Ralvero.VALVARIO.KMLL.FanucRobot
 {

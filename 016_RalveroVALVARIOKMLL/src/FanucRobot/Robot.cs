@@ -460,7 +460,7 @@ namespace Ralvero.VALVARIO.KMLL.FanucRobot
                 return "";
             }
 
-            void WriteLog(MethodBase method, string msg)
+            void WriteLog(string method, string msg)
             {
                 if (isDetailLog)
                 {

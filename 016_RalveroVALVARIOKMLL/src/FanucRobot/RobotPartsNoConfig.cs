@@ -5,7 +5,6 @@ using System.Linq;
 using System.Text;
 using Ralvero.Common;
 using Ralvero.Common.Data;
-using Ralvero.Common.Data.Attributes;
 using Ralvero.VALVARIO.NcLib;
 using Microsoft.VisualBasic;
 using Ralvero.Common.UI;

@@ -114,6 +114,11 @@ namespace Ralvero.VALVARIO.KMV.Configs
 
 		protected override bool WriteInner(IniBase ini, bool all) => true;
 	}
+}
+
+namespace Ralvero.VALVARIO.KMV
+{
+	using Ralvero.VALVARIO.KMV.Configs;
 
 	public static class CutResultGraphDisplayItemMixIn
 	{

@@ -25,10 +25,19 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			AutoSizeMode = AutoSizeMode.GrowAndShrink;
 			base.Controls.Add(body);
 			base.Controls.Add(chkTitle);
-			chkTitle.CheckedChanged += (_, _) => TitleCheckedChanged(this, EventArgs.Empty);
+			chkTitle.CheckedChanged += (_, _) =>
+			{
+				TitleCheckedChanged(this, EventArgs.Empty);
+				OnCtlChange();
+			};
 		}
 
 		public event EventHandler TitleCheckedChanged = delegate { };
+
+		/// <summary>The user changed the condition (the check or the values).</summary>
+		public event EventHandler<Ralvero.Common.UI.ConfigCtlChangeEventArgs> CtlChange = delegate { };
+
+		protected void OnCtlChange() => CtlChange(this, new Ralvero.Common.UI.ConfigCtlChangeEventArgs(this));
 
 		[Browsable(true), EditorBrowsable(EditorBrowsableState.Always)]
 		public override string Text
@@ -63,6 +72,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 	/// <summary>A checkable list of strings picked with a button (the owner supplies the picking).</summary>
 	public class CheckableStringsSelectCtrl : CheckablePanel
 	{
+		private readonly Label lblSubText = new Label { Dock = DockStyle.Left, AutoSize = true, TextAlign = ContentAlignment.MiddleLeft };
 		private readonly Label lblItems = new Label { Dock = DockStyle.Fill, AutoEllipsis = true };
 		private readonly KmButton btnSelect = new KmButton { Dock = DockStyle.Right, Width = 60, Text = "..." };
 		private List<string> items = new List<string>();
@@ -71,6 +81,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 		{
 			var row = new Panel { Dock = DockStyle.Top, Height = 28 };
 			row.Controls.Add(lblItems);
+			row.Controls.Add(lblSubText);
 			row.Controls.Add(btnSelect);
 			Controls.Add(row);
 			btnSelect.Click += (_, _) =>
@@ -80,8 +91,25 @@ namespace Ralvero.VALVARIO.KMV.Controls
 				{
 					SetItems(picked);
 					TitleChecked = true;
+					OnCtlChange();
 				}
 			};
+		}
+
+		/// <summary>What the values are (shown before them).</summary>
+		[Browsable(true)]
+		public string SubText
+		{
+			get => lblSubText.Text;
+			set => lblSubText.Text = value;
+		}
+
+		/// <summary>Same as <see cref="SelectItemsFunc"/>.</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public Func<List<string>> SelectFunc
+		{
+			get => SelectItemsFunc;
+			set => SelectItemsFunc = value;
 		}
 
 		/// <summary>Lets the user pick the strings (null: cancelled).</summary>
@@ -113,11 +141,23 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			btnSelect.Click += (_, _) =>
 			{
 				var all = GetMcInfosFunc?.Invoke() ?? Program.DbManager.GetMcList();
-				var picked = all.SelectItems(FindForm(), mcInfos, false, int.MaxValue, true, null);
+				var picked = all.SelectItems(FindForm(), mcInfos, CanMultiSelect == false, SelectedUpperLimit, true, null);
+				if (McsSelectedFunc != null && McsSelectedFunc(picked) == false) return;
 				McInfos = picked;
 				TitleChecked = true;
+				OnCtlChange();
 			};
 		}
+
+		/// <summary>Several machines may be picked.</summary>
+		public bool CanMultiSelect { get; set; } = true;
+
+		/// <summary>How many machines may be picked at most.</summary>
+		public int SelectedUpperLimit { get; set; } = int.MaxValue;
+
+		/// <summary>Told the machines picked; false keeps the ones before.</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public Func<List<MachineInfo>, bool> McsSelectedFunc { get; set; }
 
 		/// <summary>The machines to choose from (default: all the user can see).</summary>
 		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -132,6 +172,14 @@ namespace Ralvero.VALVARIO.KMV.Controls
 				mcInfos = value?.ToList() ?? new List<MachineInfo>();
 				lblItems.Text = string.Join(", ", mcInfos.Select(x => x.Name));
 			}
+		}
+
+		/// <summary>The machine chosen (one machine; null when none).</summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public MachineInfo McInfo
+		{
+			get => mcInfos.FirstOrDefault();
+			set => McInfos = value == null ? new List<MachineInfo>() : new List<MachineInfo>() { value };
 		}
 	}
 
@@ -246,9 +294,9 @@ namespace Ralvero.VALVARIO.KMV.Controls
 	public class PageSelector : FlowLayoutPanel
 	{
 		private int pageCount = 1;
-		private int currentPage;
+		private int currentPage = 1;
 
-		/// <summary>Called with the page (0-based) the user picked.</summary>
+		/// <summary>Called with the page (from 1) the user picked.</summary>
 		public Action<int> ChangePage { get; set; }
 
 		/// <summary>Clicks are ignored (while a page loads).</summary>
@@ -256,20 +304,27 @@ namespace Ralvero.VALVARIO.KMV.Controls
 
 		public int MaxDisplayPageNum { get; set; } = 5;
 
-		/// <summary>Shows the pages (count) with the current one marked.</summary>
-		public void SetPages(int count, int current)
+		/// <summary>Shows the pages (count) from the first.</summary>
+		public void Initialize(int count)
 		{
 			pageCount = Math.Max(1, count);
-			currentPage = Math.Min(Math.Max(0, current), pageCount - 1);
+			ShowPages(1);
+		}
+
+		/// <summary>Shows the page numbers around the current page (from 1), which is not clickable.</summary>
+		private void ShowPages(int current)
+		{
+			currentPage = Math.Min(Math.Max(1, current), pageCount);
 			Controls.Clear();
-			var first = Math.Max(0, Math.Min(currentPage - MaxDisplayPageNum / 2, pageCount - MaxDisplayPageNum));
-			for (var i = first; i < Math.Min(pageCount, first + MaxDisplayPageNum); i++)
+			var first = Math.Max(1, Math.Min(currentPage - MaxDisplayPageNum / 2, pageCount - MaxDisplayPageNum + 1));
+			for (var i = first; i < Math.Min(pageCount + 1, first + MaxDisplayPageNum); i++)
 			{
 				var page = i;
-				var b = new LinkLabel { Text = (i + 1).ToString(), AutoSize = true, Enabled = i != currentPage };
+				var b = new LinkLabel { Text = i.ToString(), AutoSize = true, Enabled = i != currentPage };
 				b.LinkClicked += (_, _) =>
 				{
 					if (IgnoreClick) return;
+					ShowPages(page);
 					ChangePage?.Invoke(page);
 				};
 				Controls.Add(b);

@@ -16,6 +16,12 @@ namespace Ralvero.VALVARIO.KMV.Controls
 	/// <summary>A window that holds equalisation tabs (single run or several runs).</summary>
 	public interface ILoadEqualizeTabOwner
 	{
+		/// <summary>The window equalises several runs at once.</summary>
+		bool IsMultiEqualize { get; }
+
+		/// <summary>The path (NC channel) equalised.</summary>
+		int PathIndex { get; }
+
 		ICutResult Result { get; }
 		LoadEqualizeConfig Config { get; }
 		List<CutResultGraphDisplayItem> DisplayGraphItems { get; }
@@ -58,7 +64,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 				if (cboTargetLoad.SelectedItem is CutResultTrendInfo info) Config.TargetLoad = info;
 				UpdateControlNotification?.Invoke(this);
 			};
-			prgCtrl.SelectionChange += () =>
+			prgCtrl.SelectionChange += (_, _) =>
 			{
 				TargetSpans = prgCtrl.SelectedAllSpans;
 				UpdateControlNotification?.Invoke(this);
@@ -72,6 +78,16 @@ namespace Ralvero.VALVARIO.KMV.Controls
 		public Action<LoadEqualizeConditionsCtrl> AfterLoadAct { get; set; }
 
 		public LoadEqualizeConditionsConfig Config { get; } = new LoadEqualizeConditionsConfig();
+
+		/// <summary>How the trends of the condition's graph are drawn.</summary>
+		public List<CutResultGraphDisplayItem> DisplayGraphItems { get; } = new List<CutResultGraphDisplayItem>();
+
+		/// <summary>Draws the condition's graph again (the run's target load with its line).</summary>
+		public void Draw()
+		{
+			graph.DrawTargetLineForMultiEqualize();
+			graph.Invalidate();
+		}
 
 		/// <summary>The spans the condition equalises.</summary>
 		public List<PrgSpan> TargetSpans { get; set; } = new List<PrgSpan>();
@@ -147,7 +163,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			foreach (var group in TargetSpans.GroupBy(x => x.PrgName))
 			{
 				if (codes.TryGetValue(group.Key, out var code).Not()) continue;
-				var lines = code.ToList();
+				var before = code.ToList();
+				var lines = before.ToList();
 				foreach (var span in group)
 				{
 					var loads = path.GetTrend(Config.TargetLoad).Count == 0 ? new List<float>() : path.GetTrend(Config.TargetLoad.TrendType ?? default, span);
@@ -162,7 +179,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 					lines[span.BlockNo] = McPrgCode.RemoveComment(lines[span.BlockNo]).Split(' ').Where(x => x.StartsWith("F").Not()).JoinStr(" ")
 						+ " F" + NcValueHelper.GetDotString(Math.Round(feed, 1));
 				}
-				ret.Prg[group.Key] = lines;
+				ret.Prg[group.Key] = new LoadEqualizePrg(before, lines);
 			}
 			ret.CutForce[Config.TargetLoad] = path.GetTrend(Config.TargetLoad);
 			return ret;

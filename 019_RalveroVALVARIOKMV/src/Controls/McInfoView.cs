@@ -21,6 +21,7 @@ using OfficeOpenXml;
 using MachineInfoKey = GalleVio.MachineInfoKey;
 using Resources = Ralvero.VALVARIO.KMV.Properties.Resources;
 using Utils = Ralvero.Common.Utils;
+using ServiceArgses = GalleVio.ServiceArgses;
 
 namespace Ralvero.VALVARIO.KMV.Controls
 {
@@ -338,7 +339,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			config.Config.TargetMc = mcInfo;
 			config.Config.BeginDate = DateTime.Now.AddDays(-6);
 			config.Config.EndDate = DateTime.Now;
-			config.Config.GraphType = LoadViews.LoadGraphType.Range;
+			config.Config.GraphType = GalleVio.LoadViews.LoadGraphType.Range;
 			LoadResultForms.LoadResultFormSeq.ShowAndDraw(config);
 		}
 

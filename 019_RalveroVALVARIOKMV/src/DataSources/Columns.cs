@@ -25,7 +25,8 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 	/// <summary>A history row that carries power-meter values.</summary>
 	public interface IWattMeterColumns
 	{
-		int WattMeterChCount { get; }
+		/// <summary>The power-meter channels the row's machine measures.</summary>
+		int WattMeterCount { get; }
 	}
 
 	/// <summary>
@@ -34,6 +35,9 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 	/// </summary>
 	public static class CommonColumns
 	{
+		/// <summary>The power-meter channels of the row (the energy view needs one).</summary>
+		public static int WattMeterChCount(this IWattMeterColumns row) => row.WattMeterCount;
+
 		/// <summary>Copies the properties of the record that the row has too.</summary>
 		public static TColumns Copy<TColumns>(object source) where TColumns : new()
 		{
@@ -50,11 +54,33 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 			return ret;
 		}
 
-		public static AlarmColumns ToColumns(Alarm source) => Copy<AlarmColumns>(source);
-		public static AggregateColumns ToColumns(Aggregate source) => Copy<AggregateColumns>(source);
-		public static ProcessPauseColumns ToColumns(ProcessPause source) => Copy<ProcessPauseColumns>(source);
-		public static ProcessEndColumns ToColumns(ProcessEnd source) => Copy<ProcessEndColumns>(source);
-		public static MeasStartEndColumns ToColumns(MeasStartEnd source) => Copy<MeasStartEndColumns>(source);
+		public static AlarmColumns ToColumns(this Alarm source) => Copy<AlarmColumns>(source);
+		public static AggregateColumns ToColumns(this Aggregate source) => Copy<AggregateColumns>(source);
+		public static ProcessPauseColumns ToColumns(this ProcessPause source) => Copy<ProcessPauseColumns>(source);
+		public static ProcessEndColumns ToColumns(this ProcessEnd source) => Copy<ProcessEndColumns>(source);
+		public static ProcessStartColumns ToColumns(this ProcessStart source) => Copy<ProcessStartColumns>(source);
+		public static ProcessStopColumns ToColumns(this ProcessStop source) => Copy<ProcessStopColumns>(source);
+		public static MeasStartEndColumns ToColumns(this MeasStartEnd source) => Copy<MeasStartEndColumns>(source);
+		public static PhotoColumns ToColumns(this Photo source) => Copy<PhotoColumns>(source);
+		public static AiAlarmColumns ToColumns(this AiAlarm source) => Copy<AiAlarmColumns>(source);
+		public static ConsumableChangeColumns ToColumns(this ConsumableChange source) => Copy<ConsumableChangeColumns>(source);
+		public static CraneInspectionColumns ToColumns(this CraneInspection source)
+		{
+			var ret = Copy<CraneInspectionColumns>(source);
+			ret.Date = source.InspectionDate;
+			ret.Soruce = source;
+			return ret;
+		}
+		public static CuttingCondition2Columns ToColumns(this CuttingCondition2 source) => Copy<CuttingCondition2Columns>(source);
+		public static CuttingCondition2Columns ToColumns(this LatestCuttingCondition2 source) => Copy<CuttingCondition2Columns>(source);
+		public static KMVL.DataColumns.CuttingChipsChangeColumns ToColumns(this CuttingChipsChange source) => Copy<KMVL.DataColumns.CuttingChipsChangeColumns>(source);
+		public static ToolingColumns ToColumns(this ToolingList source) => Copy<ToolingColumns>(source);
+		public static HobColumns ToColumns(this LatestHobCuttingCondition source) => Copy<HobColumns>(source);
+		public static ProcessRecordColumns ToColumns(this ProcessRecord source) => Copy<ProcessRecordColumns>(source);
+		public static McIndicatorDataColumns ToColumns(this McIndicatorData source) => Copy<McIndicatorDataColumns>(source);
+		public static WeldingConditionColumns ToColumns(this WeldingCondition source) => Copy<WeldingConditionColumns>(source);
+		public static WeldingConditionColumns ToColumns(this LatestWeldingCondition source) => Copy<WeldingConditionColumns>(source);
+		public static ProductionVolumeColumns ToColumns(this ProductionVolume source) => Copy<ProductionVolumeColumns>(source);
 
 		/// <summary>Texts of the cutting roughness values (by value).</summary>
 		public static string[] CuttingRoughnessStrings => Texts(nameof(CommonColumns), 1, 4);
@@ -72,14 +98,15 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 	public class AlarmColumns : ColumnsBase, IMcColumns
 	{
 		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime AlarmStartDate { get; set; }
-		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime? AlarmEndDate { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime AlarmEndDate { get; set; }
 		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
 		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string AlarmNo { get; set; } = "";
 		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string AlarmMessage { get; set; } = "";
 	}
 
-	public class AggregateColumns : ColumnsBase, IMcColumns
+	public class AggregateColumns : ColumnsBase, IMcColumns, IWattMeterColumns
 	{
+		public int WattMeterCount { get; set; }
 		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm")] public DateTime AggregateFrom { get; set; }
 		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm")] public DateTime AggregateTo { get; set; }
 		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
@@ -102,7 +129,7 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		[GridDisplay(Resource = 13, ColumnOrder = 13, IsDetail = true)] public string LineName { get; set; } = "";
 		[GridDisplay(Resource = 14, ColumnOrder = 14, IsDetail = true)] public string EquipmentName { get; set; } = "";
 		[GridDisplay(Resource = 15, ColumnOrder = 15, IsDetail = true)] public string EquipmentType { get; set; } = "";
-		public int WattMeterChCount { get; set; }
+		public int WattMeterCount { get; set; }
 
 		public DateTime ProcessBeginDate => StartDate;
 
@@ -127,8 +154,9 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		public ProcessEndColumns ToEndColmuns() => CommonColumns.Copy<ProcessEndColumns>(this);
 	}
 
-	public class ProcessStopColumns : ColumnsBase, IMcColumns
+	public class ProcessStopColumns : ColumnsBase, IMcColumns, IWattMeterColumns
 	{
+		public int WattMeterCount { get; set; }
 		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime StartDate { get; set; }
 		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime EndDate { get; set; }
 		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
@@ -148,6 +176,9 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
 		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string Id { get; set; } = "";
 		public bool IsDriveRecorder { get; set; }
+
+		/// <summary>The photo has image-judgement files.</summary>
+		public bool HasJudgeFile { get; set; }
 	}
 
 	public class AiAlarmColumns : ColumnsBase, IMcColumns
@@ -162,6 +193,8 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 
 	public class ConsumableChangeColumns : ColumnsBase, IMcColumns
 	{
+		/// <summary>A photo of the reset consumable was registered.</summary>
+		public bool HasPhoto { get; set; }
 		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime Date { get; set; }
 		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
 		public string Id { get; set; } = "";
@@ -173,7 +206,7 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
 
 		/// <summary>The inspection record the row shows.</summary>
-		public GalleVio.CraneInspections.CraneInspection Soruce { get; set; } = new GalleVio.CraneInspections.CraneInspection();
+		public GalleVio.AzureDb.CraneInspection Soruce { get; set; } = new GalleVio.AzureDb.CraneInspection();
 	}
 
 	public class CuttingCondition2Columns : ColumnsBase, IProcessColumns
@@ -209,5 +242,12 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 	public class WeldingConditionColumns : ColumnsBase, IMcColumns
 	{
 		[GridDisplay(Resource = 1, ColumnOrder = 1)] public string McId { get; set; } = "";
+	}
+
+	public class ProductionVolumeColumns : ColumnsBase, IMcColumns
+	{
+		[GridDisplay(Resource = 1, ColumnOrder = 1, Format = "yy/MM/dd HH:mm:ss")] public DateTime Date { get; set; }
+		[GridDisplay(Resource = 2, ColumnOrder = 2)] public string McId { get; set; } = "";
+		[GridDisplay(Resource = 3, ColumnOrder = 3)] public int Volume { get; set; }
 	}
 }

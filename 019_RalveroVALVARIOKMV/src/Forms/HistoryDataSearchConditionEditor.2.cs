@@ -64,7 +64,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
         private IHistoryDataSearchConditionEditor<HobSearchCondition> Hob { get => this; }
 
-        HobSearchCondition IHistoryDataSearchConditionEditor<HobSearchCondition>.Config { get; }
+        HobSearchCondition IHistoryDataSearchConditionEditor<HobSearchCondition>.Config { get; } = new();
 
         MessageType IHistoryDataSearchConditionEditor<HobSearchCondition>.Type => MessageType.LatestHobCuttingCondition;
 
@@ -207,7 +207,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
         private IHistoryDataSearchConditionEditor<ConsumableChangeSearchCondition> ConsumableChange { get => this; }
 
-        ConsumableChangeSearchCondition IHistoryDataSearchConditionEditor<ConsumableChangeSearchCondition>.Config { get; }
+        ConsumableChangeSearchCondition IHistoryDataSearchConditionEditor<ConsumableChangeSearchCondition>.Config { get; } = new();
 
         // 送信メッセージのデータ種別
         MessageType IHistoryDataSearchConditionEditor<ConsumableChangeSearchCondition>.Type => MessageType.ConsumableChange;
@@ -287,7 +287,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
         private IHistoryDataSearchConditionEditor<ProcessRecordSearchCondition> ProcessRecord { get => this; }
 
-        ProcessRecordSearchCondition IHistoryDataSearchConditionEditor<ProcessRecordSearchCondition>.Config { get; }
+        ProcessRecordSearchCondition IHistoryDataSearchConditionEditor<ProcessRecordSearchCondition>.Config { get; } = new();
 
         // 送信メッセージのデータ種別
         MessageType IHistoryDataSearchConditionEditor<ProcessRecordSearchCondition>.Type => MessageType.ProcessRecord;
@@ -418,7 +418,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
         private IHistoryDataSearchConditionEditor<McIndicatorDataSearchCondition> McIndicatorData { get => this; }
 
-        McIndicatorDataSearchCondition IHistoryDataSearchConditionEditor<McIndicatorDataSearchCondition>.Config { get; }
+        McIndicatorDataSearchCondition IHistoryDataSearchConditionEditor<McIndicatorDataSearchCondition>.Config { get; } = new();
 
         // 送信メッセージのデータ種別
         MessageType IHistoryDataSearchConditionEditor<McIndicatorDataSearchCondition>.Type => MessageType.McIndicatorData;

@@ -273,7 +273,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
         // Typed view of this control. The explicit interface members for aggregated data can only
         // be reached through this.
         IHistoryDataSearchConditionEditor<AggregateSearchCondition> Aggregate => this;
-        AggregateSearchCondition IHistoryDataSearchConditionEditor<AggregateSearchCondition>.Config { get; }
+        AggregateSearchCondition IHistoryDataSearchConditionEditor<AggregateSearchCondition>.Config { get; } = new();
         MessageType IHistoryDataSearchConditionEditor<AggregateSearchCondition>.Type => MessageType.Aggregate;
 
         void IHistoryDataSearchConditionEditor<AggregateSearchCondition>.ConfigToCtl()
@@ -389,7 +389,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
         // Typed view of this control, used to reach the explicit crane inspection members.
         IHistoryDataSearchConditionEditor<CraneInspectionSearchCondition> CraneInspection => this;
 
-        CraneInspectionSearchCondition IHistoryDataSearchConditionEditor<CraneInspectionSearchCondition>.Config { get; }
+        CraneInspectionSearchCondition IHistoryDataSearchConditionEditor<CraneInspectionSearchCondition>.Config { get; } = new();
         MessageType IHistoryDataSearchConditionEditor<CraneInspectionSearchCondition>.Type
             => MessageType.CraneInspection;
 

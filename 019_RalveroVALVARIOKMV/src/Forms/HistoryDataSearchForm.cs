@@ -9,6 +9,7 @@ using Ralvero.VALVARIO.KMLib.ShareConfigs;
 using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMV.DataSources;
+using Ralvero.VALVARIO.KMV.CutResults;
 using Ralvero.VALVARIO.KMV.HistoryDataSearches;
 using Ralvero.VALVARIO.KMVL.AppDashboards;
 using Ralvero.VALVARIO.KMVL.DataColumns;

@@ -2,6 +2,8 @@ using System.Collections.Generic;
 using System.Windows.Forms;
 using Ralvero.VALVARIO.KMLib;
 
+using MenuItem = Ralvero.VALVARIO.KMLib.MenuItem;
+
 namespace Ralvero.VALVARIO.KMV.Forms
 {
 	/// <summary>What the viewer's parts ask of the main window.</summary>

@@ -467,6 +467,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
             tab.ConfigNoChange += Ctrl_ConfigNoChange;
             ctrlResult.ConfigNoChange += Ctrl_ConfigNoChange;
+            tab.ConditionsCtrlCreated += (_, c) => c.Ctrl.UpdateControlNotification = ctrl => Ctrl_Change(ctrl, EventArgs.Empty);
 
             this.editor.StartEnterToTab(this);
 
@@ -521,7 +522,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     DisplayGraphItems.Clear();
 
                     var pathResult = Result.PathResults.First();
-                    var trendInfos = pathResult.Value.TrendInfos(Result);
+                    var trendInfos = pathResult.TrendInfos(Result);
                     Dictionary<CutResultTrendType, CutResultGraphDisplayItem> refDics = new Dictionary<CutResultTrendType, CutResultGraphDisplayItem>();
 
                     foreach (var trendInfo in trendInfos)

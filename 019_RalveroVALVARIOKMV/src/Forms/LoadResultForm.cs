@@ -425,6 +425,15 @@ namespace Ralvero.VALVARIO.KMV.Forms
             return Program.ResStr.Get("LoadResultForm", no);
         }
 
+        // The grouping and the auto update are kept per graph type (LoadResultFormSeq.OnClosed keeps them).
+        private void LoadAppValues()
+        {
+            var key = this.AppValuesSubKeyFunc();
+            Result.Config.AggregateType = Seq.AppValues.Get(nameof(LoadResultForm), key + ".AggregateType", Result.Config.AggregateType);
+            Result.Config.IsAutoUpdate = Seq.AppValues.Get(nameof(LoadResultForm), key + ".IsAutoUpdate", Result.Config.IsAutoUpdate);
+            this.configEditor.Draw();
+        }
+
         private void ResultFileOut()
         {
             // 出力ファイル名取得

@@ -32,7 +32,7 @@ using Ralvero.VALVARIO.KMVL.AppDashboards;
 using Ralvero.VALVARIO.KMV.Viewer.PartRelated;
 using Ralvero.VALVARIO.KMLib.AppDashBoards;
 using Ralvero.Common.Data;
-using GalleVio.SoftwareUpdates;
+using Action = System.Action;
 
 namespace Ralvero.VALVARIO.KMV.Forms
 {

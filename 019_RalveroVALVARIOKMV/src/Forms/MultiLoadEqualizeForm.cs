@@ -19,7 +19,6 @@ using GalleVio;
 using GalleVio.AzureDb;
 using GalleVio.AzureDb.SearchConditions;
 using static GalleVio.MachineMajorTypeMixIn;
-using static GalleVio.PipeProcessInfoMixIn;
 using Steema.TeeChart.Drawing;
 using System;
 using System.Collections.Generic;
@@ -38,7 +37,6 @@ using static Ralvero.Common.Data.BoolMixIn;
 using static Ralvero.VALVARIO.KMLib.Controls.ItemsGetAndSelectCtrlMixIn;
 using static Ralvero.VALVARIO.KMLib.MachineInfoMixIn;
 using static Ralvero.VALVARIO.KMLib.Mc.McPgCheckSeq;
-using static GalleVio.SqlServerModel.ProcessMixIn;
 
 using Ralvero.VALVARIO.KMV.Controls;
 

@@ -1181,6 +1181,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
             graph.Legend.Bevel.StringColorTwo = "FF808080";
             graph.Legend.Font.Name = "||ＭＳ Ｐゴシック||";
             graph.Legend.LegendStyle = LegendStyles.Series;
+            graph.Legend.Symbol.OnSymbolDraw += new SymbolDrawEventHandler(this.Symbol_OnSymbolDraw);
             graph.Legend.Title.Bevel.ColorOne = Color.FromArgb(255, 255, 255);
             graph.Legend.Title.Bevel.ColorTwo = Color.FromArgb(128, 128, 128);
             graph.Legend.Title.Bevel.StringColorOne = "FFFFFFFF";

@@ -6,6 +6,7 @@ using System.Linq;
 using System.Windows.Forms;
 using GalleVio;
 using GalleVio.AzureDb;
+using GalleVio.AzureDb.SearchConditions;
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib;
@@ -60,9 +61,19 @@ namespace Ralvero.VALVARIO.KMV
 
 		public void Select(int toolNo, int blockNo) => view.Select(toolNo, blockNo);
 
+		/// <summary>The shortcut the window was opened from (null: none).</summary>
+		public KMLib.ShareConfigs.CutResultFormShareConfig ShareConfig { get; private set; }
+
+		/// <summary>Takes the shortcut the window shows: its run's path and tool.</summary>
+		public void SetShareConfig(KMLib.ShareConfigs.CutResultFormShareConfig config)
+		{
+			ShareConfig = config;
+			if (config.ToolNo >= 0) view.Select(config.ToolNo, -1);
+		}
+
 		private void Search()
 		{
-			using (var frm = new CutResultSearchForm { AllMcs = Program.DbManager.GetMcList() })
+			using (var frm = new Forms.CutResultSearchForm { AllMcs = Program.DbManager.GetMcList() })
 			{
 				if (frm.ShowDialog(this) != DialogResult.OK || frm.SelectedProcess == null) return;
 				var end = frm.SelectedProcess;
@@ -163,7 +174,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 	{
 		private readonly PropertyGrid grid = new PropertyGrid { Dock = DockStyle.Fill, ToolbarVisible = false };
 
-		public CraneInspectionResultForm(GalleVio.CraneInspections.CraneInspection insp)
+		public CraneInspectionResultForm(GalleVio.AzureDb.CraneInspection insp)
 		{
 			Insp = insp;
 			Text = Program.ResStr.Get(nameof(CraneInspectionResultForm), 1);
@@ -173,7 +184,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			Load += (_, _) => grid.SelectedObject = Insp;
 		}
 
-		public GalleVio.CraneInspections.CraneInspection Insp { get; }
+		public GalleVio.AzureDb.CraneInspection Insp { get; }
 	}
 
 	/// <summary>Picks a run (process end) of a machine in a period.</summary>

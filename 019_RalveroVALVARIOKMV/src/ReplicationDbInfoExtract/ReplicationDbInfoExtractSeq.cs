@@ -8,6 +8,7 @@ using Ralvero.Common;
 using Ralvero.Common.Data;
 using Ralvero.Common.Data.EPPlus;
 using Ralvero.Common.UI;
+using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.CycleTimeAnalysis;
 using Ralvero.VALVARIO.KMV.DataSources;
 using GalleVio.AzureDb;
@@ -56,7 +57,7 @@ internal static class ReplicationDbInfoExtractSeq
 
         new("GalleVio.AzureDb", "CycleTimeAnalysisHistoryData", "||10.サイクルタイム解析履歴||".RemoveBracket("||"), typeof(CycleTimeAnalysisColumns)),
         new("GalleVio.AzureDb", "ProcessStop", "||11.工程間停止履歴||".RemoveBracket("||"), typeof(ProcessStopColumns)),
-        new("GalleVio.AzureDb", "ProcessRecord", "||12.工程毎記録履歴||".RemoveBracket("||"), typeof(Ralvero.VALVARIO.KMV.Columns.ProcessRecordColumns)),
+        new("GalleVio.AzureDb", "ProcessRecord", "||12.工程毎記録履歴||".RemoveBracket("||"), typeof(Ralvero.VALVARIO.KMV.DataSources.ProcessRecordColumns)),
 
         new("GalleVio.AzureDb", "McIndicatorData", "||13.設備管理指標履歴||".RemoveBracket("||"), typeof(McIndicatorDataColumns)),
     };

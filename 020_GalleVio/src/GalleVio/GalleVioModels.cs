@@ -24,21 +24,9 @@ namespace GalleVio
 
     /// <summary>日毎のビューアーのログイン集計</summary>
     [DataContract]
-    public class ViewerLoginSummaryDaily
+    public class ViewerLoginSummaryDaily : ViewerLoginSummary
     {
         [DataMember] public DateTime LoginDate { get; set; }
-        [DataMember] public string CompanyName { get; set; } = "";
-        [DataMember] public string Place { get; set; } = "";
-        [DataMember] public string Department { get; set; } = "";
-        [DataMember] public string Group { get; set; } = "";
-        [DataMember] public string Division { get; set; } = "";
-        [DataMember] public int LoginCount { get; set; }
-        [DataMember] public double LoginMinutes { get; set; }
-
-        /// <summary>所属が空か</summary>
-        public bool InfoIsEmpty()
-            => string.IsNullOrEmpty(CompanyName) && string.IsNullOrEmpty(Place) && string.IsNullOrEmpty(Department)
-            && string.IsNullOrEmpty(Group) && string.IsNullOrEmpty(Division);
     }
 
     /// <summary>加工(品番・工程・プログラム)</summary>
@@ -62,6 +50,17 @@ namespace GalleVio
 
         /// <summary>"品番 工程名 プログラム"</summary>
         public string ToStr() => string.Join(" ", new[] { PartsNum, ProcessName, PrgName });
+
+        /// <summary>指定なしの加工か</summary>
+        public bool IsDefault => string.IsNullOrEmpty(ProcessKey) && string.IsNullOrEmpty(PartsNum) && string.IsNullOrEmpty(ProcessName) && string.IsNullOrEmpty(PrgName);
+
+        public void CopyFrom(PipeProcessInfo src)
+        {
+            ProcessKey = src.ProcessKey;
+            PartsNum = src.PartsNum;
+            ProcessName = src.ProcessName;
+            PrgName = src.PrgName;
+        }
 
         [DataMember] public string ProcessKey { get; set; } = "";
         [DataMember] public string PartsNum { get; set; } = "";
@@ -96,5 +95,9 @@ namespace GalleVio
     public class BbsPost
     {
         [DataMember] public string Url { get; set; } = "";
+        /// <summary>題名</summary>
+        [DataMember] public string Title { get; set; } = "";
+        /// <summary>投稿日時</summary>
+        [DataMember] public DateTimeOffset Date { get; set; }
     }
 }

@@ -16,6 +16,9 @@ namespace GalleVio
         [DataMember]
         public string Name { get; set; } = "";
 
+        /// <summary>The user who last edited the machine record.</summary>
+        [DataMember] public string EditUser { get; set; } = "";
+
         /// <summary>設備の大分類</summary>
         [DataMember]
         public MachineMajorType MajorType { get; set; }
@@ -47,6 +50,34 @@ namespace GalleVio
         /// <summary>設備の廃棄日</summary>
         [DataMember]
         public DateTimeOffset? MachineDisposalDate { get; set; }
+
+        /// <summary>加工の種類 (MC / LATHE / LASER / WELDER)</summary>
+        [DataMember]
+        public string FocusType { get; set; } = "";
+
+        /// <summary>NC装置の種類 (e.g. "FANUC 30i")</summary>
+        [DataMember]
+        public string CncType { get; set; } = "";
+
+        /// <summary>主軸数</summary>
+        [DataMember]
+        public int MainAxisCount { get; set; } = 1;
+
+        /// <summary>副軸 X/Y/Z/A/B/C があるか</summary>
+        [DataMember] public bool AxisXEnabled { get; set; } = true;
+        [DataMember] public bool AxisYEnabled { get; set; } = true;
+        [DataMember] public bool AxisZEnabled { get; set; } = true;
+        [DataMember] public bool AxisAEnabled { get; set; }
+        [DataMember] public bool AxisBEnabled { get; set; }
+        [DataMember] public bool AxisCEnabled { get; set; }
+
+        /// <summary>異常負荷検知オプションがあるか</summary>
+        [DataMember]
+        public bool AbnormalLoadDetOption { get; set; }
+
+        /// <summary>ロガーにAI(異常検知)のドライバが入っているか</summary>
+        [DataMember]
+        public bool AiDriverInstalled { get; set; }
 
         /// <summary>"国,会社,工場,建屋,ライン,設備名"</summary>
         public string ToDisplayStringWithCountry(string separator)

@@ -74,11 +74,26 @@ namespace GalleVio
         /// <summary>加工結果の重ね合わせができるか</summary>
         public static bool CutResultOverlaySupport(this MachineMajorType type) => type.IsMc();
 
+        /// <summary>プログラムの呼び名 (welders run jobs, machines programs)</summary>
+        public static string ProgramWord(this MachineMajorType type) => type.IsWelderGroup() ? "Job" : "Program";
+
+        /// <summary>ブロックの呼び名 (welders count steps, machines blocks)</summary>
+        public static string BlockWord(this MachineMajorType type) => type.IsWelderGroup() ? "Step" : "Block";
+
+        /// <summary>工具(寿命)を持つ設備か</summary>
+        public static bool ToolSupport(this MachineMajorType type) => type.IsMcGroup();
+
         /// <summary>ロガーで記録するか</summary>
         public static bool LoggingSupport(this MachineMajorType type) => type.IsNoLogger() == false;
 
         /// <summary>加工補足ファイルがあるか</summary>
         public static bool ProcessSupplementSupport(this MachineMajorType type) => type.IsMcGroup() || type.IsWelderGroup();
+
+        /// <summary>加工過程(切削結果)の記録があるか</summary>
+        public static bool ResultSupport(this MachineMajorType type) => type.IsMcGroup() || type.IsWelderGroup();
+
+        /// <summary>加工過程データの保存周期(ミリ秒)</summary>
+        public static double DataSaveSpan(MachineMajorType type) => type.IsMcGroup() ? 100 : 10;
 
         /// <summary>既定で表示するトレンド</summary>
         public static CutResultTrendType DefaultCutResultTrendType(this MachineMajorType type)

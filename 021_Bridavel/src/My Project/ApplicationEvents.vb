@@ -11,10 +11,6 @@ Namespace My
             InitializeGlobals()
         End Sub
 
-        Private Sub MyApplication_UnhandledException(sender As Object, e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
-            If g_ExpLog IsNot Nothing Then g_ExpLog.WriteExpLog(e.Exception)
-        End Sub
-
         ''' <summary>
         ''' Sets up every global the forms read. The registry sections are those that
         ''' defbridavel.ini's tags name (COMMON, ROBOT, WORK).

@@ -1334,7 +1334,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Background.
+        '''  Looks up a localized string similar to Before touch.
         '''</summary>
         Friend ReadOnly Property str2001() As String
             Get
@@ -1343,7 +1343,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Wire while searching.
+        '''  Looks up a localized string similar to Axes.
         '''</summary>
         Friend ReadOnly Property str2003() As String
             Get
@@ -1352,7 +1352,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Wire while welding.
+        '''  Looks up a localized string similar to Grid.
         '''</summary>
         Friend ReadOnly Property str2004() As String
             Get
@@ -1361,7 +1361,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Wire.
+        '''  Looks up a localized string similar to Color.
         '''</summary>
         Friend ReadOnly Property str2007() As String
             Get
@@ -1370,7 +1370,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Torch projection.
+        '''  Looks up a localized string similar to Mark.
         '''</summary>
         Friend ReadOnly Property str2008() As String
             Get
@@ -1379,7 +1379,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Collision.
+        '''  Looks up a localized string similar to Current mark.
         '''</summary>
         Friend ReadOnly Property str2009() As String
             Get
@@ -1388,7 +1388,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Box/cylinder.
+        '''  Looks up a localized string similar to After touch.
         '''</summary>
         Friend ReadOnly Property str2012() As String
             Get
@@ -1397,7 +1397,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Grid.
+        '''  Looks up a localized string similar to Joint mark.
         '''</summary>
         Friend ReadOnly Property str2017() As String
             Get
@@ -1406,7 +1406,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Axes.
+        '''  Looks up a localized string similar to Current joint mark.
         '''</summary>
         Friend ReadOnly Property str2018() As String
             Get
@@ -1757,7 +1757,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Check.
+        '''  Looks up a localized string similar to R axis.
         '''</summary>
         Friend ReadOnly Property str2181() As String
             Get
@@ -1766,7 +1766,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Min.
+        '''  Looks up a localized string similar to S axis.
         '''</summary>
         Friend ReadOnly Property str2182() As String
             Get
@@ -1775,7 +1775,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Max.
+        '''  Looks up a localized string similar to T axis.
         '''</summary>
         Friend ReadOnly Property str2183() As String
             Get
@@ -1883,7 +1883,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Display.
+        '''  Looks up a localized string similar to Soft Limits.
         '''</summary>
         Friend ReadOnly Property str2952() As String
             Get
@@ -1892,7 +1892,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Soft Limits.
+        '''  Looks up a localized string similar to Others.
         '''</summary>
         Friend ReadOnly Property str2954() As String
             Get
@@ -2288,7 +2288,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Load the default settings?.
+        '''  Looks up a localized string similar to Save the changed settings?.
         '''</summary>
         Friend ReadOnly Property str8110() As String
             Get
@@ -2297,7 +2297,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Discard the changed settings?.
+        '''  Looks up a localized string similar to Save the settings?.
         '''</summary>
         Friend ReadOnly Property str8111() As String
             Get

@@ -20,6 +20,7 @@ using Ralvero.Common.UI;
 using Ralvero.Common.Data;
 using Steema.TeeChart.Styles;
 using Steema.TeeChart.Tools;
+using Program = Ralvero.VALVARIO.ViewerPluginBase.Program;
 
 namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
 {
@@ -302,7 +303,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
             if (model == null)
                 return "";
             return modelGraph.JoinPosInfo(new List<string> { ResStr(28), ResStr(29), ResStr(30) },
-                              new List<string> { model.PrgNo, model.BlockNo,
+                              new List<string> { model.PrgNo, model.BlockNo.ToString(),
                                   ResStr(31).FormatStr(model.Duration) });
         }
 

@@ -266,7 +266,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
 
             var pauseList = Program.Viewer.Service.SearchDwhProcessPause(serviceArgs, int.MaxValue, 0).ResultList;
 
-            _processPauseList = pauseList;
+            _processPauseList = pauseList.Cast<IProcessPause>().ToList();
         }
 
         private void UpdateVM()

@@ -6,7 +6,7 @@ using Ralvero.VALVARIO.OperationForecastPlugin.Schedules;
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
-using ViewerPlugin;
+using static Ralvero.VALVARIO.OperationForecastPlugin.ViewerPlugin;
 
 namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 {

@@ -37,7 +37,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 			InitializeComponent();
 			
 			// In design mode _seq is left null.
-			if (ViewerPlugin.Program.IsDesignMode) return;
+			if (Program.IsDesignMode) return;
 
 			KMLib.Controls.Gui.Init(this);
 			this.SetDoubleBuffered(true, true);
@@ -170,7 +170,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 				// part of a set.
 				ClearCtrls();
 				ex.SetErr();
-				ViewerPlugin.Program.ShowErrMsgBox(ResStr(10)); // 描画ブロック生成処理に失敗しました。
+				Program.ShowErrMsgBox(ResStr(10)); // 描画ブロック生成処理に失敗しました。
 			}
 		}
 
@@ -376,7 +376,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 		/// <param name="e"></param>
 		private void editDashboardCtrl_EditDashboard(object sender, EventArgs e)
 		{
-			ViewerPlugin.Program.Viewer.AddDashboardApp(DashboardAppType.Mc360Detail);
+			Program.Viewer.AddDashboardApp(DashboardAppType.Mc360Detail);
 		}
 	}
 }

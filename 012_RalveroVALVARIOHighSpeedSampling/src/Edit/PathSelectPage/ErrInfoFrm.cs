@@ -1,6 +1,6 @@
 using Ralvero.Common.Data;
 using Ralvero.Common.UI;
-using ViewerPlugin;
+using static Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin;
 using Ralvero.VALVARIO.KMLib.Forms;
 
 namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using OfficeOpenXml;
 using OfficeOpenXml.Style;
 
-namespace Ralvero.Common.Data.EPPlus
+namespace Ralvero.Common.Data
 {
     /// <summary>
     /// 表をシートに写す: the visible columns' headers, then each row's shown values, from

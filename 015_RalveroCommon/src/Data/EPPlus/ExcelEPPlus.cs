@@ -54,8 +54,52 @@ namespace Ralvero.Common.Data.EPPlus
 
 namespace Ralvero.Common.Data.EPPlus
 {
-    public static class ExcelWorksheetMixIn
+    using System.Linq;
+
+    public static class EPPlusMixIn
     {
+        /// <summary>Fills the cells solid with the colour.</summary>
+        public static void SetBackColor(this OfficeOpenXml.Style.ExcelStyle style, System.Drawing.Color color)
+        {
+            style.Fill.PatternType = OfficeOpenXml.Style.ExcelFillStyle.Solid;
+            style.Fill.BackgroundColor.SetColor(color);
+        }
+
+        /// <summary>Adds a sheet; an empty name gives "Sheet" and the next number.</summary>
+        public static ExcelWorksheet Add(this ExcelWorksheets sheets, string name)
+        {
+            if (name.IsNullOrEmpty())
+            {
+                int i = sheets.Count + 1;
+                while (sheets.Any(x => x.Name == "Sheet" + i)) { i++; }
+                name = "Sheet" + i;
+            }
+            return sheets.Add(name);
+        }
+
+        /// <summary>Writes a formula into the cell (row and col from 1).</summary>
+        public static void WriteFormula(this ExcelWorksheet sheet, int row, int col, object formula)
+        {
+            var f = formula?.ToString() ?? "";
+            sheet.Cells[row, col].Formula = f.StartsWith("=") ? f.Substring(1) : f;
+        }
+
+        /// <summary>Writes the block of values with its top-left at (row, col).</summary>
+        public static void WriteRange(this ExcelWorksheet sheet, int row, int col, object[,] values)
+        {
+            for (int r = 0; r < values.GetLength(0); r++)
+            {
+                for (int c = 0; c < values.GetLength(1); c++) { sheet.Cells[row + r, col + c].Value = values[r, c]; }
+            }
+        }
+
+        /// <summary>Makes the sheet the one shown when the book opens.</summary>
+        public static void Activate(this ExcelWorksheet sheet)
+        {
+            sheet.Workbook.View.ActiveTab = sheet.Index - 1;
+            sheet.Select();
+        }
+
         /// <summary>Writes a value into the cell (row and col from 1); a header cell is bold.</summary>
         public static void WriteCell(this ExcelWorksheet sheet, int row, int col, object value, bool isHeader = false)
         {

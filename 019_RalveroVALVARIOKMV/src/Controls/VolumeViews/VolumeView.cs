@@ -10,6 +10,7 @@ using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV.Properties;
 using GalleVio.LoadViews;
+using GalleVio.AzureDb;
 using Steema.TeeChart.Styles;
 using Steema.TeeChart;
 using System.Runtime;

@@ -13,6 +13,7 @@ namespace Ralvero.VALVARIO.KMV.DataShareFuncs.ShareConfigs
 	{
 		CutResult,
 		LoadEqualize,
+		CutResultOverlay,
 	}
 
 	/// <summary>A run that a shortcut refers to.</summary>

@@ -8,6 +8,7 @@ using System.Windows.Media;
 using System.Windows.Media.Imaging;
 using GalleVio;
 using Ralvero.Common;
+using Action = System.Action;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Forms;
@@ -31,7 +32,7 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 		private readonly Dictionary<MenuCategory, TextBlock> subTitles = new Dictionary<MenuCategory, TextBlock>();
 		private List<MenuItem> items = new List<MenuItem>();
 		private System.Drawing.Size buttonSize = new System.Drawing.Size(300, 70);
-		private Func<bool> canRun = () => true;
+		private System.Func<bool> canRun = () => true;
 
 		public MenuPanel(MenuForm owner)
 		{
@@ -65,10 +66,10 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 		public string SupportPhone { get; set; } = "";
 		public FavoriteAppConfig FavoriteAppConfig { get; set; } = new FavoriteAppConfig();
 		public List<string> UsageHistory { get; set; } = new List<string>();
-		public Func<bool> GetAiChatActiveFunc { get; set; } = () => false;
+		public System.Func<bool> GetAiChatActiveFunc { get; set; } = () => false;
 
 		/// <summary>Builds the menu from the apps.</summary>
-		public void Init(List<MenuItem> menuItems, System.Drawing.Size size, bool showCategory, Func<bool> canRunFunc, bool showHistory)
+		public void Init(List<MenuItem> menuItems, System.Drawing.Size size, bool showCategory, System.Func<bool> canRunFunc, bool showHistory)
 		{
 			items = menuItems.ToList();
 			buttonSize = size;

@@ -6,7 +6,7 @@ namespace GalleVio.AzureDb
 {
     /// <summary>加工終了</summary>
     [DataContract]
-    public class ProcessEnd
+    public class ProcessEnd : Plugin.IProcessEnd
     {
         [DataMember] public string McId { get; set; } = "";
         [DataMember] public DateTime StartDate { get; set; }
@@ -17,7 +17,7 @@ namespace GalleVio.AzureDb
         [DataMember] public string MainPrgNo { get; set; } = "";
         [DataMember] public double? CycleTime { get; set; }
         [DataMember] public double CutTime { get; set; }
-        [DataMember] public int CommentCount { get; set; }
+        [DataMember] public string CommentCount { get; set; } = "";
         [DataMember] public int SystemNo { get; set; }
         [DataMember] public string EquipmentName { get; set; } = "";
         [DataMember] public string LineName { get; set; } = "";
@@ -34,6 +34,17 @@ namespace GalleVio.AzureDb
     {
         [DataMember] public string McId { get; set; } = "";
         [DataMember] public DateTime StartDate { get; set; }
+    }
+
+    /// <summary>アラーム (one alarm of a machine, from its start to its end)</summary>
+    [DataContract]
+    public class Alarm : Plugin.IAlarm
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public string AlarmNo { get; set; } = "";
+        [DataMember] public string AlarmContent { get; set; } = "";
+        [DataMember] public DateTime AlarmStartDate { get; set; }
+        [DataMember] public DateTime AlarmEndDate { get; set; }
     }
 
     /// <summary>PCの異常終了</summary>
@@ -88,8 +99,27 @@ namespace GalleVio.AzureDb
         [DataMember] public string SpecPdfFileId { get; set; } = "";
         [DataMember] public string SpecPdfFileName { get; set; } = "";
         [DataMember] public DateTime LastEditedDate { get; set; }
-        [DataMember] public bool IsFullStock { get; set; }
-        [DataMember] public bool IsEmptyStock { get; set; }
+        /// <summary>品名</summary>
+        [DataMember] public string PartsName { get; set; } = "";
+        /// <summary>型式</summary>
+        [DataMember] public string ModelNo { get; set; } = "";
+        /// <summary>メーカー</summary>
+        [DataMember] public string Maker { get; set; } = "";
+        /// <summary>保管場所</summary>
+        [DataMember] public string StorageLocation { get; set; } = "";
+        /// <summary>単価</summary>
+        [DataMember] public double UnitPrice { get; set; }
+        /// <summary>在庫数</summary>
+        [DataMember] public int Stock { get; set; }
+        /// <summary>最大在庫数 (0: no maximum)</summary>
+        [DataMember] public int MaxStock { get; set; }
+        /// <summary>備考</summary>
+        [DataMember] public string Remarks { get; set; } = "";
+
+        /// <summary>在庫が最大か (nothing more can be stored)</summary>
+        public bool IsFullStock => MaxStock > 0 && Stock >= MaxStock;
+        /// <summary>在庫が無いか (nothing can be retrieved)</summary>
+        public bool IsEmptyStock => Stock <= 0;
 
         /// <summary>userId が登録した消耗品か</summary>
         public bool IsSameUser(string userId) => string.Equals(UserId, userId, StringComparison.OrdinalIgnoreCase);
@@ -100,5 +130,44 @@ namespace GalleVio.AzureDb
     public class AggregateProcessStop
     {
         [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime AggregateDate { get; set; }
+        /// <summary>停止の前が加工か</summary>
+        [DataMember] public bool PrevIsProcess { get; set; }
+        /// <summary>停止の後が加工か</summary>
+        [DataMember] public bool NextIsProcess { get; set; }
+        /// <summary>停止時間の中央値[分]</summary>
+        [DataMember] public double StopTimeMedian { get; set; }
+    }
+
+    /// <summary>集計</summary>
+    [DataContract]
+    public class Aggregate : Plugin.IAggregate
+    {
+    }
+
+    /// <summary>加工中断</summary>
+    [DataContract]
+    public class ProcessPause : Plugin.IProcessPause
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime StartDate { get; set; }
+        [DataMember] public DateTime EndDate { get; set; }
+        /// <summary>中断要因 ("|" separated)</summary>
+        [DataMember] public string PauseFactor { get; set; } = "";
+        /// <summary>中断時間[分]</summary>
+        [DataMember] public double PauseTime { get; set; }
+        [DataMember] public string WorkPartsNo { get; set; } = "";
+        [DataMember] public string ProcessName { get; set; } = "";
+        [DataMember] public string MainPrgNo { get; set; } = "";
+        [DataMember] public string NowPrgNo { get; set; } = "";
+        [DataMember] public int? PrgRow { get; set; }
+        /// <summary>作業者連携の作業時間[分]</summary>
+        [DataMember] public double WorkerLinkWorkingTime { get; set; }
+    }
+
+    /// <summary>計測開始・終了</summary>
+    [DataContract]
+    public class MeasStartEnd : Plugin.IMeasStartEnd
+    {
     }
 }

@@ -3,15 +3,10 @@ using System.Runtime.Serialization;
 namespace GalleVio.AzureDb
 {
     // Data contracts of the central server that this tree only passes through (no member is read or set here).
-    [DataContract] public class AggDailyOperationRate { }
     [DataContract] public class AggProcessData { }
-    [DataContract] public class Aggregate { }
     [DataContract] public class AiAlarm { }
-    [DataContract] public class Alarm { }
     [DataContract] public class AppRestart { }
     [DataContract] public class ConsumableChange { }
-    [DataContract] public class ConsumableChangeSearchCondition { }
-    [DataContract] public class CraneInspection { }
     [DataContract] public class CuttingChipsChange { }
     [DataContract] public class CuttingCondition2 { }
     [DataContract] public class CycleTimeAnalysisHistoryData { }
@@ -24,12 +19,9 @@ namespace GalleVio.AzureDb
     [DataContract] public class McAccidentDocumentInfo { }
     [DataContract] public class McIndicatorData { }
     [DataContract] public class McInspection { }
-    [DataContract] public class MeasStartEnd { }
-    [DataContract] public class OperationRateValueType { }
     [DataContract] public class Photo { }
     [DataContract] public class PotentialAggregate { }
     [DataContract] public class ProcessInfoKey { }
-    [DataContract] public class ProcessPause { }
     [DataContract] public class ProcessRecord { }
     [DataContract] public class ProcessStop { }
     [DataContract] public class ProcessTimeInfo { }

@@ -12,6 +12,12 @@ namespace GalleVio.EnOceans
         /// <summary>開閉</summary>
         Contact,
     }
+}
+
+// The names are asked for where GalleVio.Enums is imported (the mail notification settings).
+namespace GalleVio.Enums
+{
+    using GalleVio.EnOceans;
 
     public static class EnOceanSensorTypeMixIn
     {

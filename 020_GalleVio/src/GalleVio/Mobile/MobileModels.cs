@@ -13,5 +13,7 @@ namespace GalleVio.Mobile
         [DataMember] public string PartsNum { get; set; } = "";
         [DataMember] public string ProcessName { get; set; } = "";
         [DataMember] public string MainProgramNo { get; set; } = "";
+        /// <summary>稼働状態 (the value of Ralvero.VALVARIO.KMLib.OperationType)</summary>
+        [DataMember] public int State { get; set; }
     }
 }

@@ -6,6 +6,5 @@ namespace GalleVio.Mobile
     [DataContract] public class AlarmInfo { }
     [DataContract] public class BudgetInformation { }
     [DataContract] public class NotificationSetting { }
-    [DataContract] public class PinState { }
     [DataContract] public class PriorNoticeSettingInfo { }
 }

@@ -130,6 +130,38 @@ namespace GalleVio.ServiceArgses
         [DataMember] public string ResetLogId { get; set; } = "";
     }
 
+    /// <summary>消耗品リセット画像</summary>
+    [DataContract]
+    public class GetConsumableResetImageResult
+    {
+        /// <summary>画像があるか</summary>
+        [DataMember] public bool Exist { get; set; }
+        [DataMember] public byte[] Bytes { get; set; }
+    }
+
+    /// <summary>機械ごとの加工終了回数の取得(期間はBeginDate以上EndDate未満)</summary>
+    [DataContract]
+    public class GetProcessEndCountArgs
+    {
+        [DataMember] public List<string> McIds { get; set; } = new List<string>();
+        [DataMember] public DateTime BeginDate { get; set; }
+        [DataMember] public DateTime EndDate { get; set; }
+    }
+
+    /// <summary>機械ごとの加工終了回数</summary>
+    [DataContract]
+    public class GetProcessEndCountResult
+    {
+        [DataMember] public List<GetProcessEndCountResultItem> Items { get; set; } = new List<GetProcessEndCountResultItem>();
+    }
+
+    [DataContract]
+    public class GetProcessEndCountResultItem
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public int Count { get; set; }
+    }
+
     /// <summary>画像判定ファイルの取得</summary>
     [DataContract]
     public class GetImageJudgeFilesArgs
@@ -154,14 +186,14 @@ namespace GalleVio.ServiceArgses
     }
 
     /// <summary>消耗品の入出庫の失敗理由</summary>
-    public enum StoreOrRetrieveExpendablePartsErr { None = 0, PartsNotFound, OverStock, ShortStock }
+    public enum StoreOrRetrieveExpendablePartsErr { None = 0, Exception, AccessingFailed, OutOfRange }
 
     /// <summary>消耗品情報の更新の失敗理由</summary>
-    public enum UpdateExpendablePartsInfoErr { None = 0, PartsNotFound, Differences }
+    public enum UpdateExpendablePartsInfoErr { None = 0, Exception, AccessingFailed }
 
     /// <summary>消耗品情報の編集日時確認の結果</summary>
-    public enum CheckExpendablePartsInfoEditedDateErr { None = 0, PartsNotFound, Differences }
+    public enum CheckExpendablePartsInfoEditedDateErr { None = 0, Exception, AccessingFailed, Differences }
 
     /// <summary>消耗品情報の削除の失敗理由</summary>
-    public enum DeleteExpendablePartsInfoErr { None = 0, PartsNotFound }
+    public enum DeleteExpendablePartsInfoErr { None = 0, Exception, AccessingFailed, PartsNotFound }
 }

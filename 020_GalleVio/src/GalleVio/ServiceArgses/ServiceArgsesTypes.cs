@@ -11,7 +11,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class AddMcDocumentArgs { }
     [DataContract] public class AddMcInspectionReportArgs { }
     [DataContract] public class AddMcMaintenanceDocumentArgs { }
-    [DataContract] public class AddToolConsultingFileArgs { }
     [DataContract] public class AggProcessStopArgs { }
     [DataContract] public class AiChatHistorySearchCondition { }
     [DataContract] public class AiChatTalkArgs { }
@@ -29,7 +28,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class DeleteSensingToolSettingArgs { }
     [DataContract] public class DeleteToolConfigChangeInfoArgs { }
     [DataContract] public class DeleteToolWearConfigArgs { }
-    [DataContract] public class DeleteTransferLinkInfoArgs { }
     [DataContract] public class DetailDataAcceptArgs { }
     [DataContract] public class EdgeDeviceMngBeginEditArgs { }
     [DataContract] public class GetAiComputeNameArgs { }
@@ -39,7 +37,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class GetChatAttachmentArgs { }
     [DataContract] public class GetChatMessagesResult { }
     [DataContract] public class GetConsumableArgs { }
-    [DataContract] public class GetConsumableResetImageResult { }
     [DataContract] public class GetConsumableResult { }
     [DataContract] public class GetEdgeDeviceFirstImagesArgs { }
     [DataContract] public class GetEdgeDeviceFirstImagesResult { }
@@ -57,8 +54,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class GetMcAccidentDocumentResult { }
     [DataContract] public class GetMcForMaintenanceArgs { }
     [DataContract] public class GetOperationManualInfoArgs { }
-    [DataContract] public class GetProcessEndCountArgs { }
-    [DataContract] public class GetProcessEndCountResult { }
     [DataContract] public class GetProcessToolInfoArgs { }
     [DataContract] public class GetProgramEvaluationFeatureConfigArgs { }
     [DataContract] public class GetProgramEvaluationFeatureConfigsArgs { }
@@ -66,11 +61,7 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class GetSensorImagesResult { }
     [DataContract] public class GetSoftUpdateInfoArgs { }
     [DataContract] public class GetSoftUpdateInfoResult { }
-    [DataContract] public class GetSoftUpdateNeedArgs { }
-    [DataContract] public class GetSoftUpdateNeedResult { }
     [DataContract] public class GetStandardCCUpdateInfoArgs { }
-    [DataContract] public class GetToolConsultingFileArgs { }
-    [DataContract] public class GetToolConsultingMakersResult { }
     [DataContract] public class GetWelderAbnormalPreDetConfigsArgs { }
     [DataContract] public class InferImageAiAlarmResult { }
     [DataContract] public class LoginErrorSearchCondition { }
@@ -90,7 +81,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class ReadMcAdditionalFilesArgs { }
     [DataContract] public class ReadServoViewerFilesArgs { }
     [DataContract] public class RemoteDesktopHistorySearchCondition { }
-    [DataContract] public class RemoveToolConsultingFileArgs { }
     [DataContract] public class ReplicationDbConnectionTestArgs { }
     [DataContract] public class ReplicationDbMngFuncArgs { }
     [DataContract] public class RequestKomMicsOptionArgs { }
@@ -103,15 +93,12 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class SearchDwhMcPrgChangeResult { }
     [DataContract] public class SearchKaizenAlarmInfoArgs { }
     [DataContract] public class SearchLoggerStandardCCArgs { }
-    [DataContract] public class SearchMachineryScheduleArgs { }
     [DataContract] public class SearchMcAccidentDocumentInfoArgs { }
     [DataContract] public class SearchMcToolWearRateArgs { }
     [DataContract] public class SearchPathWork3dInfoArgs { }
     [DataContract] public class SearchSensingToolSettingArgs { }
     [DataContract] public class SearchShareOperationInfosArgs { }
     [DataContract] public class SearchShareOperationInfosResult { }
-    [DataContract] public class SearchTransferLinkInfoArgs { }
-    [DataContract] public class SearchTransferStateArgs { }
     [DataContract] public class SearchWelderAbnormalDetDataArgs { }
     [DataContract] public class SendDetailDataFromLoggerArgs { }
     [DataContract] public class SendMailArgs { }
@@ -132,7 +119,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class StartChipFragAutoTuneResult { }
     [DataContract] public class ToolShareSearchArgs { }
     [DataContract] public class ToolsUnitedApiTestArgs { }
-    [DataContract] public class UnusualPcOffSearchCondition { }
     [DataContract] public class UpdateAbnormalChipFragArgs { }
     [DataContract] public class UpdateChipDetectionConfigArgs { }
     [DataContract] public class UpdateDeviceInstallAppListArgs { }
@@ -141,7 +127,6 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class UpdateHobExpressionInfosArgs { }
     [DataContract] public class UpdateHobExpressionInfosResult { }
     [DataContract] public class UpdateImageAiAlarmConfigArgs { }
-    [DataContract] public class UpdateMachineryScheduleArgs { }
     [DataContract] public class UpdateMcAccidentArgs { }
     [DataContract] public class UpdateMcAccidentResult { }
     [DataContract] public class UpdateMcCutPathConfigArgs { }
@@ -159,11 +144,7 @@ namespace GalleVio.ServiceArgses
     [DataContract] public class UpdateSpecificCutForceKcInfosResult { }
     [DataContract] public class UpdateTargetCutterTempInfosArgs { }
     [DataContract] public class UpdateTargetCutterTempInfosResult { }
-    [DataContract] public class UpdateToolConsultingInfoArgs { }
-    [DataContract] public class UpdateToolConsultingInfoResult { }
     [DataContract] public class UpdateToolWearConfigArgs { }
-    [DataContract] public class UpdateTransferLinkInfoArgs { }
-    [DataContract] public class UpdateTransferStateArgs { }
     [DataContract] public class UpdateVibrationAnalysisDataArgs { }
     [DataContract] public class VerifyLoggerResult { }
     [DataContract] public class VibrationAnalysisDataSearchCondition { }

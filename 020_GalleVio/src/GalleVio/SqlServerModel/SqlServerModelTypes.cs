@@ -34,7 +34,6 @@ namespace GalleVio.SqlServerModel
     [DataContract] public class Machine3DData { }
     [DataContract] public class MachineMajorTypeSupport { }
     [DataContract] public class MachineMaker { }
-    [DataContract] public class MachinerySchedule { }
     [DataContract] public class MachineryShareRequest { }
     [DataContract] public class MailGroupEditRequest { }
     [DataContract] public class McDocumentInfo { }
@@ -46,7 +45,6 @@ namespace GalleVio.SqlServerModel
     [DataContract] public class Parts3DData { }
     [DataContract] public class PartsNoFormat { }
     [DataContract] public class PartsNumInfoForLogger { }
-    [DataContract] public class PartsNums { }
     [DataContract] public class PathWork3DInfo { }
     [DataContract] public class PcOsInfos { }
     [DataContract] public class ProductionScheduleCsvInfo { }
@@ -63,13 +61,10 @@ namespace GalleVio.SqlServerModel
     [DataContract] public class StandardCCUpdateInfo { }
     [DataContract] public class TargetCutterTempInfo { }
     [DataContract] public class ToolCategory { }
-    [DataContract] public class ToolLifeResetInfo { }
     [DataContract] public class ToolManufacture { }
     [DataContract] public class ToolSubcategory { }
     [DataContract] public class ToolSubstrate { }
     [DataContract] public class ToolWearConfig { }
-    [DataContract] public class TransferLinkInfo { }
-    [DataContract] public class TransferRobotArmStateInfo { }
     [DataContract] public class UsageMailSendInfo { }
     [DataContract] public class UserUsageMaterial { }
     [DataContract] public class VenderCodeInfo { }

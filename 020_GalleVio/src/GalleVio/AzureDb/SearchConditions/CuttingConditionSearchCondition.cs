@@ -7,7 +7,7 @@ namespace GalleVio.AzureDb.SearchConditions
     /// <summary>
     /// 切削条件の検索条件: 期間、機械、工具径で絞り込みます。
     /// </summary>
-    public class CuttingConditionSearchCondition : ConfigBase, IUserOperationInfo, IMcIdSelectableCondition, IDateRangeCondition
+    public class CuttingConditionSearchCondition : ConfigBase, IUserOperationInfo, IMcIdSelectableCondition, IDateRangeCondition, ISortableCondition
     {
         public virtual string OperationFormName => MessageType.LatestCuttingCondition.Name();
 
@@ -15,6 +15,8 @@ namespace GalleVio.AzureDb.SearchConditions
         public DateTime ToDate { get; set; } = DateTime.Today;
         public bool McIdFilterEnabled { get; set; }
         public List<string> SelectedMcIdList { get; set; } = new List<string>();
+        public string SortColumn { get; set; } = "Date";
+        public bool Acending { get; set; }
 
         /// <summary>工具径で絞り込むか</summary>
         public bool ToolDiameterFilterEnabled { get; set; }
@@ -31,6 +33,8 @@ namespace GalleVio.AzureDb.SearchConditions
             ConditionFlow.Add(x => x.ToDate, DateTime.Today, false);
             ConditionFlow.Add(x => x.McIdFilterEnabled, false);
             ConditionFlow.Add(x => x.SelectedMcIdList, new List<string>());
+            ConditionFlow.Add(x => x.SortColumn, "Date");
+            ConditionFlow.Add(x => x.Acending, false);
             ConditionFlow.Add(x => x.ToolDiameterFilterEnabled, false);
             ConditionFlow.Add(x => x.ToolDiameterMin, 0.0);
             ConditionFlow.Add(x => x.ToolDiameterMax, 0.0);

@@ -6,8 +6,8 @@ namespace GalleVio.AzureDb.SearchConditions
     /// <summary>機械IDで絞り込める検索条件</summary>
     public interface IMcIdSelectableCondition
     {
-        bool McIdFilterEnabled { get; }
-        List<string> SelectedMcIdList { get; }
+        bool McIdFilterEnabled { get; set; }
+        List<string> SelectedMcIdList { get; set; }
     }
 
     /// <summary>期間で絞り込む検索条件</summary>
@@ -57,5 +57,39 @@ namespace GalleVio.AzureDb.Plugin
     /// <summary>加工終了(プラグイン用)</summary>
     public interface IProcessEnd
     {
+    }
+
+    /// <summary>集計(プラグイン用)</summary>
+    public interface IAggregate
+    {
+    }
+
+    /// <summary>加工中断(プラグイン用)</summary>
+    public interface IProcessPause
+    {
+        string McId { get; }
+        DateTime StartDate { get; }
+        double PauseTime { get; }
+        double WorkerLinkWorkingTime { get; }
+        string WorkPartsNo { get; }
+        string ProcessName { get; }
+        string MainPrgNo { get; }
+        string NowPrgNo { get; }
+        int? PrgRow { get; }
+    }
+
+    /// <summary>計測開始・終了(プラグイン用)</summary>
+    public interface IMeasStartEnd
+    {
+    }
+
+    /// <summary>アラーム(プラグイン用)</summary>
+    public interface IAlarm
+    {
+        string McId { get; }
+        string AlarmNo { get; }
+        string AlarmContent { get; }
+        DateTime AlarmStartDate { get; }
+        DateTime AlarmEndDate { get; }
     }
 }

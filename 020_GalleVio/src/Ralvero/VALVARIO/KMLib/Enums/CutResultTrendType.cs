@@ -47,6 +47,16 @@ namespace Ralvero.VALVARIO.KMLib.Enums
         PZ,
         /// <summary>コンベア</summary>
         Conveyor,
+        /// <summary>温度1～4 (温湿度計)</summary>
+        Temperature1,
+        Temperature2,
+        Temperature3,
+        Temperature4,
+        /// <summary>湿度1～4 (温湿度計)</summary>
+        Humidity1,
+        Humidity2,
+        Humidity3,
+        Humidity4,
     }
 
     public static class CutResultTrendTypeMixIn
@@ -58,6 +68,14 @@ namespace Ralvero.VALVARIO.KMLib.Enums
         /// <summary>周波数解析(FFT)ができる加速度のトレンドか</summary>
         public static bool IsAccFft(this CutResultTrendType type)
             => type == CutResultTrendType.AccX || type == CutResultTrendType.AccY || type == CutResultTrendType.AccZ;
+
+        /// <summary>温度(温度1～4)のトレンドか</summary>
+        public static bool IsTemperatureN(this CutResultTrendType type)
+            => type >= CutResultTrendType.Temperature1 && type <= CutResultTrendType.Temperature4;
+
+        /// <summary>湿度(湿度1～4)のトレンドか</summary>
+        public static bool IsHumidityN(this CutResultTrendType type)
+            => type >= CutResultTrendType.Humidity1 && type <= CutResultTrendType.Humidity4;
 
         /// <summary>元になるトレンド(加速度AEはAE、それ以外はそのもの)</summary>
         public static CutResultTrendType BaseType(this CutResultTrendType type)

@@ -4,7 +4,7 @@ using Ralvero.Common.Data;
 namespace Ralvero.VALVARIO.KMLib.Mc
 {
     /// <summary>プログラムの実行区間</summary>
-    public class PrgSpan : ConfigBase, IPrgSpanCommon
+    public class PrgSpan : ConfigBase, IPrgSpanCommon, IDateTimeRange
     {
         /// <summary>ログ番号がないこと</summary>
         public const int InvalidLogNo = -1;

@@ -1,4 +1,7 @@
 using System.Collections.Generic;
+using System.Drawing;
+using System.Linq;
+using GalleVio;
 using Ralvero.Common.Data;
 
 namespace Ralvero.VALVARIO.KMLib.ToolConsultings
@@ -33,30 +36,30 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         protected override bool WriteInner(IniBase ini, bool all) => Flow.Write(ini, all);
     }
 
-    /// <summary>加工条件</summary>
+    /// <summary>加工条件 (値または範囲の文字列)</summary>
     public class ToolConsultingProcessConfigInfo : ConfigBase
     {
         /// <summary>送り速度</summary>
-        public double ModalF { get; set; } = 0;
+        public string ModalF { get; set; } = "";
         /// <summary>主軸回転数</summary>
-        public double ModalS { get; set; } = 0;
+        public string ModalS { get; set; } = "";
         /// <summary>周速</summary>
-        public double ModalSMPerMin { get; set; } = 0;
+        public string ModalSMPerMin { get; set; } = "";
         /// <summary>1刃当たり送り</summary>
-        public double CutterFeedRate { get; set; } = 0;
-        /// <summary>加工時間</summary>
-        public double Time { get; set; } = 0;
+        public string CutterFeedRate { get; set; } = "";
+        /// <summary>加工時間(分)</summary>
+        public string Time { get; set; } = "";
 
         private IniFlow<ToolConsultingProcessConfigInfo> Flow
         {
             get
             {
                 var flow = new IniFlow<ToolConsultingProcessConfigInfo>(this);
-                flow.Add(x => x.ModalF, 0);
-                flow.Add(x => x.ModalS, 0);
-                flow.Add(x => x.ModalSMPerMin, 0);
-                flow.Add(x => x.CutterFeedRate, 0);
-                flow.Add(x => x.Time, 0);
+                flow.Add(x => x.ModalF, "");
+                flow.Add(x => x.ModalS, "");
+                flow.Add(x => x.ModalSMPerMin, "");
+                flow.Add(x => x.CutterFeedRate, "");
+                flow.Add(x => x.Time, "");
                 return flow;
             }
         }
@@ -73,6 +76,15 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         public string McId { get; set; } = "";
         /// <summary>設備名</summary>
         public string McName { get; set; } = "";
+        public string Company { get; set; } = "";
+        public string Factory { get; set; } = "";
+        public string LineName { get; set; } = "";
+        /// <summary>主軸のシャンク形式</summary>
+        public string ShankType { get; set; } = "";
+
+        /// <summary>"会社 工場 ライン 設備名" (区切りを指定)</summary>
+        public string McStr(string delimiter = " ")
+            => string.Join(delimiter, new[] { Company, Factory, LineName, McName }.Where(x => string.IsNullOrEmpty(x) == false));
 
         private IniFlow<ToolConsultingMcInfo> Flow
         {
@@ -81,6 +93,10 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
                 var flow = new IniFlow<ToolConsultingMcInfo>(this);
                 flow.Add(x => x.McId, "");
                 flow.Add(x => x.McName, "");
+                flow.Add(x => x.Company, "");
+                flow.Add(x => x.Factory, "");
+                flow.Add(x => x.LineName, "");
+                flow.Add(x => x.ShankType, "");
                 return flow;
             }
         }
@@ -95,8 +111,14 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
     {
         /// <summary>工程名</summary>
         public string ProcessName { get; set; } = "";
+        /// <summary>メインプログラム番号</summary>
+        public string MainPrgNo { get; set; } = "";
+        /// <summary>ワーク番号</summary>
+        public string WorkPartsNo { get; set; } = "";
+        /// <summary>ワーク名</summary>
+        public string WorkPartsName { get; set; } = "";
         /// <summary>被削材</summary>
-        public string WorkMaterial { get; set; } = "";
+        public string Material { get; set; } = "";
 
         private IniFlow<ToolConsultingProcessInfo> Flow
         {
@@ -104,7 +126,10 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
             {
                 var flow = new IniFlow<ToolConsultingProcessInfo>(this);
                 flow.Add(x => x.ProcessName, "");
-                flow.Add(x => x.WorkMaterial, "");
+                flow.Add(x => x.MainPrgNo, "");
+                flow.Add(x => x.WorkPartsNo, "");
+                flow.Add(x => x.WorkPartsName, "");
+                flow.Add(x => x.Material, "");
                 return flow;
             }
         }
@@ -174,6 +199,8 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         public ToolConsultingProposalInfo Proposal { get; set; } = new();
         /// <summary>現場試運</summary>
         public ToolConsultingTrialInfo Trial { get; set; } = new();
+        /// <summary>前の提案と試運 (次の提案を求めた順)</summary>
+        public List<ToolConsultingProposalHistory> Histories { get; set; } = new();
 
         private IniFlow<ToolConsultingItemInfo> Flow
         {
@@ -183,6 +210,7 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
                 flow.AddConfig(Current, "Current");
                 flow.AddConfig(Proposal, "Proposal");
                 flow.AddConfig(Trial, "Trial");
+                flow.AddConfigList(Histories, "Histories");
                 return flow;
             }
         }
@@ -197,21 +225,40 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         }
     }
 
-    /// <summary>工具相談の状態(大きいほど進んでいる)</summary>
+    /// <summary>前の提案と、その試運</summary>
+    public class ToolConsultingProposalHistory : ConfigBase
+    {
+        public ToolConsultingProposalInfo Proposal { get; set; } = new();
+        public ToolConsultingTrialInfo Trial { get; set; } = new();
+
+        private IniFlow<ToolConsultingProposalHistory> Flow
+        {
+            get
+            {
+                var flow = new IniFlow<ToolConsultingProposalHistory>(this);
+                flow.AddConfig(Proposal, "Proposal");
+                flow.AddConfig(Trial, "Trial");
+                return flow;
+            }
+        }
+
+        protected override bool ReadInner(IniBase ini) => Flow.Read(ini);
+
+        protected override bool WriteInner(IniBase ini, bool all) => Flow.Write(ini, all);
+    }
+
+    /// <summary>
+    /// 工具相談の状態(大きいほど進んでいる)。画面の名前 (Init, Idle, Requested, Proposal, Started, Yet) は
+    /// 同じ段階の別名。
+    /// </summary>
     public enum ToolConsultingState
     {
-        Init = 0,
-        Idle,
-        Yet,
         /// <summary>設定中</summary>
-        Setting,
+        Setting = 0,
         /// <summary>共有待ち</summary>
         ShareWait,
-        Requested,
-        Started,
         /// <summary>工具持ち寄り相談</summary>
         Consulting,
-        Proposal,
         /// <summary>工具提案準備</summary>
         Proposed,
         /// <summary>現場試運待機</summary>
@@ -220,6 +267,13 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         Tried,
         /// <summary>完了</summary>
         Completed,
+
+        Init = Setting,
+        Idle = ShareWait,
+        Requested = Consulting,
+        Proposal = Proposed,
+        Started = Trial,
+        Yet = Tried,
     }
 
     /// <summary>現場試運の状態</summary>
@@ -243,5 +297,24 @@ namespace Ralvero.VALVARIO.KMLib.ToolConsultings
         /// <summary>試運が済んだか</summary>
         public static bool IsTried(this ToolConsultingTrialState state)
             => state == ToolConsultingTrialState.Commit || state == ToolConsultingTrialState.Closed;
+
+        /// <summary>試運が済んだ状態</summary>
+        public static List<ToolConsultingTrialState> GetTrieds()
+            => new List<ToolConsultingTrialState> { ToolConsultingTrialState.Commit, ToolConsultingTrialState.Closed };
+
+        /// <summary>状態の名前 (文字列表の "ToolConsultingTrialState" 節)</summary>
+        public static string Name(this ToolConsultingTrialState state) => PipeApp.ResStr.Get("ToolConsultingTrialState", (int)state + 1);
+
+        /// <summary>状態を表す背景色</summary>
+        public static Color BackColor(this ToolConsultingTrialState state)
+        {
+            switch (state)
+            {
+                case ToolConsultingTrialState.Yet: return Color.FromArgb(255, 244, 204);
+                case ToolConsultingTrialState.Commit: return Color.FromArgb(214, 234, 255);
+                case ToolConsultingTrialState.Closed: return Color.FromArgb(214, 245, 214);
+                default: return Color.FromArgb(235, 235, 235);
+            }
+        }
     }
 }

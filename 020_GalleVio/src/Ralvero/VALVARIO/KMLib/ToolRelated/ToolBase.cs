@@ -9,6 +9,9 @@ namespace Ralvero.VALVARIO.KMLib.ToolRelated
         /// <summary>径が未設定のときの径</summary>
         public const double DiaDefault = 0;
 
+        /// <summary>工具径</summary>
+        [DataMember] public double Dia { get; set; } = DiaDefault;
+
         /// <summary>工具番号の表示("T1"、H番号なら"H1")</summary>
         /// <param name="no">工具番号</param>
         /// <param name="isH">H番号で表すか</param>

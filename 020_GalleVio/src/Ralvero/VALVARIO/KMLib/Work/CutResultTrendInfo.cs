@@ -30,6 +30,15 @@ namespace Ralvero.VALVARIO.KMLib.Work
         [DataMember]
         public bool IsAbnormalValue { get; set; }
 
+        /// <summary>表示名(単位付きの名前、ないときは種別名)</summary>
+        public string Name => string.IsNullOrEmpty(NameWithUnit) ? TrendType?.ToString() ?? "" : NameWithUnit;
+
         public override string ToString() => NameWithUnit;
+
+        /// <summary>Two infos of the same trend are equal (each run's list makes its own; dictionaries keyed by them meet across runs).</summary>
+        public override bool Equals(object obj)
+            => obj is CutResultTrendInfo other && TrendType == other.TrendType && NameWithUnit == other.NameWithUnit && IsAbnormalValue == other.IsAbnormalValue;
+
+        public override int GetHashCode() => (TrendType, NameWithUnit, IsAbnormalValue).GetHashCode();
     }
 }

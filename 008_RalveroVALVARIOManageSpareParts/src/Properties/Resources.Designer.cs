@@ -1,0 +1,17 @@
+namespace Ralvero.VALVARIO.ManageSpareParts.Properties
+{
+    /// <summary>The plug-in's images (Properties/Resources.resx).</summary>
+    internal class Resources
+    {
+        private static global::System.Resources.ResourceManager resourceMan;
+
+        private static global::System.Globalization.CultureInfo resourceCulture;
+
+        internal static global::System.Resources.ResourceManager ResourceManager
+            => resourceMan ??= new global::System.Resources.ResourceManager("Ralvero.VALVARIO.ManageSpareParts.Properties.Resources", typeof(Resources).Assembly);
+
+        internal static global::System.Drawing.Bitmap Storing => (global::System.Drawing.Bitmap)ResourceManager.GetObject("Storing", resourceCulture);
+
+        internal static global::System.Drawing.Bitmap Retrieving => (global::System.Drawing.Bitmap)ResourceManager.GetObject("Retrieving", resourceCulture);
+    }
+}

@@ -1,8 +1,0 @@
-using System.Runtime.Serialization;
-
-namespace GalleVio.LoadViews
-{
-    // Data contracts of the central server that this tree only passes through (no member is read or set here).
-    [DataContract] public class LoadViewData { }
-    [DataContract] public class LoadViewsArgs { }
-}

@@ -1,0 +1,99 @@
+// Stand-in for a welding robot controller (see ControllerCore.cs): serves one robot's remote port
+// (TCP) and monitor stream (UDP, and a serial line when --serial names one end of a pty pair) on
+// this machine, for Bridavel's robot connection.
+//   mono RobotController.exe [--robot 1] [--ip 127.0.0.2] [--port 3010] [--udp 3012]
+//        [--serial /tmp/ttyCtrl] [--limits file] [--joints j1,..,j6] [--sweep]
+// --limits: 15 lines "min max" (robot axes 1-9, positioner 1-6) equal to Bridavel's settings, so
+// the connection raises no "soft limits differ" question. --sweep turns J1 back and forth while
+// reporting "moving". Commands on standard input: "j a b c d e f" sets the joints, "quit" ends.
+using System;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Threading;
+using StandIns;
+
+static class Program
+{
+    static int Main(string[] args)
+    {
+        int robot = 1;
+        string ip = "127.0.0.2", serial = null, limits = null, joints = null;
+        int port = 0, udp = 0;
+        bool sweep = false;
+        for (int i = 0; i < args.Length; i++)
+        {
+            string a = args[i];
+            Func<string> next = () => args[++i];
+            switch (a)
+            {
+                case "--robot": robot = int.Parse(next()); break;
+                case "--ip": ip = next(); break;
+                case "--port": port = int.Parse(next()); break;
+                case "--udp": udp = int.Parse(next()); break;
+                case "--serial": serial = next(); break;
+                case "--limits": limits = next(); break;
+                case "--joints": joints = next(); break;
+                case "--sweep": sweep = true; break;
+                default: Console.Error.WriteLine("unknown argument " + a); return 2;
+            }
+        }
+        if (port == 0) port = 3000 + robot * 10;
+        if (udp == 0) udp = port + 2;
+
+        var state = new RobotState();
+        if (limits != null)
+        {
+            var lines = File.ReadAllLines(limits).Where(l => l.Trim() != "").ToArray();
+            for (int i = 0; i < 15 && i < lines.Length; i++)
+            {
+                var v = lines[i].Split(new[] { ' ', '\t', ',' }, StringSplitOptions.RemoveEmptyEntries);
+                state.LimitMin[i] = double.Parse(v[0], CultureInfo.InvariantCulture);
+                state.LimitMax[i] = double.Parse(v[1], CultureInfo.InvariantCulture);
+            }
+        }
+        if (joints != null)
+            state.Joints = joints.Split(',').Select(s => double.Parse(s, CultureInfo.InvariantCulture)).ToArray();
+
+        var address = IPAddress.Parse(ip);
+        var remote = new RemotePort(state, address, port);
+        var stream = new MonitorStream(state);
+        var monitor = new UdpMonitor(state, stream, address, udp);
+        remote.Start();
+        monitor.Start();
+        if (serial != null) new SerialMonitor(state, stream, serial).Start();
+        Console.WriteLine("controller R{0} on {1}: remote tcp {2}, monitor udp {3}{4}", robot, ip, port, udp, serial != null ? ", serial " + serial : "");
+
+        if (sweep)
+            new Thread(() =>
+            {
+                double t = 0;
+                while (!state.ExitRequested)
+                {
+                    Thread.Sleep(100);
+                    t += 0.1;
+                    lock (state.Sync) { state.Joints[0] = 30 * Math.Sin(t / 2); state.Moving = true; }
+                }
+            }) { IsBackground = true }.Start();
+
+        string line = null;
+        while (!state.ExitRequested && (line = Console.ReadLine()) != null)
+        {
+            var w = line.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
+            if (w.Length == 0) continue;
+            if (w[0] == "quit") break;
+            if (w[0] == "j" && w.Length == 7)
+                lock (state.Sync)
+                {
+                    for (int k = 0; k < 6; k++) state.Joints[k] = double.Parse(w[k + 1], CultureInfo.InvariantCulture);
+                    state.Moving = true;
+                }
+        }
+        // Without standard input (started in the background), keep serving.
+        while (!state.ExitRequested && line == null) Thread.Sleep(500);
+        remote.Stop();
+        monitor.Stop();
+        return 0;
+    }
+}

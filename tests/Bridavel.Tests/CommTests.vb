@@ -1,0 +1,402 @@
+Imports System.IO
+Imports System.Text
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Bridavel
+Imports StandIns
+Imports Xunit
+
+''' <summary>
+''' The robot links through the program's own classes (CCommRemote, CCommPosition, CCommUDP)
+''' against the controller stand-in (stubs/RobotController, hosted here), and the emulator's file
+''' steps through frmEmulator against the emulator stand-in (started as a process).
+''' The controller answers on 127.0.0.2 (loopback, not the emulator's 127.0.0.1), so the program
+''' takes it for a real controller. Settings changed here are put back afterwards.
+''' Needs a display (xvfb-run).
+''' </summary>
+<Collection("Bridavel")>
+Public Class CommTests
+
+    Private Shared Sub Init()
+        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
+        ' A model is open: its robot settings exist (the limits read from the robot are written
+        ' back with them into TMP\model1.INI).
+        Dim title As String = Bridavel.My.Application.Info.Title
+        If GetAllSettings(title, "ROBOT") Is Nothing Then SaveSetting(title, "ROBOT", "LayerIndex0", "0")
+        ' The links pump messages while they wait (DoEvents): whatever an earlier test left queued
+        ' (e.g. a timer of a closed editor showing a box, which throws) runs here instead of inside that wait.
+        Dim t As DateTime = Now
+        Do While (Now - t).TotalMilliseconds < 500
+            Try
+                Application.DoEvents()
+            Catch ex As Exception
+            End Try
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Sets settings of robot 1 and returns an action that restores them.</summary>
+    Private Shared Function UseController(ip As String, port As Integer, udp As Integer) As Action
+        Dim r As RegData = g_RegData
+        Dim old = (r.RobotIPAddr(0), r.RobotPort(0), r.UdpPort(0), r.RobotConnect(0), r.RobotConnect(1), r.RobotRecvCommType(0), r.RemoteMode)
+        r.RobotIPAddr(0) = ip
+        r.RobotPort(0) = port.ToString()
+        r.UdpPort(0) = udp.ToString()
+        r.RobotConnect(0) = "True"
+        r.RobotConnect(1) = "True"
+        r.RobotRecvCommType(0) = RobotRecvCommTypeEnum.UDP
+        r.RemoteMode = "False"
+        Return Sub()
+                   r.RobotIPAddr(0) = old.Item1
+                   r.RobotPort(0) = old.Item2
+                   r.UdpPort(0) = old.Item3
+                   r.RobotConnect(0) = old.Item4
+                   r.RobotConnect(1) = old.Item5
+                   r.RobotRecvCommType(0) = old.Item6
+                   r.RemoteMode = old.Item7
+               End Sub
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim p As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub ConnectReadsLimitsAndJointsAndJogWritesThePose()
+        Init()
+        Dim ip As IPAddress = IPAddress.Parse("127.0.0.2")
+        Dim port As Integer = FreePort()
+        Dim state As New RobotState With {.Log = Sub(s) Return}
+        state.Joints = {10.5, -20.25, 30, 0, 45, -90}
+        state.Ext = {1.5, 0, 0}
+        ' Soft limits equal to the program's settings: no "limits differ" question.
+        For i As Integer = 0 To 8
+            g_RobotAttribute(0, i).min = -170 + i
+            g_RobotAttribute(0, i).max = 170 - i
+            state.LimitMin(i) = -170 + i
+            state.LimitMax(i) = 170 - i
+        Next
+        For i As Integer = 0 To 5
+            g_PositionerAttribute(0, i).min = -360
+            g_PositionerAttribute(0, i).max = 360
+            state.LimitMin(9 + i) = -360
+            state.LimitMax(9 + i) = 360
+        Next
+        Dim remote As New RemotePort(state, ip, port)
+        remote.Start()
+        Dim restore As Action = UseController("127.0.0.2", port, port + 1)
+        Dim comm As CCommRemote = g_CommRemote(0)
+        ' The model's work folder, where the read limits are written (TMP\model1.INI).
+        IO.Directory.CreateDirectory(IO.Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
+        Try
+            comm.bDisconnect = False
+            comm.OpenComm()
+            comm.StartComm()
+            Assert.True(comm.bOpen)
+            ' Limits were read (robot axes narrowed by 0.01 on the wire and back).
+            Assert.Equal(-170.0F, g_RobotAttribute(0, 0).min)
+            Assert.Equal(162.0F, g_RobotAttribute(0, 8).max)
+            ' Joints (monitor 4) and external axes (monitor 2).
+            Assert.Equal(10.5, g_RobotPosition(0, 0), 2)
+            Assert.Equal(-20.25, g_RobotPosition(0, 1), 2)
+            Assert.Equal(1.5, g_RobotPosition(0, 6), 2)
+
+            ' Mode keys: "test run" and the mode read back.
+            Assert.True(comm.SendMode(3))
+            Dim mode As Short
+            Assert.True(comm.GetMode(mode))
+            Assert.Equal(4S, mode)
+
+            ' Jog: the pose of the kinematic model goes to the controller's register.
+            Dim kin As New CKinematicG
+            kin.jiku = {0.45, 0.15, 0.6, 0.15, 0.64, 0.1, 0, 0, 0, 0, 0, 0}
+            Array.Copy({10.0, 20.0, 10.0, 0.0, 40.0, 0.0}, kin.angle, 6)
+            kin.Cptob()
+            g_RobotKinematic(0, 1) = kin
+            Assert.True(comm.SendMyPosition())
+            Assert.NotNull(state.WrittenPose)
+            Assert.Equal(kin.X * 1000, state.WrittenPose(0), 1)
+            Assert.Equal(kin.Z * 1000, state.WrittenPose(2), 1)
+            Assert.Equal(kin.b, state.WrittenPose(4), 1)
+
+            ' Job and step go to the controller.
+            Assert.True(comm.sendJobStepNo(12US, 34US))
+            Assert.Equal(12, state.Job)
+            Assert.Equal(34, state.Step)
+        Finally
+            comm.bDisconnect = True
+            comm.CloseComm()
+            g_RobotKinematic(0, 1) = Nothing
+            remote.Stop()
+            restore()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MonitorStreamOverUdpFollowsTheControllersPose()
+        Init()
+        Dim ip As IPAddress = IPAddress.Parse("127.0.0.2")
+        Dim udp As Integer = FreePort()
+        Dim state As New RobotState With {.Log = Sub(s) Return}
+        state.Joints = {5, 6, 7, 8, 9, 10}
+        state.Job = 7
+        state.Step = 3
+        state.ToolNo = g_ToolNo(0) + 1
+        state.GeneralOut(0) = 4          ' search output on
+        Dim monitor As New UdpMonitor(state, New MonitorStream(state), ip, udp)
+        monitor.Start()
+        Dim restore As Action = UseController("127.0.0.2", udp - 1, udp)
+        Dim pos As CCommPosition = g_CommPosition(0)
+        Try
+            pos.OpenComm(0S)
+            Assert.True(pos.bOpen)
+            Assert.True(pos.StartComm(CCommPosition.RecvDataModeEnum.Position))
+            Dim status As CCommBase.ReceiveStatusEnum = WaitFor(pos, 3000)
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, status)
+            Assert.Equal(5.0F, g_RobotPosition(0, 0))
+            Assert.Equal(10.0F, g_RobotPosition(0, 5))
+            Assert.Equal(7S, g_JobNo(0))
+            Assert.Equal(3S, g_StepNo(0))
+            Assert.True(g_SearchOn(0))
+
+            ' The robot moves: while it reports moving, the program follows its joints.
+            SyncLock state.Sync
+                state.Joints(0) = 42
+                state.Moving = True
+            End SyncLock
+            Dim t As DateTime = Now
+            Do While g_RobotPosition(0, 0) <> 42.0F AndAlso (Now - t).TotalSeconds < 3
+                WaitFor(pos, 500)
+            Loop
+            Assert.Equal(42.0F, g_RobotPosition(0, 0))
+        Finally
+            pos.ExitComm()
+            pos.CloseComm()
+            monitor.Stop()
+            restore()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EmulatorConvertsRunsAndGivesTheJobsBack()
+        Init()
+        Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(jobs)
+        IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0001.RBT"), "job 1")
+        IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0002.RBT"), "job 2")
+        ' Machine data (header + constants): soft limits 351-380 as the controller holds them.
+        Dim md(256 + 2000 * 4 - 1) As Byte
+        For i As Integer = 0 To 5
+            BitConverter.GetBytes(-17001).CopyTo(md, 256 + (350 + i * 2) * 4)
+            BitConverter.GetBytes(17001).CopyTo(md, 256 + (351 + i * 2) * 4)
+        Next
+        IO.Directory.CreateDirectory(IO.Path.Combine(jobs, "BDC30"))
+        IO.File.WriteAllBytes(IO.Path.Combine(jobs, "BDC30", "J-50.RBT"), md)
+        Dim emu As frmEmulator = frmEmulator.Instance
+        Dim restore As Action = UseController("127.0.0.1", 3010, 3012)
+        For i As Integer = 0 To 8
+            g_RobotAttribute(0, i).min = If(i < 6, -170, 0) : g_RobotAttribute(0, i).max = If(i < 6, 170, 0)
+        Next
+        For i As Integer = 0 To 5
+            g_PositionerAttribute(0, i).min = 0 : g_PositionerAttribute(0, i).max = 0
+        Next
+        IO.Directory.CreateDirectory(IO.Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
+        Dim comm As CCommRemote = g_CommRemote(0)
+        Dim pos As CCommPosition = g_CommPosition(0)
+        Try
+            ' -rbt2ram: the job folder becomes the emulator's RAM file.
+            Assert.True(emu.ConvertRbtToRam(0, jobs))
+
+            ' The run serves the emulator ports; the program connects as ConnectEmulator does.
+            emu.StartEmulator(0, New List(Of Integer), False)
+            Assert.True(EmulatorProcesses().Length > 0)
+            Dim t As DateTime = Now
+            Do Until PortOpen(3010) OrElse (Now - t).TotalSeconds > 10
+                Thread.Sleep(200)
+            Loop
+            comm.bDisconnect = False
+            comm.OpenComm()
+            comm.StartComm()
+            Assert.True(comm.bOpen)
+            pos.OpenComm(0S)
+            Assert.True(pos.StartComm(CCommPosition.RecvDataModeEnum.Position))
+
+            ' Start (mode key 6): the emulator plays the jobs and reports a job code and times.
+            Assert.True(comm.SendMode(6))
+            t = Now
+            Do While g_CycleTimeFactors(0).KomMicsCode <> "BRIDAVEL01" AndAlso (Now - t).TotalSeconds < 5
+                WaitFor(pos, 200)
+            Loop
+            Assert.Equal("BRIDAVEL01", g_CycleTimeFactors(0).KomMicsCode)
+            Assert.True(g_EmulatorJobWorking(0))
+
+            ' Stop (mode key 7) and the end of the stream end the run; the RAM comes back as RBT files.
+            Assert.True(comm.SendMode(7))
+            pos.ExitComm()
+            pos.CloseComm()
+            For Each p As Process In EmulatorProcesses()
+                Assert.True(p.WaitForExit(10000))
+            Next
+            Assert.True(emu.ConvertRamToRbt(0))
+            Dim back As String = String.Format(JOBWORK_RBT_FOLDER, 1).Replace("\"c, "/"c)
+            Assert.True(IO.File.Exists(IO.Path.Combine(back, "J-0002.RBT")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(back, "BDC30/J-50.RBT")))
+        Finally
+            comm.bDisconnect = True
+            comm.CloseComm()
+            pos.CloseComm()
+            For Each p As Process In EmulatorProcesses()
+                p.Kill()
+            Next
+            restore()
+            IO.Directory.Delete(jobs, True)
+        End Try
+    End Sub
+
+    Private Shared Function EmulatorProcesses() As Process()
+        Return Process.GetProcessesByName("C4RobotEmulator_2022_MFC").Concat(Process.GetProcessesByName("C4RobotEmulator_2022_E_MFC")).ToArray()
+    End Function
+
+    ''' <summary>True once something listens on the port (looked up, not connected to).</summary>
+    Private Shared Function PortOpen(port As Integer) As Boolean
+        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners().Any(Function(ep) ep.Port = port AndAlso ep.Address.Equals(IPAddress.Loopback))
+    End Function
+
+    Private Shared Function WaitFor(pos As CCommPosition, ms As Integer) As CCommBase.ReceiveStatusEnum
+        Dim t As DateTime = Now
+        Dim status As CCommBase.ReceiveStatusEnum
+        Do
+            status = pos.RecieveComm()
+            If status = CCommBase.ReceiveStatusEnum.Execute Then Return status
+            Thread.Sleep(20)
+        Loop While (Now - t).TotalMilliseconds < ms
+        Return status
+    End Function
+
+    <Fact>
+    Public Sub FrameChecksRejectBrokenFrames()
+        Init()
+        Dim pos As New CCommPosition
+        ' Tumon frame: 161, Int32 0, Int32 394 head the 651 bytes; the job number sits at 257.
+        Dim tumon(650) As Byte
+        tumon(0) = 161
+        BitConverter.GetBytes(394).CopyTo(tumon, 5)
+        BitConverter.GetBytes(CShort(21)).CopyTo(tumon, 257)
+        Assert.True(pos.GetTumonData(tumon))
+        Assert.Equal(21S, g_TumonData(0).ExecuteJobNo)
+        BitConverter.GetBytes(393).CopyTo(tumon, 5)
+        Assert.False(pos.GetTumonData(tumon))
+
+        ' The stand-in's request check is the program's checksum rule: sum of bytes 1..258.
+        Dim f() As Byte = RemotePort.Frame(Sub(x) x(100) = 200)
+        Assert.True(RemotePort.FrameValid(f))
+        f(100) = 201
+        Assert.False(RemotePort.FrameValid(f))
+    End Sub
+
+    <Fact>
+    Public Sub UdpLinkTimesOutWithoutDatagramsAndADatagramRestartsTheWindow()
+        Dim port As Integer = FreePort()
+        Dim link As New CCommUDP With {.RecvPortNo = port, .SendPortNo = FreePort()}
+        link.Open("127.0.0.1")
+        Try
+            link.RecvTimeout = 300
+            link.Send("BRIDAVEL,START,Simulation," & port)
+            Dim buf(0) As Byte, n As Integer
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Waiting, link.Receive(10, buf, n))
+            Thread.Sleep(400)
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Timeout, link.Receive(10, buf, n))
+
+            Using sender As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+                sender.Send({1, 2, 3}, 3, New IPEndPoint(IPAddress.Loopback, port))
+            End Using
+            Thread.Sleep(100)
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Complete, link.Receive(10, buf, n))
+            Assert.Equal(3, n)
+            Assert.False(link.IsRecvTimeout())
+        Finally
+            link.Close()
+        End Try
+        Assert.False(link.IsOpen)
+    End Sub
+
+    ''' <summary>Sends one request (UTF-8, NUL-terminated) and returns the reply without its NUL, pumping the UI meanwhile.</summary>
+    Private Shared Function Ask(request As String) As String
+        Dim task As Task(Of String) = Task.Run(
+            Function()
+                ' The server closes its listener after each answer and listens anew: a connection
+                ' made in between is refused or reset before the request is read, so it is retried.
+                For i As Integer = 1 To 50
+                    Try
+                        Using c As New TcpClient("127.0.0.1", 65000)
+                            Dim s As NetworkStream = c.GetStream()
+                            Dim b() As Byte = Encoding.UTF8.GetBytes(request & vbNullChar)
+                            s.Write(b, 0, b.Length)
+                            Dim reply As New MemoryStream
+                            Dim buf(1023) As Byte
+                            Do
+                                Dim n As Integer = s.Read(buf, 0, buf.Length)
+                                If n <= 0 Then Exit Do
+                                reply.Write(buf, 0, n)
+                                If buf(n - 1) = 0 Then Exit Do
+                            Loop
+                            If reply.Length > 0 Then Return Encoding.UTF8.GetString(reply.ToArray()).TrimEnd(ChrW(0))
+                        End Using
+                    Catch ex As Exception When i < 50 AndAlso (TypeOf ex Is SocketException OrElse TypeOf ex Is IOException)
+                    End Try
+                    Threading.Thread.Sleep(100)
+                Next
+                Return ""
+            End Function)
+        Dim t As DateTime = Now
+        Do Until task.IsCompleted OrElse (Now - t).TotalSeconds > 30
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return task.Result
+    End Function
+
+    ' Runs after the emulator test (xunit's order follows the names): when the command server had
+    ' run before it, the emulator's link was sometimes cut under Mono (cause not found).
+    <Fact>
+    Public Sub CommandServerAnswersJobFile2BinaryWithOkAndAnRbt()
+        Init()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "bcomm_cmd_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim csv As String = Path.Combine(folder, "job5.csv")
+        File.WriteAllLines(csv, {
+            "Job,5,[JOB5],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+            "MOVE,POINT,V,F2,P,1",
+            "WAITTIME,,,1.5,SEC,",
+            "ENDJOB,",
+            "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Dim srv As frmRemoteCmdSrv = frmRemoteCmdSrv.Instance
+        srv.Show()
+        Application.DoEvents()
+        Try
+            Dim reply As String = Ask("JobFile2Binary," & csv & "," & folder)
+            Assert.StartsWith("OK,", reply)
+            Dim rbt As String = reply.Substring(3).Replace("\"c, "/"c)
+            Assert.True(File.Exists(rbt), rbt)
+            Assert.EndsWith(".RBT", rbt, StringComparison.OrdinalIgnoreCase)
+
+            ' The server listens again after each answer; errors come back as NG.
+            Assert.Equal("NG,File not found", Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder))
+            Assert.Equal("NG,Invalid command", Ask("Hello"))
+        Finally
+            ' Hidden, not closed: under Mono, closing the listener while it waits for the next client
+            ' (it listens again after each answer) can later break other sockets of the process.
+            srv.Hide()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class

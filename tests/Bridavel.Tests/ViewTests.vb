@@ -1,0 +1,364 @@
+Imports System.IO
+Imports System.Runtime.CompilerServices
+Imports System.Windows.Forms
+Imports devDept.Eyeshot
+Imports devDept.Eyeshot.Entities
+Imports devDept.Geometry
+Imports Xunit
+
+''' <summary>
+''' The 3D side: robot kinematics, loading a cell into the view and posing it, marks and the cell
+''' package across closing and reopening, collision, the model editor's save, tool path edges and
+''' capture. Needs a display (xvfb-run) and MONO_IOMAP=all. Data: Data\robot.txt, Data\work.txt
+''' (a box robot of the SAMPLE-6G row of master+robot.csv and a T-joint work).
+''' </summary>
+<Collection("Bridavel")>
+Public Class ViewTests
+
+    Public Sub New()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+    End Sub
+
+    Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
+    End Function
+
+    ''' <summary>Converts the test robot and work into a fresh package and opens it in the view.</summary>
+    Private Shared Function OpenCell() As String
+        Dim tch As String = Path.Combine(Path.GetTempPath(), "bview_" & Guid.NewGuid().ToString("N") & ".TCH")
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), DataFile("work.txt"), tch))
+        Assert.True(File.Exists(tch))
+        Return tch
+    End Function
+
+    Private Shared Sub SetJoints(ParamArray q() As Single)
+        For i As Integer = 0 To 5
+            Bridavel.g_RobotPosition(0, i) = q(i)
+        Next
+    End Sub
+
+    Private Shared Function Kinematic(k As Bridavel.CKinematic) As Bridavel.CKinematic
+        Dim jiku() As Double = {0.4, 0.15, 0.6, 0.1, 0.65, 0.1, 0.05, 0.03, 0, 0, 0, 0}
+        Array.Copy(jiku, k.jiku, 12)
+        k.toolz = 0.3 : k.toolx = 0.02 : k.toolb = 10
+        Return k
+    End Function
+
+    <Fact>
+    Public Sub KinematicsGiveTheJointsOfAForwardPoseBack()
+        Dim poses()() As Double = {New Double() {30, 20, 10, 40, 50, 60}, New Double() {-120, -30, 60, -90, -70, 170},
+                                   New Double() {5, 45, -20, 10, 100, -45}}
+        For Each k As Bridavel.CKinematic In {Kinematic(New Bridavel.CKinematicG), Kinematic(New Bridavel.CKinematicS), Kinematic(New Bridavel.CKinematicEG),
+                                              Kinematic(New Bridavel.CKinematicES), Kinematic(New Bridavel.CKinematicW)}
+            For Each q() As Double In poses
+                Array.Copy(q, k.angle, 6)
+                Assert.True(k.Cptob())
+                ' start the search from elsewhere: the posture bits and the present J1/J4/J6 turns decide
+                For i As Integer = 0 To 5
+                    k.angle(i) = q(i) + 7
+                Next
+                Assert.True(k.Cbtop(False), k.GetType.Name)
+                For i As Integer = 0 To 5
+                    Assert.Equal(q(i), k.angle(i), 6)
+                Next
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub KinematicsRefuseUnreachablePosesAndSoftLimits()
+        Dim k As Bridavel.CKinematic = Kinematic(New Bridavel.CKinematicG)
+        Dim q() As Double = {10, 20, 30, 40, 50, 60}
+        Array.Copy(q, k.angle, 6)
+        k.Cptob()
+        ' the other elbow reaches the same pose with other joints
+        k.sp = k.sp Xor 2
+        Assert.True(k.Cbtop(False))
+        Assert.NotEqual(q(2), k.angle(2), 3)
+        k.angle(0) = q(0) : k.angle(3) = q(3) : k.angle(5) = q(5)
+        ' out of reach: angles stay as they were
+        Dim before() As Double = CType(k.angle.Clone, Double())
+        k.X = 5
+        Assert.False(k.Cbtop(False))
+        Assert.Equal(before, k.angle)
+        ' within reach but J1 outside its soft limit
+        Array.Copy(q, k.angle, 6)
+        k.Cptob()
+        k.min(0) = 20 : k.max(0) = 170
+        Assert.False(k.Cbtop(True))
+        Assert.True(k.Cbtop(False))
+    End Sub
+
+    <Fact>
+    Public Sub ViewLoadsTheCellFromRobotAndWorkFilesAndPosesTheRobot()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        Assert.True(v.Model1.Blocks.Contains("0_0_6_6_0"))
+        Assert.True(v.Model1.Blocks.Contains("1_0_0_0_0"))
+        Dim k As Object = Bridavel.g_RobotKinematic(0, Bridavel.enKinematic.Current)
+        Assert.IsType(Of Bridavel.CKinematicG)(k)
+        ' the six arm axes exist (the jog panel shows and moves them), no travel axes
+        For i As Integer = 0 To 8
+            Assert.Equal(i < 6, Bridavel.g_RobotAttribute(0, i).existAxis)
+        Next
+
+        SetJoints(30, 20, 10, 40, 50, 60)
+        v.animationExe(True, True, False)
+        ' the wire tip of the posed model (the wire runs along +X at 0°) is the tool point of the
+        ' kinematics (robot at the origin)
+        Dim tip As Point3D = Nothing
+        For Each b As Block In v.Model1.Blocks
+            For Each e As Entity In b.Entities
+                If TypeOf e Is Mesh AndAlso CStr(e.EntityData).Split(","c)(3) = "14" Then
+                    Dim t As Transformation = Bridavel.mdModelCommon.ParentsMatrix(v.Model1, v.GetParents(e))
+                    Dim c As New Point3D(e.BoxMax.X, (e.BoxMin.Y + e.BoxMax.Y) / 2, (e.BoxMin.Z + e.BoxMax.Z) / 2)
+                    c.TransformBy(t)
+                    tip = c
+                End If
+            Next
+        Next
+        Assert.NotNull(tip)
+        Assert.Equal(k.X * 1000, tip.X, 0)
+        Assert.Equal(k.Y * 1000, tip.Y, 0)
+        Assert.Equal(k.Z * 1000, tip.Z, 0)
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ViewChecksCollisionOfTheRobotWithTheWork()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        SetJoints(0, 0, 0, 0, 0, 0)
+        v.animationExe(False, True, True)
+        Assert.False(v.checkCollision2(0, False))
+        ' leaning forward with the forearm bent down drives the arm through the plate
+        SetJoints(0, 40, -20, 0, 0, 0)
+        v.animationExe(False, True, True)
+        Assert.True(v.checkCollision2(0, True))
+        Assert.NotEmpty(v.Model1.TempEntities)
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MarksAreSavedOnClosingAndComeBackWithThePackage()
+        Dim tch As String = OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.robotBasicPosture()
+        v.MarkCreate(New System.Drawing.Point(0, 0), Nothing, Nothing, True)
+        v.Close()
+
+        Bridavel.g_ModelPath.ZipPath = tch
+        Assert.True(Bridavel.frmView.Instance.ShowParts(False, tch, "", True))
+        v = Bridavel.frmView.Instance
+        Dim marks As New List(Of Joint)
+        For Each b As Block In v.Model1.Blocks
+            marks.AddRange(b.Entities.OfType(Of Joint)())
+        Next
+        Dim m As Joint = Assert.Single(marks)
+        ' made at the tool point of the basic posture
+        Assert.Equal(1200, m.Position.X, 1)
+        Assert.Equal(1100, m.Position.Z, 1)
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MakeSavesANewBoxIntoThePackage()
+        Dim tch As String = OpenCell()
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        ' choose the work block in the tree and add a 50 x 40 x 30 box at (1000, 0, 500)
+        Dim work As BlockReference = mk.Model1.Entities.OfType(Of BlockReference)().First(Function(r) r.BlockName = "1_0_0_0_0")
+        mk.AssemblyTreeViewEx1.AssemblyTreeView.SelectedItems.Add(New SelectedItem(New Stack(Of BlockReference), work))
+        Dim shape As Bridavel.frmShape = Bridavel.frmShape.Instance
+        shape.Show()
+        shape._page1_X2.Text = "50" : shape._page1_Y2.Text = "40" : shape._page1_Z2.Text = "30"
+        shape._page1_X.Text = "1000" : shape._page1_Y.Text = "0" : shape._page1_Z.Text = "500"
+        shape._page1_btnOK.PerformClick()
+        shape.Close()
+        mk._tlsb_Save.PerformClick()
+        mk.UnderEdit = False
+        mk.Close()
+
+        Assert.True(Bridavel.frmMake.Instance.ShowParts(tch))
+        mk = Bridavel.frmMake.Instance
+        Dim box As Mesh = mk.Model1.Blocks("1_0_0_0_0").Entities.OfType(Of Mesh)().Single(Function(e) CStr(e.EntityData).Split(","c)(3) = "18")
+        Assert.Equal(50, box.BoxSize.X, 3)
+        Assert.Equal(1000, box.BoxMin.X, 3)
+        mk.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ToolPathMakesAnEdgeWithItsPointsAndTorchVectors()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        ' the seam of the T-joint as a weld line of the work
+        Dim seam As New Line(New Point3D(1300, -200, 500), New Point3D(1300, 200, 500))
+        Dim d() As String = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine).Split(","c)
+        d(19) = "W1"
+        seam.EntityData = String.Join(",", d)
+        v.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
+        Dim lines As New List(Of Entity), blocks As New List(Of Block)
+        Assert.True(Bridavel.frmToolPath.Instance.SearchWeldLine(lines, blocks))
+
+        v.EdgeCreate(blocks(0).Name, CType(lines(0).Clone, Entity), False, 0)
+        Dim key As String = CStr(Bridavel.frmToolPath.Instance._ListBox_Edge.Items(1))
+        Dim parent As String = "", items As New List(Of Entity)
+        Assert.True(v.EdgeGetItems(key, True, parent, items))
+        Assert.Equal("1_0_0_0_0", parent)
+        ' one point per millimetre and a torch vector for each
+        Assert.Equal(401, v.m_Edges.Length)
+        Assert.Equal(v.m_Edges.Length, v.m_V1s.Count)
+
+        ' the edge list goes into a tool path CSV and comes back from it
+        Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+        tp.Show(v)
+        Dim csv As String = Path.Combine(Path.GetTempPath(), "bview_" & Guid.NewGuid().ToString("N") & ".csv")
+        tp.SaveEdgeCsv(csv)
+        Dim rows() As String = File.ReadAllLines(csv)
+        Assert.Equal(2, rows.Length)
+        Assert.Equal(120, rows(1).Split(","c).Length)
+        tp.OpenEdgeCsv(csv)
+        Assert.Equal(2, tp._ListBox_Edge.Items.Count)
+        Assert.Equal(key, CStr(tp._ListBox_Edge.Items(1)))
+        Assert.Single(v.m_EdgeList)
+        Assert.Equal(401, v.m_EdgeList(0).Length)
+        tp.Close()
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TrajectoryRunsFromOneRegisteredPoseToTheNext()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        ' no live loop: the test poses the robot itself
+        v.m_bRender = False
+        Dim t As Bridavel.frmTraject = Bridavel.frmTraject.Instance
+        t.Show(v)
+        Dim k As Bridavel.CKinematic = CType(Bridavel.g_RobotKinematic(0, Bridavel.enKinematic.Current), Bridavel.CKinematic)
+        SetJoints(0, 10, 0, 0, 0, 0)
+        v.animationExe(True, True, False)
+        Dim p1 As New Point3D(k.X, k.Y, k.Z)
+        t._tlbPos_Btn1.PerformClick()
+        SetJoints(30, 10, -10, 0, 0, 0)
+        v.animationExe(True, True, False)
+        Dim p2 As New Point3D(k.X, k.Y, k.Z)
+        t._tlbPos_Btn1.PerformClick()
+
+        Assert.Equal(2, t.lstPos.Items.Count)
+        Dim path = t.m_TrajectList
+        Assert.True(path.Count > 2)
+        Assert.Equal(p1.X, path(0).Xyz(0), 4)
+        Assert.Equal(p1.Y, path(0).Xyz(1), 4)
+        Assert.Equal(p2.X, path(path.Count - 1).Xyz(0), 4)
+        Assert.Equal(p2.Y, path(path.Count - 1).Xyz(1), 4)
+        ' drawn in the view as one line per step
+        Assert.Equal(path.Count - 1, t.LineEntList.Where(Function(l) l.Visible).Count())
+        t.Close()
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CaptureRecordsRobotPositionsAndReplaysThem()
+        Dim c As Bridavel.frmCapture = Bridavel.frmCapture.Instance
+        c.Show()
+        c._chkBtn_0.Checked = True
+        Assert.True(c.Rec)
+        For i As Integer = 0 To 20
+            Bridavel.g_RobotPosition(0, 0) = i * 2
+            c.SaveData(150, False, False)
+        Next
+        c._chkBtn_3.Checked = True
+        Assert.False(c.Rec)
+        Assert.True(File.Exists(Bridavel.g_TempFolder & "\Animation.ANIM2"))
+
+        Bridavel.g_RobotPosition(0, 0) = -99
+        c._chkBtn_2.Checked = True
+        Assert.True(c.Play)
+        Dim seen As New List(Of Single)
+        For i As Integer = 0 To 10
+            c.LoadData(150, False)
+            seen.Add(Bridavel.g_RobotPosition(0, 0))
+        Next
+        Assert.Equal(0.0F, seen(0))
+        Assert.Equal(20.0F, seen(10))
+        For i As Integer = 1 To seen.Count - 1
+            Assert.True(seen(i) > seen(i - 1))
+        Next
+        c._chkBtn_3.Checked = True
+        c.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorSketchesARectangleExtrudesItAndKeepsItInAPackage()
+        Dim f As Bridavel.frmEditCAD = Bridavel.frmEditCAD.Instance
+        f.Show()
+        Dim m As devDept.Eyeshot.Control.Design = f.Model1
+        m.ActiveViewport.SetView(viewType.Top)
+        m.ActiveViewport.Camera.ProjectionMode = projectionType.Orthographic
+        m.Entities.Add(New Line(0, 0, 0, 200, 200, 0))
+        m.ZoomFit()
+        m.Entities.Clear()
+
+        ' a rectangle dragged with the Rectangle tool (snapped to 1 mm)
+        Dim c As New System.Drawing.Point(m.Width \ 2, m.Height \ 2)
+        Dim a As New System.Drawing.Point(c.X - 50, c.Y - 30), b As New System.Drawing.Point(c.X + 50, c.Y + 30)
+        Dim pa As Point3D = f.Sketch.PlanePoint(a), pb As Point3D = f.Sketch.PlanePoint(b)
+        f.tbSquare.Checked = True
+        f.Sketch.ToolClicked(f.tbSquare)
+        f.Sketch.MouseDown(New MouseEventArgs(MouseButtons.Left, 1, a.X, a.Y, 0))
+        f.Sketch.MouseMove(New MouseEventArgs(MouseButtons.Left, 0, b.X, b.Y, 0))
+        f.Sketch.MouseUp(New MouseEventArgs(MouseButtons.Left, 1, b.X, b.Y, 0))
+        Assert.Equal(4, m.Entities.OfType(Of Line)().Count())
+
+        ' extruded 30 mm into a closed solid
+        For Each e As Entity In m.Entities
+            e.Selected = True
+        Next
+        f.Z_value.Text = "30"
+        f.Make3D.PerformClick()
+        Dim solid As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
+        Dim area As Double = Math.Abs((pb.X - pa.X) * (pb.Y - pa.Y))
+        Assert.True(area > 0)
+        Assert.Equal(area * 30, Bridavel.CadTools.Volume(solid), 3)
+
+        ' a box cut out of it (difference) takes its volume away
+        For Each e As Entity In m.Entities
+            e.Selected = False
+        Next
+        Dim corner As Point3D = solid.BoxMin
+        Bridavel.CadTools.AddBox(m, corner.X - 1, corner.Y - 1, corner.Z - 1, 6, 6, 11)
+        solid.Selected = True
+        m.Entities(m.Entities.Count - 1).Selected = True
+        Assert.True(Bridavel.CadTools.BooleanSelected(m, Bridavel.CadTools.BoolOp.Difference))
+        Dim cut As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
+        ' (the stand-in's solids are meshes, split along the other solid: within 1 % of the 250 mm³)
+        Dim expected As Double = area * 30 - 5 * 5 * 10
+        Assert.InRange(Bridavel.CadTools.Volume(cut), expected - 2.5, expected + 2.5)
+
+        ' saved as a package and opened again
+        Dim tch As String = Path.Combine(Path.GetTempPath(), "bview_" & Guid.NewGuid().ToString("N") & ".TCH")
+        Bridavel.CadTools.SaveTch(m, tch, Nothing, Nothing)
+        m.Entities.Clear()
+        f.OpenFile(tch)
+        Assert.Equal(Bridavel.CadTools.Volume(cut), Bridavel.CadTools.Volume(Assert.Single(m.Entities.OfType(Of Mesh)())), 3)
+
+        ' pasted into the model editor's cell as a CAD part
+        Dim cell As String = OpenCell()
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(cell))
+        Assert.Equal(m.Entities.Count, f.PasteToMake())
+        Dim kindCad As String = CStr(CInt(Bridavel.enKind.EditCAD))
+        Dim pasted = mk.Model1.Blocks.SelectMany(Function(bl) bl.Entities.OfType(Of Mesh)()).
+            Where(Function(e) e.EntityData IsNot Nothing AndAlso CStr(e.EntityData).Split(","c)(3) = kindCad).ToList()
+        Assert.Single(pasted)
+        Assert.Equal(Bridavel.CadTools.Volume(cut), Bridavel.CadTools.Volume(pasted(0)), 3)
+        mk.UnderEdit = False
+        mk.Close()
+        f.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,102 @@
+Imports System.Windows.Forms
+Imports Bridavel
+Imports Xunit
+
+''' <summary>
+''' The weld-condition generator (frmWeldCondGen) as a user drives it: registered equipment,
+''' joint, position, leg lengths, current, then "generate". Needs a display (xvfb-run).
+''' </summary>
+<Collection("Bridavel")>
+Public Class WeldCondTests
+
+    Private Shared Function OpenGenerator() As frmWeldCondGen
+        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
+        ' Registered equipment: supply 1 with a current/feed table, CO2, 1.2 mm wire, 15 mm extension.
+        With FacilitiesInformationSettingData.Instance
+            .FacilitiesName = "Cell 1"
+            .WeldingRobot = 1
+            .PowerSupply = 0
+            .WireMaterial = 0
+            .WireDiameter = 0
+            .WeldingMethod1 = 0
+            .WireExtension1 = 0
+            Dim currents() As String = {"100", "150", "200", "250", "300", "350", "400"}
+            Dim feeds() As String = {"3", "4.5", "6", "7.5", "9", "10.5", "12"}
+            For i As Integer = 0 To 6
+                .ListPowerSupplySettings(0).Current(i) = currents(i)
+                .ListPowerSupplySettings(0).Feed(i) = feeds(i)
+            Next
+        End With
+        Dim f As New frmWeldCondGen(Nothing, New List(Of DataGridViewRow))
+        f.Show()
+        Application.DoEvents()
+        f.ComboBoxPowerSupply.SelectedIndex = 0
+        f.ComboBoxJointShape.SelectedIndex = 0                    ' fillet
+        f.ComboBoxIncreaceLegLength.SelectedIndex = 0
+        f.NumericUpDownPlateThickness1.Value = 12
+        f.NumericUpDownPlateThickness2.Value = 12
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub HorizontalFilletOfLeg10IsTwoLayersOfOneAndThreePasses()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            f.ComboBoxWeldingPotision.SelectedIndex = 1           ' horizontal
+            f.NumericUpDownLegLength1.Value = 10
+            f.NumericUpDownLegLength2.Value = 10
+            f.TextBoxCommandCurrentValue.Text = "250"
+            f.ButtonConditionGeneration.PerformClick()
+
+            Dim list As List(Of WeldingConditionData) = f.WeldingConditionDataList
+            Assert.Equal({1, 2, 2, 2}, list.Select(Function(d) d.Layer).ToArray())
+            Assert.Equal({1, 1, 2, 3}, list.Select(Function(d) d.Pass).ToArray())
+            ' 250 A on the table: 7.5 m/min; speed from feed × wire area × 100 / bead area × spatter loss.
+            Assert.Equal(7.5D, list(0).Fead)
+            Assert.True(list.All(Function(d) d.Speed > 0 AndAlso d.Current = 250))
+            ' The grid shows one row per pass and the output button is enabled.
+            Assert.Equal(4, f.DataGridViewGenerationConditions.RowCount)
+            Assert.True(f.ButtonJobOutput.Enabled)
+
+            ' A changed leg length discards the result.
+            f.NumericUpDownLegLength1.Value = 12
+            Assert.Empty(f.WeldingConditionDataList)
+            Assert.False(f.ButtonJobOutput.Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DownwardFilletIsOnePassPerLayerAndLongerLegsSplitIntoLayers()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            f.ComboBoxWeldingPotision.SelectedIndex = 0           ' downward
+            f.NumericUpDownLegLength1.Value = 8
+            f.NumericUpDownLegLength2.Value = 8
+            f.TextBoxCommandCurrentValue.Text = "300"
+            f.ButtonConditionGeneration.PerformClick()
+            Assert.Single(f.WeldingConditionDataList)
+            Dim one As WeldingConditionData = f.WeldingConditionDataList(0)
+            Assert.Equal(0D, one.ToolShiftX)
+            Assert.Equal(0D, one.Amplitude)
+
+            f.NumericUpDownLegLength1.Value = 16
+            f.NumericUpDownLegLength2.Value = 16
+            f.TextBoxCommandCurrentValue.Text = "300"
+            f.ButtonConditionGeneration.PerformClick()
+            Dim list As List(Of WeldingConditionData) = f.WeldingConditionDataList
+            Assert.Equal({1, 2}, list.Select(Function(d) d.Layer).ToArray())
+            Assert.True(list.All(Function(d) d.Pass = 1))
+            ' The second layer fills three times the first one's area, so it travels slower, aims
+            ' higher and weaves.
+            Assert.True(list(1).Speed < list(0).Speed)
+            Assert.True(list(1).ToolShiftX > 0D)
+            Assert.True(list(1).Amplitude > 0D)
+            Assert.Equal(2, f.DataGridViewGenerationConditions.RowCount)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,429 @@
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+using GalleVio;
+using GalleVio.Ai;
+using GalleVio.SqlServerModel;
+using Ralvero.Common.UI;
+using Ralvero.Valvario.TORDAVEX;
+using Ralvero.VALVARIO.AbnormalDetectionAiPlugin;
+using Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages;
+using Ralvero.VALVARIO.HighSpeedSamplingPlugin;
+using Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit;
+using Ralvero.VALVARIO.HighSpeedSamplingPlugin.Menu;
+using Ralvero.VALVARIO.KMLib;
+using Ralvero.VALVARIO.KMLib.Enums;
+using Ralvero.VALVARIO.KMLib.Forms;
+using Ralvero.VALVARIO.KMLib.Mc;
+using Ralvero.VALVARIO.KMLib.Work;
+using Ralvero.VALVARIO.MailNotifications;
+using Ralvero.VALVARIO.ViewerPluginBase;
+using Xunit;
+using AiConfig = Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+
+namespace Parts.Tests
+{
+    /// <summary>
+    /// The plug-ins 010 (abnormal-detection AI), 012 (high-speed sampling) and 013 (mail notifications)
+    /// through their own code, hosted as the viewer hosts them, against the stand-in server.
+    /// </summary>
+    [Collection("Viewer plug-ins")]
+    public class PluginsATests : IDisposable
+    {
+        readonly PluginsBServerFixture _server;
+        readonly WebService _service;
+
+        public PluginsATests(PluginsBServerFixture server)
+        {
+            _server = server;
+            _service = new WebService();
+            _service.Login(PluginsBServerFixture.Address, new LoginArgs() { OperationUser = "ADMIN" }, "admin");
+            _service.UpdateMcList(new List<MachineInfoKey>()
+            {
+                new MachineInfoKey() { McId = "HS1", Name = "Machining center 1", MajorType = MachineMajorType.Mc, CncType = "FANUC 30i", Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
+                new MachineInfoKey() { McId = "AI1", Name = "Machining center 2", MajorType = MachineMajorType.Mc, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
+            });
+            foreach (var data in _service.GetMailNotificationDatas()) _service.DeleteMailNotificationData(data);
+            Program.Viewer = new PluginsBViewer(_service);
+            App.Service = _service;
+        }
+
+        public void Dispose()
+        {
+            Program.Viewer = null;
+            App.Service = null;
+            _service.Logout();
+        }
+
+        MachineInfo Mc(string mcId) => Program.Viewer.GetMachineInfo(mcId);
+
+        #region 013 mail notifications
+        static MailNotificationData NewRule(string remarks, params string[] addresses)
+        {
+            var data = new MailNotificationData() { Remarks = remarks };
+            data.TargetMcIdList.Add("HS1");
+            data.MailAddressList.AddRange(addresses);
+            data.MailNotificationList.Add(MailNotificationType.Alarm);
+            return data;
+        }
+
+        [Fact]
+        public void MailNotification_IsAddedEditedAndDeletedThroughTheSettingsWindow()
+        {
+            var afterAdd = new List<MailNotificationData>();
+            var afterEdit = new List<MailNotificationData>();
+            var afterDelete = new List<MailNotificationData>();
+            PluginsBUi.Run(() =>
+            {
+                using (var form = new SettingForm())
+                {
+                    form.Show();
+                    PluginsBUi.Find<Button>(form, "btnAdd").PerformClick();
+                    afterAdd.AddRange(_service.GetMailNotificationDatas());
+
+                    var grid = PluginsBUi.Find<DataGridView>(form, "dgvDatas");
+                    grid.Rows[0].Selected = true;
+                    PluginsBUi.Find<Button>(form, "btnEdit").PerformClick();
+                    afterEdit.AddRange(_service.GetMailNotificationDatas());
+
+                    grid.Rows[0].Selected = true;
+                    PluginsBUi.Find<Button>(form, "btnDelete").PerformClick();
+                    afterDelete.AddRange(_service.GetMailNotificationDatas());
+                }
+            },
+            PluginsBUi.On<DataInputForm>(f =>
+            {
+                f.SetData(NewRule("line 1", "operator@example.com"));
+                f.AcceptButton.PerformClick();
+            }),
+            PluginsBUi.On<DataInputForm>(f =>
+            {
+                var data = f.GetData();
+                data.Remarks = "line 2";
+                data.MailAddressList.Add("leader@example.com");
+                f.SetData(data);
+                f.AcceptButton.PerformClick();
+            }),
+            PluginsBUi.OnMsgBox(MsgBoxButtons.OK));
+
+            var added = Assert.Single(afterAdd);
+            Assert.Equal("line 1", added.Remarks);
+            Assert.Equal(new[] { "HS1" }, added.TargetMcIdList);
+            var edited = Assert.Single(afterEdit);
+            Assert.Equal(added.Id, edited.Id);
+            Assert.Equal("line 2", edited.Remarks);
+            Assert.Equal(new[] { "operator@example.com", "leader@example.com" }, edited.MailAddressList);
+            Assert.Empty(afterDelete);
+        }
+
+        [Fact]
+        public void MailNotificationList_IsFilteredByTheRemarksKeyword()
+        {
+            _service.AddMailNotificationData(NewRule("night shift", "a@example.com"));
+            _service.AddMailNotificationData(NewRule("day shift", "b@example.com"));
+            var shown = 0;
+            PluginsBUi.Run(() =>
+            {
+                using (var form = new SettingForm())
+                {
+                    form.Show();
+                    var remarks = PluginsBUi.Find<Ralvero.VALVARIO.KMV.Controls.CheckableStringsSelectCtrl>(form, "ctrlRemarks");
+                    remarks.SetItems(new[] { "night" });
+                    remarks.TitleChecked = true;
+                    PluginsBUi.Find<Button>(form, "btnRefresh").PerformClick();
+                    shown = PluginsBUi.Find<DataGridView>(form, "dgvDatas").RowCount;
+                }
+            });
+            Assert.Equal(1, shown);
+        }
+
+        [Fact]
+        public void MailNotificationRule_NeedsAMachineSomeoneToTellAValidAddressAndAnEvent()
+        {
+            Assert.Equal("", DataInputForm.Validate(NewRule("", "operator@example.com")));
+            var noMachine = NewRule("", "operator@example.com");
+            noMachine.TargetMcIdList.Clear();
+            Assert.NotEqual("", DataInputForm.Validate(noMachine));
+            Assert.NotEqual("", DataInputForm.Validate(NewRule("")));
+            var group = NewRule("");
+            group.MailGroupIdList.Add("G1");
+            Assert.Equal("", DataInputForm.Validate(group));
+            Assert.Contains("not-an-address", DataInputForm.Validate(NewRule("", "not-an-address")));
+            var noEvent = NewRule("", "operator@example.com");
+            noEvent.MailNotificationList.Clear();
+            Assert.NotEqual("", DataInputForm.Validate(noEvent));
+
+            Assert.True(new FilterCondition() { RemarksFilterEnabled = true, SelectedRemarksList = { "night" } }.Valid);
+            Assert.False(new FilterCondition() { RemarksFilterEnabled = true, SelectedRemarksList = { " " } }.Valid);
+            Assert.True(new FilterCondition() { RemarksFilterEnabled = false, SelectedRemarksList = { " " } }.Valid);
+        }
+        #endregion
+
+        #region 012 high-speed sampling
+        /// <summary>A new setting of HS1 measuring spindle 1's load in one program span, enabled with a threshold.</summary>
+        EditSeq CreateSetting(string name)
+        {
+            var edit = new EditSeq();
+            var started = new List<EditType>();
+            edit.EditStart += (_, type) => started.Add(type);
+            edit.Create();
+            Assert.Equal(EditType.ProcessSelect, Assert.Single(started));
+            edit.CurrentMcInfo = Mc("HS1");
+            var item = edit.EditItem;
+            item.McId = "HS1";
+            item.Name = name;
+            item.MainPrgNo = "O1000";
+            item.MeasDevice = HighSamplingMeasDevice.McUnit;
+            item.IsEnabled = true;
+            item.Validate();
+            item.AxisDetails[0].Axis = AxisType.MainAxis;
+            item.AxisDetails[0].MainAxisNo = 1;
+            item.AxisDetails[0].DataType = (int)MainAxisSamplingDataType.Load;
+            item.AxisDetails[0].IsEnabledThreshold = true;
+            item.AxisDetails[0].Threshold = 80;
+            var span = new PrgSpan() { PrgName = "O1000", BlockNo = 12, BeginDate = new DateTime(2024, 5, 1, 10, 0, 0), EndDate = new DateTime(2024, 5, 1, 10, 0, 4) };
+            item.ProgramDetails.Add(new ProgramDetail(new List<PrgSpan>() { span }, new List<PrgSpan>() { span }, "O1000"));
+            return edit;
+        }
+
+        List<HighSpeedSamplingSetting> SettingsOfHs1()
+        {
+            var menu = new MenuSeq();
+            menu.Config.McIds = new List<string>() { "HS1" };
+            menu.Refresh();
+            return menu.Settings;
+        }
+
+        [Fact]
+        public void HighSpeedSamplingSetting_IsSavedReadBackEditedAndSwitchedOff()
+        {
+            foreach (var old in SettingsOfHs1()) _service.DeleteHighSpeedSamplingSettings(new GalleVio.ServiceArgses.DeleteHighSpeedSamplingSettingArgs() { SettingIds = { old.Id } });
+            var edit = CreateSetting("spindle load");
+            edit.EndEdit();
+            Assert.False(edit.IsEditing);
+
+            var saved = Assert.Single(SettingsOfHs1());
+            Assert.Equal("spindle load", saved.SettingName);
+            Assert.Equal("Machining center 1", saved.EquipmentName);
+            Assert.True(saved.IsEnabled);
+            Assert.True(saved.Detail.AxisDetails[0].CheckValid(HighSamplingMeasDevice.McUnit));
+            Assert.Equal(80, saved.Detail.AxisDetails[0].Threshold);
+            Assert.Equal(12, saved.Detail.ProgramDetails.Single().SelectedSpans.Single().BlockNo);
+            Assert.Equal(HighSpeedSamplingDetail.MaxChCount, saved.Detail.AxisDetails.Count);
+
+            // Editing keeps the setting (its id) and changes what was edited.
+            edit.Edit(saved);
+            edit.EditItem.Name = "spindle load 2";
+            edit.EndEdit();
+            var renamed = Assert.Single(SettingsOfHs1());
+            Assert.Equal(saved.Id, renamed.Id);
+            Assert.Equal("spindle load 2", renamed.SettingName);
+
+            // The enable switch (its dialog) turns the measurement off.
+            PluginsBUi.Run(() => edit.EditEnable(renamed, Mc("HS1")),
+                PluginsBUi.On<EnabledSwitchForm>(f =>
+                {
+                    PluginsBUi.All<BoolBox>(f).Single().Value = false;
+                    f.AcceptButton.PerformClick();
+                }));
+            var off = Assert.Single(SettingsOfHs1());
+            Assert.False(off.IsEnabled);
+            Assert.False(off.Detail.IsEnabled);
+        }
+
+        [Fact]
+        public void HighSpeedSamplingSetting_ConflictsOnlyWithTheMachinesOtherEnabledSettingsOfTheSameProgram()
+        {
+            HighSpeedSamplingSetting Setting(string id, string mcId, string prg, bool enabled)
+                => new HighSpeedSamplingSetting() { Id = id, McId = mcId, MainPrgNo = prg, IsEnabled = enabled };
+            var db = new List<HighSpeedSamplingSetting>()
+            {
+                Setting("A", "HS1", "O1000", true),
+                Setting("B", "HS1", "O1000", false),
+                Setting("C", "HS1", "O2000", true),
+                Setting("D", "HS2", "O1000", true),
+            };
+            var (isOk, disable) = MenuSeq.CheckOtherMeasSetting(Setting("NEW", "HS1", "O1000", true), db);
+            Assert.False(isOk);
+            Assert.Equal(new[] { "A" }, disable);
+            Assert.True(MenuSeq.CheckOtherMeasSetting(Setting("NEW", "HS1", "O1000", false), db).isOk);
+            Assert.True(MenuSeq.CheckOtherMeasSetting(Setting("A", "HS1", "O1000", true), db).isOk);
+        }
+
+        [Fact]
+        public void SamplingSettings_NeedAMeasuredChannelAndAName()
+        {
+            var edit = CreateSetting("");
+            var (ok, reasons) = edit.SamplingSettingSeq.Validate();
+            Assert.False(ok);
+            Assert.Single(reasons);
+
+            edit.EditItem.Name = "load";
+            Assert.True(edit.SamplingSettingSeq.Validate().Item1);
+
+            // On a DI point no enabled channel is the DI point's own reason.
+            edit.EditItem.MeasDevice = HighSamplingMeasDevice.DiPoint;
+            var di = edit.SamplingSettingSeq.Validate();
+            edit.EditItem.MeasDevice = HighSamplingMeasDevice.AdUnit;
+            var ad = edit.SamplingSettingSeq.Validate();
+            Assert.False(di.Item1);
+            Assert.False(ad.Item1);
+            Assert.NotEqual(di.Item2.Single(), ad.Item2.Single());
+        }
+        #endregion
+
+        #region 010 abnormal-detection AI
+        /// <summary>
+        /// Writes runs of AI1 where the stand-in server keeps cut results: normal ones (spindle load with a little noise)
+        /// and one with a load spike; returns their start times (normal ones first).
+        /// </summary>
+        static List<DateTime> WriteRuns(int normal)
+        {
+            var starts = new List<DateTime>();
+            var random = new Random(1);
+            for (var r = 0; r <= normal; r++)
+            {
+                var start = DateTime.Today.AddHours(-10).AddMinutes(r * 10);
+                var dir = Path.Combine(Path.GetFullPath("KmsFiles"), "AI1", "CutResult", start.ToString("yyyyMMddHHmmss"));
+                Directory.CreateDirectory(dir);
+                var csv = new StringBuilder("Date,Path,PrgName,BlockNo,MSPINDLE\n");
+                for (var i = 0; i < 60; i++)
+                {
+                    var load = 50 + 10 * Math.Sin(i / 6.0) + random.NextDouble();
+                    if (r == normal && i >= 30 && i < 33) load += 40;
+                    csv.Append($"{start.AddMilliseconds(i * 100).ToString("yyyy/MM/dd HH:mm:ss.fff", CultureInfo.InvariantCulture)},0,O1000,{i / 10},{load.ToString(CultureInfo.InvariantCulture)}\n");
+                }
+                File.WriteAllText(Path.Combine(dir, "trend.csv"), csv.ToString());
+                starts.Add(start);
+            }
+            return starts;
+        }
+
+        /// <summary>Learns AI1's runs through the learning sequence: the normal runs OK, the spiked one NG.</summary>
+        LearningResultKey LearnRuns()
+        {
+            var starts = WriteRuns(5);
+            var seq = new LearningSeq();
+            seq.ClearConfig();
+            seq.SearchConfig.SrcDataType = SrcDataType.KomMics;
+            seq.SearchConfig.McId = "AI1";
+            seq.SearchConfig.DateMin = DateTime.Today.AddDays(-1);
+            seq.SearchConfig.DateMax = DateTime.Today;
+            seq.Config.DisplayName = "AI1 load";
+            seq.Config.TrendInfos = new List<CutResultTrendInfo>() { new CutResultTrendInfo(CutResultTrendType.MSPINDLE) };
+            seq.Config.LearningRatio = 60;
+            seq.Result.Search(seq);
+            var keys = starts.Select(x => x.ToString("yyyyMMddHHmmss")).ToList();
+            Assert.Equal(keys, seq.Result.Items.Select(x => x.Key).ToList());
+            seq.Config.OkItemKeys = keys.Take(5).ToList();
+            seq.Config.NgItemKeys = keys.Skip(5).ToList();
+            PluginsBUi.Run(seq.Learn, PluginsBUi.OnMsgBox(MsgBoxButtons.OK));
+            return _service.GetAiLearningResultInfos().Where(x => x.Key.Name == "AI1 load").OrderBy(x => x.Key.No).Last().Key;
+        }
+
+        [Fact]
+        public void AiResult_ThresholdIsRecalculatedBy3SigmaOkMaxAndNgMinAndSaved()
+        {
+            var key = LearnRuns();
+            var result = _service.GetAiLearningResult(key);
+            Assert.True(result.Info.IsCompleted);
+            var ok = result.Items.Where(x => result.Config.IsOkKey(x.Key)).Select(x => x.MaxY).ToList();
+            var ng = result.Items.Where(x => result.Config.IsNgKey(x.Key)).Select(x => x.MaxY).ToList();
+            Assert.Equal(5, ok.Count);
+            Assert.True(ng.Single() > ok.Max(), "the spiked run is the most abnormal");
+            var mean = ok.Average();
+            var sigma3 = mean + 3 * Math.Sqrt(ok.Sum(x => (x - mean) * (x - mean)) / ok.Count);
+
+            var thresholds = new List<double>();
+            var saved = new List<double>();
+            var seq = new ResultSeq();
+            seq.Load(key);
+            PluginsBUi.Run(() =>
+            {
+                using (var form = new ResultForm(seq))
+                {
+                    form.Show();
+                    var page = PluginsBUi.All<ResultPage>(form).Single();
+                    for (var i = 0; i < 3; i++)
+                    {
+                        PluginsBUi.Find<Button>(page, "btnThresholdCalc").PerformClick();
+                        thresholds.Add(seq.Result.AbnormalThreshold);
+                    }
+                    PluginsBUi.Find<Button>(page, "btnAbnormalThresholdSave").PerformClick();
+                    for (var wait = 0; wait < 100 && Math.Abs(_service.GetAiLearningResult(key).AbnormalThreshold - ng.Single()) > 1e-9; wait++)
+                    {
+                        Application.DoEvents();
+                        System.Threading.Thread.Sleep(50);
+                    }
+                    saved.Add(_service.GetAiLearningResult(key).AbnormalThreshold);
+                }
+            },
+            ChooseThresholdCalc(0), ChooseThresholdCalc(1), ChooseThresholdCalc(2));
+
+            Assert.Equal(sigma3, thresholds[0], 9);
+            Assert.Equal(ok.Max(), thresholds[1], 9);
+            Assert.Equal(ng.Single(), thresholds[2], 9);
+            Assert.Equal(ng.Single(), saved.Single(), 9);
+        }
+
+        static PluginsBUi.Step ChooseThresholdCalc(int index) => PluginsBUi.On<KmSelectForm<System.Action>>(f =>
+        {
+            PluginsBUi.All<ListBox>(f).Single().SelectedIndex = index;
+            f.AcceptButton.PerformClick();
+        });
+
+        [Fact]
+        public void AiResult_JudgesAboveTheThresholdAbnormalAndCountsTheConfusionMatrix()
+        {
+            var result = new LearningResult() { Info = new LearningResultInfo() { Key = new LearningResultKey("r", 1, "id") } };
+            result.Config.OkItemKeys = new List<string>() { "a", "b", "c" };
+            result.Config.NgItemKeys = new List<string>() { "x", "y" };
+            foreach (var (k, v) in new[] { ("a", 1.0), ("b", 2.0), ("c", 5.0), ("x", 4.0), ("y", 9.0) }) result.Items.Add(new LearningItem() { Key = k, MaxY = v });
+            result.AbnormalThreshold = 4;
+            Assert.Equal(2, result.GetItemCount(true, true));
+            Assert.Equal(1, result.GetItemCount(true, false));
+            Assert.Equal(1, result.GetItemCount(false, true));
+            Assert.Equal(1, result.GetItemCount(false, false));
+            Assert.Equal(200 / 3.0, result.GetItemPer(true, true), 9);
+            Assert.Equal(50, result.GetItemPer(false, false), 9);
+
+            // A threshold beyond its range is brought back into it.
+            result.AbnormalThreshold = -3;
+            result.Validate();
+            Assert.Equal(0, result.AbnormalThreshold);
+            // Without NG items NG min keeps the threshold.
+            result.Config.NgItemKeys.Clear();
+            result.AbnormalThreshold = 7;
+            result.CalcAbnormalThresholdByNgMin();
+            Assert.Equal(7, result.AbnormalThreshold);
+        }
+
+        [Fact]
+        public void AutoLearning_KeepsTheMachinesSettingsAndTheServerLearnsItsRuns()
+        {
+            WriteRuns(3);
+            var seq = new AutoLearningSeq();
+            seq.SelectMc(Mc("AI1"));
+            seq.Config.Enabled = true;
+            seq.Config.DateMin = DateTime.Today.AddDays(-1);
+            seq.Config.DateMax = DateTime.Today;
+            seq.Config.TrendInfos = new List<CutResultTrendInfo>() { new CutResultTrendInfo(CutResultTrendType.MSPINDLE) { NameWithUnit = "MSPINDLE" } };
+            seq.Learn();
+
+            var again = new AutoLearningSeq();
+            again.SelectMc(Mc("AI1"));
+            Assert.Equal("AI1", again.Config.McId);
+            Assert.Equal(CutResultTrendType.MSPINDLE, again.Config.TrendInfos.Single().TrendType);
+            var info = _service.GetAiAutoLearningInfo("AI1");
+            var result = _service.GetAiLearningResult(info.LastResultKey);
+            Assert.True(result.Info.IsAutoCreated);
+            Assert.True(result.Info.IsCompleted, result.Info.ErrorMessage);
+            Assert.True(result.Items.Count >= 4);
+        }
+        #endregion
+    }
+}

@@ -1,0 +1,64 @@
+using System;
+using System.Windows.Forms;
+using KmsServer;
+using Ralvero.VALVARIO.KMLib.Configs;
+using Ralvero.VALVARIO.KMV;
+using Ralvero.VALVARIO.KMV.Forms;
+using Xunit;
+
+namespace Parts.Tests
+{
+    /// <summary>The stand-in server with the viewer's user account.</summary>
+    public sealed class ViewerServerFixture : IDisposable
+    {
+        public const string Address = "http://127.0.0.1:18734/KMS";
+
+        public KmsHost Host { get; }
+
+        public ViewerServerFixture()
+        {
+            var settings = new KmsSettings() { Address = Address, Company = "Ralvero" };
+            settings.Accounts["USER1"] = "user1";
+            Host = new KmsHost(settings);
+        }
+
+        public void Dispose() => Host.Dispose();
+    }
+
+    /// <summary>The viewer's start: Program's init, then the sign-in dialog against the stand-in server.</summary>
+    [Collection("Viewer")]
+    public class ViewerTests : IClassFixture<ViewerServerFixture>
+    {
+        [Fact]
+        public void StartsAndSignsInThroughTheLoginDialog()
+        {
+            if (Program.PluginMng == null) Program.Init(new string[0]);
+            if (Program.Service.IsConnected) Program.Service.Logout();
+            // The sign-in target "Out" of WebApi.ini, pointed at the stand-in of this test.
+            WebApiConfig.Default.Targets[WebApiConfig.OutTarget] = ViewerServerFixture.Address;
+
+            using (var dlg = new LoginForm())
+            {
+                dlg.ViewerId = Program.Config.ViewerId;
+                dlg.Init("USER1", WebApiConfig.OutTarget, "user1");
+                dlg.Show();
+                ((Button)dlg.AcceptButton).PerformClick();
+
+                Assert.Equal(DialogResult.OK, dlg.DialogResult);
+                Assert.Equal("USER1", dlg.LastLoginId);
+                Assert.Equal("user1", dlg.LastPasswd);
+            }
+            try
+            {
+                Assert.True(Program.Service.IsConnected);
+                Assert.Equal("Ralvero", Program.Service.UserCompany);
+                // The machines the menu and the apps read come through the data manager Init created.
+                Assert.NotNull(Program.DbManager.GetMcList(true));
+            }
+            finally
+            {
+                Program.Service.Logout();
+            }
+        }
+    }
+}
