@@ -245,7 +245,8 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' 4列目のパラメータ(空白区切り)を項目ごとに表示列(定義の表示列番号)へ並べる
+    ''' 4列目のパラメータ(空白区切り)を項目ごとに表示列(定義の表示列番号)へ並べる。
+    ''' 表示列が負の項目(Ex移動のレジスタ番号など)はタイプ名の後ろに出す(例 "AREG 5")。
     ''' </summary>
     Public Sub SetParamSeq(ByVal Row As DataGridViewRow)
         Dim Dgv As DataGridView = Row.DataGridView
@@ -263,6 +264,7 @@ Partial Public Class FrmMain
         Dim Disp(Dgv.ColumnCount - COL_PARAM_START - 1) As String
         Dim Sp() As String = Split(If(CStr(Row.Cells(4).Value), ""), " ")
         Dim DInf As New ClsDataInfo
+        Dim TypeText As String = CInfo.TypeName
         For i As Integer = 0 To DInfo.Count - 1
             Dim Pos As Integer = DInf.GetItemPos(i, DInfo)
             Dim Txt As String = ""
@@ -271,9 +273,14 @@ Partial Public Class FrmMain
                 Txt = (Txt & " " & Sp(Pos).Replace(ChrW(2), " ")).Trim()
             End If
             If Txt = "" Then Continue For
-            Dim c As Integer = Math.Min(Math.Max(DInfo(i).DisColum, 0), Disp.Length - 1)
+            If DInfo(i).DisColum < 0 Then
+                TypeText &= " " & Txt
+                Continue For
+            End If
+            Dim c As Integer = Math.Min(DInfo(i).DisColum, Disp.Length - 1)
             Disp(c) = If(String.IsNullOrEmpty(Disp(c)), Txt, Disp(c) & " " & Txt)
         Next
+        Row.Cells(CInt(COLUM_NAME.TypeName)).Value = TypeText
         For c As Integer = 0 To Disp.Length - 1
             Row.Cells(COL_PARAM_START + c).Value = Disp(c)
         Next
@@ -775,7 +782,7 @@ Partial Public Class FrmMain
         Dim HistOk As Boolean = GetHistClass(TabControl1.SelectedIndex, Hist)
         ApplyPointInfo(Dgv, FEdit.PointCls, FEdit.GetPointInfo, Hist, HistOk)
         FEdit.PointInfoUpdate()
-        If Not Upper Then Dgv.CurrentCell = Dgv.Rows(Math.Min(Ins, Dgv.Rows.Count - 1)).Cells(1)
+        Dgv.CurrentCell = Dgv.Rows(Math.Min(Ins, Dgv.Rows.Count - 1)).Cells(1)
     End Sub
 
     ''' <summary>FrmEdit/FrmJobFilter で作ったポイントをグリッドのポイント行に反映</summary>
@@ -850,7 +857,8 @@ Partial Public Class FrmMain
             Row += 1
         Next
         m_SelChgRest = False
-        ChgStepNo(Row - 1, Dgv)
+        ' 挿入位置を指定された時(溶接条件のジョブ出力など)はカーソルと選択をそのままにする
+        ChgStepNo(If(StepNo > 0, 0, Row - 1), Dgv)
         SetJobTabCol(Dgv)
         MarkEdited(TabIndex)
         If m_Ccorn IsNot Nothing Then

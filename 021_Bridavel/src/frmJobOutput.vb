@@ -1597,6 +1597,9 @@ Public Class frmJobOutput
                     frmProgress.Instance.Visible = False
                     '溶接条件生成フォームを閉じる
                     m_WeldConditionGenForm.Close()
+                    ' Mono leaves a form under a modal dialog open when it is closed: the dialog ends
+                    ' with OK and the generator closes itself then.
+                    Me.DialogResult = DialogResult.OK
                 End Try
             End If
         End If

@@ -53,7 +53,6 @@ Partial Public Class frmView
             g_RegData.WriteRobotReg(ini)
         End If
         CollectBlocks()
-        ToolExistSet()
         MarkLoad()
         Model1.ZoomFit()
         Return True
@@ -180,6 +179,8 @@ Partial Public Class frmView
         m_RbtWork = 0
         SetPositionerAxes()
 
+        ' the tool each robot shows (the one last chosen, else its first) gives the torch data
+        ToolExistSet()
         For r As Integer = 0 To g_MAX_ROBOT_NO
             If g_DispRobotEnable(r) <> 0 AndAlso g_RobotAttribute(r, 0).existAxis Then
                 Dim trch As Integer = 0

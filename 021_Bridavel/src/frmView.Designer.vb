@@ -1115,7 +1115,7 @@ Partial Public Class frmView
         'lblRemoteSubMode
         '
         Me.lblRemoteSubMode.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lblRemoteSubMode.Location = New System.Drawing.Point(824, 28)
+        Me.lblRemoteSubMode.Location = New System.Drawing.Point(577, 28)
         Me.lblRemoteSubMode.Name = "lblRemoteSubMode"
         Me.lblRemoteSubMode.Size = New System.Drawing.Size(192, 24)
         Me.lblRemoteSubMode.TabIndex = 6

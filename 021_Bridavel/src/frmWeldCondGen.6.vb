@@ -125,7 +125,7 @@ Partial Public Class frmWeldCondGen
         Dim mFrmJobOutput = New frmJobOutput(Me, m_JobEditForm, JobList, WeldingConditionDataList)
         ' The dialog is shown only when m_LoadOK is True; otherwise the click does nothing here.
         If mFrmJobOutput.m_LoadOK Then
-            mFrmJobOutput.ShowDialog()
+            If mFrmJobOutput.ShowDialog(Me) = DialogResult.OK Then Me.Close()
         End If
     End Sub
 

@@ -208,11 +208,14 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 	/// <summary>A grid of machine information with selectable columns and Excel output.</summary>
 	public class McInfoGrid : UserControl
 	{
-		private readonly KmDataGridView dgv = new KmDataGridView { Dock = DockStyle.Fill, AutoGenerateColumns = true, ReadOnly = true };
+		private readonly KmDataGridView dgv = new KmDataGridView { Dock = DockStyle.Fill, ReadOnly = true };
 
 		public McInfoGrid()
 		{
 			Controls.Add(dgv);
+			// The machine's key data, its target operation rate and its process ends this and last month.
+			var names = new[] { "McId", "Name", "MajorType", "Company", "Factory", "LineName", "TargetOperationRate", "ThisMonthProcessEndCount", "LastMonthProcessEndCount" };
+			foreach (var (name, i) in names.Select((x, i) => (x, i))) dgv.Columns.Add(name, App.ResStr?.Get(nameof(McInfoGrid), i + 1) ?? name);
 			dgv.CellMouseDoubleClick += (_, e) => { if (e.RowIndex >= 0) CellDoubleClickAction?.Invoke(dgv, e); };
 		}
 
@@ -230,7 +233,16 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 		{
 		}
 
-		public void DrawDataGrid<T>(List<T> datas) => dgv.DataSource = new BindingList<T>(datas);
+		/// <summary>One row a machine, its Tag the machine's data (what a double-click acts on).</summary>
+		public void DrawDataGrid<T>(List<T> datas)
+		{
+			dgv.Rows.Clear();
+			foreach (var d in datas.OfType<MachineInfoView.VisibleData>())
+			{
+				var k = d.InfoKey;
+				dgv.Rows[dgv.Rows.Add(k.McId, k.Name, k.MajorType, k.Company, k.Factory, k.LineName, d.TargetOperationRate, d.ThisMonthProcessEndCount, d.LastMonthProcessEndCount)].Tag = d;
+			}
+		}
 
 		public void SetClmVisible(List<string> names)
 		{

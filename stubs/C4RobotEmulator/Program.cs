@@ -167,7 +167,7 @@ static class Program
         new Thread(() =>
         {
             var st = s_State;
-            lock (st.Sync) { st.Moving = true; st.ModeCode = 5; }
+            lock (st.Sync) { st.Moving = true; if (st.ModeCode != 5) st.ModeCode = 4; }   // plays in test run or playback
             s_Code = "BRIDAVEL01";
             var phases = new[] { (status: (byte)2, ms: 2000u, slot: 3), (status: (byte)1, ms: 3000u, slot: 0), (status: (byte)3, ms: 1000u, slot: 1) };
             int jobs = Math.Max(1, s_Jobs.Count);

@@ -639,14 +639,14 @@ namespace KmsServer
 
         #region History
         // The history is what the machines' loggers send; the searches below find nothing (the process ends, machine states and
-        // tool lives, process pauses and process models that loggers send are kept by KmsServer.Plugins.cs).
+        // tool lives, process pauses and process models that loggers send are kept by KmsServer.Plugins.cs; process starts and
+        // alarms come from the runs in the file folder, KmsServer.PluginsA.cs and KmsServer.Viewer.cs).
         public SearchResult<ProcessRecord> SearchDwhProcessRecord(string loginKey, ProcessRecordSearchCondition condition, int limit, int offset) => Empty<ProcessRecord>(loginKey);
         public SearchResult<Aggregate> SearchDwhAggregate2(string loginKey, AggregateSearchCondition condition, int limit, int offset) => Empty<Aggregate>(loginKey);
         public SearchResult<ConsumableChange> SearchDwhConsumableChange(string loginKey, ConsumableChangeSearchCondition condition, int limit, int offset) => Empty<ConsumableChange>(loginKey);
         public SearchResult<UnusualPcOff> SearchUnusualPcOffHistory(string loginKey, UnusualPcOffSearchCondition condition) => Empty<UnusualPcOff>(loginKey);
         public SearchResult<CraneInspection> SearchCraneInspection(string loginKey, CraneInspectionSearchCondition condition, int limit, int offset) => Empty<CraneInspection>(loginKey);
         public SearchResult<AggDailyOperationRate> GetAggregatedDailyOperationRate(string loginKey, AggregateSearchCondition condition) => Empty<AggDailyOperationRate>(loginKey);
-        public SearchResult<Alarm> SearchDwhAlarm2(string loginKey, AlarmSearchCondition condition, int limit, int offset) => Empty<Alarm>(loginKey);
         public SearchResult<AiAlarm> SearchDwhAiAlarm(string loginKey, AiAlarmSearchCondition condition, int limit, int offset) => Empty<AiAlarm>(loginKey);
         public SearchResult<Photo> SearchDwhPhoto(string loginKey, PhotoSearchCondition condition, int limit, int offset) => Empty<Photo>(loginKey);
         public SearchResult<McIndicatorData> SearchDwhMcIndicatorData(string loginKey, McIndicatorDataSearchCondition condition, int limit, int offset) => Empty<McIndicatorData>(loginKey);

@@ -27,13 +27,17 @@ namespace StandIns
         public int[] RawLimits;
         public int[] Tool = new int[7];                  // no, x,y,z (1/100000 m), a,b,c (1/100 deg)
         public int Job = 1, Step = 1, ToolNo = 1;
-        public int ModeCode = 2;                         // 2 teach, 3 work, 4 test, 5 playback
+        // Operating mode as the controller codes it, in the mode reply and the monitor frame alike:
+        // 3 teach, 5 test run, 4 playback (welding), 2 home (the program's OperationModeEnum); 1 stopped.
+        public int ModeCode = 3;
         public bool Moving, ArcOn;
         public byte[] GeneralIn = new byte[15], GeneralOut = new byte[15];
         public byte[] SpecialIn = new byte[20], SpecialOut = new byte[20];
         /// <summary>Last pose written by the host (register frame): sp, x,y,z [mm], a,b,c [deg], ext 1-3, positioner 1-6.</summary>
         public double[] WrittenPose;
         public int WrittenSp;
+        /// <summary>The arm's geometry, when given: a written pose then moves the joints there.</summary>
+        public ArmModel Model;
         public int LastModeCommand = -1;                 // 0..7 as SendMode numbers them
         public volatile bool ExitRequested;
         public Action<string> Log = s => Console.WriteLine(s);
@@ -269,10 +273,11 @@ namespace StandIns
                         st.LastModeCommand = mode;
                         switch (mode)
                         {
-                            case 1: case 2: st.ModeCode = 2; break;   // release / teach
-                            case 3: st.ModeCode = 4; break;           // test run
-                            case 4: st.ModeCode = 3; break;           // work
-                            case 6: st.ModeCode = 5; break;           // start (playback)
+                            // mode keys 2-5 as the pendant panel numbers them (frmPannel)
+                            case 1: case 2: st.ModeCode = 3; break;   // servo on / teach
+                            case 3: st.ModeCode = 5; break;           // test run
+                            case 4: st.ModeCode = 4; break;           // playback (welding)
+                            case 5: st.ModeCode = 2; break;           // home
                             case 0: st.ModeCode = 1; break;           // emergency stop
                         }
                     }
@@ -312,14 +317,173 @@ namespace StandIns
                 p[i] = i < 3 ? v / 100.0 : v / 100.0; // x,y,z in mm (1/100000 m = 1/100 mm)
             }
             for (int i = 0; i < 6; i++) { p[9 + i] = BitConverter.ToInt32(f, j) / 100.0; j += 4; }
+            string moved = "";
             lock (m_State.Sync)
             {
                 m_State.WrittenSp = f[5];
                 m_State.WrittenPose = p;
                 for (int i = 0; i < 3; i++) m_State.Ext[i] = p[6 + i];
                 for (int i = 0; i < 6; i++) m_State.Positioner[i] = p[9 + i];
+                // The arm goes to the written pose: joints from the pose by the arm's kinematics.
+                if (m_State.Model != null)
+                {
+                    double[] q = m_State.Model.Inverse(p, m_State.Joints, m_State.Tool);
+                    // The arm is there at once: "moving" is not reported (the program would follow the stream
+                    // instead of its own jog while the robot moves).
+                    if (q != null) { m_State.Joints = q; moved = " -> joints " + string.Join(" ", Array.ConvertAll(q, v => v.ToString("0.00"))); }
+                    else moved = " -> out of reach";
+                }
             }
-            m_State.Log(string.Format("pose written: X {0:0.00} Y {1:0.00} Z {2:0.00} A {3:0.00} B {4:0.00} C {5:0.00} sp {6}", p[0], p[1], p[2], p[3], p[4], p[5], f[5]));
+            m_State.Log(string.Format("pose written: X {0:0.00} Y {1:0.00} Z {2:0.00} A {3:0.00} B {4:0.00} C {5:0.00} sp {6}", p[0], p[1], p[2], p[3], p[4], p[5], f[5]) + moved);
+        }
+    }
+
+    /// <summary>
+    /// A six-axis arm as the robot's own data describes it (a row of Bridavel's master+robot.csv: type code,
+    /// jiku0-11 in mm, J1-J6 limits) with the controller's tool. Frames as the program reads them: joint axes at 0
+    /// J1 +Z, J2 +Y, J3 -Y, J4 +X, J5 +Y, J6 +X; jiku 0 J2 height, 1 J2 forward offset, 2 lower arm, 3 J3-forearm
+    /// offset, 4 forearm, 5 wrist to flange, 6 side offset (types 21/22), 7 wrist offset (type 13); parallel link
+    /// (12, 22, 32): J3 from the horizontal. Poses: x, y, z [mm], a, b, c [deg] (the program's Euler angles).
+    /// The joints for a pose are found by Newton steps from the present joints (the nearest solution).
+    /// </summary>
+    public class ArmModel
+    {
+        const double RAD = Math.PI / 180;
+        public double[] Jiku = new double[12];   // metres
+        public double[] Min = new double[6], Max = new double[6];
+        public bool AbsoluteJ3;
+        public double Side, WristOffset;
+
+        /// <summary>The row named name (or the first one) of a master+robot.csv.</summary>
+        public static ArmModel FromCsv(string file, string name)
+        {
+            foreach (var line in File.ReadAllLines(file))
+            {
+                var w = line.Split(',');
+                int type;
+                if (w.Length < 36 || !int.TryParse(w[1], out type) || (name != null && w[0] != name)) continue;
+                var m = new ArmModel { AbsoluteJ3 = type == 12 || type == 22 || type == 32 };
+                for (int i = 0; i < 6; i++) { m.Min[i] = double.Parse(w[12 + 2 * i], System.Globalization.CultureInfo.InvariantCulture); m.Max[i] = double.Parse(w[13 + 2 * i], System.Globalization.CultureInfo.InvariantCulture); }
+                for (int i = 0; i < 11; i++) m.Jiku[i] = double.Parse(w[24 + i], System.Globalization.CultureInfo.InvariantCulture) / 1000;
+                if (type == 21 || type == 22) m.Side = m.Jiku[6];
+                if (type == 13) m.WristOffset = m.Jiku[7];
+                return m;
+            }
+            throw new ArgumentException("no robot " + name + " in " + file);
+        }
+
+        /// <summary>Tool pose (4x4, metres) of the joints q [deg] with the tool (no, x,y,z 1/100000 m, a,b,c 1/100 deg).</summary>
+        public double[,] Forward(double[] q, int[] tool)
+        {
+            double j3 = AbsoluteJ3 ? q[2] + q[1] : q[2];
+            var m = Rot(2, q[0]);
+            m = Mul(m, Trans(Jiku[1], Side, Jiku[0])); m = Mul(m, Rot(1, q[1]));
+            m = Mul(m, Trans(0, 0, Jiku[2])); m = Mul(m, Rot(1, -j3));
+            m = Mul(m, Trans(Jiku[4], 0, Jiku[3])); m = Mul(m, Rot(0, q[3])); m = Mul(m, Rot(1, q[4]));
+            m = Mul(m, Trans(0, 0, -WristOffset)); m = Mul(m, Rot(0, q[5])); m = Mul(m, Trans(Jiku[5], 0, 0));
+            m = Mul(m, Euler(0, 0, 0));
+            var t = Mul(Mul(Rot(0, tool[4] / 100.0), Rot(1, tool[5] / 100.0)), Rot(2, tool[6] / 100.0));
+            t[0, 3] = tool[1] / 100000.0; t[1, 3] = tool[2] / 100000.0; t[2, 3] = tool[3] / 100000.0;
+            return Mul(m, t);
+        }
+
+        /// <summary>Joints [deg] reaching the pose p (x,y,z mm, a,b,c deg) from q0, within the limits; null if none.</summary>
+        public double[] Inverse(double[] p, double[] q0, int[] tool)
+        {
+            var target = Euler(p[3], p[4], p[5]);
+            target[0, 3] = p[0] / 1000; target[1, 3] = p[1] / 1000; target[2, 3] = p[2] / 1000;
+            var q = (double[])q0.Clone();
+            for (int it = 0; it < 200; it++)
+            {
+                var e = Error(target, Forward(q, tool));
+                double n = 0; foreach (var v in e) n += v * v;
+                if (n < 1e-16)
+                {
+                    for (int k = 0; k < 6; k++) if (Min[k] < Max[k] && (q[k] < Min[k] - 1e-6 || q[k] > Max[k] + 1e-6)) return null;
+                    return q;
+                }
+                // Jacobian by differences (1e-6 deg), then a damped least-squares step.
+                var jac = new double[6, 6];
+                for (int k = 0; k < 6; k++)
+                {
+                    var dq = (double[])q.Clone(); dq[k] += 1e-6;
+                    var ek = Error(target, Forward(dq, tool));
+                    for (int r = 0; r < 6; r++) jac[r, k] = (e[r] - ek[r]) / 1e-6;
+                }
+                var a = new double[6, 7];
+                for (int r = 0; r < 6; r++)
+                {
+                    for (int c = 0; c < 6; c++) { double sum = 0; for (int k = 0; k < 6; k++) sum += jac[k, r] * jac[k, c]; a[r, c] = sum + (r == c ? 1e-9 : 0); }
+                    double b = 0; for (int k = 0; k < 6; k++) b += jac[k, r] * e[k]; a[r, 6] = b;
+                }
+                var step = Solve(a);
+                double big = 0; foreach (var v in step) big = Math.Max(big, Math.Abs(v));
+                double scale = big > 10 ? 10 / big : 1;     // at most 10 deg a step
+                for (int k = 0; k < 6; k++) q[k] += step[k] * scale;
+            }
+            return null;
+        }
+
+        /// <summary>Position error [m] and orientation error (rotation vector, rad) of m against the target.</summary>
+        static double[] Error(double[,] target, double[,] m)
+        {
+            var e = new double[6];
+            for (int i = 0; i < 3; i++) e[i] = target[i, 3] - m[i, 3];
+            for (int i = 0; i < 3; i++)
+            {
+                int j = (i + 1) % 3, k = (i + 2) % 3;
+                for (int c = 0; c < 3; c++) e[3 + i] += 0.5 * (m[j, c] * target[k, c] - m[k, c] * target[j, c]);
+            }
+            return e;
+        }
+
+        static double[] Solve(double[,] a)
+        {
+            int n = 6;
+            for (int c = 0; c < n; c++)
+            {
+                int piv = c;
+                for (int r = c + 1; r < n; r++) if (Math.Abs(a[r, c]) > Math.Abs(a[piv, c])) piv = r;
+                for (int k = 0; k <= n; k++) { var t = a[c, k]; a[c, k] = a[piv, k]; a[piv, k] = t; }
+                for (int r = 0; r < n; r++)
+                {
+                    if (r == c || a[c, c] == 0) continue;
+                    double f = a[r, c] / a[c, c];
+                    for (int k = c; k <= n; k++) a[r, k] -= f * a[c, k];
+                }
+            }
+            var x = new double[n];
+            for (int r = 0; r < n; r++) x[r] = a[r, r] == 0 ? 0 : a[r, n] / a[r, r];
+            return x;
+        }
+
+        /// <summary>The program's Euler angles (deg) as a rotation: approach = column 2, n = column 0.</summary>
+        public static double[,] Euler(double h, double p, double r)
+        {
+            double ch = Math.Cos(h * RAD), sh = Math.Sin(h * RAD), cp = Math.Cos(p * RAD), sp = Math.Sin(p * RAD), cr = Math.Cos(r * RAD), sr = Math.Sin(r * RAD);
+            var m = Ident();
+            m[0, 0] = ch * sp * cr + sh * sr; m[1, 0] = sh * sp * cr - ch * sr; m[2, 0] = -cp * cr;
+            m[0, 1] = ch * sp * sr - sh * cr; m[1, 1] = sh * sp * sr + ch * cr; m[2, 1] = -cp * sr;
+            m[0, 2] = ch * cp; m[1, 2] = sh * cp; m[2, 2] = sp;
+            return m;
+        }
+
+        static double[,] Ident() { var m = new double[4, 4]; for (int i = 0; i < 4; i++) m[i, i] = 1; return m; }
+        static double[,] Trans(double x, double y, double z) { var m = Ident(); m[0, 3] = x; m[1, 3] = y; m[2, 3] = z; return m; }
+        /// <summary>Rotation about axis 0 (X), 1 (Y) or 2 (Z) by deg.</summary>
+        static double[,] Rot(int axis, double deg)
+        {
+            var m = Ident();
+            double c = Math.Cos(deg * RAD), s = Math.Sin(deg * RAD);
+            int i = (axis + 1) % 3, j = (axis + 2) % 3;
+            m[i, i] = c; m[i, j] = -s; m[j, i] = s; m[j, j] = c;
+            return m;
+        }
+        static double[,] Mul(double[,] p, double[,] q)
+        {
+            var m = new double[4, 4];
+            for (int i = 0; i < 4; i++) for (int j = 0; j < 4; j++) { double s = 0; for (int k = 0; k < 4; k++) s += p[i, k] * q[k, j]; m[i, j] = s; }
+            return m;
         }
     }
 

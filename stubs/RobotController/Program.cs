@@ -2,9 +2,11 @@
 // (TCP) and monitor stream (UDP, and a serial line when --serial names one end of a pty pair) on
 // this machine, for Bridavel's robot connection.
 //   mono RobotController.exe [--robot 1] [--ip 127.0.0.2] [--port 3010] [--udp 3012]
-//        [--serial /tmp/ttyCtrl] [--limits file] [--joints j1,..,j6] [--sweep]
+//        [--serial /tmp/ttyCtrl] [--limits file] [--joints j1,..,j6] [--model csv[:name]] [--tool x,y,z,a,b,c] [--sweep]
 // --limits: 15 lines "min max" (robot axes 1-9, positioner 1-6) equal to Bridavel's settings, so
-// the connection raises no "soft limits differ" question. --sweep turns J1 back and forth while
+// the connection raises no "soft limits differ" question. --model: the arm's row in Bridavel's master+robot.csv
+// (file or file:name) and --tool x,y,z,a,b,c (mm, deg; the cell's torch): a pose the program writes then
+// moves the joints there (without --model the joints stay). --sweep turns J1 back and forth while
 // reporting "moving". Commands on standard input: "j a b c d e f" sets the joints, "quit" ends.
 using System;
 using System.Globalization;
@@ -19,7 +21,7 @@ static class Program
     static int Main(string[] args)
     {
         int robot = 1;
-        string ip = "127.0.0.2", serial = null, limits = null, joints = null;
+        string ip = "127.0.0.2", serial = null, limits = null, joints = null, model = null, tool = null;
         int port = 0, udp = 0;
         bool sweep = false;
         for (int i = 0; i < args.Length; i++)
@@ -35,6 +37,8 @@ static class Program
                 case "--serial": serial = next(); break;
                 case "--limits": limits = next(); break;
                 case "--joints": joints = next(); break;
+                case "--model": model = next(); break;
+                case "--tool": tool = next(); break;
                 case "--sweep": sweep = true; break;
                 default: Console.Error.WriteLine("unknown argument " + a); return 2;
             }
@@ -56,6 +60,16 @@ static class Program
         if (joints != null)
             state.Joints = joints.Split(',').Select(s => double.Parse(s, CultureInfo.InvariantCulture)).ToArray();
 
+        if (model != null)
+        {
+            int colon = model.LastIndexOf(':');
+            state.Model = colon > 1 ? ArmModel.FromCsv(model.Substring(0, colon), model.Substring(colon + 1)) : ArmModel.FromCsv(model, null);
+        }
+        if (tool != null)
+        {
+            var t = tool.Split(',').Select(s => double.Parse(s, CultureInfo.InvariantCulture)).ToArray();
+            state.Tool = new[] { 1, (int)Math.Round(t[0] * 100), (int)Math.Round(t[1] * 100), (int)Math.Round(t[2] * 100), (int)Math.Round(t[3] * 100), (int)Math.Round(t[4] * 100), (int)Math.Round(t[5] * 100) };
+        }
         var address = IPAddress.Parse(ip);
         var remote = new RemotePort(state, address, port);
         var stream = new MonitorStream(state);

@@ -111,7 +111,7 @@ Public Class CommTests
             Assert.True(comm.SendMode(3))
             Dim mode As Short
             Assert.True(comm.GetMode(mode))
-            Assert.Equal(4S, mode)
+            Assert.Equal(3S, mode)
 
             ' Jog: the pose of the kinematic model goes to the controller's register.
             Dim kin As New CKinematicG

@@ -8,32 +8,64 @@ Imports devDept.Geometry
 Imports Xunit
 
 ''' <summary>
-''' More jobs of the 3D view, each as the menus, the job editor or the settings start it: tool change,
-''' torch rulers, the touch-search simulation, the automatic approach on a weld edge. Needs a display
-''' (xvfb-run) and MONO_IOMAP=all. Data: Data\robot.txt, Data\work.txt (see ViewTests).
+''' More jobs of the 3D view, each as its menu, the job editor, the settings or the robot link starts
+''' it: tool change, torch rulers, cable curve, cone marks of the open job, the job-mode switch, the
+''' touch-search simulation, the automatic approach on a weld edge, following the robot controller.
+''' Needs a display (xvfb-run) and MONO_IOMAP=all. Data: Data\robot.txt, Data\work.txt (see
+''' ViewTests); settings and files changed here are put back afterwards.
 ''' </summary>
 <Collection("Bridavel")>
 Public Class ViewJobsTests
+    Implements IDisposable
+
+    Private Shared ReadOnly SECTIONS() As String = {"COMMON", "ROBOT", "WORK", "WINDOWPOS"}
+    Private ReadOnly m_Temp As New List(Of String)
+    Private ReadOnly m_Settings As New Dictionary(Of String, String(,))
 
     Public Sub New()
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        For Each s As String In SECTIONS
+            m_Settings(s) = GetAllSettings(Bridavel.My.Application.Info.Title, s)
+        Next
+    End Sub
+
+    ''' <summary>Puts the program's settings back as they were (the jobs write tool, cable, link and step settings).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim title As String = Bridavel.My.Application.Info.Title
+        For Each s As String In SECTIONS
+            Dim was As String(,) = m_Settings(s), now As String(,) = GetAllSettings(title, s)
+            Dim old As New Dictionary(Of String, String)
+            For i As Integer = 0 To If(was Is Nothing, -1, was.GetUpperBound(0))
+                old(was(i, 0)) = was(i, 1)
+                SaveSetting(title, s, was(i, 0), was(i, 1))
+            Next
+            For i As Integer = 0 To If(now Is Nothing, -1, now.GetUpperBound(0))
+                If Not old.ContainsKey(now(i, 0)) Then DeleteSetting(title, s, now(i, 0))
+            Next
+        Next
+        For Each p As String In m_Temp
+            If File.Exists(p) Then File.Delete(p)
+            If Directory.Exists(p) Then Directory.Delete(p, True)
+        Next
     End Sub
 
     Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
         Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
     End Function
 
-    Private Shared Function TempFile(ext As String) As String
-        Return Path.Combine(Path.GetTempPath(), "bview2_" & Guid.NewGuid().ToString("N") & ext)
+    Private Function TempFile(ext As String) As String
+        Dim p As String = Path.Combine(Path.GetTempPath(), "bview2_" & Guid.NewGuid().ToString("N") & ext)
+        m_Temp.Add(p)
+        Return p
     End Function
 
     ''' <summary>
-    ''' Opens the test cell in the view (robot lines added before the line starting with before) with the
-    ''' live loop off: the test poses the robot itself.
+    ''' Converts the test robot (with lines added before the line starting with before) and work
+    ''' into a package and opens it in the view, the live loop off: the test poses the robot itself.
     ''' </summary>
-    Private Shared Function OpenCell(Optional before As String = "", Optional extraRobotLines() As String = Nothing) As Bridavel.frmView
+    Private Function OpenCell(Optional before As String = "", Optional extraRobotLines() As String = Nothing) As Bridavel.frmView
         Dim robot As String = DataFile("robot.txt")
         If extraRobotLines IsNot Nothing Then
             Dim lines As New List(Of String)(File.ReadAllLines(robot))
@@ -49,8 +81,8 @@ Public Class ViewJobsTests
 
     Private Const BOX_TRIANGLES As String = "20,1,2,0,3,2,1,6,5,4,6,7,5,4,1,0,4,5,1,3,6,2,7,6,3,2,4,0,6,4,2,5,3,1,5,7,3,-1"
 
-    ''' <summary>The vertex line of a box in the robot file (x, height, depth).</summary>
-    Private Shared Function Box(x0 As Integer, y0 As Integer, z0 As Integer, x1 As Integer, y1 As Integer, z1 As Integer) As String
+    ''' <summary>A part header of the robot file (axis, kind, position fields 13-15) and its box.</summary>
+    Private Shared Function Part(header As String, x0 As Integer, y0 As Integer, z0 As Integer, x1 As Integer, y1 As Integer, z1 As Integer) As String()
         Dim v As New List(Of String) From {"21"}
         For Each y As Integer In {y0, y1}
             For Each z As Integer In {z0, z1}
@@ -59,7 +91,11 @@ Public Class ViewJobsTests
                 Next
             Next
         Next
-        Return String.Join(",", v)
+        Dim fields As New List(Of String)(header.Split(","c))
+        Do While fields.Count < 48
+            fields.Add("0")
+        Loop
+        Return {String.Join(",", fields), String.Join(",", v), BOX_TRIANGLES}
     End Function
 
     Private Shared Sub Pose(v As Bridavel.frmView, ParamArray q() As Single)
@@ -77,19 +113,60 @@ Public Class ViewJobsTests
         Return New Point3D(t.Matrix(0, 3), t.Matrix(1, 3), t.Matrix(2, 3))
     End Function
 
+    ''' <summary>Lets the windows draw and their timers tick for ms milliseconds.</summary>
+    Private Shared Sub Pump(ms As Integer)
+        Dim t As New Stopwatch
+        t.Start()
+        Do While t.ElapsedMilliseconds < ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    '''<summary>
+    ''' Closes robot 1's job editor. Its step timer still ticks once after closing (a box on the closed
+    ''' window throws): that tick is let run here, not in the next test.
+    ''' </summary>
+    Private Shared Sub CloseEditor()
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        If Not mgr(0) Then Return
+        mgr.EditMain(0).Close()
+        mgr.EditMain(0).Dispose()
+        mgr(0) = False
+        For i As Integer = 1 To 20
+            Try
+                Pump(300)
+                Exit For
+            Catch ex As ObjectDisposedException
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>A job folder of robot 1 with one job (text import): a straight move to P1 (1100, 0, 700), torch down.</summary>
+    Private Function JobFolder() As String
+        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        Dim folder As String = TempFile("")
+        Directory.CreateDirectory(folder)
+        Dim csv As String = Path.Combine(folder, "job1.csv")
+        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+            "EXSMOVE,POINT,V,F2,P,1", "ENDJOB,",
+            "POINT,,P,1,,,SP,000,X,1100.00,Y,0.00,Z,700.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+        Dim rbt As String = "", no As Integer
+        Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
+        File.Delete(csv)
+        Return folder
+    End Function
+
     <Fact>
     Public Sub ToolMenuChangesTheRobotsTool()
-        ' a second torch on the sixth axis, tool 2 (field 20)
-        Dim torch2 As String = "0,Torch2,7,4,31,808080,1.0,0,1,0,0,0,1,1100,1100,0,1,0,0,0,1" & String.Concat(Enumerable.Repeat(",0", 27))
-        Dim v As Bridavel.frmView = OpenCell("###RobotInfo###", {torch2, Box(900, 1090, -10, 1100, 1110, 10), BOX_TRIANGLES})
-        Dim saved As Integer = Bridavel.g_RegData.SelectedTool(0)
+        ' a second torch on the sixth axis: tool 2 (field 20)
+        Dim v As Bridavel.frmView = OpenCell("###RobotInfo###", Part("0,Torch2,7,4,31,808080,1.0,0,1,0,0,0,1,1100,1100,0,1,0,0,0,1", 900, 1090, -10, 1100, 1110, 10))
         Try
-            ' the tools of the cell are offered, the others not
+            ' the menu offers the tools of the cell, no others
             Assert.True(v._mnSubTool_RB1.Enabled)
             Assert.False(v._mnSubTool_RB2.Enabled)
             Assert.True(v._mnSubTool_RB1_Tool2.Enabled)
             Assert.False(v._mnSubTool_RB1_Tool3.Enabled)
-            Bridavel.g_RegData.SelectedTool(0) = 0
             v._mnSubTool_RB1_Tool1.PerformClick()
             Assert.True(v._mnSubTool_RB1_Tool1.Checked)
 
@@ -105,7 +182,6 @@ Public Class ViewJobsTests
                 Assert.Equal(CStr(r.EntityData).Split(","c)(20) = "1", r.Visible)
             Next
         Finally
-            Bridavel.g_RegData.SelectedTool(0) = saved
             v.Close()
         End Try
     End Sub
@@ -114,6 +190,7 @@ Public Class ViewJobsTests
     Public Sub RulerSitsOnTheToolPointAndFollowsTheRobot()
         Dim v As Bridavel.frmView = OpenCell()
         Try
+            ' what the settings' torch projection lengths call
             v.RulerCreateMain()
             Dim ruler As BlockReference = v.Model1.Entities.OfType(Of BlockReference)().Single(Function(r) r.BlockName = "0_0_0_32_0")
             Assert.NotEmpty(v.Model1.Blocks(ruler.BlockName).Entities)
@@ -131,6 +208,130 @@ Public Class ViewJobsTests
     End Sub
 
     <Fact>
+    Public Sub CableCurveRunsFromTheUpperArmAndTurnsWithTheWrist()
+        ' two parts on the upper arm, 100 mm above the axis of J4 (Z 1100)
+        Dim ends As New List(Of String)(Part("0,CableS,4,0,3,808080,1.0,0,1,0,0,0,1,250,1200,0", 245, 1195, -5, 255, 1205, 5))
+        ends.AddRange(Part("0,CableE,4,0,3,808080,1.0,0,1,0,0,0,1,750,1200,0", 745, 1195, -5, 755, 1205, 5))
+        OpenCell("0,J4,", ends.ToArray()).Close()
+        ' the robot model marks them as the cable's start and end (kinds 45, 46), saved by the model editor
+        Dim tch As String = Bridavel.g_ModelPath.ZipPath
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        For Each e As Entity In mk.Model1.Blocks.SelectMany(Function(b) b.Entities).OfType(Of Mesh)().ToList()
+            Dim d() As String = CStr(e.EntityData).Split(","c)
+            If d(1) = "CableS" Then d(3) = "45"
+            If d(1) = "CableE" Then d(3) = "46"
+            e.EntityData = String.Join(",", d)
+        Next
+        mk._tlsb_Save.PerformClick()
+        mk.UnderEdit = False
+        mk.Close()
+
+        Bridavel.g_ModelPath.ZipPath = tch
+        Assert.True(Bridavel.frmView.Instance.ShowParts(False, tch, "", True))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Try
+            ' Settings, "cable" on: the curve hangs in the upper arm's block from start to end
+            Bridavel.g_RegData.DisplayCable = "True"
+            v.UpdateCableCurve(True)
+            Dim arm As Block = v.Model1.Blocks.First(Function(b) b.Name.StartsWith("0_0_") AndAlso b.Name.Split("_"c)(3) = "3")
+            Dim c As Curve = Assert.Single(arm.Entities.OfType(Of Curve)())
+            Assert.True(c.StartPoint.DistanceTo(New Point3D(250, 0, 1200)) < 0.001)
+            Assert.True(c.EndPoint.DistanceTo(New Point3D(750, 0, 1200)) < 0.001)
+            ' J4 at 90°: the end turns about the axis of J4, the start stays
+            Pose(v, 0, 0, 0, 90, 0, 0)
+            v.UpdateCableCurve(False)
+            c = Assert.Single(arm.Entities.OfType(Of Curve)())
+            Assert.True(c.StartPoint.DistanceTo(New Point3D(250, 0, 1200)) < 0.001)
+            Assert.True(c.EndPoint.DistanceTo(New Point3D(750, -100, 1100)) < 0.001)
+            ' cable off: no curve
+            Bridavel.g_RegData.DisplayCable = "False"
+            v.UpdateCableCurve(True)
+            Assert.Empty(arm.Entities.OfType(Of Curve)())
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConeMarksShowTheOpenJobsPointsAndTheMenuHidesThem()
+        Dim v As Bridavel.frmView = OpenCell()
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        Assert.Equal(0, mgr.EditorStart(0, JobFolder()))
+        Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
+        Try
+            ' the job opened in the editor: a cone at its point, the tip at the point, torch down
+            Assert.True(frm.OpenJob(0))
+            Pump(500)
+            Dim cone As ConicalBar = Assert.Single(v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of ConicalBar)()))
+            Assert.True(cone.Visible)
+            Assert.Equal(1100, (cone.BoxMin.X + cone.BoxMax.X) / 2, 3)
+            Assert.Equal(700, cone.BoxMin.Z, 3)
+            Assert.Equal(725, cone.BoxMax.Z, 3)
+            ' Display > Cone Marks > R1
+            v.ConeMarkMenuItemR1.PerformClick()
+            Assert.False(cone.Visible)
+        Finally
+            CloseEditor()
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobModeSwitchGoesFromTheEmulatorToTheJobEditorAndBack()
+        ' the launcher: robot 1's job folder, checked for the emulator
+        Dim launcher As Bridavel.frmControl = Bridavel.frmControl.Instance
+        Dim shown As Boolean = launcher.Visible
+        launcher.Show()
+        Dim oldFolder As String = launcher.txtJob1.Text, oldCheck As Boolean = launcher.chkJob1.Checked
+        launcher.txtJob1.Text = JobFolder()
+        launcher.chkJob1.Checked = True
+        Dim ini As String = Path.GetFullPath("JobEditor.ini")
+        Dim iniText As String = File.ReadAllText(ini)
+        Dim v As Bridavel.frmView = OpenCell()
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        Try
+            ' Tools > Emulator: the switch shows the emulator's side
+            v.ToolStripMenuItem_EmulatorExe.PerformClick()
+            Assert.True(Bridavel.frmEmulator.Instance.Visible)
+            Assert.True(v.JobModeSw.Visible)
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.Emulate, v.JobModeSw.Mode)
+
+            ' a click on the switch: the robot's job editor opens on its folder, the emulator waits,
+            ' and the editor's link points at the emulator's job port
+            File.WriteAllText(ini, "[COMM_1]" & vbCrLf & "IP=10.0.0.9" & vbCrLf & "Port=1" & vbCrLf)
+            Toggle(v)
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.JobEdit, v.JobModeSw.Mode)
+            Assert.True(mgr(0))
+            Assert.False(Bridavel.frmEmulator.Instance.ButtonStart.Enabled)
+            Dim cj As New Bridavel.ClsJobEditCmm
+            Assert.Equal("127.0.0.1", cj.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini"))
+            Assert.Equal("3011", cj.ReadIniStr("COMM_1", "Port", "", ".\JobEditor.ini"))
+
+            ' and back: the emulator can start again
+            Toggle(v)
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.Emulate, v.JobModeSw.Mode)
+            Assert.True(Bridavel.frmEmulator.Instance.ButtonStart.Enabled)
+        Finally
+            CloseEditor()
+            Bridavel.frmEmulator.Instance.Close()
+            v.Close()
+            File.WriteAllText(ini, iniText)
+            launcher.chkJob1.Checked = oldCheck
+            launcher.txtJob1.Text = oldFolder
+            If Not shown Then launcher.Hide()
+        End Try
+    End Sub
+
+    ''' <summary>A click on the switch's toggle picture.</summary>
+    Private Shared Sub Toggle(v As Bridavel.frmView)
+        Dim pic As System.Windows.Forms.Control = v.JobModeSw.ToggleSw.PictureBox1
+        GetType(System.Windows.Forms.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(pic, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
     Public Sub SearchShiftTouchesThePlateBelowTheTorch()
         Dim v As Bridavel.frmView = OpenCell()
         Try
@@ -139,14 +340,16 @@ Public Class ViewJobsTests
             k.X = 1.1 : k.Y = 0 : k.Z = 0.7 : k.a = 0 : k.b = -90 : k.c = 0
             Assert.True(k.Cbtop(True))
             Pose(v, k.angle.Select(Function(x) CSng(x)).ToArray())
-            Dim start As New Point3D(k.X * 1000, k.Y * 1000, k.Z * 1000)
-            Console.WriteLine("k " & k.X & "," & k.Y & "," & k.Z & " abc " & k.a & "," & k.b & "," & k.c & " sp " & k.sp & " ang " & String.Join(",", k.angle) & " a " & k.fax & "," & k.fay & "," & k.faz)
-            Dim s As New Bridavel.ClsSearchShift
+            ' one-direction search straight down: speed, 5 mm back-off, 800 mm range
             Dim dirv() As Double = {0, 0, -1}
             Dim detect(2) As Double, base(5) As Double, sp As Integer
-            ' speed, back-off 5 mm, range 800 mm
-            Assert.True(s.SrcShiftExec(0, Bridavel.enSerachType.VerDown, {50, 5, 800}, dirv, detect, sp, base))
-            Console.WriteLine("start " & start.ToString() & " base " & String.Join(",", base) & " det " & String.Join(",", detect))
+            Assert.True(New Bridavel.ClsSearchShift().SrcShiftExec(0, Bridavel.enSerachType.VerDown, {50, 5, 800}, dirv, detect, sp, base))
+            ' the wire touched the plate 200 mm down (0.1 mm steps); the robot stands 5 mm back from it
+            Assert.InRange(detect(0), 199.9, 200.1)
+            Assert.Equal(1100, base(0), 3)
+            Assert.Equal(0, base(1), 3)
+            Assert.InRange(base(2), 504.8, 505.1)
+            Assert.Equal(base(2), k.Z * 1000, 3)
         Finally
             v.Close()
         End Try
@@ -166,149 +369,78 @@ Public Class ViewJobsTests
             Assert.True(Bridavel.frmToolPath.Instance.SearchWeldLine(lines, blocks))
             Dim edge As Entity = CType(lines(0).Clone, Entity)
             v.EdgeCreate(blocks(0).Name, edge, False, 0)
+
+            ' a fillet of 90°, the torch between plate (+Z) and web (-X)
             Dim f() As String = CStr(edge.EntityData).Split(","c)
-            Console.WriteLine("edge " & CStr(edge.EntityData))
-            Console.WriteLine("v1 " & v.m_V1s(0).ToString())
+            Assert.Equal("WeldLine", f(20))
+            Assert.Equal(90, CDbl(f(21)), 6)
+            Dim s As Double = Math.Sqrt(0.5)
+            Assert.Equal(-s, v.m_V1s(0).X, 6)
+            Assert.Equal(0, v.m_V1s(0).Y, 6)
+            Assert.Equal(s, v.m_V1s(0).Z, 6)
+            ' a whisker along the torch every 10 mm of the 400 mm edge
             Dim hige = v.Model1.Blocks(blocks(0).Name).Entities.OfType(Of Line)().Where(Function(l) CStr(l.EntityData).Split(","c)(3) = "25").ToList()
-            Console.WriteLine("hige " & hige.Count)
+            Assert.Equal(41, hige.Count)
+            Assert.Equal(10, hige(0).Length(), 6)
         Finally
             v.Close()
         End Try
     End Sub
 
     <Fact>
-    Public Sub CableCurveRunsFromTheUpperArmAndTurnsWithTheWrist()
-        ' the cable's two ends on the upper arm (parts CableS and CableE of the third axis)
-        Dim ends() As String = {
-            "0,CableS,4,0,3,808080,1.0,0,1,0,0,0,1,250,1200,0" & String.Concat(Enumerable.Repeat(",0", 32)), Box(245, 1195, -5, 255, 1205, 5), BOX_TRIANGLES,
-            "0,CableE,4,0,3,808080,1.0,0,1,0,0,0,1,750,1200,0" & String.Concat(Enumerable.Repeat(",0", 32)), Box(745, 1195, -5, 755, 1205, 5), BOX_TRIANGLES}
-        OpenCell("0,J4,", ends).Close()
-        ' a robot model marks them as cable start and end (kinds 45, 46): saved so by the model editor
-        Dim tch As String = Bridavel.g_ModelPath.ZipPath
-        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
-        Assert.True(mk.ShowParts(tch))
-        For Each e As Entity In mk.Model1.Blocks.SelectMany(Function(b) b.Entities).Where(Function(x) TypeOf x Is Mesh).ToList()
-            Dim d() As String = CStr(e.EntityData).Split(","c)
-            If d(1) = "CableS" Then d(3) = "45"
-            If d(1) = "CableE" Then d(3) = "46"
-            e.EntityData = String.Join(",", d)
+    Public Sub ViewFollowsTheRobotControllersJoints()
+        ' the controller stand-in of robot 1 (127.0.0.2: a controller, not the emulator)
+        Dim ip As Net.IPAddress = Net.IPAddress.Parse("127.0.0.2")
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim state As New StandIns.RobotState With {.Log = Sub(s) Return}
+        ' its soft limits are the cell's (SAMPLE-6G of master+robot.csv, no external axes): no question
+        Dim lim() As Double = {-170, 170, -90, 150, -80, 190, -190, 190, -135, 135, -360, 360}
+        For i As Integer = 0 To 5
+            state.LimitMin(i) = lim(i * 2)
+            state.LimitMax(i) = lim(i * 2 + 1)
         Next
-        mk._tlsb_Save.PerformClick()
-        mk.UnderEdit = False
-        mk.Close()
-
-        Dim saved As String = Bridavel.g_RegData.DisplayCable
-        Bridavel.g_ModelPath.ZipPath = tch
-        Assert.True(Bridavel.frmView.Instance.ShowParts(False, tch, "", True))
-        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
-        v.m_bRender = False
+        Dim remote As New StandIns.RemotePort(state, ip, port)
+        Dim monitor As New StandIns.UdpMonitor(state, New StandIns.MonitorStream(state), ip, port + 1)
+        remote.Start()
+        monitor.Start()
+        Dim r As Bridavel.RegData = Bridavel.g_RegData
+        r.RobotIPAddr(0) = "127.0.0.2"
+        r.RobotPort(0) = port.ToString()
+        r.UdpPort(0) = (port + 1).ToString()
+        r.RobotConnect(0) = "True"
+        r.RobotConnect(1) = "True"
+        r.RobotRecvCommType(0) = Bridavel.RobotRecvCommTypeEnum.UDP
+        Dim v As Bridavel.frmView = Nothing
         Try
-            ' Settings, "show cable": the curve hangs in the upper arm's block
-            Bridavel.g_RegData.DisplayCable = "True"
-            v.UpdateCableCurve(True)
-            Dim arm As Block = v.Model1.Blocks.First(Function(b) b.Name.StartsWith("0_0_") AndAlso b.Name.Split("_"c)(3) = "3")
-            Dim c As Curve = Assert.Single(arm.Entities.OfType(Of Curve)())
-            Console.WriteLine("curve " & c.StartPoint.ToString() & " " & c.EndPoint.ToString() & " " & c.PointAt(0.5).ToString())
-            Pose(v, 0, 0, 0, 90, 0, 0)
-            v.UpdateCableCurve(False)
-            Dim c2 As Curve = Assert.Single(arm.Entities.OfType(Of Curve)())
-            Assert.NotSame(c, c2)
-            Console.WriteLine("curve " & c2.StartPoint.ToString() & " " & c2.EndPoint.ToString() & " " & c2.PointAt(0.5).ToString())
+            ' opening the cell connects the robot
+            v = OpenCell()
+            Assert.True(Bridavel.g_CommRemote(0).bOpen)
+            Assert.True(Bridavel.g_CommPosition(0).bOpen)
+            ' the robot moves; a pass of the view's loop reads the link and poses the model
+            SyncLock state.Sync
+                state.Joints = {30, 20, 10, 40, 50, 60}
+                state.Moving = True
+            End SyncLock
+            Dim t As New Stopwatch
+            t.Start()
+            Do While Bridavel.g_RobotPosition(0, 5) <> 60.0F AndAlso t.ElapsedMilliseconds < 3000
+                Bridavel.g_CommPosition(0).RecieveComm()
+                Threading.Thread.Sleep(20)
+            Loop
+            v.animationExe(False, True, False)
+            Assert.Equal({30.0, 20, 10, 40, 50, 60}, Kinematic().angle)
+            ' the first arm turned by J1 about Z
+            Dim j1 As BlockReference = v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of BlockReference)()).Single(Function(b) b.BlockName = "0_0_1_1_0")
+            Assert.Equal(Math.Cos(Math.PI / 6), j1.Transformation.Matrix(0, 0), 6)
+            Assert.Equal(Math.Sin(Math.PI / 6), j1.Transformation.Matrix(1, 0), 6)
         Finally
-            Bridavel.g_RegData.DisplayCable = saved
-            v.Close()
+            If v IsNot Nothing Then v.Close()
+            monitor.Stop()
+            remote.Stop()
         End Try
-    End Sub
-
-    ''' <summary>A job folder of robot 1 with one job (text import): a linear move to P1 (1100, 0, 700).</summary>
-    Private Shared Function JobFolder() As String
-        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
-        Dim folder As String = TempFile("")
-        Directory.CreateDirectory(folder)
-        Dim csv As String = Path.Combine(folder, "job1.csv")
-        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
-            "MOVE,POINT,V,F2,P,1", "ENDJOB,",
-            "POINT,,P,1,,,SP,000,X,1100.00,Y,0.00,Z,700.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
-        Dim rbt As String = "", no As Integer
-        Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
-        File.Delete(csv)
-        Return folder
-    End Function
-
-    <Fact>
-    Public Sub ConeMarksShowTheOpenJobsPointsAndTheMenuHidesThem()
-        Dim v As Bridavel.frmView = OpenCell()
-        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
-        Assert.Equal(0, mgr.EditorStart(0, JobFolder()))
-        Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
-        Try
-            Assert.True(frm.OpenJob(0))
-            Application.DoEvents()
-            Console.WriteLine("conecount " & If(v.m_Cone(0) Is Nothing, -1, v.m_Cone(0).Count()) & " tabs " & frm.TabControl1.TabPages.Count & " sel " & frm.TabControl1.SelectedIndex & " vis " & v.Visible)
-            Dim cones = v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of ConicalBar)()).ToList()
-            Console.WriteLine("cones " & cones.Count & " " & String.Join(" ", cones.Select(Function(c) c.Visible.ToString() & c.BoxMin.ToString() & "/" & c.BoxMax.ToString())))
-            v.ConeMarkMenuItemR1.PerformClick()
-            Console.WriteLine("cones " & String.Join(" ", cones.Select(Function(c) c.Visible.ToString())))
-        Finally
-            frm.Close()
-            frm.Dispose()
-            mgr(0) = False
-            v.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub JobModeSwitchGoesFromTheEmulatorToTheJobEditorAndBack()
-        Dim launcher As Bridavel.frmControl = Bridavel.frmControl.Instance
-        launcher.Show()
-        Dim folder As String = JobFolder()
-        launcher.txtJob1.Text = folder
-        launcher.chkJob1.Checked = True
-        Dim ini As String = Path.GetFullPath("JobEditor.ini")
-        Dim iniText As String = File.ReadAllText(ini)
-        Dim v As Bridavel.frmView = OpenCell()
-        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
-        Try
-            ' Tools > Emulator: the switch shows the emulator's side
-            v.ToolStripMenuItem_EmulatorExe.PerformClick()
-            Assert.True(Bridavel.frmEmulator.Instance.Visible)
-            Assert.True(v.JobModeSw.Visible)
-            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.Emulate, v.JobModeSw.Mode)
-
-            ' a click on the switch: the job editor of the robot opens on its job folder and gets
-            ' the emulator's job port
-            File.WriteAllText(ini, "[COMM_1]" & vbCrLf & "IP=10.0.0.9" & vbCrLf & "Port=1" & vbCrLf)
-            Toggle(v)
-            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.JobEdit, v.JobModeSw.Mode)
-            Assert.True(mgr(0))
-            Assert.False(Bridavel.frmEmulator.Instance.ButtonStart.Enabled)
-            Dim cj As New Bridavel.ClsJobEditCmm
-            Assert.Equal("127.0.0.1", cj.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini"))
-            Assert.Equal("3011", cj.ReadIniStr("COMM_1", "Port", "", ".\JobEditor.ini"))
-
-            ' and back: the emulator is usable again
-            Toggle(v)
-            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.Emulate, v.JobModeSw.Mode)
-            Console.WriteLine("start " & Bridavel.frmEmulator.Instance.ButtonStart.Enabled)
-        Finally
-            If mgr(0) Then
-                mgr.EditMain(0).Close()
-                mgr.EditMain(0).Dispose()
-                mgr(0) = False
-            End If
-            Bridavel.frmEmulator.Instance.Close()
-            v.Close()
-            File.WriteAllText(ini, iniText)
-            launcher.chkJob1.Checked = False
-            launcher.txtJob1.Text = ""
-        End Try
-    End Sub
-
-    ''' <summary>A click on the switch's toggle picture.</summary>
-    Private Shared Sub Toggle(v As Bridavel.frmView)
-        Dim pic As Control = v.JobModeSw.ToggleSw.PictureBox1
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(pic, {EventArgs.Empty})
-        Application.DoEvents()
     End Sub
 
 End Class

@@ -52,6 +52,8 @@ namespace Ralvero.Common.UI
             var height = Math.Min(msgHeight, maxHeight) + ButtonMenu.Height + Padding.Vertical + 10;
             ClientSize = new Size(width, height);
             MinimumSize = Size;
+            // Centred again at its final size (it was placed while still at the default size).
+            this.MoveCenterToMainScreen();
         }
 
         public void SetIcon(MessageBoxIcon icon)

@@ -35,6 +35,11 @@ namespace Ralvero.VALVARIO.KMV.Configs
 		public override void Validate()
 		{
 			DisplayInfo ??= new Dictionary<MessageType, HashSet<string>>();
+			// Every type has its set: the history window indexes it, and fills an empty one with all columns.
+			foreach (MessageType type in Enum.GetValues(typeof(MessageType)))
+			{
+				if (DisplayInfo.ContainsKey(type).Not()) DisplayInfo[type] = new HashSet<string>();
+			}
 		}
 	}
 

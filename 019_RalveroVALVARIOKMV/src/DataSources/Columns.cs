@@ -101,7 +101,7 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		[GridDisplay(Resource = 2, ColumnOrder = 2, Format = "yy/MM/dd HH:mm:ss")] public DateTime AlarmEndDate { get; set; }
 		[GridDisplay(Resource = 3, ColumnOrder = 3)] public string McId { get; set; } = "";
 		[GridDisplay(Resource = 4, ColumnOrder = 4)] public string AlarmNo { get; set; } = "";
-		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string AlarmMessage { get; set; } = "";
+		[GridDisplay(Resource = 5, ColumnOrder = 5)] public string AlarmContent { get; set; } = "";
 	}
 
 	public class AggregateColumns : ColumnsBase, IMcColumns, IWattMeterColumns

@@ -27,6 +27,8 @@ namespace Ralvero.VALVARIO.KMV
 	public class CutResultForm : MdiChildFormBase
 	{
 		private readonly CutPrgView view = new CutPrgView { Dock = DockStyle.Fill };
+		/// <summary>The run's trends over its time; the view's graphs put their time cursor on it.</summary>
+		private readonly CutGraph cutGraph = new CutGraph { Dock = DockStyle.Bottom, Height = 220 };
 		private readonly KmButton btnSearch = new KmButton { Dock = DockStyle.Left, Width = 140 };
 
 		public CutResultForm()
@@ -34,6 +36,8 @@ namespace Ralvero.VALVARIO.KMV
 			Text = Program.ResStr.Get(nameof(CutResultForm), 1);
 			ConfigPanelVisible = false;
 			pnlMain.Controls.Add(view);
+			pnlMain.Controls.Add(cutGraph);
+			view.AttachCutGraphControl(cutGraph);
 			btnSearch.Text = Program.ResStr.Get(nameof(CutResultForm), 2);
 			pnlTool.Controls.Add(btnSearch);
 			btnSearch.Click += (_, _) => Search();
@@ -44,6 +48,13 @@ namespace Ralvero.VALVARIO.KMV
 			var seq = new CutResultSeq();
 			seq.SetResult(result, pathIndex);
 			view.Init(seq);
+			var dates = result.GetDates(result.TrendInterval);
+			foreach (var trend in result.TargetPathResult.Trends)
+			{
+				var line = new Steema.TeeChart.Styles.Line(cutGraph.Graph.Chart) { Title = result.TrendName(trend.Key) };
+				line.XValues.DateTime = true;
+				for (var i = 0; i < Math.Min(dates.Count, trend.Value.Count); i++) line.Add(dates[i], trend.Value[i]);
+			}
 			Text += " " + result.Mc.Name + " " + result.BeginDate.ToString("yyyy/MM/dd HH:mm");
 			if (toolNo >= 0) view.Select(toolNo, -1);
 		}

@@ -105,6 +105,8 @@ namespace Ralvero.Common.Data.EPPlus
         {
             var cell = sheet.Cells[row, col];
             cell.Value = value;
+            // A date is stored as a number: it needs a date format to show as one.
+            if (value is DateTime) { cell.Style.Numberformat.Format = "yyyy/mm/dd hh:mm:ss"; }
             if (isHeader) { cell.Style.Font.Bold = true; }
         }
     }

@@ -1,0 +1,146 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The touch search taught from the job editor: a search-shift step of robot 1's job, its position
+''' changed in the editor, runs the search in the 3D view and takes the result; a double-click on
+''' the step moves the robot to its start and end. Needs a display (xvfb-run) and MONO_IOMAP=all.
+''' Data: Data\robot.txt, Data\work.txt (see ViewTests); settings and files are put back afterwards.
+''' </summary>
+<Collection("Bridavel")>
+Public Class SearchShiftJobTests
+    Implements IDisposable
+
+    Private Shared ReadOnly SECTIONS() As String = {"COMMON", "ROBOT", "WORK", "WINDOWPOS"}
+    Private ReadOnly m_Temp As New List(Of String)
+    Private ReadOnly m_Settings As New Dictionary(Of String, String(,))
+
+    Public Sub New()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        For Each s As String In SECTIONS
+            m_Settings(s) = GetAllSettings(Bridavel.My.Application.Info.Title, s)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim title As String = Bridavel.My.Application.Info.Title
+        For Each s As String In SECTIONS
+            Dim was As String(,) = m_Settings(s), now As String(,) = GetAllSettings(title, s)
+            Dim old As New Dictionary(Of String, String)
+            For i As Integer = 0 To If(was Is Nothing, -1, was.GetUpperBound(0))
+                old(was(i, 0)) = was(i, 1)
+                SaveSetting(title, s, was(i, 0), was(i, 1))
+            Next
+            For i As Integer = 0 To If(now Is Nothing, -1, now.GetUpperBound(0))
+                If Not old.ContainsKey(now(i, 0)) Then DeleteSetting(title, s, now(i, 0))
+            Next
+        Next
+        For Each p As String In m_Temp
+            If File.Exists(p) Then File.Delete(p)
+            If Directory.Exists(p) Then Directory.Delete(p, True)
+        Next
+    End Sub
+
+    Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
+    End Function
+
+    Private Function TempFile(ext As String) As String
+        Dim p As String = Path.Combine(Path.GetTempPath(), "bsearch_" & Guid.NewGuid().ToString("N") & ext)
+        m_Temp.Add(p)
+        Return p
+    End Function
+
+    Private Shared Sub Invoke(target As Object, handler As String, e As EventArgs)
+        target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {target, e})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ChangedPositionOfASearchStepSearchesInTheViewAndDoubleClickMovesToItsStartAndEnd()
+        ' the cell in the view, the live loop off: the torch pointing down 200 mm above the plate (top at Z 500)
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), DataFile("work.txt"), TempFile(".TCH")))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Dim k As Bridavel.CKinematic = CType(Bridavel.g_RobotKinematic(0, Bridavel.enKinematic.Current), Bridavel.CKinematic)
+        k.X = 1.1 : k.Y = 0 : k.Z = 0.7 : k.a = 0 : k.b = -90 : k.c = 0
+        Assert.True(k.Cbtop(True))
+        For i As Integer = 0 To 5
+            Bridavel.g_RobotPosition(0, i) = CSng(k.angle(i))
+        Next
+        v.animationExe(True, True, False)
+        ' Alt+double-click beside the model: the search arrow on the torch
+        GetType(Bridavel.frmView).GetMethod("JointMarkCreate", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(v, {2, Drawing.Point.Empty, Nothing, Nothing, True})
+
+        ' robot 1's job: a one-direction search (speed 10, 5 mm back, 800 mm range), not yet taught
+        Dim folder As String = TempFile("")
+        Directory.CreateDirectory(folder)
+        Dim csv As String = Path.Combine(folder, "job1.csv")
+        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+            "SRCHSFT,1DIR,SFT,1,COORD,ROBOT,TOOL,1,V,10,BACK,5,RANGE,800,X,0.00,Y,0.00,Z,0.00,SX,0.00,SY,0.00,SZ,0.00,,,SP,000,X,0.00,Y,0.00,Z,0.00,A,0.00,B,0.00,C,0.00",
+            "ENDJOB,"})
+        Dim rbt As String = "", no As Integer
+        Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
+        File.Delete(csv)
+
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        Assert.Equal(0, mgr.EditorStart(0, folder))
+        Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
+        Try
+            Assert.True(frm.OpenJob(0))
+            Dim dgv As DataGridView = CType(frm.TabControl1.TabPages(1).Controls(0), DataGridView)
+            dgv.ClearSelection()
+            dgv.Rows(1).Selected = True
+            ' change position: the search runs from the torch along the arrow and the step takes direction, shift and pose
+            Invoke(frm, "TSMenuItem_2_17_Click", EventArgs.Empty)
+            Dim p() As String = CStr(dgv.Rows(1).Cells(4).Value).Split(" "c)
+            Dim item = Function(name As String, n As Integer) p(Enumerable.Range(0, p.Length).Where(Function(i) p(i) = name).ElementAt(n) + 1)
+            Assert.Equal("-1.00", item("Z", 0))
+            Assert.InRange(CDbl(item("SX", 0)), 199.9, 200.1)
+            Assert.Equal("1100.00", item("X", 1))
+            Assert.InRange(CDbl(item("Z", 1)), 504.8, 505.1)
+            Assert.Equal("-90.00", item("B", 0))
+            Assert.StartsWith("* ", frm.TabControl1.TabPages(1).Text)
+            ' saved (Ctrl+S), the job file reads back the taught step
+            Invoke(frm, "TSMenuItem_2_1_Click", EventArgs.Empty)
+            Assert.False(frm.TabControl1.TabPages(1).Text.StartsWith("* "))
+            Dim job As New Bridavel.ClsJobFile
+            Dim rbtFile As String = Path.Combine(folder, job.JobDirName(1), job.JobFileName(1))
+            Assert.True(job.CrtHeaderInfo(rbtFile) AndAlso job.TextProc(rbtFile))
+            Assert.EndsWith(" " & String.Join(" ", p), job.GetJobText(0))
+
+            ' double-click: the robot at the search's start, again: at its end
+            Dim click As New DataGridViewCellEventArgs(1, 1)
+            Invoke(frm, "JobText_DClick", click)
+            Assert.Equal(700, k.Z * 1000, 1)
+            Invoke(frm, "JobText_DClick", click)
+            Assert.Equal(CDbl(item("Z", 1)), k.Z * 1000, 1)
+            Assert.Equal(1100, k.X * 1000, 1)
+        Finally
+            frm.Close()
+            frm.Dispose()
+            mgr(0) = False
+            ' the editor's step timer ticks once more after closing: that tick runs here
+            For i As Integer = 1 To 20
+                Try
+                    Dim t As Stopwatch = Stopwatch.StartNew()
+                    Do While t.ElapsedMilliseconds < 300
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(20)
+                    Loop
+                    Exit For
+                Catch ex As ObjectDisposedException
+                End Try
+            Next
+            v.Close()
+        End Try
+    End Sub
+
+End Class
