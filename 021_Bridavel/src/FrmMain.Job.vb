@@ -188,10 +188,34 @@ Partial Public Class FrmMain
         SetJobTabCol(Dgv)
         AddHandler Dgv.SelectionChanged, AddressOf JobText_SelectChg
         AddHandler Dgv.CellDoubleClick, AddressOf JobText_DClick
+        AddHandler Dgv.MouseDown, AddressOf Grid_MouseDown
         TabControl1.SelectedTab = Page
         If Dgv.Rows.Count > 1 Then Dgv.CurrentCell = Dgv.Rows(1).Cells(1)
         Return True
     End Function
+
+    ''' <summary>右クリック時の選択行(メニューを開く時に戻す)</summary>
+    Private m_RightClickRows As List(Of DataGridViewRow)
+
+    ''' <summary>
+    ''' 選択行の上で右クリックしても選択はそのまま(メニューは選択行に対して動く)。Mono の DataGridView は
+    ''' 右ボタンでもクリックした行だけを選び直すので、押した時の選択を覚えてメニューを開く時に戻す。
+    ''' </summary>
+    Private Sub Grid_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DataGridView1.MouseDown
+        m_RightClickRows = Nothing
+        If e.Button <> MouseButtons.Right Then Exit Sub
+        Dim Dgv As DataGridView = CType(sender, DataGridView)
+        Dim Hit As DataGridView.HitTestInfo = Dgv.HitTest(e.X, e.Y)
+        If Hit.RowIndex >= 0 AndAlso Dgv.Rows(Hit.RowIndex).Selected Then m_RightClickRows = Dgv.SelectedRows.Cast(Of DataGridViewRow).ToList()
+    End Sub
+
+    Private Sub GridMenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening, ContextMenuStrip2.Opening
+        If m_RightClickRows Is Nothing Then Exit Sub
+        For Each r As DataGridViewRow In m_RightClickRows
+            If r.DataGridView IsNot Nothing Then r.Selected = True
+        Next
+        m_RightClickRows = Nothing
+    End Sub
 
     Private Function CreateJobGrid() As DataGridView
         Dim Dgv As New DataGridView With {
@@ -741,11 +765,8 @@ Partial Public Class FrmMain
 
     Private Sub ShowEditor(ByVal f As FrmEdit)
         SetEnable(False, True)
-        Try
-            f.ShowDialog(Me)
-        Finally
-            SetEnable(True, True)
-        End Try
+        AddHandler f.FormClosed, Sub(s, ev) SetEnable(True, True)
+        f.Show(Me)
     End Sub
 
     ''' <summary>命令訂正の反映(FrmEdit から)</summary>

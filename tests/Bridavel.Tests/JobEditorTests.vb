@@ -225,8 +225,10 @@ Public Class JobEditorTests
         Assert.Equal("V F4 P 1", F4.GetParam)
         Assert.Equal(0, F4.SpeedF4(1, 2, "V 50 P 1"))
         Dim Srch As New Bridavel.ClsSrchSpeed With {.SetData = New Double() {35}, .SetFlg = New Boolean() {True}}
-        Assert.Equal(1, Srch.ChgSpeed(46, 1, "V 10 P 1"))
-        Assert.Equal("V 35 P 1", Srch.GetParam)
+        ' a search shift (SRCHSFT 1DIR) step as the editor shows it
+        Const SHIFT_STEP As String = "SFT 1 COORD ROBOT TOOL 1 V {0} BACK 5 RANGE 50 X 0.00 Y 0.00 Z -1.00 SX 0.00 SY 0.00 SZ 0.00   SP 000 X 0.00 Y 0.00 Z 0.00 A 0.00 B 0.00 C 0.00"
+        Assert.Equal(1, Srch.ChgSpeed(46, 1, String.Format(SHIFT_STEP, 10)))
+        Assert.Equal(String.Format(SHIFT_STEP, 35), Srch.GetParam)
         Assert.Equal(0, Srch.ChgSpeed(1, 2, "V 10 P 1"))
     End Sub
 

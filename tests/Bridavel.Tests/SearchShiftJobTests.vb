@@ -5,9 +5,10 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The touch search taught from the job editor: a search-shift step of robot 1's job, its position
-''' changed in the editor, runs the search in the 3D view and takes the result; a double-click on
-''' the step moves the robot to its start and end. Needs a display (xvfb-run) and MONO_IOMAP=all.
+''' The touch search taught from the job editor: a search-shift step added to robot 1's job with the
+''' add-command dialog, its position changed in the editor, runs the search in the 3D view and takes
+''' the result, which is saved; a double-click on the step moves the robot to its start and end.
+''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' Data: Data\robot.txt, Data\work.txt (see ViewTests); settings and files are put back afterwards.
 ''' </summary>
 <Collection("Bridavel")>
@@ -63,7 +64,7 @@ Public Class SearchShiftJobTests
     End Sub
 
     <Fact>
-    Public Sub ChangedPositionOfASearchStepSearchesInTheViewAndDoubleClickMovesToItsStartAndEnd()
+    Public Sub AddedSearchStepIsTaughtInTheViewSavedAndDoubleClickMovesToItsStartAndEnd()
         ' the cell in the view, the live loop off: the torch pointing down 200 mm above the plate (top at Z 500)
         Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), DataFile("work.txt"), TempFile(".TCH")))
         Dim v As Bridavel.frmView = Bridavel.frmView.Instance
@@ -75,17 +76,17 @@ Public Class SearchShiftJobTests
             Bridavel.g_RobotPosition(0, i) = CSng(k.angle(i))
         Next
         v.animationExe(True, True, False)
-        ' Alt+double-click beside the model: the search arrow on the torch
-        GetType(Bridavel.frmView).GetMethod("JointMarkCreate", BindingFlags.Instance Or BindingFlags.NonPublic).
-            Invoke(v, {2, Drawing.Point.Empty, Nothing, Nothing, True})
+        ' Alt+double-click on the plate's top: the search arrow into it, kept in the plate's block
+        Dim arrow As New devDept.Eyeshot.Entities.Point(1100, 0, 500)
+        v.Model1.Blocks("1_0_0_0_0").Entities.Add(arrow)
+        v.m_JointMark(2) = New Bridavel.frmView.MarkData With {.Entity = arrow, .posi = New devDept.Geometry.Point3D(1100, 0, 500),
+            .vec = New devDept.Geometry.Vector3D(0, 0, -1), .Exist = True}
 
-        ' robot 1's job: a one-direction search (speed 10, 5 mm back, 800 mm range), not yet taught
+        ' robot 1's job, empty so far
         Dim folder As String = TempFile("")
         Directory.CreateDirectory(folder)
         Dim csv As String = Path.Combine(folder, "job1.csv")
-        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
-            "SRCHSFT,1DIR,SFT,1,COORD,ROBOT,TOOL,1,V,10,BACK,5,RANGE,800,X,0.00,Y,0.00,Z,0.00,SX,0.00,SY,0.00,SZ,0.00,,,SP,000,X,0.00,Y,0.00,Z,0.00,A,0.00,B,0.00,C,0.00",
-            "ENDJOB,"})
+        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,1,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "ENDJOB,"})
         Dim rbt As String = "", no As Integer
         Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
         File.Delete(csv)
@@ -96,6 +97,17 @@ Public Class SearchShiftJobTests
         Try
             Assert.True(frm.OpenJob(0))
             Dim dgv As DataGridView = CType(frm.TabControl1.TabPages(1).Controls(0), DataGridView)
+            ' add command (the dialog stays beside the view): SRCHSFT 1DIR from the palette, range 800 mm (2 mm back), its direction
+            ' the arrow's, added above the end
+            Invoke(frm, "TSMenuItem_2_15_Click", EventArgs.Empty)
+            Dim edit As Bridavel.FrmEdit = Application.OpenForms.OfType(Of Bridavel.FrmEdit)().Single()
+            edit.SetCmdAndType(46, 1)
+            edit.Button1_Click(edit, EventArgs.Empty)
+            CType(edit.Controls.Find("Nu_D_5_11", True).Single(), NumericUpDown).Value = 800
+            edit.ButDir.PerformClick()
+            edit.ButAddUp.PerformClick()
+            edit.Button3.PerformClick()
+            Assert.Equal("46,1", CStr(dgv.Rows(1).Cells(0).Value))
             dgv.ClearSelection()
             dgv.Rows(1).Selected = True
             ' change position: the search runs from the torch along the arrow and the step takes direction, shift and pose
@@ -105,13 +117,17 @@ Public Class SearchShiftJobTests
             Assert.Equal("-1.00", item("Z", 0))
             Assert.InRange(CDbl(item("SX", 0)), 199.9, 200.1)
             Assert.Equal("1100.00", item("X", 1))
-            Assert.InRange(CDbl(item("Z", 1)), 504.8, 505.1)
+            Assert.InRange(CDbl(item("Z", 1)), 501.8, 502.1)
             Assert.Equal("-90.00", item("B", 0))
             Assert.StartsWith("* ", frm.TabControl1.TabPages(1).Text)
             ' saved (Ctrl+S), the job file reads back the taught step
             Invoke(frm, "TSMenuItem_2_1_Click", EventArgs.Empty)
             Assert.False(frm.TabControl1.TabPages(1).Text.StartsWith("* "))
-            Dim job As New Bridavel.ClsJobFile
+            Dim job As New Bridavel.ClsJobFile, list As New DataTable
+            For i As Integer = 0 To 6
+                list.Columns.Add()
+            Next
+            job.JobList(folder, list)
             Dim rbtFile As String = Path.Combine(folder, job.JobDirName(1), job.JobFileName(1))
             Assert.True(job.CrtHeaderInfo(rbtFile) AndAlso job.TextProc(rbtFile))
             Assert.EndsWith(" " & String.Join(" ", p), job.GetJobText(0))

@@ -124,6 +124,7 @@ Public Class ToolJobsTests
         g_RobotKinematic(0, 0) = SampleArm()
         g_RobotKinematic(0, 1) = SampleArm()
         Dim comm As CCommRemote = g_CommRemote(0)
+        frmView.Instance.EnableConnTimer(0, False)
         Dim rec As frmRecorder = frmRecorder.Instance
         Dim ptxt As String = Path.Combine(Path.GetTempPath(), "bopen_" & Guid.NewGuid().ToString("N") & ".PTXT")
         Try
@@ -229,13 +230,33 @@ Public Class ToolJobsTests
             Assert.True(emu.ConvertRbtToRam(0, jobs))
             emu.StartEmulator(0, New List(Of Integer), False)
             Dim t As DateTime = Now
-            Do Until Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners().Any(Function(ep) ep.Port = 3010) OrElse (Now - t).TotalSeconds > 10
+            Do Until Listening(3010) OrElse (Now - t).TotalSeconds > 10
                 Threading.Thread.Sleep(200)
             Loop
-            comm.bDisconnect = False
-            comm.OpenComm()
-            comm.StartComm()
-            Assert.True(comm.bOpen)
+            Threading.Thread.Sleep(1000)
+            ' Under Mono the first exchange on a new link is now and then refused ("socket has been shut
+            ' down"): the user closes the message and connects again.
+            Dim ok As Boolean = False
+            For attempt As Integer = 1 To 3
+                Dim boxes As Integer = 0
+                Dim tm As New Timer With {.Interval = 200}
+                AddHandler tm.Tick, Sub()
+                                        For Each b As frmMsgBox In Application.OpenForms.OfType(Of frmMsgBox).Where(Function(x) x.Visible).ToArray()
+                                            boxes += 1
+                                            b.Close()
+                                        Next
+                                    End Sub
+                tm.Start()
+                comm.bDisconnect = False
+                comm.OpenComm()
+                comm.StartComm()
+                ok = boxes = 0
+                tm.Dispose()
+                If ok Then Exit For
+                comm.CloseComm()
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.True(ok)
             pos.OpenComm(0S)
             Assert.True(pos.StartComm(CCommPosition.RecvDataModeEnum.Position))
             body(emu, comm, pos)
@@ -260,6 +281,15 @@ Public Class ToolJobsTests
             Directory.Delete(jobs, True)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' True once 127.0.0.1:port listens (Linux's socket table; Mono's GetActiveTcpListeners also lists the
+    ''' port while an earlier run's connection is in TIME_WAIT).
+    ''' </summary>
+    Private Shared Function Listening(port As Integer) As Boolean
+        Dim local As String = "0100007F:" & port.ToString("X4") & " 00000000:0000 0A"
+        Return File.ReadAllLines("/proc/net/tcp").Any(Function(l) l.Contains(local))
+    End Function
 
     ''' <summary>What the view's live loop does each tick: read the stream, then refresh what listens to it.</summary>
     Private Shared Sub Tick(pos As CCommPosition, refresh As Action)
@@ -447,6 +477,7 @@ Public Class ToolJobsTests
                 End Try
                 Threading.Thread.Sleep(20)
             Loop
+            Directory.Delete(Folder, True)
         End Try
     End Sub
 

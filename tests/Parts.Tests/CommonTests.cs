@@ -6,6 +6,7 @@ using System.Reflection;
 using System.Resources;
 using System.Text;
 using System.Threading;
+using System.Windows.Forms;
 using PlcPeers;
 using Ralvero.Common;
 using Ralvero.Common.Data;
@@ -232,6 +233,82 @@ namespace Parts.Tests
             Assert.Equal(42, clone.Count);
             Assert.Equal(2, clone.Items.Count);
             Assert.True(clone.EqualsConfig(src));
+        }
+
+        [Fact]
+        public void Config_EqualsAnotherOfItsTypeThatSavesTheSameValues()
+        {
+            // As the history search: the condition of the last search is a clone, compared with the editor's before an export.
+            var current = new GalleVio.AzureDb.SearchConditions.AlarmSearchCondition
+            {
+                FromDate = new DateTime(2026, 2, 3),
+                ToDate = new DateTime(2026, 2, 4),
+                SelectedAlarmNoList = new List<string> { "1001" },
+            };
+            ConfigBase last = current.Clone();
+            Assert.True(last.Equals(current));
+            Assert.Equal(last.GetHashCode(), current.GetHashCode());
+
+            current.SelectedAlarmNoList.Add("2002");
+            Assert.False(last.Equals(current));
+            // Another kind of condition is not equal, even with the same values.
+            Assert.False(new GalleVio.AzureDb.SearchConditions.ProcessStopSearchCondition().Equals(new GalleVio.AzureDb.SearchConditions.AlarmSearchCondition()));
+        }
+
+        static Form ProgressWindow()
+        {
+            try { return Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.GetType().Name == "SkinProgressForm"); }
+            catch (InvalidOperationException) { return null; }
+        }
+
+        static bool WaitUntil(System.Func<bool> done)
+        {
+            for (var i = 0; i < 200 && done().Not(); i++) { Thread.Sleep(50); }
+            return done();
+        }
+
+        [Fact]
+        public void CancelableProgress_RunsTheWorkOnTheCallingThread_WithItsWindowOnItsOwn()
+        {
+            var seen = OnUiThread(() =>
+            {
+                using (var main = new Form())
+                {
+                    main.Show();
+                    var ui = Thread.CurrentThread;
+                    bool onCaller = false, windowOwnThread = false, cancelled = false;
+                    // As the viewer's "show the process data": the result window is made inside the work.
+                    Skin.CancelableProgress("Reading", 0, args =>
+                    {
+                        onCaller = Thread.CurrentThread == ui;
+                        var result = new Form();
+                        result.Show();
+                        Form progress = null;
+                        WaitUntil(() => (progress = ProgressWindow()) != null);
+                        windowOwnThread = progress.InvokeRequired && (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible));
+                        progress.Invoke((System.Action)(() => progress.Controls.OfType<Button>().Single().PerformClick()));
+                        cancelled = WaitUntil(() => args.CancellationPending);
+                        result.Close();
+                    });
+                    var closed = WaitUntil(() => ProgressWindow() == null);
+
+                    // Forced: the work runs on a worker, and Cancel returns at once while it goes on.
+                    var release = new ManualResetEventSlim();
+                    Thread worker = null;
+                    var value = Skin.ForcedCancelableProgress("Searching", args =>
+                    {
+                        worker = Thread.CurrentThread;
+                        WaitUntil(() => ProgressWindow() != null);
+                        var progress = ProgressWindow();
+                        progress.Invoke((System.Action)(() => progress.Controls.OfType<Button>().Single().PerformClick()));
+                        release.Wait();
+                        return 1;
+                    });
+                    release.Set();
+                    return new[] { onCaller, windowOwnThread, cancelled, closed, worker != ui, value == 0 };
+                }
+            });
+            Assert.Equal(new[] { true, true, true, true, true, true }, seen);
         }
 
         [Fact]

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 
 namespace Ralvero.Common.Data
 {
@@ -168,6 +169,19 @@ namespace Ralvero.Common.Data
             using (var b = other.ToIni())
             {
                 return a.Equals(b);
+            }
+        }
+
+        /// <summary>A config equals another of its type that saves the same values.</summary>
+        public override bool Equals(object obj)
+            => ReferenceEquals(this, obj) || (obj is ConfigBase other && other.GetType() == GetType() && EqualsConfig(other));
+
+        /// <summary>From the type and the saved values (in any order), as Equals compares them.</summary>
+        public override int GetHashCode()
+        {
+            using (var ini = ToIni())
+            {
+                return ini.ToStrings().Aggregate(GetType().GetHashCode(), (hash, line) => hash ^ StringComparer.Ordinal.GetHashCode(line));
             }
         }
 

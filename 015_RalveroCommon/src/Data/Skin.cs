@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
+using System.Linq;
 using System.Drawing;
 using System.Runtime.ExceptionServices;
 using System.Threading;
@@ -60,29 +61,22 @@ namespace Ralvero.Common.Data
         /// <summary>True while a message box or the like asks progress windows to stay hidden.</summary>
         internal static bool ProgressDisabled => Volatile.Read(ref _ProgressDisableCount) > 0;
 
-        /// <summary>A window can be shown only on a thread that runs a message loop.</summary>
-        static bool CanShowWindow => Application.MessageLoop && ProgressDisabled.Not();
+        /// <summary>
+        /// A progress window is shown when the program has a window open. It runs on a thread of its own,
+        /// so it paints and takes the Cancel click while the work keeps the calling thread busy.
+        /// </summary>
+        static bool CanShowWindow => Application.OpenForms.Count > 0 && ProgressDisabled.Not();
 
         /// <summary>Runs the work on this thread, showing the message in a small window meanwhile.</summary>
         public static void Progress(string msg, Action action) => Progress(msg, () => { action(); return true; });
 
         public static void Progress(string msg, Action<SkinProgressArgs> action, int showDelayMsec = 0)
-            => Progress(msg, () => { action(new SkinProgressArgs(msg)); return true; });
+            => RunProgress(msg, null, showDelayMsec, () => { action(new SkinProgressArgs(msg)); return true; });
 
         public static T Progress<T>(string msg, Func<SkinProgressArgs, T> func)
             => Progress(msg, () => func(new SkinProgressArgs(msg)));
 
-        public static T Progress<T>(string msg, Func<T> func)
-        {
-            if (CanShowWindow.Not()) { return func(); }
-
-            using (var form = new SkinProgressForm(msg, null))
-            {
-                form.Show();
-                form.Refresh();
-                return func();
-            }
-        }
+        public static T Progress<T>(string msg, Func<T> func) => RunProgress(msg, null, 0, () => func());
 
         /// <summary>Hides progress windows while the action runs (a modal box shows over them).</summary>
         public static void ProgressDisable(Action action)
@@ -93,47 +87,63 @@ namespace Ralvero.Common.Data
         }
 
         /// <summary>
-        /// Runs the work on a worker thread under a window with a Cancel button; Cancel sets
+        /// Runs the work on this thread under a window with a Cancel button; Cancel sets
         /// CancellationPending, and the call returns when the work ends.
         /// </summary>
         public static void CancelableProgress(string msg, Action<SkinCancelableProgressArgs> action)
             => CancelableProgress(msg, 0, action);
 
         public static void CancelableProgress(string msg, int showDelayMsec, Action<SkinCancelableProgressArgs> action)
-            => RunCancelable(msg, showDelayMsec, false, x => { action(x); return true; });
+        {
+            var args = new SkinCancelableProgressArgs(msg);
+            RunProgress(msg, args, showDelayMsec, () => { action(args); return true; });
+        }
 
         public static T CancelableProgress<T>(string msg, Func<SkinCancelableProgressArgs, T> func)
-            => RunCancelable(msg, 0, false, func);
+        {
+            var args = new SkinCancelableProgressArgs(msg);
+            return RunProgress(msg, args, 0, () => func(args));
+        }
 
-        /// <summary>As CancelableProgress, but Cancel returns at once and leaves the work running.</summary>
+        /// <summary>
+        /// As CancelableProgress, but the work runs on a worker thread while this thread waits in the
+        /// window (which handles its messages); Cancel returns at once (with the type's default) and
+        /// leaves the work running.
+        /// </summary>
         public static void ForcedCancelableProgress(string msg, Action<SkinCancelableProgressArgs> action)
-            => RunCancelable(msg, 0, true, x => { action(x); return true; });
+            => ForcedCancelableProgress(msg, x => { action(x); return true; });
 
         public static T ForcedCancelableProgress<T>(string msg, Func<SkinCancelableProgressArgs, T> func)
-            => RunCancelable(msg, 0, true, func);
-
-        static T RunCancelable<T>(string msg, int showDelayMsec, bool forced, Func<SkinCancelableProgressArgs, T> func)
         {
             var args = new SkinCancelableProgressArgs(msg);
             if (CanShowWindow.Not()) { return func(args); }
 
+            T_("Forced " + msg);
             var task = Task.Run(() => func(args));
-            if (showDelayMsec > 0) { task.Wait(showDelayMsec); }
-            if (task.IsCompleted.Not())
+            using (var form = new SkinProgressForm(msg, args, () => task.IsCompleted || args.CancellationPending))
             {
-                using (var form = new SkinProgressForm(msg, args) { Work = task, Forced = forced })
-                {
-                    form.ShowDialog();
-                }
+                form.ShowDialog();
             }
 
-            if (forced && args.CancellationPending && task.IsCompleted.Not())
+            if (task.IsCompleted.Not())
             {
                 // The work goes on by itself; its failure is only logged.
                 task.ContinueWith(t => Data.Log.Add(t.Exception), TaskContinuationOptions.OnlyOnFaulted);
                 return default;
             }
             return Wait(task);
+        }
+
+        internal static void T_(string s) => System.IO.File.AppendAllText("/tmp/common2/trace.txt", $"{DateTime.Now:HH:mm:ss.fff} t={Thread.CurrentThread.ManagedThreadId} {s} open=[{string.Join(",", Application.OpenForms.Cast<Form>().Select(f => f.GetType().Name))}]\n");
+        static T RunProgress<T>(string msg, SkinCancelableProgressArgs args, int showDelayMsec, Func<T> func)
+        {
+            T_("RunProgress " + msg + " can=" + CanShowWindow + " cancelable=" + (args != null));
+            if (CanShowWindow.Not()) { return func(); }
+
+            using (new SkinProgressWindow(msg, args, showDelayMsec))
+            {
+                return func();
+            }
         }
 
         static T Wait<T>(Task<T> task)
@@ -364,19 +374,50 @@ namespace Ralvero.Common.Data
         }
     }
 
+    /// <summary>
+    /// Shows the progress window on a thread of its own, from showDelayMsec on, until disposed;
+    /// Dispose closes it and waits for its thread.
+    /// </summary>
+    internal sealed class SkinProgressWindow : IDisposable
+    {
+        readonly ManualResetEventSlim _Done = new ManualResetEventSlim();
+        readonly Thread _Thread;
+
+        public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
+        {
+            _Thread = new Thread(() =>
+            {
+                if (_Done.Wait(Math.Max(0, showDelayMsec))) { return; }
+                using (var form = new SkinProgressForm(msg, args, () => _Done.IsSet))
+                {
+                    Application.Run(form);
+                }
+            })
+            { IsBackground = true, Name = "Skin progress" };
+            _Thread.SetApartmentState(ApartmentState.STA);
+            _Thread.Start();
+        }
+
+        public void Dispose()
+        {
+            Skin.T_("window dispose");
+            _Done.Set();
+            _Thread.Join(TimeSpan.FromSeconds(5));
+        }
+    }
+
     /// <summary>The window Skin shows while work runs.</summary>
     internal class SkinProgressForm : Form
     {
         readonly Label _Label;
         readonly SkinCancelableProgressArgs _Args;
+        readonly System.Func<bool> _IsDone;
         readonly System.Windows.Forms.Timer _Timer;
 
-        public Task Work { get; set; }
-        public bool Forced { get; set; }
-
-        public SkinProgressForm(string msg, SkinCancelableProgressArgs args)
+        public SkinProgressForm(string msg, SkinCancelableProgressArgs args, System.Func<bool> isDone)
         {
             _Args = args;
+            _IsDone = isDone;
             FormBorderStyle = FormBorderStyle.FixedSingle;
             ControlBox = false;
             ShowInTaskbar = false;
@@ -398,23 +439,33 @@ namespace Ralvero.Common.Data
 
             _Timer = new System.Windows.Forms.Timer { Interval = 50 };
             _Timer.Tick += Timer_Tick;
+        }
+
+        /// <summary>The timer starts with the window: a thread without windows has no message queue to time on (Mono).</summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            base.OnLoad(e);
             _Timer.Start();
         }
 
         void Timer_Tick(object sender, EventArgs e)
         {
+            if (_IsDone())
+            {
+                _Timer.Stop();
+                Close();
+                return;
+            }
             if (_Args != null)
             {
                 var text = _Args.Percentage >= 0 ? $"{_Args.Message} ({_Args.Percentage:0}%)" : _Args.Message;
                 if (_Label.Text != text) { _Label.Text = text; }
             }
-            Opacity = Skin.ProgressDisabled ? 0 : 1;
-            if (Work == null) { return; }
-            if (Work.IsCompleted || (Forced && _Args.CancellationPending))
-            {
-                _Timer.Stop();
-                Close();
-            }
+            // Hidden while a message box asks for it (a box shown by the work comes first);
+            // a dialog only turns transparent, as hiding it would end it.
+            var show = Skin.ProgressDisabled.Not();
+            if (Modal) { Opacity = show ? 1 : 0; }
+            else if (Visible != show) { Visible = show; }
         }
 
         protected override void Dispose(bool disposing)
