@@ -992,9 +992,15 @@ Partial Public Class FrmMain
         f.GetInfo(Info)
         Dim Cond As New ClsWeldCond
         ChangeSelectedSteps(Dgv, Function(CmdNo, TypeNo, Param, ByRef NewParam)
-                                     Dim r As Integer = Cond.WeldCond(CmdNo, TypeNo, Info, Param)
-                                     NewParam = Cond.GetParam
-                                     Return r
+                                     Try
+                                         Dim r As Integer = Cond.WeldCond(CmdNo, TypeNo, Info, Param)
+                                         NewParam = Cond.GetParam
+                                         Return r
+                                     Catch ex As Exception
+                                         ' パラメータが範囲外: このステップ以降は変えない
+                                         MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                         Return -1
+                                     End Try
                                  End Function)
     End Sub
 #End Region

@@ -9,8 +9,10 @@ Imports Xunit
 
 ''' <summary>
 ''' Tools around the jobs, as a user reaches them: weld conditions output into a job from the job editor,
-''' the position recorder against the controller stand-in (stubs/RobotController, hosted here), ...
-''' Needs a display (xvfb-run) and MONO_IOMAP=all. Settings changed here are put back afterwards.
+''' the position recorder against the controller stand-in (stubs/RobotController, hosted here), the emulator's
+''' cycle-time sheet and instant calculation against the emulator stand-in (started as frmEmulator starts it).
+''' Needs a display (xvfb-run) and MONO_IOMAP=all. Settings changed here are put back afterwards. The emulator
+''' uses fixed ports (3010/3012, 65021): runs of other test processes on the same machine disturb it.
 ''' </summary>
 <Collection("Bridavel")>
 Public Class ToolJobsTests
@@ -75,6 +77,25 @@ Public Class ToolJobsTests
                End Sub
     End Function
 
+    ''' <summary>Robot 1's axis and positioner attributes (the link replaces the limits and sets their check); returns what puts them back.</summary>
+    Private Shared Function KeepAxes() As Action
+        Dim r(8) As RobotAttribute, p(5) As RobotAttribute
+        For i As Integer = 0 To 8
+            r(i) = g_RobotAttribute(0, i)
+        Next
+        For i As Integer = 0 To 5
+            p(i) = g_PositionerAttribute(0, i)
+        Next
+        Return Sub()
+                   For i As Integer = 0 To 8
+                       g_RobotAttribute(0, i) = r(i)
+                   Next
+                   For i As Integer = 0 To 5
+                       g_PositionerAttribute(0, i) = p(i)
+                   Next
+               End Sub
+    End Function
+
     ''' <summary>The kinematics the view builds for robot 1 from master+robot.csv (SAMPLE-6G), with a torch 350 mm along the flange.</summary>
     Private Shared Function SampleArm() As CKinematic
         Dim wk() As String = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "master+robot.csv")).First(Function(l) l.StartsWith("SAMPLE-6G,")).Split(","c)
@@ -104,15 +125,13 @@ Public Class ToolJobsTests
             .Tool = {1, 35000, 0, 5000, 0, 0, 0}}
         ' Soft limits: the program's (the arm's from the robot data) equal the controller's, so no question.
         Dim arm As CKinematic = SampleArm()
-        Dim oldLimits(14, 1) As Single
+        Dim restoreLimits As Action = KeepAxes()
         For i As Integer = 0 To 14
             Dim lo As Double = If(i < 6, arm.min(i), If(i < 9, -1000, -360))
             Dim hi As Double = If(i < 6, arm.max(i), If(i < 9, 1000, 360))
             If i < 9 Then
-                oldLimits(i, 0) = g_RobotAttribute(0, i).min : oldLimits(i, 1) = g_RobotAttribute(0, i).max
                 g_RobotAttribute(0, i).min = CSng(lo) : g_RobotAttribute(0, i).max = CSng(hi)
             Else
-                oldLimits(i, 0) = g_PositionerAttribute(0, i - 9).min : oldLimits(i, 1) = g_PositionerAttribute(0, i - 9).max
                 g_PositionerAttribute(0, i - 9).min = CSng(lo) : g_PositionerAttribute(0, i - 9).max = CSng(hi)
             End If
             state.LimitMin(i) = lo
@@ -124,7 +143,6 @@ Public Class ToolJobsTests
         g_RobotKinematic(0, 0) = SampleArm()
         g_RobotKinematic(0, 1) = SampleArm()
         Dim comm As CCommRemote = g_CommRemote(0)
-        frmView.Instance.EnableConnTimer(0, False)
         Dim rec As frmRecorder = frmRecorder.Instance
         Dim ptxt As String = Path.Combine(Path.GetTempPath(), "bopen_" & Guid.NewGuid().ToString("N") & ".PTXT")
         Try
@@ -175,13 +193,7 @@ Public Class ToolJobsTests
             g_RobotKinematic(0, 1) = Nothing
             restore()
             File.Delete(ptxt)
-            For i As Integer = 0 To 14
-                If i < 9 Then
-                    g_RobotAttribute(0, i).min = oldLimits(i, 0) : g_RobotAttribute(0, i).max = oldLimits(i, 1)
-                Else
-                    g_PositionerAttribute(0, i - 9).min = oldLimits(i, 0) : g_PositionerAttribute(0, i - 9).max = oldLimits(i, 1)
-                End If
-            Next
+            restoreLimits()
         End Try
     End Sub
 
@@ -204,13 +216,11 @@ Public Class ToolJobsTests
             BitConverter.GetBytes(17001).CopyTo(md, 256 + (351 + i * 2) * 4)
         Next
         File.WriteAllBytes(Path.Combine(jobs, "BDC30", "J-50.RBT"), md)
-        Dim oldLimits(14, 1) As Single
+        Dim restoreLimits As Action = KeepAxes()
         For i As Integer = 0 To 8
-            oldLimits(i, 0) = g_RobotAttribute(0, i).min : oldLimits(i, 1) = g_RobotAttribute(0, i).max
             g_RobotAttribute(0, i).min = If(i < 6, -170, 0) : g_RobotAttribute(0, i).max = If(i < 6, 170, 0)
         Next
         For i As Integer = 0 To 5
-            oldLimits(9 + i, 0) = g_PositionerAttribute(0, i).min : oldLimits(9 + i, 1) = g_PositionerAttribute(0, i).max
             g_PositionerAttribute(0, i).min = 0 : g_PositionerAttribute(0, i).max = 0
         Next
         ' The emulator window (the view's Tools > Emulator) with robot 1's jobs checked in the launcher.
@@ -271,13 +281,7 @@ Public Class ToolJobsTests
             restore()
             g_DispRobotEnable(0) = oldEnable
             g_JobCheckBoxList(0) = oldChecked
-            For i As Integer = 0 To 14
-                If i < 9 Then
-                    g_RobotAttribute(0, i).min = oldLimits(i, 0) : g_RobotAttribute(0, i).max = oldLimits(i, 1)
-                Else
-                    g_PositionerAttribute(0, i - 9).min = oldLimits(i, 0) : g_PositionerAttribute(0, i - 9).max = oldLimits(i, 1)
-                End If
-            Next
+            restoreLimits()
             Directory.Delete(jobs, True)
         End Try
     End Sub
