@@ -301,7 +301,7 @@ Public Class FrmJobFilter
         With Dgv1
 
             For indx = 0 To ColWidth.Length - 1
-                .Columns(indx).Width = ColWidth(indx)
+                .Columns(indx).Width = Math.Max(ColWidth(indx), .Columns(indx).MinimumWidth)
                 .Columns(indx).SortMode = DataGridViewColumnSortMode.NotSortable
                 .Columns(indx).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             Next

@@ -153,6 +153,7 @@ Public Class FrmJobHdEdit
         ChangeStr = ClsResource.Instance.GetString("FJ_JobHdEdit_02")
         Dim ans = MessageBox.Show(ChangeStr, "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If ans = System.Windows.Forms.DialogResult.No Then
+            m_Dgv.Rows(0).Cells(1).Value = Bsstr
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
             Exit Sub

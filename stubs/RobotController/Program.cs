@@ -3,11 +3,15 @@
 // this machine, for Bridavel's robot connection.
 //   mono RobotController.exe [--robot 1] [--ip 127.0.0.2] [--port 3010] [--udp 3012]
 //        [--serial /tmp/ttyCtrl] [--limits file] [--joints j1,..,j6] [--model csv[:name]] [--tool x,y,z,a,b,c] [--sweep]
+//        [--jobs folder] [--jobport 3011]
 // --limits: 15 lines "min max" (robot axes 1-9, positioner 1-6) equal to Bridavel's settings, so
 // the connection raises no "soft limits differ" question. --model: the arm's row in Bridavel's master+robot.csv
 // (file or file:name) and --tool x,y,z,a,b,c (mm, deg; the cell's torch): a pose the program writes then
 // moves the joints there (without --model the joints stay). --sweep turns J1 back and forth while
 // reporting "moving". Commands on standard input: "j a b c d e f" sets the joints, "quit" ends.
+// --jobs folder: the robot's job files (BDhhx/J-ll.RBT, as the program writes them), served for the job
+// editor's job receive/send (JobPort.cs) on 127.0.0.1 (JobEditor.ini [COMM_n] IP) at the remote port + 1
+// (3011 for robot 1, the ini's port), or --jobport.
 using System;
 using System.Globalization;
 using System.IO;
@@ -21,8 +25,8 @@ static class Program
     static int Main(string[] args)
     {
         int robot = 1;
-        string ip = "127.0.0.2", serial = null, limits = null, joints = null, model = null, tool = null;
-        int port = 0, udp = 0;
+        string ip = "127.0.0.2", serial = null, limits = null, joints = null, model = null, tool = null, jobs = null;
+        int port = 0, udp = 0, jobport = 0;
         bool sweep = false;
         for (int i = 0; i < args.Length; i++)
         {
@@ -40,11 +44,14 @@ static class Program
                 case "--model": model = next(); break;
                 case "--tool": tool = next(); break;
                 case "--sweep": sweep = true; break;
+                case "--jobs": jobs = next(); break;
+                case "--jobport": jobport = int.Parse(next()); break;
                 default: Console.Error.WriteLine("unknown argument " + a); return 2;
             }
         }
         if (port == 0) port = 3000 + robot * 10;
         if (udp == 0) udp = port + 2;
+        if (jobport == 0) jobport = port + 1;
 
         var state = new RobotState();
         if (limits != null)
@@ -77,7 +84,10 @@ static class Program
         remote.Start();
         monitor.Start();
         if (serial != null) new SerialMonitor(state, stream, serial).Start();
-        Console.WriteLine("controller R{0} on {1}: remote tcp {2}, monitor udp {3}{4}", robot, ip, port, udp, serial != null ? ", serial " + serial : "");
+        JobPort jobPort = null;
+        if (jobs != null) { jobPort = new JobPort(jobs, IPAddress.Loopback, jobport); jobPort.Start(); }
+        Console.WriteLine("controller R{0} on {1}: remote tcp {2}, monitor udp {3}{4}{5}", robot, ip, port, udp, serial != null ? ", serial " + serial : "",
+                          jobs != null ? ", jobs " + jobs + " on 127.0.0.1 tcp " + jobport : "");
 
         if (sweep)
             new Thread(() =>
@@ -108,6 +118,7 @@ static class Program
         while (!state.ExitRequested && line == null) Thread.Sleep(500);
         remote.Stop();
         monitor.Stop();
+        jobPort?.Stop();
         return 0;
     }
 }

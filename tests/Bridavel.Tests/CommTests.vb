@@ -326,6 +326,177 @@ Public Class CommTests
         Assert.False(link.IsOpen)
     End Sub
 
+    ''' <summary>
+    ''' Job editor robot 1, job list menu: receive job 2 from the controller (its job port, hosted here, with
+    ''' jobs 1 and 2 made by the program's text import), then send it back over the robot's changed copy.
+    ''' The editor's communication setting (JobEditor.ini [COMM_1], menu 1_8) points at it; put back after.
+    ''' </summary>
+    <Fact>
+    Public Sub JobEditorReceivesAJobFromTheControllerAndSendsItBack()
+        Init()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        Dim robot As String = Path.Combine(Path.GetTempPath(), "bjcomm_robot_" & Guid.NewGuid().ToString("N"))
+        Dim user As String = Path.Combine(Path.GetTempPath(), "bjcomm_user_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(robot)
+        Directory.CreateDirectory(user)
+        For n As Integer = 1 To 2
+            Dim csv As String = Path.Combine(robot, "job.csv")
+            File.WriteAllLines(csv, {String.Format("Job,{0},[JOB{0}],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD", n),
+                                     "MOVE,POINT,V,F2,P,1", "WAITTIME,,,1.5,SEC,", "ENDJOB,",
+                                     "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+            Dim rbt As String = "", no As Integer
+            Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(csv, robot, rbt, no, False))
+            File.Delete(csv)
+        Next
+        Dim jf As New ClsJobFile
+        Dim robotJob2 As String = Path.Combine(robot, jf.JobDirName(2), jf.JobFileName(2))
+        Dim userJob2 As String = Path.Combine(user, jf.JobDirName(2), jf.JobFileName(2))
+        Dim log As New Concurrent.ConcurrentQueue(Of String)
+        Dim port As Integer = FreePort()
+        Dim jobs As New JobPort(robot, IPAddress.Loopback, port) With {.Log = AddressOf log.Enqueue}
+        jobs.Start()
+        Dim ini As New ClsJobEditCmm
+        Dim oldPort As String = ini.ReadIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
+        Dim oldIp As String = ini.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "Port", port.ToString(), ".\JobEditor.ini")
+        ' The user's answers: job number 2, overwrite (Yes), OK to every message.
+        Dim asked As Boolean = False
+        Dim tm As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+                                    If TypeOf f Is FrmInpJob Then
+                                        Dim inp As FrmInpJob = CType(f, FrmInpJob)
+                                        inp.TextBox1.Text = "2"
+                                        GetType(FrmInpJob).GetMethod("TextBox1_KeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(inp, {inp.TextBox1, New KeyEventArgs(Keys.Enter)})
+                                    ElseIf TypeOf f Is FrmComFirm Then
+                                        asked = True
+                                        CType(f, FrmComFirm).Button2.PerformClick()
+                                    ElseIf f.GetType().Name = "MessageBoxForm" Then
+                                        f.DialogResult = DialogResult.OK
+                                    End If
+                                Next
+                            End Sub
+        Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
+        Assert.Equal(0, Mgr.EditorStart(0, user))
+        Dim Frm As FrmMain = Mgr.EditMain(0)
+        Try
+            Application.DoEvents()
+            tm.Start()
+            ' Receive: the job comes into the list, the work and the user folder, and opens.
+            GetType(FrmMain).GetMethod("TSMenuItem_1_5_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm, {Frm, EventArgs.Empty})
+            Application.DoEvents()
+            Assert.Equal(File.ReadAllBytes(robotJob2), File.ReadAllBytes(userJob2))
+            Dim row As Integer = Frm.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "2").Index
+            Assert.True(Frm.OpenJob(row))
+            Assert.Equal(2, Frm.TabControl1.TabPages.Count)
+            ' A job open in a tab is not sent: its tab is closed first (menu 2_13).
+            GetType(FrmMain).GetMethod("TSMenuItem_2_13_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm, {Frm, EventArgs.Empty})
+
+            ' The robot's copy changed meanwhile; sending the editor's job back overwrites it (asked, deleted, written).
+            Dim changed() As Byte = File.ReadAllBytes(robotJob2)
+            changed(changed.Length - 1) = CByte(changed(changed.Length - 1) Xor &HFF)
+            File.WriteAllBytes(robotJob2, changed)
+            Frm.DataGridView1.CurrentCell = Frm.DataGridView1.Rows(row).Cells(1)
+            Frm.DataGridView1.ClearSelection()
+            Frm.DataGridView1.Rows(row).Selected = True
+            GetType(FrmMain).GetMethod("TSMenuItem_1_6_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm, {Frm, EventArgs.Empty})
+            Application.DoEvents()
+            Assert.True(asked)
+            Assert.Equal(File.ReadAllBytes(userJob2), File.ReadAllBytes(robotJob2))
+            Assert.Contains("job 2 deleted", log)
+        Finally
+            tm.Stop()
+            tm.Dispose()
+            Frm.Close()
+            Frm.Dispose()
+            Mgr(0) = False
+            jobs.Stop()
+            ini.WriteIniStr("COMM_1", "IP", oldIp, ".\JobEditor.ini")
+            ini.WriteIniStr("COMM_1", "Port", oldPort, ".\JobEditor.ini")
+            Directory.Delete(robot, True)
+            Directory.Delete(user, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A byte garbled on the line (in the first frame of the job, between the controller and the program)
+    ''' fails the frame's sum check: the receive ends with the transfer error, the controller is told to quit,
+    ''' and no job file is taken.
+    ''' </summary>
+    <Fact>
+    Public Sub GarbledJobFrameFailsTheSumCheckAndNoJobIsTaken()
+        Init()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim robot As String = Path.Combine(Path.GetTempPath(), "bjcomm_robot_" & Guid.NewGuid().ToString("N"))
+        Dim user As String = Path.Combine(Path.GetTempPath(), "bjcomm_user_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(user)
+        Dim peerPort As Integer = FreePort()
+        Dim jobs As New JobPort(robot, IPAddress.Loopback, peerPort)
+        Dim job1(511) As Byte
+        job1(4) = 1 : job1(8) = 1 : job1(100) = 7
+        Directory.CreateDirectory(Path.GetDirectoryName(jobs.JobFile(1)))
+        File.WriteAllBytes(jobs.JobFile(1), job1)
+        Dim log As New Concurrent.ConcurrentQueue(Of String)
+        jobs.Log = AddressOf log.Enqueue
+        jobs.Start()
+        ' The line: the controller's bytes pass through, byte 100 of the job's first frame flipped (it follows
+        ' the list: ACK, control frame, one list block, END; then ACK, ACK).
+        Const GARBLED As Integer = 3 + 262 + 262 + 3 + 3 + 3 + 100
+        Dim line As New TcpListener(IPAddress.Loopback, 0)
+        line.Start()
+        Dim pass As Task = Task.Run(Sub()
+                                        Try
+                                            Using host As TcpClient = line.AcceptTcpClient(), peer As New TcpClient("127.0.0.1", peerPort)
+                                                Dim up As Task = host.GetStream().CopyToAsync(peer.GetStream())
+                                                Dim b(0) As Byte, n As Integer = 0
+                                                Do While peer.GetStream().Read(b, 0, 1) = 1
+                                                    If n = GARBLED Then b(0) = CByte(b(0) Xor 1)
+                                                    host.GetStream().Write(b, 0, 1)
+                                                    n += 1
+                                                Loop
+                                            End Using
+                                        Catch ex As Exception
+                                        End Try
+                                    End Sub)
+        Dim ini As New ClsJobEditCmm
+        Dim oldPort As String = ini.ReadIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
+        Dim oldIp As String = ini.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "Port", CType(line.LocalEndpoint, IPEndPoint).Port.ToString(), ".\JobEditor.ini")
+        Dim tm As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+                                    If TypeOf f Is FrmInpJob Then
+                                        GetType(FrmInpJob).GetMethod("TextBox1_KeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {CType(f, FrmInpJob).TextBox1, New KeyEventArgs(Keys.Enter)})
+                                    ElseIf f.GetType().Name = "MessageBoxForm" Then
+                                        f.DialogResult = DialogResult.OK
+                                    End If
+                                Next
+                            End Sub
+        Try
+            tm.Start()
+            Using comm As New FrmJobComm With {.JobPath = user, .RbtNo = 0, .ProcType = 0, .JobNo = "1"}
+                Assert.Equal(DialogResult.Cancel, comm.ShowDialog())
+            End Using
+            Assert.False(File.Exists(Path.Combine(user, "BD000", "J-01.RBT")))
+            ' The controller got the program's quit instead of an ACK: it sent nothing more.
+            Assert.Contains("job list: 1", log)
+            Assert.DoesNotContain(log, Function(l) l.StartsWith("job 1 sent"))
+        Finally
+            tm.Stop()
+            tm.Dispose()
+            jobs.Stop()
+            line.Stop()
+            ini.WriteIniStr("COMM_1", "IP", oldIp, ".\JobEditor.ini")
+            ini.WriteIniStr("COMM_1", "Port", oldPort, ".\JobEditor.ini")
+            Directory.Delete(robot, True)
+            Directory.Delete(user, True)
+        End Try
+    End Sub
+
     ''' <summary>Sends one request (UTF-8, NUL-terminated) and returns the reply without its NUL, pumping the UI meanwhile.</summary>
     Private Shared Function Ask(request As String) As String
         Dim task As Task(Of String) = Task.Run(

@@ -1,0 +1,224 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Bridavel
+Imports Xunit
+
+''' <summary>
+''' The job editor's job management (new, copy, rename, delete), teach-point edits, the step filter and the
+''' header edit, driven through the editor's menus with their dialogs answered. Needs a display (xvfb-run)
+''' and MONO_IOMAP=all.
+''' </summary>
+<Collection("Bridavel")>
+Public Class JobEditTests
+
+    Private Const HEADER As String = "Job,1,[JOB1],World,1,Tool,1,Area,0,Step,4,2024-01-01,12:00,Axis,MRS-------,System,W,G-STD"
+    Private Shared ReadOnly STEPS() As String = {
+        "MOVE,POINT,V,F2,P,1",
+        "MOVE,POINT,V,F2,P,2",
+        "WAITTIME,,,1.5,SEC,",
+        "ENDJOB,",
+        "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,10.00,S,20.00,T,---,U,---,V,---,W,---,J,---,K,---,L,---",
+        "POINT,,P,2,,,SP,000,X,100.00,Y,200.00,Z,300.00,A,10.00,B,90.00,C,20.00,R,30.00,S,40.00,T,---,U,---,V,---,W,---,J,---,K,---,L,---"}
+
+    Private m_Folder As String
+    Private m_Frm As FrmMain
+
+    Public Sub New()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+    End Sub
+
+    ''' <summary>Job 1 (made by the text job import) in a new user folder, and the editor of robot 1 on it.</summary>
+    Private Sub StartEditor()
+        m_Folder = Path.Combine(Path.GetTempPath(), "bjob2_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(m_Folder)
+        Dim Csv As String = Path.Combine(m_Folder, "job1.csv")
+        File.WriteAllLines(Csv, {HEADER}.Concat(STEPS))
+        Dim Rbt As String = "", JobNo As Integer
+        Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(Csv, m_Folder, Rbt, JobNo, False))
+        File.Delete(Csv)
+        Assert.Equal(0, ClsEditorMgr.Instance.EditorStart(0, m_Folder))
+        m_Frm = ClsEditorMgr.Instance.EditMain(0)
+        Application.DoEvents()
+    End Sub
+
+    Private Sub CloseEditor()
+        ' Unsaved edits are not kept.
+        Dim NoBox As Timer = Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")
+        m_Frm.Close()
+        NoBox.Dispose()
+        m_Frm.Dispose()
+        ClsEditorMgr.Instance(0) = False
+        ' The editor's selection timer still ticks once after it closes: let it run here.
+        Dim t As DateTime = Now
+        Do While (Now - t).TotalMilliseconds < 300
+            Try
+                Application.DoEvents()
+            Catch ex As ObjectDisposedException
+            End Try
+            Threading.Thread.Sleep(20)
+        Loop
+        Directory.Delete(m_Folder, True)
+    End Sub
+
+    ''' <summary>The first modal window of type T (and of the type name TypeName, if given) is answered by Act.</summary>
+    Private Shared Function Answer(Of T As Form)(Act As Action(Of T), Optional TypeName As String = Nothing) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso (TypeName Is Nothing OrElse x.GetType().Name = TypeName))
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                tm.Dispose()
+                                Act(f)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Sub SelectRow(ByVal Dgv As DataGridView, ByVal Row As Integer)
+        Dgv.CurrentCell = Dgv.Rows(Row).Cells(1)
+        Dgv.ClearSelection()
+        Dgv.Rows(Row).Selected = True
+    End Sub
+
+    Private Function JobNos() As String()
+        Return m_Frm.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value) & ":" & CStr(r.Cells(2).Value)).ToArray()
+    End Function
+
+    Private Function UserJobs() As String()
+        Return Directory.GetFiles(Path.Combine(m_Folder, "BD000")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
+    End Function
+
+    Private Function JobGrid() As DataGridView
+        Return CType(m_Frm.TabControl1.TabPages(1).Controls(0), DataGridView)
+    End Function
+
+    <Fact>
+    Public Sub NewCopyRenameAndDeleteChangeTheListAndTheJobFolder()
+        StartEditor()
+        Try
+            Answer(Of FrmNewJobFile)(Sub(f)
+                                          f.NumericUpDown1.Value = 5
+                                          f.TextBox1.Text = "NEW"
+                                          f.ComboBox1.SelectedIndex = 0
+                                          f.Button1.PerformClick()
+                                      End Sub)
+            m_Frm.ToolStripMenuItem_1_1.PerformClick()
+            Assert.Equal({"1:JOB1", "5:NEW"}, JobNos())
+            ' job 5 copied to 7, then renamed to job 8
+            SelectRow(m_Frm.DataGridView1, 1)
+            Answer(Of FrmJobCopy)(Sub(f)
+                                      f.NumericUpDown1.Value = 7
+                                      f.TextBox1.Text = "COPY"
+                                      f.Button1.PerformClick()
+                                  End Sub)
+            m_Frm.ToolStripMenuItem_1_2.PerformClick()
+            Assert.Equal({"1:JOB1", "5:NEW", "7:COPY"}, JobNos())
+            SelectRow(m_Frm.DataGridView1, 2)
+            Answer(Of FrmJobCopy)(Sub(f)
+                                      f.NumericUpDown1.Value = 8
+                                      f.TextBox1.Text = "RENAMED"
+                                      f.Button1.PerformClick()
+                                  End Sub)
+            m_Frm.ToolStripMenuItem_1_3.PerformClick()
+            Assert.Equal({"1:JOB1", "5:NEW", "8:RENAMED"}, JobNos())
+            Assert.Equal({"J-01.RBT", "J-05.RBT", "J-08.RBT"}, UserJobs())
+            ' job 1 deleted (confirmed), then the note to save
+            SelectRow(m_Frm.DataGridView1, 0)
+            Answer(Of FrmComFirm)(Sub(f)
+                                      Answer(Of Form)(Sub(m) m.Close(), "MessageBoxForm")
+                                      f.Button2.PerformClick()
+                                  End Sub)
+            m_Frm.ToolStripMenuItem_1_4.PerformClick()
+            Assert.Equal({"5:NEW", "8:RENAMED"}, JobNos())
+            Assert.Equal({"J-05.RBT", "J-08.RBT"}, UserJobs())
+            ' the renamed job opens with its new number and name
+            Assert.True(m_Frm.OpenJob(1))
+            Assert.StartsWith("Job 8 [RENAMED]", CStr(JobGrid().Rows(0).Cells(1).Value))
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ParallelShiftMovesThePointsOfTheSelectedStepsOnly()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            Dim Dgv As DataGridView = JobGrid()
+            Dim Before() As String = Dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(4).Value)).ToArray()
+            SelectRow(Dgv, 1)
+            ' X +10, Z -5, R +1
+            Answer(Of FrmParallel)(Sub(f)
+                                       f.NumUpDown1.Value = 10
+                                       f.NumUpDown3.Value = -5
+                                       f.NumUpDown7.Value = 1
+                                       f.Button1.PerformClick()
+                                   End Sub)
+            m_Frm.ToolStripMenuItem_3_1_1.PerformClick()
+            Dim P1 As Integer = Dgv.Rows.Count - 2
+            Assert.Equal(Before(P1).Replace("X 500.00", "X 510.00").Replace("Z 800.00", "Z 795.00").Replace("R 10.00", "R 11.00"), CStr(Dgv.Rows(P1).Cells(4).Value))
+            For r As Integer = 0 To Dgv.Rows.Count - 1
+                If r <> P1 Then Assert.Equal(Before(r), CStr(Dgv.Rows(r).Cells(4).Value))
+            Next
+            Assert.StartsWith("* ", m_Frm.TabControl1.TabPages(1).Text)
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FilterListsTheStepsOfTheChosenCommandsOnly()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            Dim Dgv As DataGridView = JobGrid()
+            SelectRow(Dgv, 2)
+            Assert.True(m_Frm.AddStep(15, 0, Split("5 [ START ]", " "), True))
+            Dim Listed As New List(Of String)
+            Answer(Of FrmCmdFilter)(Sub(f)
+                                        For Each r As DataGridViewRow In f.DataGridView1.Rows
+                                            r.Cells(1).Value = (CStr(r.Cells(0).Value) = "LABEL" OrElse CStr(r.Cells(0).Value) = "WAITTIME")
+                                        Next
+                                        Answer(Of FrmJobFilter)(Sub(j)
+                                                                    Listed.AddRange(j.Dgv1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value) & " " & CStr(r.Cells(2).Value)))
+                                                                    j.Close()
+                                                                End Sub)
+                                        f.Button1.PerformClick()
+                                    End Sub)
+            m_Frm.ToolStripMenuItem_2_19.PerformClick()
+            Assert.Equal({"3 LABEL", "4 WAITTIME"}, Listed)
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeaderEditAddsTheNewAxisToThePointsAndNoKeepsTheHeader()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            Dim Dgv As DataGridView = JobGrid()
+            Dim Head As String = CStr(Dgv.Rows(0).Cells(1).Value)
+            Dim Edit = Sub(Ans As DialogResult)
+                           Answer(Of FrmJobHdEdit)(Sub(f)
+                                                       Answer(Of Form)(Sub(m) m.DialogResult = Ans, "MessageBoxForm")
+                                                       f.CheckBox3.Checked = True
+                                                       f.Button1.PerformClick()
+                                                   End Sub)
+                           m_Frm.ToolStripMenuItem_2_20.PerformClick()
+                       End Sub
+            Edit(DialogResult.No)
+            Assert.Equal(Head, CStr(Dgv.Rows(0).Cells(1).Value))
+            Edit(DialogResult.Yes)
+            Assert.Contains(" Axis MRST------ ", CStr(Dgv.Rows(0).Cells(1).Value))
+            Assert.Contains(" R 10.00 S 20.00 T (0.00) U --- ", CStr(Dgv.Rows(Dgv.Rows.Count - 2).Cells(4).Value))
+            Assert.StartsWith("* ", m_Frm.TabControl1.TabPages(1).Text)
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+End Class
