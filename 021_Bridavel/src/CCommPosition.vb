@@ -328,7 +328,7 @@ Friend Class CCommPosition
                 g_OperateMode = GetSingle(recvData, 67)
                 SET_operateMode()
             End If
-            Return False
+            Return True
         End If
 
         Dim i As Integer

@@ -155,7 +155,7 @@ Public NotInheritable Class ClsRBTValidate
 
     Private Shared Function ValidateIdxFile(jobRoot As String, idxJobs As HashSet(Of Integer), result As ValidationResult) As Boolean
         Dim errorCountBefore As Integer = result.Errors.Count
-        Dim idxPath As String = Path.Combine(jobRoot, "RC30.IDX")
+        Dim idxPath As String = Path.Combine(jobRoot, IDX_FILE)
         If Not File.Exists(idxPath) Then
             result.Errors.Add(GetMessage("CJ_ClsRBTValidate_07"))
             Return False

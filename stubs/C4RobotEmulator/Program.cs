@@ -6,9 +6,11 @@
 //   -ram2rbt -rbt="<job folder>" -ram="<.ramout>" -no=N      unpacks it again
 //   -ram="<file>" -ramout="<file>" -no=N [-hispeed] [-skip=..] [-lang=..] [-backup=1]
 //       runs: remote port TCP 30N0 and monitor UDP 30N2 on 127.0.0.1 with 378-byte "A" frames;
-//       "start" (mode key 6) plays each job file as move, weld and wait phases; writes the
-//       .ramout on a RAM-out request and before it exits; exits when the host stops it (mode
-//       key 7) and ends the stream ("BRIDAVEL,End").
+//       unpacks the .ram into a job folder beside it (RAMTMP/R{N}) and serves it at the job port
+//       TCP 30N1 (the controller's job transfer, JobPort.cs), where the job editor sends changed jobs;
+//       "start" (mode key 6) plays each job file as move, weld and wait phases; packs the job
+//       folder into the .ramout on a RAM-out request and before it exits; exits when the host stops
+//       it (mode key 7) and ends the stream ("BRIDAVEL,End").
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -75,7 +77,9 @@ static class Program
             var target = Path.Combine(folder, f);
             if (File.Exists(target)) continue;
             Directory.CreateDirectory(Path.GetDirectoryName(target));
-            File.WriteAllBytes(target, new byte[256 + 2000 * 4]);
+            var data = new byte[256 + 2000 * 4];
+            Encoding.ASCII.GetBytes(DateTime.Now.ToString("yyyyMMddHHmm")).CopyTo(data, 78);   // the header's date
+            File.WriteAllBytes(target, data);
         }
         return 0;
     }
@@ -83,9 +87,8 @@ static class Program
     // ---- run ---------------------------------------------------------------------------------
 
     static RobotState s_State;
-    static string s_Ram, s_RamOut;
+    static string s_Ram, s_RamOut, s_Folder;
     static bool s_HiSpeed;
-    static List<string> s_Jobs = new List<string>();
     // playback state, read by the frame builder
     static byte s_OperationStatus;       // 0 stopped, 1 weld, 2 move, 3 wait
     static string s_Code = "";
@@ -97,10 +100,10 @@ static class Program
     static int Run(string ram, string ramout, int no, bool hispeed)
     {
         s_Ram = ram; s_RamOut = ramout; s_HiSpeed = hispeed;
-        if (ram != null && File.Exists(ram))
-            using (var zip = ZipFile.OpenRead(ram))
-                s_Jobs = zip.Entries.Select(e => e.FullName).Where(n => !n.EndsWith("/") && !MachineFiles.Contains(n.Replace('\\', '/')))
-                                    .OrderBy(n => n).ToList();
+        // The emulated controller's memory: the RAM's job folder, which the job port reads and writes.
+        s_Folder = Path.ChangeExtension(Path.GetFullPath(ram ?? "R" + no + ".ram"), null);
+        if (Directory.Exists(s_Folder)) Directory.Delete(s_Folder, true);
+        if (ram != null && File.Exists(ram)) Unpack(ram, s_Folder);
 
         var state = s_State = new RobotState();
         state.ModeCode = 1;
@@ -134,9 +137,11 @@ static class Program
             if (mode == 7) { s_Playing = false; s_StopRequested = true; }
         };
         monitor.OnEnd = () => { if (s_StopRequested) state.ExitRequested = true; };
+        var jobPort = new JobPort(s_Folder, ip, 3000 + no * 10 + 1);
         remote.Start();
         monitor.Start();
-        Console.WriteLine("emulator R{0}: {1} job files, remote tcp {2}, monitor udp {3}", no, s_Jobs.Count, 3000 + no * 10, 3000 + no * 10 + 2);
+        jobPort.Start();
+        Console.WriteLine("emulator R{0}: {1} job files, remote tcp {2}, jobs tcp {3}, monitor udp {4}", no, JobFiles().Count, 3000 + no * 10, 3000 + no * 10 + 1, 3000 + no * 10 + 2);
 
         var wall = DateTime.Now;
         while (!state.ExitRequested)
@@ -146,6 +151,7 @@ static class Program
             s_Ticks += (ulong)((now - wall).TotalMilliseconds * (s_HiSpeed ? 10 : 1));
             wall = now;
         }
+        jobPort.Stop();
         WriteRamOut();
         remote.Stop();
         monitor.Stop();
@@ -155,8 +161,15 @@ static class Program
     static void WriteRamOut()
     {
         if (s_RamOut == null) return;
-        if (s_Ram != null && File.Exists(s_Ram)) File.Copy(s_Ram, s_RamOut, true);
-        else File.WriteAllBytes(s_RamOut, new byte[0]);
+        if (File.Exists(s_RamOut)) File.Delete(s_RamOut);
+        ZipFile.CreateFromDirectory(s_Folder, s_RamOut);
+    }
+
+    /// <summary>The job files in the job folder now (jobs sent to the job port included), machine data left out.</summary>
+    static List<string> JobFiles()
+    {
+        return Directory.GetFiles(s_Folder, "*.RBT", SearchOption.AllDirectories).Select(f => f.Substring(s_Folder.Length + 1))
+                        .Where(n => !MachineFiles.Contains(n.Replace('\\', '/'))).OrderBy(n => n).ToList();
     }
 
     /// <summary>Plays each job file: move 2 s, weld 3 s, wait 1 s (emulated time), then stops.</summary>
@@ -170,7 +183,7 @@ static class Program
             lock (st.Sync) { st.Moving = true; if (st.ModeCode != 5) st.ModeCode = 4; }   // plays in test run or playback
             s_Code = "BRIDAVEL01";
             var phases = new[] { (status: (byte)2, ms: 2000u, slot: 3), (status: (byte)1, ms: 3000u, slot: 0), (status: (byte)3, ms: 1000u, slot: 1) };
-            int jobs = Math.Max(1, s_Jobs.Count);
+            int jobs = Math.Max(1, JobFiles().Count);
             for (int j = 0; j < jobs && s_Playing; j++)
             {
                 lock (st.Sync) { st.Job = j + 1; st.Step = 1; }

@@ -187,6 +187,7 @@ Public Class CommTests
     Public Sub EmulatorConvertsRunsAndGivesTheJobsBack()
         Init()
         Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
+        Dim user As String = jobs & "-user"
         IO.Directory.CreateDirectory(jobs)
         IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0001.RBT"), "job 1")
         IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0002.RBT"), "job 2")
@@ -236,6 +237,24 @@ Public Class CommTests
             Assert.Equal("BRIDAVEL01", g_CycleTimeFactors(0).KomMicsCode)
             Assert.True(g_EmulatorJobWorking(0))
 
+            ' Job edit (the job-mode switch): the frames are passed over and the link stays. Back to Emulate,
+            ' a changed job goes to the emulator's job port (JobEditor.ini [COMM_1] as the switch writes it).
+            pos.SkipPositionCommand = True
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, WaitFor(pos, 1000))
+            pos.SkipPositionCommand = False
+            Dim job3(511) As Byte
+            job3(8) = 3 : job3(100) = 7
+            Dim jf As New ClsJobFile
+            IO.Directory.CreateDirectory(IO.Path.Combine(user, jf.JobDirName(3)))
+            IO.File.WriteAllBytes(IO.Path.Combine(user, jf.JobDirName(3), jf.JobFileName(3)), job3)
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            Dim ini As New ClsJobEditCmm
+            ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
+            ini.WriteIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
+            Using send As New FrmJobComm With {.JobPath = user, .RbtNo = 0, .ProcType = 1, .SendJobs = New List(Of String) From {"3"}, .ShowCompleteMessage = False}
+                Assert.Equal(DialogResult.OK, send.ShowDialog())
+            End Using
+
             ' Stop (mode key 7) and the end of the stream end the run; the RAM comes back as RBT files.
             Assert.True(comm.SendMode(7))
             pos.ExitComm()
@@ -247,6 +266,8 @@ Public Class CommTests
             Dim back As String = String.Format(JOBWORK_RBT_FOLDER, 1).Replace("\"c, "/"c)
             Assert.True(IO.File.Exists(IO.Path.Combine(back, "J-0002.RBT")))
             Assert.True(IO.File.Exists(IO.Path.Combine(back, "BDC30/J-50.RBT")))
+            ' The RAM that ran holds the sent job: it comes back.
+            Assert.Equal(job3, IO.File.ReadAllBytes(IO.Path.Combine(back, jf.JobDirName(3), jf.JobFileName(3))))
         Finally
             comm.bDisconnect = True
             comm.CloseComm()
@@ -256,6 +277,7 @@ Public Class CommTests
             Next
             restore()
             IO.Directory.Delete(jobs, True)
+            If IO.Directory.Exists(user) Then IO.Directory.Delete(user, True)
         End Try
     End Sub
 

@@ -126,6 +126,9 @@ namespace Parts.Tests
                     var step = pending.Dequeue();
                     top.BeginInvoke((System.Action)(() => step.Act(top)));
                 };
+                // This thread's message queue first: Mono hands a timer started on a thread without one to the
+                // next thread that activates a window (a plug-in's progress dialog on a worker), where it never ticks here.
+                Application.DoEvents();
                 timer.Start();
                 try { ret = body(); }
                 catch (Exception ex) { error = ex; }

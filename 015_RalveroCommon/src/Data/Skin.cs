@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
-using System.Linq;
 using System.Drawing;
 using System.Runtime.ExceptionServices;
 using System.Threading;
@@ -118,7 +117,6 @@ namespace Ralvero.Common.Data
             var args = new SkinCancelableProgressArgs(msg);
             if (CanShowWindow.Not()) { return func(args); }
 
-            T_("Forced " + msg);
             var task = Task.Run(() => func(args));
             using (var form = new SkinProgressForm(msg, args, () => task.IsCompleted || args.CancellationPending))
             {
@@ -134,10 +132,8 @@ namespace Ralvero.Common.Data
             return Wait(task);
         }
 
-        internal static void T_(string s) => System.IO.File.AppendAllText("/tmp/common2/trace.txt", $"{DateTime.Now:HH:mm:ss.fff} t={Thread.CurrentThread.ManagedThreadId} {s} open=[{string.Join(",", Application.OpenForms.Cast<Form>().Select(f => f.GetType().Name))}]\n");
         static T RunProgress<T>(string msg, SkinCancelableProgressArgs args, int showDelayMsec, Func<T> func)
         {
-            T_("RunProgress " + msg + " can=" + CanShowWindow + " cancelable=" + (args != null));
             if (CanShowWindow.Not()) { return func(); }
 
             using (new SkinProgressWindow(msg, args, showDelayMsec))
@@ -400,7 +396,6 @@ namespace Ralvero.Common.Data
 
         public void Dispose()
         {
-            Skin.T_("window dispose");
             _Done.Set();
             _Thread.Join(TimeSpan.FromSeconds(5));
         }

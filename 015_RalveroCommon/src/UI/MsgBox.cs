@@ -78,7 +78,6 @@ namespace Ralvero.Common.UI
 
         public MsgBoxButtons Show(bool isModal)
         {
-            System.IO.File.AppendAllText("/tmp/common2/trace.txt", $"{DateTime.Now:HH:mm:ss.fff} MSGBOX t={System.Threading.Thread.CurrentThread.ManagedThreadId} modal={isModal} {Message}\n");
             if (ForcedTopMost)
             {
                 TopMost = true;
