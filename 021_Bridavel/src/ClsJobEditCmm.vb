@@ -17,7 +17,7 @@ Public Class ClsJobEditCmm
     Private Shared m_LockObj As New Object
 
     ''' <summary> BOD/BOC の管理用48ファイル名 </summary>
-    Private Shared m_MngFileNames As String() = {"RC.ID", "rc30.idx", "RC30.SRT"}
+    Private Shared m_MngFileNames As String() = {RC_FILE, IDX_FILE, SRT_FILE}
 
     ''' <summary> BD* フォルダのワイルドカード </summary>
     Private Shared m_FolderSearchPattern As String = "BD*"
