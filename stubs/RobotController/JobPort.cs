@@ -22,6 +22,7 @@ namespace StandIns
         readonly string m_Folder;
         readonly TcpListener m_Listener;
         volatile bool m_Stopped;
+        readonly List<TcpClient> m_Clients = new List<TcpClient>();
 
         public Action<string> Log = s => Console.WriteLine(s);
 
@@ -38,7 +39,13 @@ namespace StandIns
             new Thread(AcceptLoop) { IsBackground = true, Name = "jobs" }.Start();
         }
 
-        public void Stop() { m_Stopped = true; try { m_Listener.Stop(); } catch { } }
+        /// <summary>Stops listening and ends the links still open (their threads would outlive the host).</summary>
+        public void Stop()
+        {
+            m_Stopped = true;
+            try { m_Listener.Stop(); } catch { }
+            lock (m_Clients) m_Clients.ForEach(c => c.Close());
+        }
 
         void AcceptLoop()
         {
@@ -46,6 +53,7 @@ namespace StandIns
             {
                 TcpClient c;
                 try { c = m_Listener.AcceptTcpClient(); } catch { return; }
+                lock (m_Clients) m_Clients.Add(c);
                 new Thread(() => Serve(c)) { IsBackground = true, Name = "jobs-client" }.Start();
             }
         }

@@ -239,8 +239,11 @@ namespace Steema.TeeChart
 
         internal string LabelText(double value)
         {
-            var text = Labels.DateTimeFormat.Length > 0 && value > -657435 && value < 2958466
-                ? DateTime.FromOADate(value).ToString(Labels.DateTimeFormat, CultureInfo.CurrentCulture)
+            // Dates when the format is set or the axis' series hold dates (then in the culture's short date and time).
+            var format = Labels.DateTimeFormat.Length > 0 ? Labels.DateTimeFormat
+                : MySeries.Any(x => (Horizontal ? x.XValues : x.YValues).DateTime) ? "g" : "";
+            var text = format.Length > 0 && value > -657435 && value < 2958466
+                ? DateTime.FromOADate(value).ToString(format, CultureInfo.CurrentCulture)
                 : value.ToString(Labels.ValueFormat, CultureInfo.CurrentCulture);
             return _Chart.RaiseGetAxisLabel(this, null, -1, text);
         }

@@ -7,6 +7,11 @@ using GalleVio;
 using GalleVio.AzureDb;
 using GalleVio.AzureDb.SearchConditions;
 using OfficeOpenXml;
+using Ralvero.Common.Data;
+using Ralvero.VALVARIO.KMLib;
+using Ralvero.VALVARIO.KMLib.Controls;
+using Ralvero.VALVARIO.KMLib.Enums;
+using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMV.Forms;
@@ -56,6 +61,34 @@ namespace Parts.Tests
                 Assert.Equal("Alarm content", rows[0][4]);
                 Assert.Equal(new[] { "2026/02/03 08:00:12", "2026/02/03 08:00:20", "MC001", "1001", "Spindle overload" }, rows[1]);
                 Assert.Equal("2002", rows[2][3]);
+            }
+        }
+
+        [Fact]
+        public void TheRowMenuShowsTheProcessDataOfTheRun()
+        {
+            // The run of a process end left its trends and program on the server (its cut-result folder).
+            var begin = new DateTime(2026, 2, 4, 8, 0, 0);
+            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            Directory.CreateDirectory(run);
+            File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,ModalS" }
+                .Concat(Enumerable.Range(0, 4).Select(i => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss.fff},0,O1000,{1 + i / 2},{500 + 300 * (i / 2)},1000")));
+            File.WriteAllLines(Path.Combine(run, "O1000.nc"), new[] { "O1000", "T1 M6", "G01 X10. F500 S1000", "T2 M6", "G01 X20. F800", "M30" });
+
+            // As the row menu's "show the process data" on a process end of MC001 (HistoryDataMenu.McInfo, DisplayCutResult).
+            var mc = Program.Service.GetMcInfo("MC001").ToMachineInfo();
+            var loadResult = new LoadResult();
+            ((ConfigBase)loadResult.Config).CopyFrom(Program.Config.LoadResultConfig);
+            loadResult.Config.TargetMc = mc;
+            new CutResult(loadResult).Show(begin, -1, mc.McId, -1, -1);
+
+            using (var form = Application.OpenForms.OfType<CutResultForm>().SingleOrDefault())
+            {
+                Assert.NotNull(form);
+                Assert.Contains(mc.Name + " 2026/02/04 08:00", form.Text);
+                var prg = All(form).OfType<PrgCodeViewCtrl>().First();
+                Assert.Equal(begin, prg.Result.BeginDate);
+                Assert.Equal(new float[] { 500, 500, 800, 800 }, prg.Path.Trends[CutResultTrendType.ModalF]);
             }
         }
 
