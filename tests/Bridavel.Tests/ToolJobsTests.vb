@@ -473,14 +473,7 @@ Public Class ToolJobsTests
             Frm.Dispose()
             Mgr(0) = False
             ' The editor's selection timer still ticks once after it closes (bfix has it): let it run here.
-            Dim t As DateTime = Now
-            Do While (Now - t).TotalMilliseconds < 300
-                Try
-                    Application.DoEvents()
-                Catch ex As ObjectDisposedException
-                End Try
-                Threading.Thread.Sleep(20)
-            Loop
+            UnansweredBoxes.LetTimersRun(300)
             Directory.Delete(Folder, True)
         End Try
     End Sub

@@ -63,4 +63,16 @@ Public Class UnansweredBoxes
         Return String.Join(": ", parts)
     End Function
 
+    ''' <summary>Lets the message loop run for a while (a closed editor's selection timer still ticks once).</summary>
+    Public Shared Sub LetTimersRun(Milliseconds As Integer)
+        Dim t As DateTime = Now
+        Do While (Now - t).TotalMilliseconds < Milliseconds
+            Try
+                Application.DoEvents()
+            Catch ex As ObjectDisposedException
+            End Try
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
 End Class
