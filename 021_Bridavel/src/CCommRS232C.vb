@@ -111,7 +111,7 @@ Public Class CCommRS232C
 	''' queued.
 	''' </summary>
 	Public Overrides Sub SkipReceiveData()
-		m_CommCtl.ReadExisting()
+		If m_CommCtl.BytesToRead > 0 Then m_CommCtl.ReadExisting()
 		m_CommCtl.DiscardInBuffer()
 	End Sub
 #End Region

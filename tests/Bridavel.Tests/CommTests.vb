@@ -183,6 +183,54 @@ Public Class CommTests
         End Try
     End Sub
 
+    ''' <summary>The RS-232C link on one end of a pty pair (socat), the controller on the other; the
+    ''' test host runs with stubs/ptyserial preloaded (the run settings), which answers the modem lines.</summary>
+    <Fact>
+    Public Sub MonitorStreamOverRs232cFollowsTheControllersPose()
+        Init()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-pty-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim host As String = IO.Path.Combine(dir, "ttyHost"), ctrl As String = IO.Path.Combine(dir, "ttyCtrl")
+        Dim socat As Process = Process.Start(New ProcessStartInfo("socat", String.Format("pty,link={0},raw,echo=0 pty,link={1},raw,echo=0", host, ctrl)) With {.UseShellExecute = False})
+        Dim t As DateTime = Now
+        Do Until (File.Exists(host) AndAlso File.Exists(ctrl)) OrElse (Now - t).TotalSeconds > 5
+            Thread.Sleep(50)
+        Loop
+        Dim state As New RobotState With {.Log = Sub(s) Return}
+        state.Joints = {5, 6, 7, 8, 9, 10}
+        state.ToolNo = g_ToolNo(0) + 1
+        Dim restore As Action = UseController("127.0.0.2", FreePort(), FreePort())
+        Dim oldPort As String = g_RegData.RobotComPort(0)
+        g_RegData.RobotRecvCommType(0) = RobotRecvCommTypeEnum.RS232C
+        g_RegData.RobotComPort(0) = host
+        Dim pos As CCommPosition = g_CommPosition(0)
+        Try
+            Call New SerialMonitor(state, New MonitorStream(state), ctrl).Start()
+            pos.OpenComm(0S)
+            Assert.True(pos.bOpen)
+            Assert.True(pos.StartComm(CCommPosition.RecvDataModeEnum.Position))
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, WaitFor(pos, 3000))
+            Assert.Equal(5.0F, g_RobotPosition(0, 0))
+            Assert.Equal(10.0F, g_RobotPosition(0, 5))
+            SyncLock state.Sync
+                state.Joints(0) = 42
+                state.Moving = True
+            End SyncLock
+            t = Now
+            Do While g_RobotPosition(0, 0) <> 42.0F AndAlso (Now - t).TotalSeconds < 3
+                WaitFor(pos, 500)
+            Loop
+            Assert.Equal(42.0F, g_RobotPosition(0, 0))
+        Finally
+            pos.ExitComm()
+            pos.CloseComm()
+            g_RegData.RobotComPort(0) = oldPort
+            restore()
+            socat.Kill()               ' the stand-in's reads end with the pty
+            IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub EmulatorConvertsRunsAndGivesTheJobsBack()
         Init()
@@ -571,8 +619,10 @@ Public Class CommTests
             "ENDJOB,",
             "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        ' Opened as the user does: the launcher's button.
+        frmControl.Instance.Show()
+        frmControl.Instance.btnCmdSrv.PerformClick()
         Dim srv As frmRemoteCmdSrv = frmRemoteCmdSrv.Instance
-        srv.Show()
         Application.DoEvents()
         Try
             Dim reply As String = Ask("JobFile2Binary," & csv & "," & folder)
@@ -588,6 +638,7 @@ Public Class CommTests
             ' Hidden, not closed: under Mono, closing the listener while it waits for the next client
             ' (it listens again after each answer) can later break other sockets of the process.
             srv.Hide()
+            frmControl.Instance.Close()
             Directory.Delete(folder, True)
         End Try
     End Sub
