@@ -41,6 +41,9 @@ Partial Class frmControl
         Me.btnJobFolder4 = New System.Windows.Forms.Button()
         Me.btnJobEdit4 = New System.Windows.Forms.Button()
         Me.btnC5Bin = New System.Windows.Forms.Button()
+        Me.btnCmdSrv = New System.Windows.Forms.Button()
+        Me.btnBackup = New System.Windows.Forms.Button()
+        Me.btnFeature = New System.Windows.Forms.Button()
         Me.GroupBoxModel.SuspendLayout()
         Me.GroupBoxJob.SuspendLayout()
         Me.SuspendLayout()
@@ -278,11 +281,41 @@ Partial Class frmControl
         Me.btnC5Bin.Text = "C5BIN Converter..."
         Me.btnC5Bin.UseVisualStyleBackColor = True
         '
+        'btnCmdSrv
+        '
+        Me.btnCmdSrv.Location = New System.Drawing.Point(222, 276)
+        Me.btnCmdSrv.Name = "btnCmdSrv"
+        Me.btnCmdSrv.Size = New System.Drawing.Size(200, 28)
+        Me.btnCmdSrv.TabIndex = 3
+        Me.btnCmdSrv.Text = "Command Server..."
+        Me.btnCmdSrv.UseVisualStyleBackColor = True
+        '
+        'btnBackup
+        '
+        Me.btnBackup.Location = New System.Drawing.Point(12, 310)
+        Me.btnBackup.Name = "btnBackup"
+        Me.btnBackup.Size = New System.Drawing.Size(200, 28)
+        Me.btnBackup.TabIndex = 4
+        Me.btnBackup.Text = "Job Backups..."
+        Me.btnBackup.UseVisualStyleBackColor = True
+        '
+        'btnFeature
+        '
+        Me.btnFeature.Location = New System.Drawing.Point(222, 310)
+        Me.btnFeature.Name = "btnFeature"
+        Me.btnFeature.Size = New System.Drawing.Size(200, 28)
+        Me.btnFeature.TabIndex = 5
+        Me.btnFeature.Text = "Feature Settings..."
+        Me.btnFeature.UseVisualStyleBackColor = True
+        '
         'frmControl
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(584, 316)
+        Me.ClientSize = New System.Drawing.Size(584, 350)
+        Me.Controls.Add(Me.btnFeature)
+        Me.Controls.Add(Me.btnBackup)
+        Me.Controls.Add(Me.btnCmdSrv)
         Me.Controls.Add(Me.btnC5Bin)
         Me.Controls.Add(Me.GroupBoxJob)
         Me.Controls.Add(Me.GroupBoxModel)
@@ -322,4 +355,7 @@ Partial Class frmControl
     Friend WithEvents btnJobFolder4 As System.Windows.Forms.Button
     Friend WithEvents btnJobEdit4 As System.Windows.Forms.Button
     Friend WithEvents btnC5Bin As System.Windows.Forms.Button
+    Friend WithEvents btnCmdSrv As System.Windows.Forms.Button
+    Friend WithEvents btnBackup As System.Windows.Forms.Button
+    Friend WithEvents btnFeature As System.Windows.Forms.Button
 End Class

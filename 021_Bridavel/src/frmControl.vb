@@ -3,7 +3,8 @@ Imports System.IO
 ''' <summary>
 ''' The launcher: the program's start form. It holds the cell package (.TCH) to open in the 3D view
 ''' or in the model editor, and per robot the job folder, whether that robot's jobs take part
-''' (emulation), and the start of its job editor. The C5BIN converter opens from here too.
+''' (emulation), and the start of its job editor. The C5BIN converter, the remote command server, the
+''' job backup history and the feature settings open from here too.
 ''' </summary>
 Public Class frmControl
 
@@ -157,6 +158,25 @@ Public Class frmControl
     Private Sub btnC5Bin_Click(sender As Object, e As EventArgs) Handles btnC5Bin.Click
         Me.Enabled = False
         frmC5BinConverter.Instance.Show()
+    End Sub
+
+    ''' <summary>Opens the remote command server; it listens while its window is open.</summary>
+    Private Sub btnCmdSrv_Click(sender As Object, e As EventArgs) Handles btnCmdSrv.Click
+        frmRemoteCmdSrv.Instance.Show()
+    End Sub
+
+    ''' <summary>Opens the history of the job backups that each job editor start makes.</summary>
+    Private Sub btnBackup_Click(sender As Object, e As EventArgs) Handles btnBackup.Click
+        Using dialog As New frmAutoJobBackupHistory
+            dialog.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>Opens the feature settings, where a locked feature is switched on with its password.</summary>
+    Private Sub btnFeature_Click(sender As Object, e As EventArgs) Handles btnFeature.Click
+        Using dialog As New frmFeatureAccessSetting
+            dialog.ShowDialog(Me)
+        End Using
     End Sub
 
     ''' <summary>An open job editor with unsaved changes keeps the program from closing.</summary>

@@ -367,8 +367,10 @@ Public Class frmRemoteCmdSrv
         ReceiveTimerCtrl(False)
 
         'ソケットを閉じる
-        ASO.ReceptionSocket.Close()
+        '(閉じると待受コールバックが呼ばれるので、止めたと分かるよう先に Nothing にする)
+        Dim Reception As Socket = ASO.ReceptionSocket
         ASO.ReceptionSocket = Nothing
+        Reception.Close()
 
         If ASO.ReceiveSocket IsNot Nothing Then
             ASO.ReceiveSocket.Close()

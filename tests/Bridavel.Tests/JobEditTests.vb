@@ -5,8 +5,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The job editor's job management (new, copy, rename, delete), teach-point edits, the step filter and the
-''' header edit, driven through the editor's menus with their dialogs answered. Needs a display (xvfb-run)
-''' and MONO_IOMAP=all.
+''' header edit, driven through the editor's menus with their dialogs answered; from the launcher, the job
+''' backup history and the feature settings. Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
 <Collection("Bridavel")>
 Public Class JobEditTests
@@ -212,6 +212,48 @@ Public Class JobEditTests
         Finally
             CloseEditor()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobBackupsFromTheLauncherListTheBackupThatTheEditorStartMade()
+        StartEditor()
+        Dim Folders As New List(Of String)
+        Try
+            frmControl.Instance.Show()
+            Answer(Of frmAutoJobBackupHistory)(Sub(f)
+                                                   Folders.AddRange(f.DataGridViewHistory.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
+                                                   f.ButtonClose.PerformClick()
+                                               End Sub)
+            frmControl.Instance.btnBackup.PerformClick()
+            Assert.Contains(Path.GetFullPath(m_Folder), Folders)
+        Finally
+            CloseEditor()
+            frmControl.Instance.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FeatureSettingsFromTheLauncherRefuseAWrongPasswordAndTheFeatureStaysOff()
+        Dim Refused As Boolean, Checked As Boolean = True
+        frmControl.Instance.Show()
+        Answer(Of frmFeatureAccessSetting)(Sub(f)
+                                               Answer(Of frmFeatureAccessPassword)(Sub(p)
+                                                                                       Answer(Of Form)(Sub(m)
+                                                                                                           Refused = True
+                                                                                                           m.Close()
+                                                                                                       End Sub, "MessageBoxForm")
+                                                                                       p.txtPassword.Text = "wrong"
+                                                                                       p.btnOk.PerformClick()
+                                                                                   End Sub)
+                                               f.dgvAdditionalFeatures.Rows(0).Cells(0).Value = True
+                                               Checked = CBool(f.dgvAdditionalFeatures.Rows(0).Cells(0).Value)
+                                               f.btnCancel.PerformClick()
+                                           End Sub)
+        frmControl.Instance.btnFeature.PerformClick()
+        frmControl.Instance.Close()
+        Assert.True(Refused)
+        Assert.False(Checked)
+        Assert.False(FeatureAccessManager.GetLocalAccess(FeatureAccessManager.GetLockedDefinitions()(0).Key))
     End Sub
 
 End Class
