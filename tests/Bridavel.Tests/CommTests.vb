@@ -635,9 +635,7 @@ Public Class CommTests
             Assert.Equal("NG,File not found", Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder))
             Assert.Equal("NG,Invalid command", Ask("Hello"))
         Finally
-            ' Hidden, not closed: under Mono, closing the listener while it waits for the next client
-            ' (it listens again after each answer) can later break other sockets of the process.
-            srv.Hide()
+            srv.Close()
             frmControl.Instance.Close()
             Directory.Delete(folder, True)
         End Try
