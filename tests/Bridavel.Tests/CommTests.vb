@@ -20,11 +20,7 @@ Imports Xunit
 Public Class CommTests
 
     Private Shared Sub Init()
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        ' A model is open: its robot settings exist (the limits read from the robot are written
-        ' back with them into TMP\model1.INI).
-        Dim title As String = Bridavel.My.Application.Info.Title
-        If GetAllSettings(title, "ROBOT") Is Nothing Then SaveSetting(title, "ROBOT", "LayerIndex0", "0")
+        StartWithModel()
         ' The links pump messages while they wait (DoEvents): whatever an earlier test left queued
         ' (e.g. a timer of a closed editor showing a box, which throws) runs here instead of inside that wait.
         Dim t As DateTime = Now
@@ -36,36 +32,6 @@ Public Class CommTests
             Thread.Sleep(20)
         Loop
     End Sub
-
-    ''' <summary>Sets settings of robot 1 and returns an action that restores them.</summary>
-    Private Shared Function UseController(ip As String, port As Integer, udp As Integer) As Action
-        Dim r As RegData = g_RegData
-        Dim old = (r.RobotIPAddr(0), r.RobotPort(0), r.UdpPort(0), r.RobotConnect(0), r.RobotConnect(1), r.RobotRecvCommType(0), r.RemoteMode)
-        r.RobotIPAddr(0) = ip
-        r.RobotPort(0) = port.ToString()
-        r.UdpPort(0) = udp.ToString()
-        r.RobotConnect(0) = "True"
-        r.RobotConnect(1) = "True"
-        r.RobotRecvCommType(0) = RobotRecvCommTypeEnum.UDP
-        r.RemoteMode = "False"
-        Return Sub()
-                   r.RobotIPAddr(0) = old.Item1
-                   r.RobotPort(0) = old.Item2
-                   r.UdpPort(0) = old.Item3
-                   r.RobotConnect(0) = old.Item4
-                   r.RobotConnect(1) = old.Item5
-                   r.RobotRecvCommType(0) = old.Item6
-                   r.RemoteMode = old.Item7
-               End Sub
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim p As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return p
-    End Function
 
     <Fact>
     Public Sub ConnectReadsLimitsAndJointsAndJogWritesThePose()
@@ -90,10 +56,8 @@ Public Class CommTests
         Next
         Dim remote As New RemotePort(state, ip, port)
         remote.Start()
-        Dim restore As Action = UseController("127.0.0.2", port, port + 1)
+        Dim restore As Action = UseRobot1("127.0.0.2", port, port + 1)
         Dim comm As CCommRemote = g_CommRemote(0)
-        ' The model's work folder, where the read limits are written (TMP\model1.INI).
-        IO.Directory.CreateDirectory(IO.Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
         Try
             comm.bDisconnect = False
             comm.OpenComm()
@@ -151,7 +115,7 @@ Public Class CommTests
         state.GeneralOut(0) = 4          ' search output on
         Dim monitor As New UdpMonitor(state, New MonitorStream(state), ip, udp)
         monitor.Start()
-        Dim restore As Action = UseController("127.0.0.2", udp - 1, udp)
+        Dim restore As Action = UseRobot1("127.0.0.2", udp - 1, udp)
         Dim pos As CCommPosition = g_CommPosition(0)
         Try
             pos.OpenComm(0S)
@@ -199,7 +163,7 @@ Public Class CommTests
         Dim state As New RobotState With {.Log = Sub(s) Return}
         state.Joints = {5, 6, 7, 8, 9, 10}
         state.ToolNo = g_ToolNo(0) + 1
-        Dim restore As Action = UseController("127.0.0.2", FreePort(), FreePort())
+        Dim restore As Action = UseRobot1("127.0.0.2", FreePort(), FreePort())
         Dim oldPort As String = g_RegData.RobotComPort(0)
         g_RegData.RobotRecvCommType(0) = RobotRecvCommTypeEnum.RS232C
         g_RegData.RobotComPort(0) = host
@@ -236,26 +200,9 @@ Public Class CommTests
         Init()
         Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
         Dim user As String = jobs & "-user"
-        IO.Directory.CreateDirectory(jobs)
-        IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0001.RBT"), "job 1")
-        IO.File.WriteAllText(IO.Path.Combine(jobs, "J-0002.RBT"), "job 2")
-        ' Machine data (header + constants): soft limits 351-380 as the controller holds them.
-        Dim md(256 + 2000 * 4 - 1) As Byte
-        For i As Integer = 0 To 5
-            BitConverter.GetBytes(-17001).CopyTo(md, 256 + (350 + i * 2) * 4)
-            BitConverter.GetBytes(17001).CopyTo(md, 256 + (351 + i * 2) * 4)
-        Next
-        IO.Directory.CreateDirectory(IO.Path.Combine(jobs, "BDC30"))
-        IO.File.WriteAllBytes(IO.Path.Combine(jobs, "BDC30", "J-50.RBT"), md)
+        MakeEmulatorJobs(jobs, 2)
         Dim emu As frmEmulator = frmEmulator.Instance
-        Dim restore As Action = UseController("127.0.0.1", 3010, 3012)
-        For i As Integer = 0 To 8
-            g_RobotAttribute(0, i).min = If(i < 6, -170, 0) : g_RobotAttribute(0, i).max = If(i < 6, 170, 0)
-        Next
-        For i As Integer = 0 To 5
-            g_PositionerAttribute(0, i).min = 0 : g_PositionerAttribute(0, i).max = 0
-        Next
-        IO.Directory.CreateDirectory(IO.Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
+        Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
         Dim comm As CCommRemote = g_CommRemote(0)
         Dim pos As CCommPosition = g_CommPosition(0)
         Try
@@ -404,21 +351,14 @@ Public Class CommTests
     <Fact>
     Public Sub JobEditorReceivesAJobFromTheControllerAndSendsItBack()
         Init()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        StartProgram()
         Dim robot As String = Path.Combine(Path.GetTempPath(), "bjcomm_robot_" & Guid.NewGuid().ToString("N"))
         Dim user As String = Path.Combine(Path.GetTempPath(), "bjcomm_user_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(robot)
         Directory.CreateDirectory(user)
         For n As Integer = 1 To 2
-            Dim csv As String = Path.Combine(robot, "job.csv")
-            File.WriteAllLines(csv, {String.Format("Job,{0},[JOB{0}],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD", n),
-                                     "MOVE,POINT,V,F2,P,1", "WAITTIME,,,1.5,SEC,", "ENDJOB,",
-                                     "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
-            Dim rbt As String = "", no As Integer
-            Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(csv, robot, rbt, no, False))
-            File.Delete(csv)
+            ImportJob(robot, {String.Format("Job,{0},[JOB{0}],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD", n),
+                              "MOVE,POINT,V,F2,P,1", "WAITTIME,,,1.5,SEC,", "ENDJOB,",
+                              "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
         Next
         Dim jf As New ClsJobFile
         Dim robotJob2 As String = Path.Combine(robot, jf.JobDirName(2), jf.JobFileName(2))
@@ -608,7 +548,7 @@ Public Class CommTests
     <Fact>
     Public Sub CommandServerAnswersJobFile2BinaryWithOkAndAnRbt()
         Init()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        StartProgram(False)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "bcomm_cmd_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Dim csv As String = Path.Combine(folder, "job5.csv")
@@ -618,7 +558,6 @@ Public Class CommTests
             "WAITTIME,,,1.5,SEC,",
             "ENDJOB,",
             "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         ' Opened as the user does: the launcher's button.
         frmControl.Instance.Show()
         frmControl.Instance.btnCmdSrv.PerformClick()

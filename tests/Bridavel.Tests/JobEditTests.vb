@@ -24,21 +24,13 @@ Public Class JobEditTests
     Private m_Frm As FrmMain
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        StartProgram()
     End Sub
 
     ''' <summary>Job 1 (made by the text job import) in a new user folder, and the editor of robot 1 on it.</summary>
     Private Sub StartEditor()
         m_Folder = Path.Combine(Path.GetTempPath(), "bjob2_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(m_Folder)
-        Dim Csv As String = Path.Combine(m_Folder, "job1.csv")
-        File.WriteAllLines(Csv, {HEADER}.Concat(STEPS))
-        Dim Rbt As String = "", JobNo As Integer
-        Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(Csv, m_Folder, Rbt, JobNo, False))
-        File.Delete(Csv)
+        ImportJob(m_Folder, {HEADER}.Concat(STEPS))
         Assert.Equal(0, ClsEditorMgr.Instance.EditorStart(0, m_Folder))
         m_Frm = ClsEditorMgr.Instance.EditMain(0)
         Application.DoEvents()
@@ -55,20 +47,6 @@ Public Class JobEditTests
         UnansweredBoxes.LetTimersRun(300)
         Directory.Delete(m_Folder, True)
     End Sub
-
-    ''' <summary>The first modal window of type T (and of the type name TypeName, if given) is answered by Act.</summary>
-    Private Shared Function Answer(Of T As Form)(Act As Action(Of T), Optional TypeName As String = Nothing) As Timer
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso (TypeName Is Nothing OrElse x.GetType().Name = TypeName))
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                tm.Dispose()
-                                Act(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
 
     Private Shared Sub SelectRow(ByVal Dgv As DataGridView, ByVal Row As Integer)
         Dgv.CurrentCell = Dgv.Rows(Row).Cells(1)

@@ -20,25 +20,14 @@ Public Class JobEditorTests
         "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"}
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        ' The English definitions, as the program loads them for an English culture.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        StartProgram()
     End Sub
 
     ''' <summary>A robot job folder with jobs 1..Count made by the text job import (joint 6 of job n at 60 + n).</summary>
     Private Shared Function MakeRobotFolder(ByVal Count As Integer) As String
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "bjob_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Folder)
         For n As Integer = 1 To Count
-            Dim Csv As String = Path.Combine(Folder, "job" & n.ToString & ".csv")
-            File.WriteAllLines(Csv, {String.Format(HEADER, n)}.Concat(STEPS.Select(Function(s) String.Format(s, (60 + n).ToString("0.00")))))
-            Dim Imp As New Bridavel.ClsTextJobInp(0)
-            Dim Rbt As String = "", JobNo As Integer
-            Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, Imp.TextJobInport(Csv, Folder, Rbt, JobNo, False))
-            Assert.Equal(n, JobNo)
-            File.Delete(Csv)
+            Assert.Equal(n, ImportJob(Folder, {String.Format(HEADER, n)}.Concat(STEPS.Select(Function(s) String.Format(s, (60 + n).ToString("0.00"))))))
         Next
         Return Folder
     End Function
@@ -50,15 +39,7 @@ Public Class JobEditorTests
 
     ''' <summary>The RBT as the editor shows it: row 0 the header, then "cmd,type" and the parameter text.</summary>
     Private Shared Function ReadGrid(ByVal Folder As String, ByVal JobNo As Integer) As DataGridView
-        Dim J As New Bridavel.ClsJobFile
-        Dim Tbl As New DataTable
-        For i As Integer = 0 To 6
-            Tbl.Columns.Add()
-        Next
-        J.JobList(Folder, Tbl)
-        Dim File As String = JobFile(Folder, JobNo)
-        Assert.True(J.CrtHeaderInfo(File))
-        Assert.True(J.TextProc(File))
+        Dim J As Bridavel.ClsJobFile = ReadJob(Folder, JobNo)
         Dim Dgv As New DataGridView With {.ColumnCount = 5, .AllowUserToAddRows = False}
         Dgv.Rows.Add()
         Dgv.Rows(0).Cells(1).Value = J.GetHeaderInfo

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -13,50 +12,11 @@ Imports Xunit
 ''' </summary>
 <Collection("Bridavel")>
 Public Class SearchShiftJobTests
-    Implements IDisposable
-
-    Private Shared ReadOnly SECTIONS() As String = {"COMMON", "ROBOT", "WORK", "WINDOWPOS"}
-    Private ReadOnly m_Temp As New List(Of String)
-    Private ReadOnly m_Settings As New Dictionary(Of String, String(,))
+    Inherits SettingsPutBack
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
-        For Each s As String In SECTIONS
-            m_Settings(s) = GetAllSettings(Bridavel.My.Application.Info.Title, s)
-        Next
+        MyBase.New("bsearch_", True)
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Dim title As String = Bridavel.My.Application.Info.Title
-        For Each s As String In SECTIONS
-            Dim was As String(,) = m_Settings(s), now As String(,) = GetAllSettings(title, s)
-            Dim old As New Dictionary(Of String, String)
-            For i As Integer = 0 To If(was Is Nothing, -1, was.GetUpperBound(0))
-                old(was(i, 0)) = was(i, 1)
-                SaveSetting(title, s, was(i, 0), was(i, 1))
-            Next
-            For i As Integer = 0 To If(now Is Nothing, -1, now.GetUpperBound(0))
-                If Not old.ContainsKey(now(i, 0)) Then DeleteSetting(title, s, now(i, 0))
-            Next
-        Next
-        For Each p As String In m_Temp
-            If File.Exists(p) Then File.Delete(p)
-            If Directory.Exists(p) Then Directory.Delete(p, True)
-        Next
-    End Sub
-
-    Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
-    End Function
-
-    Private Function TempFile(ext As String) As String
-        Dim p As String = Path.Combine(Path.GetTempPath(), "bsearch_" & Guid.NewGuid().ToString("N") & ext)
-        m_Temp.Add(p)
-        Return p
-    End Function
 
     Private Shared Sub Invoke(target As Object, handler As String, e As EventArgs)
         target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {target, e})
@@ -84,12 +44,7 @@ Public Class SearchShiftJobTests
 
         ' robot 1's job, empty so far
         Dim folder As String = TempFile("")
-        Directory.CreateDirectory(folder)
-        Dim csv As String = Path.Combine(folder, "job1.csv")
-        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,1,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "ENDJOB,"})
-        Dim rbt As String = "", no As Integer
-        Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
-        File.Delete(csv)
+        ImportJob(folder, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,1,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "ENDJOB,"})
 
         Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
         Assert.Equal(0, mgr.EditorStart(0, folder))
@@ -123,14 +78,7 @@ Public Class SearchShiftJobTests
             ' saved (Ctrl+S), the job file reads back the taught step
             Invoke(frm, "TSMenuItem_2_1_Click", EventArgs.Empty)
             Assert.False(frm.TabControl1.TabPages(1).Text.StartsWith("* "))
-            Dim job As New Bridavel.ClsJobFile, list As New DataTable
-            For i As Integer = 0 To 6
-                list.Columns.Add()
-            Next
-            job.JobList(folder, list)
-            Dim rbtFile As String = Path.Combine(folder, job.JobDirName(1), job.JobFileName(1))
-            Assert.True(job.CrtHeaderInfo(rbtFile) AndAlso job.TextProc(rbtFile))
-            Assert.EndsWith(" " & String.Join(" ", p), job.GetJobText(0))
+            Assert.EndsWith(" " & String.Join(" ", p), ReadJob(folder, 1).GetJobText(0))
 
             ' double-click: the robot at the search's start, again: at its end
             Dim click As New DataGridViewCellEventArgs(1, 1)
@@ -140,21 +88,7 @@ Public Class SearchShiftJobTests
             Assert.Equal(CDbl(item("Z", 1)), k.Z * 1000, 1)
             Assert.Equal(1100, k.X * 1000, 1)
         Finally
-            frm.Close()
-            frm.Dispose()
-            mgr(0) = False
-            ' the editor's step timer ticks once more after closing: that tick runs here
-            For i As Integer = 1 To 20
-                Try
-                    Dim t As Stopwatch = Stopwatch.StartNew()
-                    Do While t.ElapsedMilliseconds < 300
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(20)
-                    Loop
-                    Exit For
-                Catch ex As ObjectDisposedException
-                End Try
-            Next
+            CloseEditor()
             v.Close()
         End Try
     End Sub

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Bridavel
@@ -19,19 +18,6 @@ Public Class ToolJobsTests
 
     Private Const HEADER As String = "Job,1,[JOB1],World,1,Tool,1,Area,0,Step,5,2024-01-01,12:00,Axis,M---------,System,W,G-STD"
 
-    ''' <summary>Answers the modal window of type T, once it is shown, with answer (as a user would click).</summary>
-    Private Shared Function AnswerWhenShown(Of T As Form)(answer As Action(Of T)) As Timer
-        Dim tm As New Timer With {.Interval = 200}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                answer(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     ''' <summary>Types path into the open/save dialog's file name box and presses its button (Open or Save).</summary>
     Private Shared Function AnswerFileDialog(path As String, button As String) As Timer
         Dim tm As New Timer With {.Interval = 200}
@@ -45,36 +31,6 @@ Public Class ToolJobsTests
                             End Sub
         tm.Start()
         Return tm
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim p As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return p
-    End Function
-
-    ''' <summary>Points robot 1's links at ip (remote port, monitor stream over UDP); returns what restores the settings.</summary>
-    Private Shared Function UseRobot1(ip As String, port As Integer, udp As Integer) As Action
-        Dim r As RegData = g_RegData
-        Dim old = (r.RobotIPAddr(0), r.RobotPort(0), r.UdpPort(0), r.RobotConnect(0), r.RobotConnect(1), r.RobotRecvCommType(0), r.RemoteMode)
-        r.RobotIPAddr(0) = ip
-        r.RobotPort(0) = port.ToString()
-        r.UdpPort(0) = udp.ToString()
-        r.RobotConnect(0) = "True"
-        r.RobotConnect(1) = "True"
-        r.RobotRecvCommType(0) = RobotRecvCommTypeEnum.UDP
-        r.RemoteMode = "False"
-        Return Sub()
-                   r.RobotIPAddr(0) = old.Item1
-                   r.RobotPort(0) = old.Item2
-                   r.UdpPort(0) = old.Item3
-                   r.RobotConnect(0) = old.Item4
-                   r.RobotConnect(1) = old.Item5
-                   r.RobotRecvCommType(0) = old.Item6
-                   r.RemoteMode = old.Item7
-               End Sub
     End Function
 
     ''' <summary>Robot 1's axis and positioner attributes (the link replaces the limits and sets their check); returns what puts them back.</summary>
@@ -112,10 +68,7 @@ Public Class ToolJobsTests
 
     <Fact>
     Public Sub RecorderListIsSavedLoadedAndARecalledEntryMovesTheRobot()
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Dim title As String = Bridavel.My.Application.Info.Title
-        If GetAllSettings(title, "ROBOT") Is Nothing Then SaveSetting(title, "ROBOT", "LayerIndex0", "0")
-        Directory.CreateDirectory(Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
+        StartWithModel()
         Dim A() As Double = {10, 20, 10, 5, 40, -10}
         Dim B() As Double = {-25, 35, -5, -10, 60, 20}
         ' Robot 1 is the controller stand-in on 127.0.0.2; it knows the arm (same robot data) and the torch.
@@ -202,27 +155,10 @@ Public Class ToolJobsTests
     ''' 1 s wait), with the remote link and the monitor stream open; body runs, then the emulator is stopped.
     ''' </summary>
     Private Shared Sub WithEmulatorRun(body As Action(Of frmEmulator, CCommRemote, CCommPosition))
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Dim title As String = Bridavel.My.Application.Info.Title
-        If GetAllSettings(title, "ROBOT") Is Nothing Then SaveSetting(title, "ROBOT", "LayerIndex0", "0")
-        Directory.CreateDirectory(Path.Combine(Bridavel.My.Application.Info.DirectoryPath, "TMP"))
+        StartWithModel()
         Dim jobs As String = Path.Combine(Path.GetTempPath(), "bopen_emu_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(jobs, "BDC30"))
-        File.WriteAllText(Path.Combine(jobs, "J-0001.RBT"), "job 1")
-        ' Machine data: soft limits ±170.01 (constants 351-380) as the emulator reports them.
-        Dim md(256 + 2000 * 4 - 1) As Byte
-        For i As Integer = 0 To 5
-            BitConverter.GetBytes(-17001).CopyTo(md, 256 + (350 + i * 2) * 4)
-            BitConverter.GetBytes(17001).CopyTo(md, 256 + (351 + i * 2) * 4)
-        Next
-        File.WriteAllBytes(Path.Combine(jobs, "BDC30", "J-50.RBT"), md)
         Dim restoreLimits As Action = KeepAxes()
-        For i As Integer = 0 To 8
-            g_RobotAttribute(0, i).min = If(i < 6, -170, 0) : g_RobotAttribute(0, i).max = If(i < 6, 170, 0)
-        Next
-        For i As Integer = 0 To 5
-            g_PositionerAttribute(0, i).min = 0 : g_PositionerAttribute(0, i).max = 0
-        Next
+        MakeEmulatorJobs(jobs, 1)
         ' The emulator window (the view's Tools > Emulator) with robot 1's jobs checked in the launcher.
         Dim oldEnable As Boolean = g_DispRobotEnable(0), oldChecked As Boolean = g_JobCheckBoxList(0)
         g_DispRobotEnable(0) = True
@@ -382,18 +318,10 @@ Public Class ToolJobsTests
 
     <Fact>
     Public Sub WeldConditionsAreOutputIntoTheJobAsSteps()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        StartProgram()
         ' A job whose weld line runs through the A registers 1-4: approach (F2), two welding moves, retreat (F2).
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "bopen_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Folder)
-        Dim Csv As String = Path.Combine(Folder, "job1.csv")
-        File.WriteAllLines(Csv, {HEADER, "EXSMOVE,AREG,,1,V,F2,PASS,0", "EXSMOVE,AREG,,2,V,50,PASS,0", "EXSMOVE,AREG,,3,V,50,PASS,0", "EXSMOVE,AREG,,4,V,F2,PASS,0", "ENDJOB,"})
-        Dim Rbt As String = "", JobNo As Integer
-        Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(Csv, Folder, Rbt, JobNo, False))
-        File.Delete(Csv)
+        ImportJob(Folder, {HEADER, "EXSMOVE,AREG,,1,V,F2,PASS,0", "EXSMOVE,AREG,,2,V,50,PASS,0", "EXSMOVE,AREG,,3,V,50,PASS,0", "EXSMOVE,AREG,,4,V,F2,PASS,0", "ENDJOB,"})
 
         Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
         Assert.Equal(0, Mgr.EditorStart(0, Folder))
@@ -404,22 +332,7 @@ Public Class ToolJobsTests
             Assert.True(Frm.OpenJob(0))
             Dim Dgv As DataGridView = CType(Frm.TabControl1.TabPages(1).Controls(0), DataGridView)
             Assert.Equal("AREG 2", CStr(Dgv.Rows(2).Cells(3).Value))
-            ' Registered equipment: supply 1 with a current/feed table, CO2, 1.2 mm wire, 15 mm extension.
-            With FacilitiesInformationSettingData.Instance
-                .FacilitiesName = "Cell 1"
-                .WeldingRobot = 1
-                .PowerSupply = 0
-                .WireMaterial = 0
-                .WireDiameter = 0
-                .WeldingMethod1 = 0
-                .WireExtension1 = 0
-                Dim currents() As String = {"100", "150", "200", "250", "300", "350", "400"}
-                Dim feeds() As String = {"3", "4.5", "6", "7.5", "9", "10.5", "12"}
-                For i As Integer = 0 To 6
-                    .ListPowerSupplySettings(0).Current(i) = currents(i)
-                    .ListPowerSupplySettings(0).Feed(i) = feeds(i)
-                Next
-            End With
+            RegisterEquipment()
             ' Select the four moves, then the job menu's "generate weld conditions".
             Dgv.ClearSelection()
             For r As Integer = 1 To 4
@@ -443,10 +356,10 @@ Public Class ToolJobsTests
 
             ' Job output: the dialog lists the weld line (start at register 1, end at 3); OK writes the steps.
             Dim Starts As Integer = -1
-            Dim tm As Timer = AnswerWhenShown(Of frmJobOutput)(Sub(o)
-                                                                 Starts = o.DataGridView.Rows.Cast(Of DataGridViewRow).ToList().FindIndex(Function(x) CStr(x.Cells(6).Value) = Bridavel.My.Resources.JO_WeldStart)
-                                                                 o.ButtonOK.PerformClick()
-                                                             End Sub)
+            Dim tm As Timer = Answer(Of frmJobOutput)(Sub(o)
+                                                        Starts = o.DataGridView.Rows.Cast(Of DataGridViewRow).ToList().FindIndex(Function(x) CStr(x.Cells(6).Value) = Bridavel.My.Resources.JO_WeldStart)
+                                                        o.ButtonOK.PerformClick()
+                                                    End Sub)
             Gen.ButtonJobOutput.PerformClick()
             tm.Dispose()
             Application.DoEvents()
@@ -469,11 +382,7 @@ Public Class ToolJobsTests
             Frm.ToolStripMenuItem_2_1.PerformClick()              ' save
         Finally
             If Gen IsNot Nothing AndAlso Not Gen.IsDisposed Then Gen.Close()
-            Frm.Close()
-            Frm.Dispose()
-            Mgr(0) = False
-            ' The editor's selection timer still ticks once after it closes (bfix has it): let it run here.
-            UnansweredBoxes.LetTimersRun(300)
+            CloseEditor()
             Directory.Delete(Folder, True)
         End Try
     End Sub

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports System.Windows.Forms
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
@@ -16,50 +15,11 @@ Imports Xunit
 ''' </summary>
 <Collection("Bridavel")>
 Public Class ViewJobsTests
-    Implements IDisposable
-
-    Private Shared ReadOnly SECTIONS() As String = {"COMMON", "ROBOT", "WORK", "WINDOWPOS"}
-    Private ReadOnly m_Temp As New List(Of String)
-    Private ReadOnly m_Settings As New Dictionary(Of String, String(,))
+    Inherits SettingsPutBack
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        For Each s As String In SECTIONS
-            m_Settings(s) = GetAllSettings(Bridavel.My.Application.Info.Title, s)
-        Next
+        MyBase.New("bview2_", False)
     End Sub
-
-    ''' <summary>Puts the program's settings back as they were (the jobs write tool, cable, link and step settings).</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Dim title As String = Bridavel.My.Application.Info.Title
-        For Each s As String In SECTIONS
-            Dim was As String(,) = m_Settings(s), now As String(,) = GetAllSettings(title, s)
-            Dim old As New Dictionary(Of String, String)
-            For i As Integer = 0 To If(was Is Nothing, -1, was.GetUpperBound(0))
-                old(was(i, 0)) = was(i, 1)
-                SaveSetting(title, s, was(i, 0), was(i, 1))
-            Next
-            For i As Integer = 0 To If(now Is Nothing, -1, now.GetUpperBound(0))
-                If Not old.ContainsKey(now(i, 0)) Then DeleteSetting(title, s, now(i, 0))
-            Next
-        Next
-        For Each p As String In m_Temp
-            If File.Exists(p) Then File.Delete(p)
-            If Directory.Exists(p) Then Directory.Delete(p, True)
-        Next
-    End Sub
-
-    Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
-    End Function
-
-    Private Function TempFile(ext As String) As String
-        Dim p As String = Path.Combine(Path.GetTempPath(), "bview2_" & Guid.NewGuid().ToString("N") & ext)
-        m_Temp.Add(p)
-        Return p
-    End Function
 
     ''' <summary>
     ''' Converts the test robot (with lines added before the line starting with before) and work
@@ -113,47 +73,13 @@ Public Class ViewJobsTests
         Return New Point3D(t.Matrix(0, 3), t.Matrix(1, 3), t.Matrix(2, 3))
     End Function
 
-    ''' <summary>Lets the windows draw and their timers tick for ms milliseconds.</summary>
-    Private Shared Sub Pump(ms As Integer)
-        Dim t As New Stopwatch
-        t.Start()
-        Do While t.ElapsedMilliseconds < ms
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
-    '''<summary>
-    ''' Closes robot 1's job editor. Its step timer still ticks once after closing (a box on the closed
-    ''' window throws): that tick is let run here, not in the next test.
-    ''' </summary>
-    Private Shared Sub CloseEditor()
-        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
-        If Not mgr(0) Then Return
-        mgr.EditMain(0).Close()
-        mgr.EditMain(0).Dispose()
-        mgr(0) = False
-        For i As Integer = 1 To 20
-            Try
-                Pump(300)
-                Exit For
-            Catch ex As ObjectDisposedException
-            End Try
-        Next
-    End Sub
-
     ''' <summary>A job folder of robot 1 with one job (text import): a straight move to P1 (1100, 0, 700), torch down.</summary>
     Private Function JobFolder() As String
         Assert.True(Bridavel.ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
         Dim folder As String = TempFile("")
-        Directory.CreateDirectory(folder)
-        Dim csv As String = Path.Combine(folder, "job1.csv")
-        File.WriteAllLines(csv, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+        ImportJob(folder, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
             "EXSMOVE,POINT,V,F2,P,1", "ENDJOB,",
             "POINT,,P,1,,,SP,000,X,1100.00,Y,0.00,Z,700.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
-        Dim rbt As String = "", no As Integer
-        Assert.Equal(Bridavel.ClsTextJobInp.CnvErrCode.None, New Bridavel.ClsTextJobInp(0).TextJobInport(csv, folder, rbt, no, False))
-        File.Delete(csv)
         Return folder
     End Function
 
@@ -263,7 +189,7 @@ Public Class ViewJobsTests
         Try
             ' the job opened in the editor: a cone at its point, the tip at the point, torch down
             Assert.True(frm.OpenJob(0))
-            Pump(500)
+            UnansweredBoxes.LetTimersRun(500)
             Dim cone As ConicalBar = Assert.Single(v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of ConicalBar)()))
             Assert.True(cone.Visible)
             Assert.Equal(1100, (cone.BoxMin.X + cone.BoxMax.X) / 2, 3)
@@ -391,10 +317,7 @@ Public Class ViewJobsTests
     Public Sub ViewFollowsTheRobotControllersJoints()
         ' the controller stand-in of robot 1 (127.0.0.2: a controller, not the emulator)
         Dim ip As Net.IPAddress = Net.IPAddress.Parse("127.0.0.2")
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
+        Dim port As Integer = FreePort()
         Dim state As New StandIns.RobotState With {.Log = Sub(s) Return}
         ' its soft limits are the cell's (SAMPLE-6G of master+robot.csv, no external axes): no question
         Dim lim() As Double = {-170, 170, -90, 150, -80, 190, -190, 190, -135, 135, -360, 360}

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.CompilerServices
 Imports System.Windows.Forms
 Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
@@ -16,14 +15,8 @@ Imports Xunit
 Public Class ViewTests
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If Bridavel.g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        StartProgram(False)
     End Sub
-
-    Private Shared Function DataFile(name As String, <CallerFilePath> Optional source As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(source), "Data", name)
-    End Function
 
     ''' <summary>Converts the test robot and work into a fresh package and opens it in the view.</summary>
     Private Shared Function OpenCell() As String

@@ -21,21 +21,13 @@ Public Class WeldCondChangeTests
         "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"}
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Assert.True(ClsJobDefine.Instance.ReadJobDef(".\JobDefine_US.xlsx"))
+        StartProgram()
     End Sub
 
     <Fact>
     Public Sub WeldConditionChangeAddsToTheSelectedWeldStepsAndIsSaved()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "bweld_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Folder)
-        Dim Csv As String = Path.Combine(Folder, "job1.csv")
-        File.WriteAllLines(Csv, {HEADER}.Concat(STEPS))
-        Dim Rbt As String = "", JobNo As Integer
-        Assert.Equal(ClsTextJobInp.CnvErrCode.None, New ClsTextJobInp(0).TextJobInport(Csv, Folder, Rbt, JobNo, False))
-        File.Delete(Csv)
+        ImportJob(Folder, {HEADER}.Concat(STEPS))
 
         Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
         Assert.Equal(0, Mgr.EditorStart(0, Folder))
@@ -51,21 +43,16 @@ Public Class WeldCondChangeTests
             For r As Integer = 1 To 5
                 Dgv.Rows(r).Selected = True
             Next
-            Dim tm As New Timer With {.Interval = 200}
-            AddHandler tm.Tick, Sub()
-                                    Dim f As FrmWeldCond = Application.OpenForms.OfType(Of FrmWeldCond).FirstOrDefault(Function(x) x.Visible)
-                                    If f Is Nothing Then Return
-                                    tm.Stop()
-                                    f.RadioBut1_1.Checked = True
-                                    f.RadioBut2_2.Checked = True
-                                    f.RadioBut1.Checked = True
-                                    f.CheckBox1_1.Checked = True
-                                    f.NumUpDn1_1.Value = 20
-                                    f.CheckBox1_2.Checked = True
-                                    f.NumUpDn1_2.Value = -1.5D
-                                    f.Button1.PerformClick()
-                                End Sub
-            tm.Start()
+            Dim tm As Timer = Answer(Of FrmWeldCond)(Sub(f)
+                                                         f.RadioBut1_1.Checked = True
+                                                         f.RadioBut2_2.Checked = True
+                                                         f.RadioBut1.Checked = True
+                                                         f.CheckBox1_1.Checked = True
+                                                         f.NumUpDn1_1.Value = 20
+                                                         f.CheckBox1_2.Checked = True
+                                                         f.NumUpDn1_2.Value = -1.5D
+                                                         f.Button1.PerformClick()
+                                                     End Sub)
             Frm.ToolStripMenuItem_3_2_1.PerformClick()
             tm.Dispose()
             Application.DoEvents()
@@ -80,20 +67,9 @@ Public Class WeldCondChangeTests
             ' Saved, the job file reads back the changed step.
             Frm.ToolStripMenuItem_2_1.PerformClick()
             Assert.False(Frm.TabControl1.TabPages(1).Text.StartsWith("* "))
-            Dim Job As New ClsJobFile, List As New DataTable
-            For i As Integer = 0 To 6
-                List.Columns.Add()
-            Next
-            Job.JobList(Folder, List)
-            Dim RbtFile As String = Path.Combine(Folder, Job.JobDirName(1), Job.JobFileName(1))
-            Assert.True(Job.CrtHeaderInfo(RbtFile) AndAlso Job.TextProc(RbtFile))
-            Assert.EndsWith(" " & Changed, Job.GetJobText(1))
+            Assert.EndsWith(" " & Changed, ReadJob(Folder, 1).GetJobText(1))
         Finally
-            Frm.Close()
-            Frm.Dispose()
-            Mgr(0) = False
-            ' The editor's selection timer still ticks once after it closes: let it run here.
-            UnansweredBoxes.LetTimersRun(300)
+            CloseEditor()
             Directory.Delete(Folder, True)
         End Try
     End Sub

@@ -11,22 +11,7 @@ Public Class WeldCondTests
 
     Private Shared Function OpenGenerator() As frmWeldCondGen
         If g_RegData Is Nothing Then Bridavel.My.MyApplication.InitializeGlobals()
-        ' Registered equipment: supply 1 with a current/feed table, CO2, 1.2 mm wire, 15 mm extension.
-        With FacilitiesInformationSettingData.Instance
-            .FacilitiesName = "Cell 1"
-            .WeldingRobot = 1
-            .PowerSupply = 0
-            .WireMaterial = 0
-            .WireDiameter = 0
-            .WeldingMethod1 = 0
-            .WireExtension1 = 0
-            Dim currents() As String = {"100", "150", "200", "250", "300", "350", "400"}
-            Dim feeds() As String = {"3", "4.5", "6", "7.5", "9", "10.5", "12"}
-            For i As Integer = 0 To 6
-                .ListPowerSupplySettings(0).Current(i) = currents(i)
-                .ListPowerSupplySettings(0).Feed(i) = feeds(i)
-            Next
-        End With
+        RegisterEquipment()
         Dim f As New frmWeldCondGen(Nothing, New List(Of DataGridViewRow))
         f.Show()
         Application.DoEvents()
