@@ -129,22 +129,26 @@ Public Class CommTests
             Assert.Equal(3S, g_StepNo(0))
             Assert.True(g_SearchOn(0))
 
-            ' The robot moves: while it reports moving, the program follows its joints.
-            SyncLock state.Sync
-                state.Joints(0) = 42
-                state.Moving = True
-            End SyncLock
-            Dim t As DateTime = Now
-            Do While g_RobotPosition(0, 0) <> 42.0F AndAlso (Now - t).TotalSeconds < 3
-                WaitFor(pos, 500)
-            Loop
-            Assert.Equal(42.0F, g_RobotPosition(0, 0))
+            FollowsTheRobotsMove(state, pos)
         Finally
             pos.ExitComm()
             pos.CloseComm()
             monitor.Stop()
             restore()
         End Try
+    End Sub
+
+    ''' <summary>The robot moves: while it reports moving, the program follows its joints.</summary>
+    Private Shared Sub FollowsTheRobotsMove(state As RobotState, pos As CCommPosition)
+        SyncLock state.Sync
+            state.Joints(0) = 42
+            state.Moving = True
+        End SyncLock
+        Dim t As DateTime = Now
+        Do While g_RobotPosition(0, 0) <> 42.0F AndAlso (Now - t).TotalSeconds < 3
+            WaitFor(pos, 500)
+        Loop
+        Assert.Equal(42.0F, g_RobotPosition(0, 0))
     End Sub
 
     ''' <summary>The RS-232C link on one end of a pty pair (socat), the controller on the other; the
@@ -176,15 +180,7 @@ Public Class CommTests
             Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, WaitFor(pos, 3000))
             Assert.Equal(5.0F, g_RobotPosition(0, 0))
             Assert.Equal(10.0F, g_RobotPosition(0, 5))
-            SyncLock state.Sync
-                state.Joints(0) = 42
-                state.Moving = True
-            End SyncLock
-            t = Now
-            Do While g_RobotPosition(0, 0) <> 42.0F AndAlso (Now - t).TotalSeconds < 3
-                WaitFor(pos, 500)
-            Loop
-            Assert.Equal(42.0F, g_RobotPosition(0, 0))
+            FollowsTheRobotsMove(state, pos)
         Finally
             pos.ExitComm()
             pos.CloseComm()
