@@ -138,6 +138,19 @@ Public Class CommTests
         End Try
     End Sub
 
+    ''' <summary>Points robot 1's job transfer (JobEditor.ini [COMM_1]) at port on 127.0.0.1; returns what puts the old values back.</summary>
+    Private Shared Function UseJobPort(port As Integer) As Action
+        Dim ini As New ClsJobEditCmm
+        Dim oldPort As String = ini.ReadIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
+        Dim oldIp As String = ini.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
+        ini.WriteIniStr("COMM_1", "Port", port.ToString(), ".\JobEditor.ini")
+        Return Sub()
+                   ini.WriteIniStr("COMM_1", "IP", oldIp, ".\JobEditor.ini")
+                   ini.WriteIniStr("COMM_1", "Port", oldPort, ".\JobEditor.ini")
+               End Sub
+    End Function
+
     ''' <summary>The robot moves: while it reports moving, the program follows its joints.</summary>
     Private Shared Sub FollowsTheRobotsMove(state As RobotState, pos As CCommPosition)
         SyncLock state.Sync
@@ -363,11 +376,7 @@ Public Class CommTests
         Dim port As Integer = FreePort()
         Dim jobs As New JobPort(robot, IPAddress.Loopback, port) With {.Log = AddressOf log.Enqueue}
         jobs.Start()
-        Dim ini As New ClsJobEditCmm
-        Dim oldPort As String = ini.ReadIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
-        Dim oldIp As String = ini.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini")
-        ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
-        ini.WriteIniStr("COMM_1", "Port", port.ToString(), ".\JobEditor.ini")
+        Dim restore As Action = UseJobPort(port)
         ' The user's answers: job number 2, overwrite (Yes), OK to every message.
         Dim asked As Boolean = False
         Dim tm As New Windows.Forms.Timer With {.Interval = 200}
@@ -420,8 +429,7 @@ Public Class CommTests
             Frm.Dispose()
             Mgr(0) = False
             jobs.Stop()
-            ini.WriteIniStr("COMM_1", "IP", oldIp, ".\JobEditor.ini")
-            ini.WriteIniStr("COMM_1", "Port", oldPort, ".\JobEditor.ini")
+            restore()
             Directory.Delete(robot, True)
             Directory.Delete(user, True)
         End Try
@@ -467,11 +475,7 @@ Public Class CommTests
                                         Catch ex As Exception
                                         End Try
                                     End Sub)
-        Dim ini As New ClsJobEditCmm
-        Dim oldPort As String = ini.ReadIniStr("COMM_1", "Port", "3011", ".\JobEditor.ini")
-        Dim oldIp As String = ini.ReadIniStr("COMM_1", "IP", "", ".\JobEditor.ini")
-        ini.WriteIniStr("COMM_1", "IP", "127.0.0.1", ".\JobEditor.ini")
-        ini.WriteIniStr("COMM_1", "Port", CType(line.LocalEndpoint, IPEndPoint).Port.ToString(), ".\JobEditor.ini")
+        Dim restore As Action = UseJobPort(CType(line.LocalEndpoint, IPEndPoint).Port)
         Dim tm As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
@@ -496,8 +500,7 @@ Public Class CommTests
             tm.Dispose()
             jobs.Stop()
             line.Stop()
-            ini.WriteIniStr("COMM_1", "IP", oldIp, ".\JobEditor.ini")
-            ini.WriteIniStr("COMM_1", "Port", oldPort, ".\JobEditor.ini")
+            restore()
             Directory.Delete(robot, True)
             Directory.Delete(user, True)
         End Try
