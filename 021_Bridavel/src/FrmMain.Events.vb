@@ -20,6 +20,18 @@ Partial Class FrmMain
         ClsEditorMgr.Instance(m_RbtNo) = False
     End Sub
 
+    ''' <summary>
+    ''' The closed editor's step timer stops, and the grids' selection changes as they go start it no more.
+    ''' The windows it owns (command edit, step list) close with it.
+    ''' </summary>
+    Private Sub FrmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        m_SkipJobTextSelectChange = True
+        m_JobTextSelectChgTimer.Stop()
+        For Each f As Form In OwnedForms
+            f.Close()
+        Next
+    End Sub
+
     Private Sub FrmMain_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         ClsMoniPosMgr.Instance.SavePosition(Me, m_RbtNo)
     End Sub

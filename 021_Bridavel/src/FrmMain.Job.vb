@@ -806,25 +806,19 @@ Partial Public Class FrmMain
         Dgv.CurrentCell = Dgv.Rows(Math.Min(Ins, Dgv.Rows.Count - 1)).Cells(1)
     End Sub
 
-    ''' <summary>FrmEdit/FrmJobFilter で作ったポイントをグリッドのポイント行に反映</summary>
+    ''' <summary>FrmEdit/FrmJobFilter で作ったポイントのうち、グリッドに無い番号だけポイント行を追加(既存のポイントはそのまま)</summary>
     Private Sub ApplyPointInfo(ByVal Dgv As DataGridView, ByVal PointCls As ClsPoint, ByVal Info As List(Of FrmEdit.POINT_INFO), ByVal Hist As ClsStepHist, ByVal HistOk As Boolean)
         If PointCls Is Nothing OrElse Info Is Nothing Then Exit Sub
         For Each pi As FrmEdit.POINT_INFO In Info
-            If PointCls.CrtPointPara(pi.NewPointNo) = False Then Continue For
-            Dim Row As Integer = -1
-            If PointCls.ChkPoint(pi.NewPointNo) Then Row = PointCls.GetPointRow(pi.NewPointNo)
-            Dim Before As DataGridViewRow = Nothing
-            If Row < 0 OrElse Row >= Dgv.Rows.Count Then
-                Row = Dgv.Rows.Add()
-                Dgv.Rows(Row).Cells(0).Value = POINT_CMD_TYPE
-            Else
-                Before = GetRowData(Dgv, Row)
-            End If
+            PointCls.SetPoint(Dgv)
+            If PointCls.ChkPoint(pi.NewPointNo) OrElse PointCls.CrtPointPara(pi.NewPointNo) = False Then Continue For
+            Dim Row As Integer = Dgv.Rows.Add()
+            Dgv.Rows(Row).Cells(0).Value = POINT_CMD_TYPE
             Dgv.Rows(Row).Cells(2).Value = PointCls.GetCmdName
             Dgv.Rows(Row).Cells(3).Value = PointCls.GetTypeName
             Dgv.Rows(Row).Cells(4).Value = PointCls.GetParam
             SetParamSeq(Dgv.Rows(Row))
-            If HistOk Then Hist.SetHistory(Row, Before, If(Before Is Nothing, 1, 2), GetRowData(Dgv, Row))
+            If HistOk Then Hist.SetHistory(Row, Nothing, 1, GetRowData(Dgv, Row))
         Next
         DgvPointStepNo(Dgv)
     End Sub

@@ -42,6 +42,8 @@ Public Class FrmSuggestPalette
             Next
         Next
         If Owner IsNot Nothing Then Location = New Point(Owner.Right, Owner.Top)
+        ' 持ち主(命令追加)と一緒に閉じる
+        If Owner IsNot Nothing Then AddHandler Owner.FormClosed, Sub(s, ev) Close()
     End Sub
 
     ''' <summary>パレットの使用可否</summary>

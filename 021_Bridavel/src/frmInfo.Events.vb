@@ -126,10 +126,11 @@ Partial Friend Class frmInfo
                 Inc = Sign * m_XYZSpeed
         End Select
         Dim bTracking As Boolean = frmSetting.GetMouseStatus(CType(eventSender, Control))
-        If txtCrdnt(Index).Enabled AndAlso IsNumeric(txtCrdnt(Index).Text) Then
-            refreshCrdnt(Index, Inc)
-        End If
+        ' 押している間だけ送り、離した後(タイマーの最後の呼び出し)は送信だけ
         If bTracking Then
+            If txtCrdnt(Index).Enabled AndAlso IsNumeric(txtCrdnt(Index).Text) Then
+                refreshCrdnt(Index, Inc)
+            End If
             m_eventKind = EventKind.Crdnt
             m_eventSender = eventSender
             m_eventArgs = eventArgs

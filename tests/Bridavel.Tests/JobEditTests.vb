@@ -43,8 +43,6 @@ Public Class JobEditTests
         NoBox.Dispose()
         m_Frm.Dispose()
         ClsEditorMgr.Instance(0) = False
-        ' The editor's selection timer still ticks once after it closes: let it run here.
-        UnansweredBoxes.LetTimersRun(300)
         Directory.Delete(m_Folder, True)
     End Sub
 
@@ -111,6 +109,71 @@ Public Class JobEditTests
         Finally
             CloseEditor()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangeCommandToAnExistingPointKeepsThatPoint()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            ' step 1 (V F2 P 1) changed to P 2, which the job holds
+            SelectRow(JobGrid(), 1)
+            m_Frm.ToolStripMenuItem_2_16.PerformClick()
+            Dim Edit As FrmEdit = Application.OpenForms.OfType(Of FrmEdit).Single()
+            Edit.SplitCon1.Panel1.Controls.OfType(Of NumericUpDown).Single().Value = 2
+            Edit.Button2.PerformClick()
+            Edit.Close()
+            m_Frm.ToolStripMenuItem_2_1.PerformClick()
+            Dim Job As ClsJobFile = ReadJob(m_Folder, 1)
+            Assert.Equal("MOVE POINT V F2 P 2", Job.GetJobText(0))
+            Assert.Equal(2, Job.GetPointCnt)
+            Assert.Contains(" X 100.00 Y 200.00 Z 300.00 A 10.00 B 90.00 C 20.00 ", Job.GetPointText(1))
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WeldSpeedCheckAndNewJobSayWhatTheyFound()
+        StartEditor()
+        Try
+            ' the job has no weld section
+            Assert.True(m_Frm.OpenJob(0))
+            m_Frm.ToolStripMenuItem_3_3_2.PerformClick()
+            Dim Chk As FrmChkWeldSpd = Application.OpenForms.OfType(Of FrmChkWeldSpd).Single()
+            Assert.Equal("The job has no weld section.", CStr(Chk.Dgv1.Rows.Cast(Of DataGridViewRow).Single().Cells(1).Value))
+            Chk.Close()
+            ' new job: no system chosen, then a system and job 1, which is there
+            Dim Said As New List(Of String)
+            Dim Note = Sub() Answer(Of Form)(Sub(m)
+                                                 Said.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                                                 m.Close()
+                                             End Sub, "MessageBoxForm")
+            Answer(Of FrmNewJobFile)(Sub(f)
+                                         f.ComboBox1.SelectedIndex = -1
+                                         Note()
+                                         f.Button1.PerformClick()
+                                         f.ComboBox1.SelectedIndex = 0
+                                         f.NumericUpDown1.Value = 1
+                                         Note()
+                                         f.Button1.PerformClick()
+                                         f.Close()
+                                     End Sub)
+            m_Frm.ToolStripMenuItem_1_1.PerformClick()
+            Assert.Equal({"Select the system.", "The job number is already used."}, Said)
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheEditorAfterAStepIsSelectedLeavesTheProgramRunning()
+        StartEditor()
+        Assert.True(m_Frm.OpenJob(0))
+        SelectRow(JobGrid(), 2)
+        CloseEditor()
+        ' what the closed window left must not tick into a box on it (that ends the program)
+        UnansweredBoxes.LetTimersRun(300)
     End Sub
 
     <Fact>

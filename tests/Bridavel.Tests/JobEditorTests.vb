@@ -10,6 +10,7 @@ Imports Xunit
 ''' </summary>
 <Collection("Bridavel")>
 Public Class JobEditorTests
+    Inherits SettingsPutBack
 
     Private Const HEADER As String = "Job,{0},[JOB{0}],World,1,Tool,1,Area,0,Step,4,2024-01-01,12:00,Axis,M---------,System,W,G-STD"
     Private Shared ReadOnly STEPS() As String = {
@@ -20,7 +21,7 @@ Public Class JobEditorTests
         "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"}
 
     Public Sub New()
-        StartProgram()
+        MyBase.New("bjob_", True)
     End Sub
 
     ''' <summary>A robot job folder with jobs 1..Count made by the text job import (joint 6 of job n at 60 + n).</summary>
@@ -275,6 +276,44 @@ Public Class JobEditorTests
             Assert.Equal("12.50", Info.txtAxis(0).Text)
         Finally
             Info.Close()
+        End Try
+    End Sub
+
+    ' A real click of the pointer (X test extension): the jog buttons read the pressed mouse button.
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal Name As IntPtr) As IntPtr
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal Display As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal Display As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal Display As IntPtr, ByVal Screen As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Delay As Integer) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal Display As IntPtr, ByVal Button As Integer, ByVal Press As Integer, ByVal Delay As Integer) As Integer
+
+    <Fact>
+    Public Sub JogPanelStepButtonMovesOneStepPerClick()
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), DataFile("work.txt"), TempFile(".TCH")))
+        Dim View As Bridavel.frmView = Bridavel.frmView.Instance
+        View.m_bRender = False
+        Dim Display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Try
+            ' Display > Jog Panel, the coordinates tab, step 10
+            View._mnSubDisp_0.PerformClick()
+            Dim Info As Bridavel.frmInfo = Bridavel.frmInfo.Instance
+            Info.tabInfo.SelectedTab = Info.TabPage3
+            Info._optSpeed2_2.Checked = True
+            UnansweredBoxes.LetTimersRun(200)
+            Dim X As Single = CSng(Info.txtCrdnt(0).Text)
+            ' one click on X's "+": pressed until the step shows, then released
+            Dim P As Drawing.Point = Info._txtCrdntBtnR_0.PointToScreen(New Drawing.Point(5, 5))
+            XTestFakeMotionEvent(Display, -1, P.X, P.Y, 0)
+            XTestFakeButtonEvent(Display, 1, 1, 0)
+            XFlush(Display)
+            UnansweredBoxes.LetTimersRun(5000, Function() CSng(Info.txtCrdnt(0).Text) <> X)
+            XTestFakeButtonEvent(Display, 1, 0, 0)
+            XFlush(Display)
+            UnansweredBoxes.LetTimersRun(500)
+            Assert.Equal(X + 10, CSng(Info.txtCrdnt(0).Text))
+        Finally
+            XCloseDisplay(Display)
+            Bridavel.frmInfo.Instance.Close()
+            View.Close()
         End Try
     End Sub
 

@@ -40,17 +40,13 @@ Public Module TestProgram
         Return Job
     End Function
 
-    ''' <summary>
-    ''' Closes robot 1's job editor. Its step timer still ticks once after closing (a box on the closed
-    ''' window throws): that tick is let run here, not in the next test.
-    ''' </summary>
+    ''' <summary>Closes robot 1's job editor.</summary>
     Public Sub CloseEditor()
         Dim mgr As ClsEditorMgr = ClsEditorMgr.Instance
         If Not mgr(0) Then Return
         mgr.EditMain(0).Close()
         mgr.EditMain(0).Dispose()
         mgr(0) = False
-        UnansweredBoxes.LetTimersRun(300)
     End Sub
 
     ''' <summary>

@@ -63,14 +63,11 @@ Public Class UnansweredBoxes
         Return String.Join(": ", parts)
     End Function
 
-    ''' <summary>Lets the message loop run for a while (a closed editor's selection timer still ticks once).</summary>
-    Public Shared Sub LetTimersRun(Milliseconds As Integer)
+    ''' <summary>Lets the message loop run (timers tick) for a while, or until Until holds.</summary>
+    Public Shared Sub LetTimersRun(Milliseconds As Integer, Optional Until As Func(Of Boolean) = Nothing)
         Dim t As DateTime = Now
-        Do While (Now - t).TotalMilliseconds < Milliseconds
-            Try
-                Application.DoEvents()
-            Catch ex As ObjectDisposedException
-            End Try
+        Do While (Now - t).TotalMilliseconds < Milliseconds AndAlso (Until Is Nothing OrElse Not Until())
+            Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
     End Sub
