@@ -132,6 +132,7 @@ Public Class frmControl
     Private Sub btnView_Click(sender As Object, e As EventArgs) Handles btnView.Click
         Dim tch As String = SelectedModel()
         If tch Is Nothing Then Return
+        PrepareJobFolders()
         Me.Enabled = False
         g_ModelPath.ZipPath = tch
         If frmView.Instance.ShowParts(False, tch, "", True) Then
@@ -141,9 +142,20 @@ Public Class frmControl
         End If
     End Sub
 
-    ''' <summary>Builds a cell package from robot and work files.</summary>
+    ''' <summary>Builds a cell package from robot and work files (the view then opens it).</summary>
     Private Sub btnRbtWork_Click(sender As Object, e As EventArgs) Handles btnRbtWork.Click
+        PrepareJobFolders()
         frmRbtWorkCnv.Instance.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Before the view opens: each checked robot's jobs go to its work folder (TMP3\R{n}), which the
+    ''' emulator runs and gives back, as a job editor's start fills it; an open editor keeps its own.
+    ''' </summary>
+    Private Sub PrepareJobFolders()
+        For i As Integer = 0 To 3
+            If isJobChecked(i) AndAlso Not m_CEditorMgr(i) Then ClsJobEditCmm.CopyJobFolders(JobFolder(i), String.Format(JOBWORK_RBT_FOLDER, i + 1), True, Nothing)
+        Next
     End Sub
 
     ''' <summary>Opens the cell package in the model editor, which hides the launcher.</summary>

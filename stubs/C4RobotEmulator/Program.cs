@@ -8,9 +8,10 @@
 //       runs: remote port TCP 30N0 and monitor UDP 30N2 on 127.0.0.1 with 378-byte "A" frames;
 //       unpacks the .ram into a job folder beside it (RAMTMP/R{N}) and serves it at the job port
 //       TCP 30N1 (the controller's job transfer, JobPort.cs), where the job editor sends changed jobs;
-//       "start" (mode key 6) plays each job file as move, weld and wait phases; packs the job
-//       folder into the .ramout on a RAM-out request and before it exits; exits when the host stops
-//       it (mode key 7) and ends the stream ("BRIDAVEL,End").
+//       "start" (mode key 6) plays each job file as move, weld, wait and search phases timed from
+//       its steps (a search asks the host's touch simulation); packs the job folder into the
+//       .ramout on a RAM-out request and before it exits; exits when the host stops it (mode key 7)
+//       and ends the stream ("BRIDAVEL,End").
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -71,13 +72,16 @@ static class Program
                 Directory.CreateDirectory(Path.GetDirectoryName(target));
                 e.ExtractToFile(target, true);
             }
-        // A controller backup always holds its machine and environment data.
+        // A controller backup always holds its machine and environment data, in the sizes the program
+        // checks (machine 8448 bytes; environment 48 blocks, its header giving the size of its areas as
+        // 47 blocks + 66 bytes, as the program reckons them for the default area counts).
         foreach (var f in MachineFiles)
         {
             var target = Path.Combine(folder, f);
             if (File.Exists(target)) continue;
             Directory.CreateDirectory(Path.GetDirectoryName(target));
-            var data = new byte[256 + 2000 * 4];
+            var data = new byte[f == MachineFiles[0] ? 8448 : 12288];
+            if (f != MachineFiles[0]) { data[4] = 47; data[6] = 66; }
             Encoding.ASCII.GetBytes(DateTime.Now.ToString("yyyyMMddHHmm")).CopyTo(data, 78);   // the header's date
             File.WriteAllBytes(target, data);
         }
@@ -96,6 +100,9 @@ static class Program
     static readonly uint[] s_Times = new uint[4]; // weld, wait, search, move (ms) since the calc start
     static byte s_CalcFlagHost, s_CalcFlagOut, s_RamOutResponse;
     static volatile bool s_Playing, s_StopRequested;
+    static volatile byte[] s_Search;     // the route-search block while a search step waits for the host
+    static volatile byte s_SearchAnswer; // the host's result: 3 complete, 4 abort
+    static double[] s_SearchFound = new double[3];
 
     static int Run(string ram, string ramout, int no, bool hispeed)
     {
@@ -148,7 +155,8 @@ static class Program
         {
             Thread.Sleep(20);
             var now = DateTime.Now;
-            s_Ticks += (ulong)((now - wall).TotalMilliseconds * (s_HiSpeed ? 10 : 1));
+            // The emulated clock stands while the host simulates a search (it adds the search time itself).
+            if (s_Search == null) s_Ticks += (ulong)((now - wall).TotalMilliseconds * (s_HiSpeed ? 10 : 1));
             wall = now;
         }
         jobPort.Stop();
@@ -165,14 +173,103 @@ static class Program
         ZipFile.CreateFromDirectory(s_Folder, s_RamOut);
     }
 
-    /// <summary>The job files in the job folder now (jobs sent to the job port included), machine data left out.</summary>
+    /// <summary>The job files in the job folder now (jobs sent to the job port included): system type 1 in the header, as the program lists jobs.</summary>
     static List<string> JobFiles()
     {
-        return Directory.GetFiles(s_Folder, "*.RBT", SearchOption.AllDirectories).Select(f => f.Substring(s_Folder.Length + 1))
-                        .Where(n => !MachineFiles.Contains(n.Replace('\\', '/'))).OrderBy(n => n).ToList();
+        return Directory.GetFiles(s_Folder, "*.RBT", SearchOption.AllDirectories).Where(f => new FileInfo(f).Length >= 256 && File.ReadAllBytes(f)[0] == 1)
+                        .OrderBy(f => f).ToList();
     }
 
-    /// <summary>Plays each job file: move 2 s, weld 3 s, wait 1 s (emulated time), then stops.</summary>
+    /// <summary>A played step: operation status (1 weld, 2 move, 3 wait, 4 search), emulated time, slot of the calc times (weld, wait, search, move).</summary>
+    class Phase { public byte Status; public uint Ms; public int Slot, Step; public byte[] Search; public double[] Start; }
+
+    // Move commands whose types 1 (position) and 2 (point) carry the target: V at +5, the position's X,Y,Z at +10 or the point number at +7.
+    static readonly HashSet<int> Moves = new HashSet<int> { 1, 2, 3, 4, 5, 8, 9, 10, 11, 12, 13, 82, 83, 84, 85, 88, 90, 91, 92, 93 };
+    static readonly int[] FSpeeds = { 1000, 2000, 4000, 6000 };    // F1-F4 (speed codes 10001-10004), cm/min
+
+    // SRCHSFT (46) fields by search type: V, BACK, RANGE, DOWN, DETECT, FEED, FMAX, CHK (1 byte), the direction's X
+    // (Y, Z follow, 1/100), the start point's X (Y, Z follow, 1/100 mm); 0 = not in that type.
+    static readonly Dictionary<int, int[]> SearchFields = new Dictionary<int, int[]>
+    {
+        { 1, new[] { 8, 10, 12, 0, 0, 0, 0, 0, 14, 35 } },
+        { 2, new[] { 9, 11, 13, 0, 0, 0, 0, 0, 15, 36 } }, { 3, new[] { 9, 11, 13, 0, 0, 0, 0, 0, 15, 36 } },
+        { 4, new[] { 9, 11, 13, 0, 0, 0, 0, 0, 15, 36 } }, { 5, new[] { 9, 11, 13, 0, 0, 0, 0, 0, 15, 36 } },
+        { 6, new[] { 8, 13, 0, 11, 15, 17, 20, 22, 23, 44 } }, { 7, new[] { 8, 13, 0, 11, 15, 17, 20, 22, 23, 44 } },
+        { 8, new[] { 7, 9, 11, 0, 0, 0, 0, 0, 15, 36 } },
+        { 9, new[] { 8, 0, 0, 11, 16, 0, 14, 0, 18, 39 } }, { 11, new[] { 8, 0, 0, 11, 16, 0, 14, 0, 18, 39 } },
+    };
+
+    static double[] Xyz(byte[] b, int at) { return new[] { BitConverter.ToInt32(b, at) / 100.0, BitConverter.ToInt32(b, at + 4) / 100.0, BitConverter.ToInt32(b, at + 8) / 100.0 }; }
+    static double Distance(double[] a, double[] b) { return Math.Sqrt((a[0] - b[0]) * (a[0] - b[0]) + (a[1] - b[1]) * (a[1] - b[1]) + (a[2] - b[2]) * (a[2] - b[2])); }
+
+    /// <summary>
+    /// The phases of a job file (256-byte header; commands of [previous size, size, command, type, 0, data] up to
+    /// ENDJOB 57; point records [P, CNTL, SP, X, Y, Z ...] of the header's size from its start address + 256):
+    /// a move its distance from the last target over its speed (V cm/min), welding between WELD (50) and WELDEND (51),
+    /// WAITTIME (20) its 1/10 s, SRCHSFT (46) a search from its start point. last: the last target reached.
+    /// </summary>
+    static List<Phase> ReadJob(byte[] b, ref double[] last)
+    {
+        var phases = new List<Phase>();
+        var points = new Dictionary<int, double[]>();
+        int size = b[70] + 2, addr = BitConverter.ToInt32(b, 60);
+        for (int p = 256 + addr; p + size <= b.Length && p <= 256 + BitConverter.ToInt32(b, 64); p += size)
+            points[BitConverter.ToInt16(b, p)] = Xyz(b, p + 5);
+        bool arc = false;
+        for (int at = 256, step = 1; at + 16 <= b.Length && b[at + 1] >= 5 && b[at + 2] != 57; at += b[at + 1], step++)
+        {
+            int cmd = b[at + 2], type = b[at + 3], v = BitConverter.ToUInt16(b, at + 5);
+            if (cmd == 50 || cmd == 51) arc = cmd == 50;
+            else if (cmd == 20) phases.Add(new Phase { Status = 3, Slot = 1, Step = step, Ms = (uint)v * 100 });
+            else if (cmd == 46 && SearchFields.ContainsKey(type)) phases.Add(Search(b, at, type, step, ref last));
+            else if (Moves.Contains(cmd) && (type == 1 || type == 2))
+            {
+                double[] to;
+                if (type == 1) to = Xyz(b, at + 10);
+                else if (!points.TryGetValue(BitConverter.ToInt16(b, at + 7), out to)) continue;
+                double mmPerS = (v >= 10001 && v <= 10004 ? FSpeeds[v - 10001] : Math.Max(v, 1)) / 6.0;
+                phases.Add(new Phase { Status = (byte)(arc ? 1 : 2), Slot = arc ? 0 : 3, Step = step, Ms = last == null ? 0 : (uint)Math.Round(Distance(last, to) / mmPerS * 1000) });
+                last = to;
+            }
+        }
+        return phases;
+    }
+
+    /// <summary>A search step: the route-search block the host reads (request, type, direction, V mm/s, back, range, down, detect, feed, fmax, chk).</summary>
+    static Phase Search(byte[] b, int at, int type, int step, ref double[] last)
+    {
+        int[] f = SearchFields[type];
+        var block = new byte[47];
+        block[0] = 1;
+        BitConverter.GetBytes((short)type).CopyTo(block, 1);
+        for (int k = 0; k < 11; k++)
+        {
+            int value = k < 3 ? BitConverter.ToInt16(b, at + f[8] + 2 * k) : f[k - 3] == 0 ? 0 : k == 10 ? b[at + f[7]] : BitConverter.ToInt16(b, at + f[k - 3]);
+            BitConverter.GetBytes(value).CopyTo(block, 3 + 4 * k);
+        }
+        last = Xyz(b, at + f[9]);
+        return new Phase { Status = 4, Slot = 2, Step = step, Search = block, Start = last };
+    }
+
+    /// <summary>
+    /// Runs a search step: the search output (general output 1, value 4) and the route-search request stand until
+    /// the host's touch simulation answers in its "B" frame (complete or abort; 10 s at most). Its time for the
+    /// instant calculation: the start to the point found over V.
+    /// </summary>
+    static void RunSearch(Phase p)
+    {
+        s_SearchAnswer = 0;
+        lock (s_State.Sync) s_State.GeneralOut[0] |= 4;
+        s_Search = p.Search;
+        var until = DateTime.Now.AddSeconds(10);
+        while (s_Playing && s_SearchAnswer == 0 && DateTime.Now < until) Thread.Sleep(20);
+        s_Search = null;
+        lock (s_State.Sync) s_State.GeneralOut[0] &= unchecked((byte)~4);
+        int speed = BitConverter.ToInt32(p.Search, 15);
+        if (s_SearchAnswer == 3 && speed > 0) s_Times[2] += (uint)Math.Round(Distance(p.Start, s_SearchFound) / speed * 1000);
+    }
+
+    /// <summary>Plays each job file's phases (emulated time), then stops.</summary>
     static void StartPlayback()
     {
         if (s_Playing) return;
@@ -182,22 +279,25 @@ static class Program
             var st = s_State;
             lock (st.Sync) { st.Moving = true; if (st.ModeCode != 5) st.ModeCode = 4; }   // plays in test run or playback
             s_Code = "BRIDAVEL01";
-            var phases = new[] { (status: (byte)2, ms: 2000u, slot: 3), (status: (byte)1, ms: 3000u, slot: 0), (status: (byte)3, ms: 1000u, slot: 1) };
-            int jobs = Math.Max(1, JobFiles().Count);
-            for (int j = 0; j < jobs && s_Playing; j++)
+            double[] last = null;
+            foreach (var file in JobFiles())
             {
-                lock (st.Sync) { st.Job = j + 1; st.Step = 1; }
-                foreach (var p in phases)
+                if (!s_Playing) break;
+                var b = File.ReadAllBytes(file);
+                lock (st.Sync) { st.Job = BitConverter.ToInt16(b, 8); st.Step = 1; }
+                foreach (var p in ReadJob(b, ref last))
                 {
-                    s_OperationStatus = p.status;
-                    lock (st.Sync) st.ArcOn = p.status == 1;
+                    if (!s_Playing) break;
+                    s_OperationStatus = p.Status;
+                    lock (st.Sync) { st.ArcOn = p.Status == 1; st.Step = p.Step; }
+                    if (p.Search != null) { RunSearch(p); continue; }
                     ulong start = s_Ticks;
-                    while (s_Playing && s_Ticks - start < p.ms)
+                    while (s_Playing && s_Ticks - start < p.Ms)
                     {
                         Thread.Sleep(20);
-                        lock (st.Sync) { st.Joints[0] = 20 * Math.Sin(s_Ticks / 1000.0); st.Step++; }
+                        lock (st.Sync) st.Joints[0] = 20 * Math.Sin(s_Ticks / 1000.0);
                     }
-                    s_Times[p.slot] += p.ms;
+                    s_Times[p.Slot] += p.Ms;
                 }
             }
             lock (st.Sync) { st.Moving = false; st.ArcOn = false; }
@@ -208,7 +308,7 @@ static class Program
         }) { IsBackground = true }.Start();
     }
 
-    /// <summary>The host's 59-byte "B" frame: I/O bits, speed, route result, calc flag (56), RAM-out (57), pendant (58).</summary>
+    /// <summary>The host's 59-byte "B" frame: I/O bits, speed, route result (37; point found 38-49), calc flag (56), RAM-out (57), pendant (58).</summary>
     static void BCommand(byte[] b)
     {
         if (b.Length != 59 || b[0] != (byte)'B') return;
@@ -222,6 +322,12 @@ static class Program
         if (calc == 2 && !s_Playing) s_CalcFlagOut = 2;
         if (calc == 0 || calc == 3) { s_CalcFlagOut = 0; if (calc == 3) Array.Clear(s_Times, 0, 4); }
         s_CalcFlagHost = calc;
+
+        if (b[37] == 3 || b[37] == 4)
+        {
+            for (int k = 0; k < 3; k++) s_SearchFound[k] = BitConverter.ToInt32(b, 38 + 4 * k) / 100.0;
+            s_SearchAnswer = b[37];
+        }
 
         if (b[57] == 1 || b[57] == 2)
         {
@@ -239,6 +345,7 @@ static class Program
         var code = Encoding.ASCII.GetBytes(s_Code.PadRight(21, '\0').Substring(0, 21));
         code.CopyTo(a, 0xF0 + raw);
         BitConverter.GetBytes(s_Ticks).CopyTo(a, 0x12D + raw);
+        (s_Search ?? new byte[47]).CopyTo(a, 0x135 + raw);
         int k = 0x135 + 47 + raw;      // after the route-search block
         a[k++] = s_CalcFlagOut;
         foreach (var t in s_Times) { BitConverter.GetBytes(t).CopyTo(a, k); k += 4; }

@@ -8,7 +8,8 @@
 // the connection raises no "soft limits differ" question. --model: the arm's row in Bridavel's master+robot.csv
 // (file or file:name) and --tool x,y,z,a,b,c (mm, deg; the cell's torch): a pose the program writes then
 // moves the joints there (without --model the joints stay). --sweep turns J1 back and forth while
-// reporting "moving". Commands on standard input: "j a b c d e f" sets the joints, "quit" ends.
+// reporting "moving". Commands on standard input: "j a b c d e f" moves the arm to those joints (60 deg/s
+// an axis, "moving" until they are reached), "quit" ends.
 // --jobs folder: the robot's job files (BDhhx/J-ll.RBT, as the program writes them), served for the job
 // editor's job receive/send (JobPort.cs) on 127.0.0.1 (JobEditor.ini [COMM_n] IP) at the remote port + 1
 // (3011 for robot 1, the ini's port), or --jobport.
@@ -101,6 +102,29 @@ static class Program
                 }
             }) { IsBackground = true }.Start();
 
+        // A "j" line's joints: the arm goes there at 60 deg/s an axis, reported "moving" until it is there.
+        double[] goal = null;
+        new Thread(() =>
+        {
+            while (!state.ExitRequested)
+            {
+                Thread.Sleep(50);
+                lock (state.Sync)
+                {
+                    if (goal == null) continue;
+                    bool there = true;
+                    for (int k = 0; k < 6; k++)
+                    {
+                        double d = goal[k] - state.Joints[k];
+                        state.Joints[k] += Math.Max(-3, Math.Min(3, d));
+                        there &= Math.Abs(d) <= 3;
+                    }
+                    state.Moving = !there;
+                    if (there) goal = null;
+                }
+            }
+        }) { IsBackground = true }.Start();
+
         string line = null;
         while (!state.ExitRequested && (line = Console.ReadLine()) != null)
         {
@@ -108,11 +132,7 @@ static class Program
             if (w.Length == 0) continue;
             if (w[0] == "quit") break;
             if (w[0] == "j" && w.Length == 7)
-                lock (state.Sync)
-                {
-                    for (int k = 0; k < 6; k++) state.Joints[k] = double.Parse(w[k + 1], CultureInfo.InvariantCulture);
-                    state.Moving = true;
-                }
+                lock (state.Sync) goal = w.Skip(1).Select(x => double.Parse(x, CultureInfo.InvariantCulture)).ToArray();
         }
         // Without standard input (started in the background), keep serving.
         while (!state.ExitRequested && line == null) Thread.Sleep(500);

@@ -209,7 +209,7 @@ Public Class CommTests
         Init()
         Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
         Dim user As String = jobs & "-user"
-        MakeEmulatorJobs(jobs, 2)
+        MakeEmulatorJobs(jobs)
         Dim emu As frmEmulator = frmEmulator.Instance
         Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
         Dim comm As CCommRemote = g_CommRemote(0)
@@ -247,7 +247,7 @@ Public Class CommTests
             Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, WaitFor(pos, 1000))
             pos.SkipPositionCommand = False
             Dim job3(511) As Byte
-            job3(8) = 3 : job3(100) = 7
+            job3(0) = 1 : job3(1) = 11 : job3(8) = 3 : job3(100) = 7     ' a job of this controller's system (its header's first bytes)
             Dim jf As New ClsJobFile
             IO.Directory.CreateDirectory(IO.Path.Combine(user, jf.JobDirName(3)))
             IO.File.WriteAllBytes(IO.Path.Combine(user, jf.JobDirName(3), jf.JobFileName(3)), job3)
@@ -268,7 +268,7 @@ Public Class CommTests
             Next
             Assert.True(emu.ConvertRamToRbt(0))
             Dim back As String = String.Format(JOBWORK_RBT_FOLDER, 1).Replace("\"c, "/"c)
-            Assert.True(IO.File.Exists(IO.Path.Combine(back, "J-0002.RBT")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(back, "BD000/J-01.RBT")))
             Assert.True(IO.File.Exists(IO.Path.Combine(back, "BDC30/J-50.RBT")))
             ' The RAM that ran holds the sent job: it comes back.
             Assert.Equal(job3, IO.File.ReadAllBytes(IO.Path.Combine(back, jf.JobDirName(3), jf.JobFileName(3))))
@@ -282,6 +282,68 @@ Public Class CommTests
             restore()
             IO.Directory.Delete(jobs, True)
             If IO.Directory.Exists(user) Then IO.Directory.Delete(user, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The program just started (no job definitions read, no work folders): robot 1's job folder checked in the
+    ''' launcher, the cell built from the launcher (Robot/Work) and shown in the view, then Tools > Emulator, Start:
+    ''' the emulator runs the folder's jobs. Stop, answered Yes, writes its jobs back into the folder (a job it
+    ''' doesn't hold goes) and ends.
+    ''' </summary>
+    <Fact>
+    Public Sub EmulatorStartRightAfterTheProgramStartsRunsTheCheckedFolderAndStopWritesItBack()
+        Init()
+        Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
+        MakeEmulatorJobs(jobs)
+        ' A fresh start: the job definitions not read yet, no work folders; then the program's start-up.
+        GetType(ClsJobDefine).GetField("_instance", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        GetType(ClsEditorMgr).GetField("m_JobDefine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(ClsEditorMgr.Instance, Nothing)
+        If IO.Directory.Exists(JOBWORK_RBT_ROOT) Then IO.Directory.Delete(JOBWORK_RBT_ROOT, True)
+        Bridavel.My.MyApplication.InitializeGlobals()
+        Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
+        Dim launcher As frmControl = frmControl.Instance
+        Dim emu As frmEmulator = frmEmulator.Instance
+        Dim stranger As String = IO.Path.Combine(jobs, "BD000", "J-02.RBT")
+        Try
+            launcher.Show()
+            launcher.txtJob1.Text = jobs
+            launcher.chkJob1.Checked = True
+            Answer(Of frmRbtWorkCnv)(Sub(f)
+                                         f._txt_Robot.Text = DataFile("robot.txt")
+                                         f._txt_Work.Text = DataFile("work.txt")
+                                         f._txt_Tch.Text = jobs & ".TCH"
+                                         f._btn_OK.PerformClick()
+                                     End Sub)
+            launcher.btnRbtWork.PerformClick()
+            frmView.Instance.m_bRender = False
+            frmView.Instance.ToolStripMenuItem_EmulatorExe.PerformClick()
+            emu._chk_R1.Checked = True
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the robot's soft limits: keep the settings
+            emu.ButtonStart.PerformClick()
+            Assert.Equal({0}, emu.RunningRobotNoList.ToArray())
+            Assert.Single(EmulatorProcesses())
+
+            IO.File.Copy(IO.Path.Combine(jobs, "BD000", "J-01.RBT"), stranger)
+            Answer(Of frmMsgBox)(Sub(b) b.BtnYes.PerformClick())
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the machine data's soft limits: keep the settings
+            emu.ButtonStop.PerformClick()
+            Assert.Empty(EmulatorProcesses())
+            Assert.True(IO.File.Exists(IO.Path.Combine(jobs, "BD000", "J-01.RBT")))
+            Assert.False(IO.File.Exists(stranger))
+            Assert.True(emu.ButtonStart.Enabled)
+        Finally
+            For Each p As Process In EmulatorProcesses()
+                p.Kill()
+            Next
+            emu.Close()
+            frmView.Instance.Close()
+            launcher.chkJob1.Checked = False
+            launcher.txtJob1.Text = ""
+            launcher.Hide()
+            restore()
+            IO.Directory.Delete(jobs, True)
+            IO.File.Delete(jobs & ".TCH")
         End Try
     End Sub
 

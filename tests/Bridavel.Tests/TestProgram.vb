@@ -61,16 +61,26 @@ Public Module TestProgram
     End Sub
 
     ''' <summary>
-    ''' Robot 1's jobs J-0001.RBT… (Count) for the emulator in Folder, and the machine data BDC30\J-50.RBT (header
-    ''' + constants) with soft limits ±170.01 (constants 351-380) as the emulator reports them; the program's
-    ''' limits of robot 1 are set to match.
+    ''' Robot 1's job for the emulator in Folder, imported as the program imports a text job: from P1 a weld of
+    ''' 100 mm at 200 cm/min (3 s), a move of 300 mm at 900 cm/min (2 s), a wait of 1 s. And the controller's
+    ''' system files: the machine data BDC30\J-50.RBT (header + constants) with soft limits ±170.01 (constants
+    ''' 351-380) as the emulator reports them, and the environment BDC70\J-38.RBT (its areas' size in the header), dated;
+    ''' the program's limits of robot 1 are set to match.
     ''' </summary>
-    Public Sub MakeEmulatorJobs(Folder As String, Count As Integer)
+    Public Sub MakeEmulatorJobs(Folder As String)
+        StartProgram()
+        Dim Pt As String = "POINT,,P,{0},,,SP,000,X,{1},Y,{2},Z,500.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"
+        ImportJob(Folder, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,7,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "EXSMOVE,POINT,V,F2,P,1",
+            "WELD,SET,,150,A,,,20.0,V,,Speed,300,,0.0,S,,Supply,1", "EXSMOVE,POINT,V,200,P,2", "WELDEND,,,120,A,,,18.0,V,,,0.5,S,,CorrClear,0,Supply,1",
+            "EXSMOVE,POINT,V,900,P,3", "WAITTIME,,,1.0,SEC,", "ENDJOB,",
+            String.Format(Pt, 1, "1000.00", "0.00"), String.Format(Pt, 2, "1100.00", "0.00"), String.Format(Pt, 3, "1100.00", "300.00")})
         Directory.CreateDirectory(Path.Combine(Folder, "BDC30"))
-        For n As Integer = 1 To Count
-            File.WriteAllText(Path.Combine(Folder, "J-000" & n & ".RBT"), "job " & n)
-        Next
-        Dim md(256 + 2000 * 4 - 1) As Byte
+        Directory.CreateDirectory(Path.Combine(Folder, "BDC70"))
+        Dim env(12287) As Byte, md(8447) As Byte
+        env(4) = 47 : env(6) = 66
+        Text.Encoding.ASCII.GetBytes("202401011200").CopyTo(env, 78)
+        Text.Encoding.ASCII.GetBytes("202401011200").CopyTo(md, 78)
+        File.WriteAllBytes(Path.Combine(Folder, "BDC70", "J-38.RBT"), env)
         For i As Integer = 0 To 5
             BitConverter.GetBytes(-17001).CopyTo(md, 256 + (350 + i * 2) * 4)
             BitConverter.GetBytes(17001).CopyTo(md, 256 + (351 + i * 2) * 4)
@@ -151,6 +161,17 @@ Public Module TestProgram
                             End Sub
         tm.Start()
         Return tm
+    End Function
+
+    ''' <summary>Saves the model editor's package Tch from its toolbar, closes the editor and opens the package in the 3D view, the live loop off.</summary>
+    Public Function SaveAndView(Make As frmMake, Tch As String) As frmView
+        Make._tlsb_Save.PerformClick()
+        Make.UnderEdit = False
+        Make.Close()
+        g_ModelPath.ZipPath = Tch
+        Assert.True(frmView.Instance.ShowParts(False, Tch, "", True))
+        frmView.Instance.m_bRender = False
+        Return frmView.Instance
     End Function
 
 End Module

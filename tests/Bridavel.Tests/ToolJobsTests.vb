@@ -151,14 +151,14 @@ Public Class ToolJobsTests
     End Sub
 
     ''' <summary>
-    ''' Robot 1's emulator as frmEmulator starts it (stubs/C4RobotEmulator, one job of 2 s move, 3 s weld,
+    ''' Robot 1's emulator as frmEmulator starts it (stubs/C4RobotEmulator, one job of 3 s weld, 2 s move,
     ''' 1 s wait), with the remote link and the monitor stream open; body runs, then the emulator is stopped.
     ''' </summary>
     Private Shared Sub WithEmulatorRun(body As Action(Of frmEmulator, CCommRemote, CCommPosition))
         StartWithModel()
         Dim jobs As String = Path.Combine(Path.GetTempPath(), "bopen_emu_" & Guid.NewGuid().ToString("N"))
         Dim restoreLimits As Action = KeepAxes()
-        MakeEmulatorJobs(jobs, 1)
+        MakeEmulatorJobs(jobs)
         ' The emulator window (the view's Tools > Emulator) with robot 1's jobs checked in the launcher.
         Dim oldEnable As Boolean = g_DispRobotEnable(0), oldChecked As Boolean = g_JobCheckBoxList(0)
         g_DispRobotEnable(0) = True
@@ -243,8 +243,12 @@ Public Class ToolJobsTests
     Public Sub EmulatorCycleTimeOfARunIsSavedAsAWorkbook()
         WithEmulatorRun(
             Sub(emu, comm, pos)
-                ' Start (mode key 6): the job plays; the emulator window keeps the cycle time per status.
-                Assert.True(comm.SendMode(6))
+                ' The operation panel's Playback key, then Start: the job plays; the emulator window keeps the cycle time per status.
+                Dim panel As frmPannel = frmPannel.Instance
+                panel.Show()
+                Application.DoEvents()
+                panel.Controls.Find("_fraPannel_0", False).Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "Playback").PerformClick()
+                panel._cmdKey_6.PerformClick()
                 Dim t As DateTime = Now, seen As Boolean = False
                 Do While (Now - t).TotalSeconds < 20
                     Tick(pos, AddressOf emu.UpdateCycleTime)
@@ -261,10 +265,12 @@ Public Class ToolJobsTests
                 tm.Dispose()
                 Using book As New ClosedXML.Excel.XLWorkbook(xlsx)
                     Dim summary = book.Worksheet("Summary_R1_1")
-                    Dim secs As List(Of Integer) = Enumerable.Range(2, 11).Select(Function(r) CInt(Val(summary.Cell(r, 2).GetString()))).ToList()
-                    ' weld 3 s, move 2 s, wait 1 s (each within the 1 s the window's refresh steps by)
-                    Assert.InRange(secs.Sum(), 5, 7)
-                    Assert.Contains(secs, Function(v) v >= 2 AndAlso v <= 3)
+                    Dim secs As Func(Of String, Integer) = Function(key) CInt(Val(summary.Column(1).CellsUsed().Single(Function(c) c.GetString() = Bridavel.My.Resources.ResourceManager.GetString(key)).CellRight().GetString()))
+                    ' weld 3 s, move 2 s, wait 1 s in their columns (each within the 1 s the window's refresh steps by), none as teach
+                    Assert.InRange(secs("EmulatorWelding"), 2, 4)
+                    Assert.InRange(secs("EmulatorMoving"), 1, 3)
+                    Assert.InRange(secs("EmulatorWaiting"), 0, 2)
+                    Assert.Equal(0, secs("EmulatorTeach"))
                     Assert.True(book.Worksheet("Timeline_R1_1").LastRowUsed().RowNumber() >= 6)
                 End Using
                 File.Delete(xlsx)

@@ -3,7 +3,7 @@ Namespace My
     ''' <summary>
     ''' The start-up that the program's globals expect before the launcher opens: the settings under
     ''' the program title (defaults from defbridavel.ini on the first start), the culture chosen in
-    ''' the settings, the exception log, the temporary folder, the robot links and the feature locks.
+    ''' the settings and its job definitions, the exception log, the temporary folder, the robot links and the feature locks.
     ''' </summary>
     Partial Friend Class MyApplication
 
@@ -30,6 +30,8 @@ Namespace My
             Dim cultureName As String = If(g_RegData.Language = "0", "ja-JP", "en-US")
             My.Application.ChangeCulture(cultureName)
             My.Application.ChangeUICulture(cultureName)
+            ' The job definitions of that language, read once for every window that looks up ClsJobDefine.
+            ClsEditorMgr.Instance.ReadJobDef()
 
             g_ExpLog = New clsExpLog
             IO.Directory.CreateDirectory(System.Windows.Forms.Application.StartupPath & clsExpLog.LOG_DIR)
