@@ -47,6 +47,7 @@ Friend Class CKOMMICSPosition
         If KOMMICScomm IsNot Nothing Then
             KOMMICScomm.ConnectClose()
         End If
+        isAlive = False
     End Sub
     '-----------------------------------------------------------
     ' KOMMICS Integer[4byte] get function

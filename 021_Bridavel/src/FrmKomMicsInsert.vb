@@ -88,7 +88,7 @@ Public Class FrmKomMicsInsert
         Dgv.Rows(1).Cells(0).Value = KOMMICS.ToString & "," & KOMMICS_Code.ToString
         Dgv.Rows(1).Cells(4).Value = "CODE " & Code
         Dim Head() As String = Split(CStr(Dgv.Rows(0).Cells(1).Value), " ")
-        Dim Steps As Integer = EndRow + 1
+        Dim Steps As Integer = EndRow + 2
         If Head.Length > 10 Then
             Head(10) = Steps.ToString
             Dgv.Rows(0).Cells(1).Value = String.Join(" ", Head)

@@ -258,6 +258,10 @@ Partial Public Class FrmMain
             Dim Rslt As Boolean = CopyToUserFolder(f.ChangedList, frmProgressX)
             frmProgressX.Close()
             If Not Rslt Then ClsJobEditCmm.OnUploadJobFailed(m_JobWorkPath, m_JobPath)
+            ' 書き換えたジョブも保存したジョブと同じく、ジョブモード切替でロボットへ送る
+            For Each r As DataRow In m_Data.Rows
+                If f.ChangedList.Contains(CStr(r(0))) AndAlso Not m_ChangedJobList.Contains(CStr(r(1))) Then m_ChangedJobList.Add(CStr(r(1)))
+            Next
 
             ' Accepting changes only after the copy means that rows edited in the dialog stay
             ' marked as changed until their files have been copied.

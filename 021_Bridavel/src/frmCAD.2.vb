@@ -265,6 +265,7 @@ Partial Public Class frmCAD
 
             Next
         Next
+        Model1_SelectionChanged(Model1, EventArgs.Empty)
     End Sub
 
     Private Sub nothideBtn_Click(sender As Object, e As EventArgs) Handles nothideBtn.Click

@@ -77,27 +77,14 @@ Partial Public Class frmCAD
 
     Private Sub FillGrid()
         refreshing = True
-        DataGridView1.Rows.Clear()
-        For Each r In CadTools.GridRows(selEnt)
-            DataGridView1.Rows.Add(r(0).ToString("0.###", CultureInfo.InvariantCulture), r(1).ToString("0.###", CultureInfo.InvariantCulture), r(2).ToString("0.###", CultureInfo.InvariantCulture))
-        Next
+        CadTools.FillGrid(DataGridView1, selEnt)
         refreshing = False
     End Sub
 
+    ''' <summary>An edited cell goes into the entity; the grid is filled again once it has ended the edit.</summary>
     Private Sub DataGridView1_CellEndEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
         If refreshing OrElse selEnt Is Nothing Then Return
-        Dim v As Double
-        Dim cell = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
-        If cell Is Nothing OrElse Not Double.TryParse(cell.ToString, NumberStyles.Float, CultureInfo.InvariantCulture, v) Then
-            FillGrid()
-            Return
-        End If
-        If CadTools.SetGridValue(selEnt, e.RowIndex, e.ColumnIndex, v) Then
-            Model1.Entities.Regen()
-            Model1.Invalidate()
-            back_upmodel()
-        End If
-        FillGrid()
+        BeginInvoke(If(CadTools.SetGridCell(Model1, DataGridView1, selEnt, e), New Action(AddressOf back_upmodel), New Action(AddressOf FillGrid)))
     End Sub
 
     ' ---------------------------------------------------------------- edit buttons
@@ -129,9 +116,7 @@ Partial Public Class frmCAD
     End Sub
 
     Private Sub CalcVolumeButton_Click(sender As Object, e As EventArgs) Handles CalcVolumeButton.Click
-        Dim n As Integer
-        Dim v = CadTools.VolumeOfSelection(Model1, n)
-        MsgBox(String.Format(CultureInfo.InvariantCulture, "体積 (Volume): {0:0.###} mm³ ({1} models)", v, n))
+        CadTools.ShowVolume(Model1)
     End Sub
 
     Private Sub ChamferButton_Click(sender As Object, e As EventArgs) Handles ChamferButton.Click
@@ -142,25 +127,10 @@ Partial Public Class frmCAD
         If CadTools.CornerSelected(Model1, CadTools.Num(Fillet_value, 10), False) Then back_upmodel() Else MsgBox("2本の交わる線を選択してください (select two lines that meet)")
     End Sub
 
-    Private Sub UnionButton_Click(sender As Object, e As EventArgs) Handles UnionButton.Click
-        Combine(CadTools.BoolOp.Union)
-    End Sub
-
-    Private Sub DifButton_Click(sender As Object, e As EventArgs) Handles DifButton.Click
-        Combine(CadTools.BoolOp.Difference)
-    End Sub
-
-    Private Sub IntersectionButton_Click(sender As Object, e As EventArgs) Handles IntersectionButton.Click
-        Combine(CadTools.BoolOp.Intersection)
-    End Sub
-
-    Private Sub Combine(op As CadTools.BoolOp)
-        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-        Try
-            If CadTools.BooleanSelected(Model1, op) Then back_upmodel() Else MsgBox("2つ以上の3Dモデルを選択してください (select two or more solids)")
-        Finally
-            Me.Cursor = System.Windows.Forms.Cursors.Default
-        End Try
+    ''' <summary>"和", "差", "積".</summary>
+    Private Sub BoolButton_Click(sender As Object, e As EventArgs) Handles UnionButton.Click, DifButton.Click, IntersectionButton.Click
+        Dim op = If(sender Is UnionButton, CadTools.BoolOp.Union, If(sender Is DifButton, CadTools.BoolOp.Difference, CadTools.BoolOp.Intersection))
+        If CadTools.Combine(Me, Model1, op) Then back_upmodel()
     End Sub
 
     Private Sub Make3D_Click(sender As Object, e As EventArgs) Handles Make3D.Click
@@ -214,137 +184,62 @@ Partial Public Class frmCAD
 
     ' ---------------------------------------------------------------- undo / redo
 
-    Private Sub Return_button_Click(sender As Object, e As EventArgs) Handles Return_button.Click
-        If back_up_index > 1 Then
-            back_up_index -= 1
-            CadTools.Restore(Model1, back_up(back_up_index - 1))
+    Private Sub Return_button_Click(sender As Object, e As EventArgs) Handles Return_button.Click, Foward_button.Click
+        If CadTools.StepTo(Model1, back_up, back_up_index, sender Is Return_button, Return_button, Foward_button) Then
             ChangeFlg = True
-        End If
-    End Sub
-
-    Private Sub Foward_button_Click(sender As Object, e As EventArgs) Handles Foward_button.Click
-        If back_up_index < back_up.Count Then
-            CadTools.Restore(Model1, back_up(back_up_index))
-            back_up_index += 1
-            ChangeFlg = True
+            Model1_SelectionChanged(Model1, EventArgs.Empty)
         End If
     End Sub
 
     ' ---------------------------------------------------------------- files
 
     Private Sub OpenButton_Click(sender As Object, e As EventArgs) Handles OpenButton.Click
-        Using dlg As New System.Windows.Forms.OpenFileDialog
-            dlg.Filter = "TCH (*.TCH)|*.TCH;*.tch|Eyeshot (*.eye)|*.eye|All (*.*)|*.*"
-            If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-            OpenFile(dlg.FileName)
-        End Using
+        Dim file = CadTools.AskFile(Me, CadTools.OpenFilter, False)
+        If file IsNot Nothing Then OpenFile(file)
     End Sub
 
-    ''' <summary>Opens a .TCH package or an .eye model; the undo steps start again.</summary>
+    ''' <summary>Opens a .TCH package or an .eye model; the undo steps start again. A failed open changes nothing.</summary>
     Friend Sub OpenFile(file As String)
-        Try
-            If Path.GetExtension(file).Equals(".eye", StringComparison.OrdinalIgnoreCase) Then
-                CadTools.LoadEye(Model1, file)
-                m_TchDir = Nothing : m_TchEye = Nothing : EditingTCH = Nothing
-            Else
-                m_TchDir = CadTools.OpenTch(Model1, file, m_TchEye)
-                EditingTCH = file
-            End If
-            Me.Text = "frmCAD - " & Path.GetFileName(file)
-            back_up.Clear() : back_up_index = 0
-            back_upmodel()
-            ChangeFlg = False
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical)
-        End Try
+        If Not CadTools.OpenModel(Model1, file, EditingTCH, m_TchDir, m_TchEye) Then Return
+        Me.Text = "frmCAD - " & Path.GetFileName(file)
+        back_up.Clear() : back_up_index = 0
+        back_upmodel()
+        ChangeFlg = False
     End Sub
 
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
-        Using dlg As New System.Windows.Forms.SaveFileDialog
-            dlg.Filter = "Eyeshot (*.eye)|*.eye"
-            If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-            CadTools.SaveEye(Model1, dlg.FileName)
-        End Using
+        Dim file = CadTools.AskFile(Me, "Eyeshot (*.eye)|*.eye", True)
+        If file IsNot Nothing Then CadTools.SaveEye(Model1, file)
     End Sub
 
     ''' <summary>"Save[.TCH]": back into the opened package, or into a new one.</summary>
     Private Sub saveTCHbtn_Click(sender As Object, e As EventArgs) Handles saveTCHbtn.Click
-        Dim target = EditingTCH
-        If String.IsNullOrEmpty(target) Then
-            Using dlg As New System.Windows.Forms.SaveFileDialog
-                dlg.Filter = "TCH (*.TCH)|*.TCH"
-                If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-                target = dlg.FileName
-            End Using
-        End If
-        Try
-            CadTools.SaveTch(Model1, target, m_TchDir, m_TchEye)
-            EditingTCH = target
-            ChangeFlg = False
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical)
-        End Try
+        If CadTools.SaveTchAsked(Me, Model1, EditingTCH, m_TchDir, m_TchEye) Then ChangeFlg = False
     End Sub
 
     Private Sub ImportButton_Click(sender As Object, e As EventArgs) Handles ImportButton.Click
-        Using dlg As New System.Windows.Forms.OpenFileDialog
-            dlg.Filter = "STL (*.stl)|*.stl|Eyeshot (*.eye)|*.eye|STEP (*.stp;*.step)|*.stp;*.step|All (*.*)|*.*"
-            If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-            Try
-                If CadTools.Import(Model1, dlg.FileName) > 0 Then back_upmodel()
-            Catch ex As Exception
-                MsgBox(ex.Message, MsgBoxStyle.Critical)
-            End Try
-        End Using
+        If CadTools.ImportAsked(Me, Model1, "STL (*.stl)|*.stl|Eyeshot (*.eye)|*.eye|STEP (*.stp;*.step)|*.stp;*.step|All (*.*)|*.*") > 0 Then back_upmodel()
     End Sub
 
     Private Sub Exbutton_Click(sender As Object, e As EventArgs) Handles Exbutton.Click
-        Using dlg As New System.Windows.Forms.SaveFileDialog
-            dlg.Filter = "STL (*.stl)|*.stl"
-            If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-            CadTools.ExportStl(Model1, dlg.FileName)
-        End Using
+        Dim file = CadTools.AskFile(Me, "STL (*.stl)|*.stl", True)
+        If file IsNot Nothing Then CadTools.ExportStl(Model1, file)
     End Sub
 
     Private Sub csvReadBtn_Click(sender As Object, e As EventArgs) Handles csvReadBtn.Click
-        ReadPoints("CSV (*.csv;*.txt)|*.csv;*.txt|All (*.*)|*.*", AddressOf CadTools.ReadCsvPoints)
+        If CadTools.ImportAsked(Me, Model1, "CSV (*.csv;*.txt)|*.csv;*.txt|All (*.*)|*.*", AddressOf CadTools.ReadCsvPoints) > 0 Then back_upmodel()
     End Sub
 
     Private Sub xmlReadBtn_Click(sender As Object, e As EventArgs) Handles xmlReadBtn.Click
-        ReadPoints("XML (*.xml)|*.xml|All (*.*)|*.*", AddressOf CadTools.ReadXmlPoints)
+        If CadTools.ImportAsked(Me, Model1, "XML (*.xml)|*.xml|All (*.*)|*.*", AddressOf CadTools.ReadXmlPoints) > 0 Then back_upmodel()
     End Sub
 
-    Private Sub ReadPoints(filter As String, reader As Func(Of String, List(Of Point3D)))
-        Using dlg As New System.Windows.Forms.OpenFileDialog
-            dlg.Filter = filter
-            If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
-            Try
-                If CadTools.AddPointPath(Model1, reader(dlg.FileName)) > 0 Then back_upmodel()
-            Catch ex As Exception
-                MsgBox(ex.Message, MsgBoxStyle.Critical)
-            End Try
-        End Using
-    End Sub
-
-    ''' <summary>
-    ''' Every second: after a change the model is kept as CADHistory\autosave.eye (beside the
-    ''' program) and the history size shown.
-    ''' </summary>
+    ''' <summary>Every second: after a change the model is kept as CADHistory\autosave.eye and the history size shown.</summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         If Not ChangeFlg OrElse Not Me.Visible Then Return
         ChangeFlg = False
-        Try
-            Dim dir = Path.Combine(My.Application.Info.DirectoryPath, "CADHistory")
-            Directory.CreateDirectory(dir)
-            CadTools.SaveEye(Model1, Path.Combine(dir, "autosave.eye"))
-            Dim size As Long = 0
-            For Each f In Directory.GetFiles(dir)
-                size += New FileInfo(f).Length
-            Next
-            LabelFsize.Text = (size / 1048576.0).ToString("0.0", CultureInfo.InvariantCulture) & "MB"
-        Catch
-            ' An autosave that fails is tried again after the next change.
-        End Try
+        Dim size = CadTools.AutoSave(Model1, "autosave.eye")
+        If size IsNot Nothing Then LabelFsize.Text = size
     End Sub
 
 End Class

@@ -20,11 +20,10 @@ Partial Public Class frmEditCAD
         back_up = New List(Of BlockKeyedCollection)
     End Sub
 
-    ''' <summary>Keeps a copy of the model's blocks as the newest undo step (later steps are dropped).</summary>
+    ''' <summary>Keeps the model as the newest undo step (undo can be pressed); the grid shows the selection as it is now.</summary>
     Private Sub back_upmodel()
-        If back_up_index < back_up.Count Then back_up.RemoveRange(back_up_index, back_up.Count - back_up_index)
-        back_up.Add(CadTools.Snapshot(Model1))
-        back_up_index = back_up.Count
+        CadTools.KeepStep(Model1, back_up, back_up_index, Return_button, Foward_button)
         ChangeFlg = True
+        Model1_SelectionChanged(Model1, EventArgs.Empty)
     End Sub
 End Class

@@ -220,8 +220,8 @@ Partial Public Class frmMake
             Dim IsTorchWorkCheck = m_IsTorchWorkCheck
             Dim tmpFolder As String = My.Application.Info.DirectoryPath
             tmpFolder = Path.Combine(tmpFolder, "TMP")
-            ' An empty path means an interactive save; with a path given, only model1.eye is
-            ' rewritten and the TMP folder is zipped again.
+            ' An empty path means an interactive save; with a path given, only model1.eye and
+            ' the marks file are rewritten and the TMP folder is zipped again.
             If filepath = "" Then
                 Dim expandSize As Double = 0
                 Dim dialogRes As DialogResult = DialogResult.Cancel
@@ -414,10 +414,14 @@ Partial Public Class frmMake
             Else
 
                 Model1.Entities.Regen()
+                UserUtility.MarkSave(Model1.Blocks)
+                MarkAllRemove()
 
                 Dim ModelTrans As WriteFile = New WriteFile(New WriteFileParams(Model1.Document, devDept.Serialization.contentType.GeometryAndTessellation),
                                                             tmpFolder + "\model1.eye", Nothing)
                 Model1.DoWork(ModelTrans)
+                MarkLoad()
+                TreeViewRefresh()
                 ' Clears the target, because CreateFromDirectory will not overwrite.
                 IO.File.Delete(filepath)
                 ZipFile.CreateFromDirectory(tmpFolder,

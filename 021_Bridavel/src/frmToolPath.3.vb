@@ -360,7 +360,7 @@ Partial Public Class frmToolPath
         Return True
 
     End Function
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' The timer is disabled first so each start sends only once.
         Timer1.Enabled = False
         Lab_Msg.Refresh()
@@ -520,7 +520,7 @@ Partial Public Class frmToolPath
         End If
     End Sub
 
-    Private Sub Radio_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub Radio_CheckedChanged(sender As Object, e As EventArgs) Handles _RadioKotei.CheckedChanged, _RadioShita.CheckedChanged, _RadioSuihei.CheckedChanged
         ' Nothing changes while the first list item is selected.
         If _ListBox_Edge.SelectedIndex = 0 Then Return
         If _RadioKotei.Checked = True Then

@@ -52,7 +52,7 @@ Partial Public Class frmToolPath
     '             e - なし(I)
     'Return:  無し
     '------------------------------------------------------------------------------------------
-    Private Sub _btn_UVreverse_Click(sender As Object, e As EventArgs)
+    Private Sub _btn_UVreverse_Click(sender As Object, e As EventArgs) Handles _btn_UVreverse.Click
         'V1V2V3軸回転軸
 
         Dim axisList As List(Of Integer) = New List(Of Integer)
@@ -87,12 +87,12 @@ Partial Public Class frmToolPath
 
     End Sub
 
-    Private Sub _btn_Stop_Click(sender As Object, e As EventArgs)
+    Private Sub _btn_Stop_Click(sender As Object, e As EventArgs) Handles _btn_Stop.Click
         ' This only raises a flag, and running work is expected to check it and stop.
         Me.m_ForceStop = True
     End Sub
 
-    Private Sub _btn_Collision_Click(sender As Object, e As EventArgs)
+    Private Sub _btn_Collision_Click(sender As Object, e As EventArgs) Handles _btn_Collision.Click
 
         BulkCollisionCheck()
 
@@ -135,7 +135,7 @@ Partial Public Class frmToolPath
 
     End Sub
 
-    Private Sub _btn_Remove_Click(sender As Object, e As EventArgs)
+    Private Sub _btn_Remove_Click(sender As Object, e As EventArgs) Handles _btn_Remove.Click
 
         If IsTargetPathNothing() Then Exit Sub
         ' The keys are copied first because RemoveSelKey changes m_EdgeSelKeyList while the loop
@@ -172,7 +172,7 @@ Partial Public Class frmToolPath
         DispEdgeInfoToForm()
     End Sub
 
-    Private Sub _P_Click(sender As Object, e As EventArgs) Handles _quarterP.Click, _threeQuarterP.Click
+    Private Sub _P_Click(sender As Object, e As EventArgs) Handles _StartP.Click, _quarterP.Click, _CenterP.Click, _threeQuarterP.Click, _EndP.Click
 
         If IsTargetPathNothing() Then Exit Sub
         Dim percent As Double
@@ -278,7 +278,7 @@ Partial Public Class frmToolPath
         moved_flg = True 'SettingOverwrite
     End Sub
 
-    Public Sub _NumericUpDownPercent_ValueChanged(sender As Object, e As EventArgs)
+    Public Sub _NumericUpDownPercent_ValueChanged(sender As Object, e As EventArgs) Handles _NumericUpDownPercent.ValueChanged
 
         If True = m_NumPercentEventStop Then Exit Sub
         If True = IsTargetPathNothing() Then Exit Sub
@@ -337,7 +337,7 @@ Partial Public Class frmToolPath
         m_NumPercentEventStop = False
     End Sub
 
-    Public Sub _NumericUpDownCount_ValueChanged(sender As Object, e As EventArgs)
+    Public Sub _NumericUpDownCount_ValueChanged(sender As Object, e As EventArgs) Handles _NumericUpDownCount.ValueChanged
 
         If True = m_NumCountEventStop Then Exit Sub
         If True = IsTargetPathNothing() Then Exit Sub
@@ -463,14 +463,14 @@ Partial Public Class frmToolPath
         PictureBox1.Image = tmpbmp
     End Sub
 
-    Private Sub _btn_Basic_Click(sender As Object, e As EventArgs)
+    Private Sub _btn_Basic_Click(sender As Object, e As EventArgs) Handles _btn_Basic.Click
 
         ''基本姿勢
         frmView.Instance.robotBasicPosture()
 
     End Sub
 
-    Private Sub _ListBox_Edge_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub _ListBox_Edge_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles _ListBox_Edge.DrawItem
         If e.Index > -1 Then
             ' 机に応じて色を切り替えるためのブラシ
             Dim backBrush As New SolidBrush(e.BackColor)

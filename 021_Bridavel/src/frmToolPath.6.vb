@@ -66,7 +66,7 @@ Partial Public Class frmToolPath
 
 #Region "Event"
 
-    Private Sub TrackBar1_Scroll(sender As Object, e As EventArgs)
+    Private Sub TrackBar1_Scroll(sender As Object, e As EventArgs) Handles TrackBar1.Scroll
         If IsTargetPathNothing() Then
             Return
         End If
@@ -99,7 +99,7 @@ Partial Public Class frmToolPath
 
     End Sub
 
-    Private Sub _ListBox_Edge_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub _ListBox_Edge_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles _ListBox_Edge.MouseDoubleClick
         ' In pre-collision-check mode a double-click on an edge acts like pressing the start-point
         ' button.
         If g_ModelType = enKind.PreCollCheck OrElse Instance.m_FormOpenMode = FormToolPathOpenMode.PreColCheck Then

@@ -401,23 +401,26 @@ Partial Public Class frmView
         EdgeFill(ent, parentBlock)
         Dim key As String = EdgeGetKey(ent)
         With frmToolPath.Instance
+            ' the list draws each row with its collision result: no drawing until both are in
+            ._ListBox_Edge.BeginUpdate()
             If index <= 0 OrElse index > m_EdgeList.Count Then
                 m_EdgeList.Add(m_Edges)
-                m_V1List.Add(New List(Of Vector3D)(m_V1s))
-                m_V2List.Add(New List(Of Vector3D)(m_V2s))
-                m_V3List.Add(New List(Of Vector3D)(m_V3s))
+                m_V1List.Add(m_V1s.ToArray())
+                m_V2List.Add(m_V2s.ToArray())
+                m_V3List.Add(m_V3s.ToArray())
                 ._ListBox_Edge.Items.Add(key)
                 .AddAngleInfo()
                 .AddCollisionInfo()
             Else
                 m_EdgeList.Insert(index, m_Edges)
-                m_V1List.Insert(index, New List(Of Vector3D)(m_V1s))
-                m_V2List.Insert(index, New List(Of Vector3D)(m_V2s))
-                m_V3List.Insert(index, New List(Of Vector3D)(m_V3s))
+                m_V1List.Insert(index, m_V1s.ToArray())
+                m_V2List.Insert(index, m_V2s.ToArray())
+                m_V3List.Insert(index, m_V3s.ToArray())
                 ._ListBox_Edge.Items.Insert(index + 1, key)
                 .InsertAngleInfo(index)
                 .InsertCollisionInfo(index + 1)
             End If
+            ._ListBox_Edge.EndUpdate()
             .InitializeAfterCreateEdge()
             If bSel Then .ClearAndAddSelKey(key)
         End With
@@ -548,9 +551,9 @@ Partial Public Class frmView
         Dim idx As Integer = frmToolPath.Instance.SelKeyToIndex(key)
         If idx >= 0 AndAlso idx < m_EdgeList.Count Then
             m_EdgeList(idx) = m_Edges
-            m_V1List(idx) = New List(Of Vector3D)(m_V1s)
-            m_V2List(idx) = New List(Of Vector3D)(m_V2s)
-            m_V3List(idx) = New List(Of Vector3D)(m_V3s)
+            m_V1List(idx) = m_V1s.ToArray()
+            m_V2List(idx) = m_V2s.ToArray()
+            m_V3List(idx) = m_V3s.ToArray()
         End If
         Model1.Entities.Regen()
         Model1.Invalidate()

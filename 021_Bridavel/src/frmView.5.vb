@@ -498,6 +498,7 @@ Partial Public Class frmView
                 ' The meshes after the last header are flushed here, since no further header line
                 ' will do it.
                 If MeshGroupList.Count > 0 Then
+                    meshCLSN1 = prewriteline1
 
                     If meshCLSN1.Contains("###PartsHead###") Then
                         meshCLSN1 = convert_FixEntityData(meshCLSN1, 0)

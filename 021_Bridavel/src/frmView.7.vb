@@ -81,6 +81,14 @@ Partial Public Class frmView
         End If
     End Sub
 
+    Private Sub _mnSubDisp_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_4.Click
+        If (frmStatus.Instance.Visible = True) Then
+            frmStatus.Instance.Close()
+        Else
+            frmStatus.Instance.Show(Me)
+        End If
+    End Sub
+
     Private Sub _mnSubDisp_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _mnSubDisp_12.Click
         Dim bVisible As Boolean = frmToolPara.Instance.Visible
         If (bVisible = True) Then

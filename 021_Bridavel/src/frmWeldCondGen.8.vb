@@ -60,7 +60,10 @@ Partial Public Class frmWeldCondGen
         SetIndex(ComboBoxWeldingPotision, s.WeldingPosition)
         SetIndex(ComboBoxIncreaceLegLength, s.IncreaceLegLength)
         SetIndex(ComboBoxHeatInputLimit, s.HeatInputLimit)
+        Dim supply As Integer = ComboBoxPowerSupply.SelectedIndex
         SetIndex(ComboBoxPowerSupply, s.PowerSupply)
+        ' 同じ電源のままでも、読み直した設備の電流表から選び直した時と同じく指令電流の範囲と入力可否を決める
+        If supply >= 0 AndAlso ComboBoxPowerSupply.SelectedIndex = supply Then ComboBoxPowerSupply_SelectedIndexChanged(ComboBoxPowerSupply, EventArgs.Empty)
         SetValue(NumericUpDownPlateThickness1, s.PlateThickness1)
         SetValue(NumericUpDownPlateThickness2, s.PlateThickness2)
         SetValue(NumericUpDownLegLength1, s.LegLength1)

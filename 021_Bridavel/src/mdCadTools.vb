@@ -521,16 +521,25 @@ Friend Module CadTools
         Intersection
     End Enum
 
+    ''' <summary>Where a triangle lies against the other solid: outside, inside, or on its surface facing the same way or the other way.</summary>
+    Private Enum Side
+        Outside
+        Inside
+        OnSame
+        OnOpposite
+    End Enum
+
     ''' <summary>
-    ''' Sorts a triangle into the parts inside and outside a closed mesh: a triangle whose corners
-    ''' and centre lie on different sides is split in four and its quarters sorted again (depth
+    ''' Sorts a triangle into the parts of each side of a closed mesh (parts, by Side): a triangle whose
+    ''' corners and centre lie on different sides is split in four and its quarters sorted again (depth
     ''' times at most, while budget lasts), so the parts follow the other surface closely.
     ''' </summary>
-    Private Sub Classify(t As Point3D(), other As Solid, depth As Integer, ByRef budget As Integer, ins As List(Of Point3D()), outs As List(Of Point3D()))
-        Dim cc = Inside(other, Centroid(t))
+    Private Sub Classify(t As Point3D(), other As Solid, depth As Integer, ByRef budget As Integer, parts As List(Of Point3D())())
+        Dim n = Normal(t)
+        Dim cc = SideOf(other, Centroid(t), n)
         Dim same As Boolean = True
         For Each v In t
-            If Inside(other, v) <> cc Then same = False : Exit For
+            If SideOf(other, v, n) <> cc Then same = False : Exit For
         Next
         ' corners on one side do not prove the whole triangle is: one that reaches into the other
         ' solid's box and is not small against it is looked at closer
@@ -539,16 +548,53 @@ Friend Module CadTools
             If LongestEdge(t) > small Then same = False
         End If
         If same OrElse depth <= 0 OrElse budget <= 0 Then
-            If cc Then ins.Add(t) Else outs.Add(t)
+            parts(cc).Add(t)
             Return
         End If
         budget -= 4
         Dim a = Point3D.MidPoint(t(0), t(1)), b = Point3D.MidPoint(t(1), t(2)), c = Point3D.MidPoint(t(2), t(0))
-        Classify(New Point3D() {t(0), a, c}, other, depth - 1, budget, ins, outs)
-        Classify(New Point3D() {a, t(1), b}, other, depth - 1, budget, ins, outs)
-        Classify(New Point3D() {c, b, t(2)}, other, depth - 1, budget, ins, outs)
-        Classify(New Point3D() {a, b, c}, other, depth - 1, budget, ins, outs)
+        Classify(New Point3D() {t(0), a, c}, other, depth - 1, budget, parts)
+        Classify(New Point3D() {a, t(1), b}, other, depth - 1, budget, parts)
+        Classify(New Point3D() {c, b, t(2)}, other, depth - 1, budget, parts)
+        Classify(New Point3D() {a, b, c}, other, depth - 1, budget, parts)
     End Sub
+
+    ''' <summary>
+    ''' The side of a point of a triangle with the unit normal n: on the surface where it lies on a
+    ''' triangle of the solid in the same plane (ray crossings say nothing there), the normals telling
+    ''' same or opposite; else inside or outside by the rays.
+    ''' </summary>
+    Private Function SideOf(s As Solid, p As Point3D, n As Vector3D) As Side
+        If n IsNot Nothing Then
+            For i As Integer = 0 To s.Tris.Count - 1
+                Dim sn = s.Normals(i)
+                If sn Is Nothing Then Continue For
+                Dim d = Vector3D.Dot(sn, n)
+                If Math.Abs(d) < 0.999999 Then Continue For
+                Dim t = s.Tris(i)
+                If Math.Abs(Vector3D.Dot(sn, p - t(0))) > Tol OrElse Not OnTriangle(p, t, sn) Then Continue For
+                Return If(d > 0, Side.OnSame, Side.OnOpposite)
+            Next
+        End If
+        Return If(Inside(s, p), Side.Inside, Side.Outside)
+    End Function
+
+    ''' <summary>Whether p (in the plane of the triangle t with the unit normal sn) lies within it or on its edges.</summary>
+    Private Function OnTriangle(p As Point3D, t As Point3D(), sn As Vector3D) As Boolean
+        For k As Integer = 0 To 2
+            Dim a = t(k), b = t((k + 1) Mod 3)
+            If Vector3D.Dot(Vector3D.Cross(b - a, p - a), sn) < -Tol * a.DistanceTo(b) Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>Unit normal of a triangle (by its winding), Nothing for a degenerate one.</summary>
+    Private Function Normal(t As Point3D()) As Vector3D
+        Dim n = Vector3D.Cross(t(1) - t(0), t(2) - t(0))
+        If n.Length < 0.000000000001 Then Return Nothing
+        n.Normalize()
+        Return n
+    End Function
 
     Private Function LongestEdge(t As Point3D()) As Double
         Return Math.Max(t(0).DistanceTo(t(1)), Math.Max(t(1).DistanceTo(t(2)), t(2).DistanceTo(t(0))))
@@ -561,13 +607,15 @@ Friend Module CadTools
                t.Min(Function(p) p.Z) <= mx.Z AndAlso t.Max(Function(p) p.Z) >= mn.Z
     End Function
 
-    ''' <summary>The triangles of a closed solid with their box.</summary>
+    ''' <summary>The triangles of a closed solid with their normals and box.</summary>
     Private Class Solid
         Public ReadOnly Tris As List(Of Point3D())
+        Public ReadOnly Normals As List(Of Vector3D)
         Public ReadOnly Min As Point3D
         Public ReadOnly Max As Point3D
         Public Sub New(t As List(Of Point3D()))
             Tris = t
+            Normals = t.Select(AddressOf Normal).ToList()
             Dim all = t.SelectMany(Function(x) x).ToList()
             If all.Count = 0 Then
                 Min = New Point3D(0, 0, 0) : Max = New Point3D(0, 0, 0)
@@ -634,25 +682,27 @@ Friend Module CadTools
             Dim tb = Triangles(b.Ent)
             Dim mb As New Solid(tb)
             Dim budget As Integer = 200000
-            Dim aIn As New List(Of Point3D()), aOut As New List(Of Point3D())
-            Dim bIn As New List(Of Point3D()), bOut As New List(Of Point3D())
+            Dim pa = {New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D())}
+            Dim pb = {New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D())}
             For Each t In result
-                Classify(t, mb, 8, budget, aIn, aOut)
+                Classify(t, mb, 8, budget, pa)
             Next
             For Each t In tb
-                Classify(t, ma, 8, budget, bIn, bOut)
+                Classify(t, ma, 8, budget, pb)
             Next
+            ' where the two surfaces lie in one plane, the first solid's part stays where it bounds the
+            ' result and the other's goes
             Dim keep As New List(Of Point3D())
             Select Case op
                 Case BoolOp.Union
-                    keep.AddRange(aOut) : keep.AddRange(bOut)
+                    keep.AddRange(pa(Side.Outside)) : keep.AddRange(pa(Side.OnSame)) : keep.AddRange(pb(Side.Outside))
                 Case BoolOp.Difference
-                    keep.AddRange(aOut)
-                    For Each t In bIn
+                    keep.AddRange(pa(Side.Outside)) : keep.AddRange(pa(Side.OnOpposite))
+                    For Each t In pb(Side.Inside)
                         keep.Add(New Point3D() {t(0), t(2), t(1)})
                     Next
                 Case BoolOp.Intersection
-                    keep.AddRange(aIn) : keep.AddRange(bIn)
+                    keep.AddRange(pa(Side.Inside)) : keep.AddRange(pa(Side.OnSame)) : keep.AddRange(pb(Side.Inside))
             End Select
             result = keep
             b.Owner.Remove(b.Ent)
@@ -952,9 +1002,10 @@ Friend Module CadTools
 
     ''' <summary>Replaces the model with the contents of an .eye file.</summary>
     Sub LoadEye(m As Design, eye As String)
-        m.Clear()
         Dim rf As New ReadFile(eye, devDept.Serialization.contentType.GeometryAndTessellation)
+        ' a file that can't be read throws here, the model as it was
         m.DoWork(rf)
+        m.Clear()
         rf.AddTo(m)
         m.Entities.Regen()
         m.ZoomFit()
@@ -1137,6 +1188,147 @@ Friend Module CadTools
         Dim d = value - cur
         ent.Translate(If(col = 0, d, 0), If(col = 1, d, 0), If(col = 2, d, 0))
         Return True
+    End Function
+
+    ' ------------------------------------------------------------------ the two windows' handlers
+
+    ''' <summary>
+    ''' Keeps a copy of the model's blocks as the newest undo step (later steps are dropped). Undo can
+    ''' be pressed from the second step on, redo not.
+    ''' </summary>
+    Sub KeepStep(m As Design, steps As List(Of BlockKeyedCollection), ByRef index As Integer, undo As Control, redo As Control)
+        If index < steps.Count Then steps.RemoveRange(index, steps.Count - index)
+        steps.Add(Snapshot(m))
+        index = steps.Count
+        undo.Enabled = index > 1
+        redo.Enabled = False
+    End Sub
+
+    ''' <summary>Undo (back) or redo: the model as it was one step before or after; the buttons say what is left. True when it moved.</summary>
+    Function StepTo(m As Design, steps As List(Of BlockKeyedCollection), ByRef index As Integer, back As Boolean, undo As Control, redo As Control) As Boolean
+        Dim moved = If(back, index > 1, index < steps.Count)
+        If moved Then
+            index += If(back, -1, 1)
+            Restore(m, steps(index - 1))
+        End If
+        undo.Enabled = index > 1
+        redo.Enabled = index < steps.Count
+        Return moved
+    End Function
+
+    ''' <summary>The grid's rows: the points of the entity (GridRows).</summary>
+    Sub FillGrid(grid As DataGridView, ent As Entity)
+        grid.Rows.Clear()
+        For Each r In GridRows(ent)
+            grid.Rows.Add(r(0).ToString("0.###", CultureInfo.InvariantCulture), r(1).ToString("0.###", CultureInfo.InvariantCulture), r(2).ToString("0.###", CultureInfo.InvariantCulture))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' An edited grid cell: a number goes into the entity (SetGridValue). The grid is not filled again
+    ''' here: it still moves on to the next cell after this event, so the caller refreshes it once the
+    ''' edit has ended. True when the entity changed.
+    ''' </summary>
+    Function SetGridCell(m As Design, grid As DataGridView, ent As Entity, e As DataGridViewCellEventArgs) As Boolean
+        Dim v As Double
+        Dim cell = grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+        If cell Is Nothing OrElse Not Double.TryParse(cell.ToString, NumberStyles.Float, CultureInfo.InvariantCulture, v) Then Return False
+        If Not SetGridValue(ent, e.RowIndex, e.ColumnIndex, v) Then Return False
+        Finish(m)
+        Return True
+    End Function
+
+    ''' <summary>"和", "差", "積" with the wait cursor; a message when fewer than two solids are selected.</summary>
+    Function Combine(owner As Control, m As Design, op As BoolOp) As Boolean
+        owner.Cursor = Cursors.WaitCursor
+        Try
+            If BooleanSelected(m, op) Then Return True
+            MsgBox("2つ以上の3Dモデルを選択してください (select two or more solids)")
+            Return False
+        Finally
+            owner.Cursor = Cursors.Default
+        End Try
+    End Function
+
+    ''' <summary>"体積計算": shows the volume of the selected solids (of all without a selection).</summary>
+    Sub ShowVolume(m As Design)
+        Dim n As Integer
+        Dim v = VolumeOfSelection(m, n)
+        MsgBox(String.Format(CultureInfo.InvariantCulture, "体積 (Volume): {0:0.###} mm³ ({1} models)", v, n))
+    End Sub
+
+    ''' <summary>The file picked in an open (or save) dialog with the filter; Nothing when cancelled.</summary>
+    Function AskFile(owner As IWin32Window, filter As String, save As Boolean) As String
+        Using dlg As FileDialog = If(save, CType(New SaveFileDialog, FileDialog), New OpenFileDialog)
+            dlg.Filter = filter
+            Return If(dlg.ShowDialog(owner) = DialogResult.OK, dlg.FileName, Nothing)
+        End Using
+    End Function
+
+    Public Const OpenFilter As String = "TCH (*.TCH)|*.TCH;*.tch|Eyeshot (*.eye)|*.eye|All (*.*)|*.*"
+
+    ''' <summary>
+    ''' Opens a .TCH package (tch, tchDir and tchEye become its file, folder and model file) or an .eye
+    ''' model (no package then). When it fails the message is shown and model and package stay as they
+    ''' were (False).
+    ''' </summary>
+    Function OpenModel(m As Design, file As String, ByRef tch As String, ByRef tchDir As String, ByRef tchEye As String) As Boolean
+        Try
+            If Path.GetExtension(file).Equals(".eye", StringComparison.OrdinalIgnoreCase) Then
+                LoadEye(m, file)
+                tch = Nothing : tchDir = Nothing : tchEye = Nothing
+            Else
+                Dim eye As String = Nothing
+                tchDir = OpenTch(m, file, eye)
+                tchEye = eye : tch = file
+            End If
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>"Save[.TCH]": back into the opened package, or into a new one picked in a dialog. True when saved.</summary>
+    Function SaveTchAsked(owner As IWin32Window, m As Design, ByRef tch As String, tchDir As String, tchEye As String) As Boolean
+        Dim target = If(String.IsNullOrEmpty(tch), AskFile(owner, "TCH (*.TCH)|*.TCH", True), tch)
+        If target Is Nothing Then Return False
+        Try
+            SaveTch(m, target, tchDir, tchEye)
+            tch = target
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>Adds what a picked file holds (Import; STL, XML or CSV points with reader). Returns how much was added.</summary>
+    Function ImportAsked(owner As IWin32Window, m As Design, filter As String, Optional reader As Func(Of String, List(Of Point3D)) = Nothing) As Integer
+        Dim file = AskFile(owner, filter, False)
+        If file Is Nothing Then Return 0
+        Try
+            Return If(reader Is Nothing, Import(m, file), AddPointPath(m, reader(file)))
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The timer's autosave after a change: the model kept as CADHistory\name (beside the program);
+    ''' returns the history's size ("0.0MB"), Nothing when it failed (tried again after the next change).
+    ''' </summary>
+    Function AutoSave(m As Design, name As String) As String
+        Try
+            Dim dir = Path.Combine(My.Application.Info.DirectoryPath, "CADHistory")
+            Directory.CreateDirectory(dir)
+            SaveEye(m, Path.Combine(dir, name))
+            Dim size As Long = Directory.GetFiles(dir).Sum(Function(f) New FileInfo(f).Length)
+            Return (size / 1048576.0).ToString("0.0", CultureInfo.InvariantCulture) & "MB"
+        Catch
+            Return Nothing
+        End Try
     End Function
 
 End Module

@@ -188,7 +188,8 @@ namespace devDept.Eyeshot.Control
         protected override void OnMouseClick(MouseEventArgs e)
         {
             base.OnMouseClick(e);
-            if (e.Button == MouseButtons.Left && (ActionMode == actionType.SelectByPick || ActionMode == actionType.SelectVisibleByPick))
+            bool box = ActionMode == actionType.SelectByBox || ActionMode == actionType.SelectVisibleByBox;
+            if (e.Button == MouseButtons.Left && (ActionMode == actionType.SelectByPick || ActionMode == actionType.SelectVisibleByPick || (box && !boxDragged)))
             {
                 var item = GetItemUnderMouseCursor(e.Location);
                 bool ctrl = (ModifierKeys & Keys.Control) == Keys.Control;
@@ -198,6 +199,66 @@ namespace devDept.Eyeshot.Control
                 Invalidate();
             }
             Click?.Invoke(this, e);
+        }
+
+        System.Drawing.Point? boxStart;
+        System.Drawing.Point boxEnd;
+        bool boxDragged;
+
+        /// <summary>
+        /// In the box select modes a left drag selects the visible entities (with AssemblySelectionMode
+        /// None the model's top-level ones, else the parts) that lie wholly in the dragged box; Ctrl adds
+        /// them to the selection. A click without a drag picks.
+        /// </summary>
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            // the viewer takes the keys (the program's shortcut keys) once clicked
+            if (!Focused) Focus();
+            if (e.Button == MouseButtons.Left && (ActionMode == actionType.SelectByBox || ActionMode == actionType.SelectVisibleByBox)) boxStart = boxEnd = e.Location;
+            base.OnMouseDown(e);
+        }
+
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            if (boxStart != null) { boxEnd = e.Location; Invalidate(); }
+            base.OnMouseMove(e);
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            boxDragged = false;
+            if (boxStart is System.Drawing.Point s && e.Button == MouseButtons.Left)
+            {
+                boxStart = null;
+                var r = Rectangle.FromLTRB(Math.Min(s.X, e.X), Math.Min(s.Y, e.Y), Math.Max(s.X, e.X), Math.Max(s.Y, e.Y));
+                boxDragged = r.Width > 2 || r.Height > 2;
+                if (boxDragged)
+                {
+                    if ((ModifierKeys & Keys.Control) != Keys.Control) foreach (var b in Blocks) foreach (var en in b.Entities) en.Selected = false;
+                    foreach (var en in EntitiesInBox(r)) en.Selected = true;
+                    RaiseSelectionChanged();
+                }
+                Invalidate();
+            }
+            base.OnMouseUp(e);
+        }
+
+        IEnumerable<Entity> EntitiesInBox(Rectangle r)
+        {
+            var vp = ActiveViewport;
+            bool Inside(IEnumerable<Point3D> pts, Transformation t) => pts.Where(p => p != null).All(p =>
+            {
+                var w = (Point3D)p.Clone(); w.TransformBy(t);
+                var sc = vp.WorldToScreenF(w);
+                return sc != null && r.Contains((int)Math.Round(sc.Value.X), (int)Math.Round(sc.Value.Y));
+            });
+            if (AssemblySelectionMode != assemblySelectionType.None)
+                return vp.Leaves().Where(x => x.Item1.Selectable && x.Item1.BoxPoints().Any() && Inside(x.Item1.BoxPoints(), x.Item2)).Select(x => x.Item1).ToList();
+            return Entities.Where(e => e.Visible && e.Selectable).Where(e =>
+            {
+                var parts = e is BlockReference ? vp.Leaves(new EntityList { e }) : new[] { (e, new Transformation()) };
+                return parts.Any() && parts.All(x => Inside(x.Item1.BoxPoints(), x.Item2));
+            }).ToList();
         }
 
         protected override void OnMouseDoubleClick(MouseEventArgs e)
@@ -210,6 +271,9 @@ namespace devDept.Eyeshot.Control
         {
             base.OnPaint(e);
             foreach (var v in Viewports) v.Draw(e.Graphics);
+            if (boxStart is System.Drawing.Point s)
+                using (var pen = new Pen(Color.DimGray) { DashStyle = System.Drawing.Drawing2D.DashStyle.Dash })
+                    e.Graphics.DrawRectangle(pen, Math.Min(s.X, boxEnd.X), Math.Min(s.Y, boxEnd.Y), Math.Abs(boxEnd.X - s.X), Math.Abs(boxEnd.Y - s.Y));
         }
 
         protected override void OnResize(EventArgs e)
@@ -313,11 +377,8 @@ namespace devDept.Eyeshot.Control
             Owner?.Invalidate();
         }
 
-        internal IEnumerable<(Entity, Transformation)> Leaves()
-        {
-            if (Owner == null) yield break;
-            foreach (var x in Leaves(Owner.Entities, new Transformation(), 0)) yield return x;
-        }
+        internal IEnumerable<(Entity, Transformation)> Leaves() => Owner == null ? Enumerable.Empty<(Entity, Transformation)>() : Leaves(Owner.Entities);
+        internal IEnumerable<(Entity, Transformation)> Leaves(EntityList list) => Leaves(list, new Transformation(), 0);
         IEnumerable<(Entity, Transformation)> Leaves(EntityList list, Transformation t, int depth)
         {
             if (depth > 64) yield break;
@@ -349,7 +410,10 @@ namespace devDept.Eyeshot.Control
             Camera.Target = Point3D.MidPoint(min, max);
             double radius = Math.Max(1, min.DistanceTo(max) / 2);
             double fov = Utility.DegToRad(Math.Max(1, Camera.FocalLength));
-            Camera.Distance = radius / Math.Sin(fov / 2);
+            // the field of view is the height's; a view narrower than high fits the width
+            double aspect = Size.Width > 0 && Size.Height > 0 ? Math.Min(1, Size.Width / (double)Size.Height) : 1;
+            double half = Math.Atan(aspect * Math.Tan(fov / 2));
+            Camera.Distance = radius / Math.Sin(half);
             Owner?.Invalidate();
         }
 
@@ -447,8 +511,40 @@ namespace devDept.Eyeshot.Control
                 }
             }
             Walk(Owner.Entities, new Transformation(), new List<BlockReference>());
-            if (curve != null && (best == null || curveT <= bestT + 1e-3)) return curve;
+            if (curve != null && (best == null || curveT <= bestT + 1e-3 || Seen(curve.IntersectionPoint, ray))) return curve;
             return best;
+        }
+
+        /// <summary>
+        /// Whether a world point (a curve's, e.g. a line along the edge of a surface) is drawn in front of
+        /// the triangles: no triangle meets the line of sight to it before it.
+        /// </summary>
+        bool Seen(Point3D w, Segment3D ray)
+        {
+            var dir = Camera.ProjectionMode == projectionType.Perspective ? new Vector3D(ray.P0, w) : new Vector3D(ray.P0, ray.P1);
+            double l = Camera.ProjectionMode == projectionType.Perspective ? dir.Length : ray.Length / 2;
+            if (l < 1e-9) return true;
+            dir.Normalize();
+            var sight = new Segment3D(w - dir * l, w + dir * l);
+            bool hidden = false;
+            void Walk(EntityList list, Transformation t, int depth)
+            {
+                if (depth > 64 || hidden) return;
+                foreach (var e in list)
+                {
+                    if (!e.Visible) continue;
+                    if (e is BlockReference br)
+                    {
+                        if (Owner.Blocks.Contains(br.BlockName)) Walk(Owner.Blocks[br.BlockName].Entities, t * br.Transformation, depth + 1);
+                        continue;
+                    }
+                    if (!e.Selectable || e is CurveEntity || e is Entities.Point) continue;
+                    var hits = e.FindClosestTriangle(t, sight);
+                    if (hits.Count > 0 && hits[0].Parameter < 0.5 - 1e-3) { hidden = true; return; }
+                }
+            }
+            Walk(Owner.Entities, new Transformation(), 0);
+            return !hidden;
         }
 
         const double CurvePickPixels = 5;

@@ -265,7 +265,7 @@ namespace devDept.Eyeshot.Entities
             if (weldNow) Weld();
         }
 
-        /// <summary>Joins vertices closer than the tolerance and drops triangles that collapse.</summary>
+        /// <summary>Joins vertices closer than the tolerance and drops triangles that collapse; only the vertices the triangles use stay.</summary>
         public void Weld(double tolerance = 1e-6, bool keepDegenerate = false)
         {
             var map = new int[Vertices.Length];
@@ -297,6 +297,13 @@ namespace devDept.Eyeshot.Entities
                 t.V1 = map[t.V1]; t.V2 = map[t.V2]; t.V3 = map[t.V3];
                 if (keepDegenerate || (t.V1 != t.V2 && t.V2 != t.V3 && t.V1 != t.V3)) tris.Add(t);
             }
+            if (tris.Count > 0)
+            {
+                var used = new Dictionary<int, int>();
+                int Use(int v) { if (!used.TryGetValue(v, out int k)) used[v] = k = used.Count; return k; }
+                foreach (var t in tris) { t.V1 = Use(t.V1); t.V2 = Use(t.V2); t.V3 = Use(t.V3); }
+                kept = used.OrderBy(u => u.Value).Select(u => kept[u.Key]).ToList();
+            }
             Vertices = kept.ToArray();
             Triangles = tris.ToArray();
         }
@@ -306,25 +313,26 @@ namespace devDept.Eyeshot.Entities
         /// <summary>Ray parity test: a closed mesh holds the point when a ray from it crosses an odd number of triangles.</summary>
         public bool IsPointInside(Point3D p) => Tess.IsInside(LocalTriangles(), p);
 
-        /// <summary>Cuts the mesh by the plane: triangles go to the side their centroid lies on.</summary>
+        /// <summary>
+        /// Cuts the mesh by the plane: a triangle that crosses it is cut at it and each part goes to its
+        /// side (pieces: behind the plane, in front of it); with closeOpenings each closed outline of the
+        /// cut gets a flat cap on both pieces (an outline inside another is capped as well, not left open).
+        /// </summary>
         public bool SplitBy(Plane plane, bool closeOpenings, out Mesh[] pieces)
         {
-            var front = new List<IndexTriangle>(); var back = new List<IndexTriangle>();
-            foreach (var t in Triangles)
-            {
-                if (t == null) continue;
-                var c = (Vertices[t.V1] + Vertices[t.V2] + Vertices[t.V3]) / 3;
-                (plane.DistanceTo(c) >= 0 ? front : back).Add(t);
-            }
+            var front = new List<Point3D[]>(); var back = new List<Point3D[]>(); var cuts = new List<Point3D[]>();
+            foreach (var t in LocalTriangles()) Tess.Cut(t.A, t.B, t.C, plane, front, back, cuts);
             if (front.Count == 0 || back.Count == 0) { pieces = new Mesh[0]; return false; }
+            if (closeOpenings) Tess.Caps(cuts, plane, front, back);
             pieces = new[] { Part(back), Part(front) };
             return true;
         }
 
-        Mesh Part(List<IndexTriangle> tris)
+        internal Mesh Part(List<Point3D[]> tris)
         {
-            var m = new Mesh(Vertices, tris, Nature) { Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData };
-            m.Weld(0, false);
+            var m = new Mesh(tris.SelectMany(t => t), Enumerable.Range(0, tris.Count).Select(i => new IndexTriangle(3 * i, 3 * i + 1, 3 * i + 2)), Nature)
+            { Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData };
+            m.Weld(1e-9, false);
             return m;
         }
     }
@@ -429,28 +437,26 @@ namespace devDept.Eyeshot.Entities
             }).ToArray();
         }
 
-        /// <summary>Splits the solid's faces by the plane (whole triangles by their centroid).</summary>
+        /// <summary>Splits the solid by the plane: its faces are cut at it (see Mesh.SplitBy) and the cut gets a cap face on each side.</summary>
         public bool SplitBy(Plane plane, out Brep[] front, out Brep[] back)
         {
-            Brep Side(bool f) => new Brep
+            var fronts = new List<Face>(); var backs = new List<Face>(); var cuts = new List<Point3D[]>();
+            foreach (var fc in Faces)
             {
-                Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData,
-                Faces = Faces.Select(fc =>
-                {
-                    var m = fc.Tess;
-                    var idx = Enumerable.Range(0, m.Triangles.Length).Where(i =>
-                    {
-                        var t = m.Triangles[i];
-                        var c = (m.Vertices[t.V1] + m.Vertices[t.V2] + m.Vertices[t.V3]) / 3;
-                        return (plane.DistanceTo(c) >= 0) == f;
-                    });
-                    return new Face { Tess = SubMesh(m, idx) };
-                }).Where(fc => fc.Tess.Triangles.Length > 0).ToArray()
-            };
-            var a = Side(true); var b = Side(false);
-            front = a.Faces.Length > 0 ? new[] { a } : new Brep[0];
-            back = b.Faces.Length > 0 ? new[] { b } : new Brep[0];
-            return front.Length > 0 && back.Length > 0;
+                var f = new List<Point3D[]>(); var b = new List<Point3D[]>();
+                foreach (var t in fc.Tess.LocalTriangles()) Tess.Cut(t.A, t.B, t.C, plane, f, b, cuts);
+                if (f.Count > 0) fronts.Add(new Face { Tess = fc.Tess.Part(f) });
+                if (b.Count > 0) backs.Add(new Face { Tess = fc.Tess.Part(b) });
+            }
+            front = new Brep[0]; back = new Brep[0];
+            if (fronts.Count == 0 || backs.Count == 0) return false;
+            var capF = new List<Point3D[]>(); var capB = new List<Point3D[]>();
+            Tess.Caps(cuts, plane, capF, capB);
+            var cap = new Mesh();
+            if (capF.Count > 0) { fronts.Add(new Face { Tess = cap.Part(capF) }); backs.Add(new Face { Tess = cap.Part(capB) }); }
+            Brep Side(List<Face> faces) => new Brep { Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData, Faces = faces.ToArray() };
+            front = new[] { Side(fronts) }; back = new[] { Side(backs) };
+            return true;
         }
     }
 
@@ -884,6 +890,111 @@ namespace devDept.Eyeshot.Entities
     /// <summary>Plain geometric helpers of the stand-in.</summary>
     internal static class Tess
     {
+        /// <summary>
+        /// Puts the triangle abc on the sides of the plane, cut where it crosses it (a triangle in the
+        /// plane goes to the side it faces away from); the cut's segment, or an edge in the plane of a
+        /// triangle in front, goes into cuts.
+        /// </summary>
+        public static void Cut(Point3D a, Point3D b, Point3D c, Plane plane, List<Point3D[]> front, List<Point3D[]> back, List<Point3D[]> cuts)
+        {
+            var p = new[] { a, b, c };
+            var s = p.Select(q => { double d = plane.DistanceTo(q); return d > 1e-9 ? 1 : d < -1e-9 ? -1 : 0; }).ToArray();
+            if (!s.Contains(1) && !s.Contains(-1))
+            {
+                (Vector3D.Dot(Vector3D.Cross(b - a, c - a), plane.AxisZ) < 0 ? front : back).Add(p);
+                return;
+            }
+            if (!s.Contains(-1) || !s.Contains(1))
+            {
+                bool isFront = s.Contains(1);
+                (isFront ? front : back).Add(p);
+                for (int i = 0; i < 3 && isFront; i++)
+                    if (s[i] == 0 && s[(i + 1) % 3] == 0) cuts.Add(new[] { p[i], p[(i + 1) % 3] });
+                return;
+            }
+            var f = new List<Point3D>(); var k = new List<Point3D>(); var on = new List<Point3D>();
+            for (int i = 0; i < 3; i++)
+            {
+                int j = (i + 1) % 3;
+                if (s[i] >= 0) f.Add(p[i]);
+                if (s[i] <= 0) k.Add(p[i]);
+                if (s[i] == 0) on.Add(p[i]);
+                if (s[i] * s[j] < 0)
+                {
+                    // the same point from both triangles of an edge: the ends taken in one order
+                    var (u, v) = Less(p[i], p[j]) ? (p[i], p[j]) : (p[j], p[i]);
+                    double du = plane.DistanceTo(u), dv = plane.DistanceTo(v);
+                    var x = u + (v - u) * (du / (du - dv));
+                    f.Add(x); k.Add(x); on.Add(x);
+                }
+            }
+            for (int i = 1; i + 1 < f.Count; i++) front.Add(new[] { f[0], f[i], f[i + 1] });
+            for (int i = 1; i + 1 < k.Count; i++) back.Add(new[] { k[0], k[i], k[i + 1] });
+            if (on.Count == 2) cuts.Add(on.ToArray());
+        }
+
+        static bool Less(Point3D u, Point3D v) => u.X < v.X || (u.X == v.X && (u.Y < v.Y || (u.Y == v.Y && u.Z < v.Z)));
+
+        /// <summary>
+        /// Joins the cut segments into closed outlines and fills each with flat triangles (ear
+        /// clipping in the plane): facing the plane's normal for the piece behind it, against it for
+        /// the one in front.
+        /// </summary>
+        public static void Caps(List<Point3D[]> cuts, Plane plane, List<Point3D[]> front, List<Point3D[]> back)
+        {
+            string Key(Point3D q) => Math.Round(q.X, 6) + "," + Math.Round(q.Y, 6) + "," + Math.Round(q.Z, 6);
+            var at = new Dictionary<string, List<int>>();
+            for (int i = 0; i < cuts.Count; i++)
+                foreach (var q in cuts[i]) { var key = Key(q); if (!at.TryGetValue(key, out var l)) at[key] = l = new List<int>(); l.Add(i); }
+            var used = new bool[cuts.Count];
+            for (int i = 0; i < cuts.Count; i++)
+            {
+                if (used[i]) continue;
+                used[i] = true;
+                var loop = new List<Point3D> { cuts[i][0] };
+                var end = cuts[i][1];
+                while (Key(end) != Key(loop[0]))
+                {
+                    int next = at[Key(end)].Where(n => !used[n]).DefaultIfEmpty(-1).First();
+                    if (next < 0) { loop = null; break; }
+                    used[next] = true;
+                    loop.Add(end);
+                    end = Key(cuts[next][0]) == Key(end) ? cuts[next][1] : cuts[next][0];
+                }
+                if (loop == null || loop.Count < 3) continue;
+                var uv = loop.Select(plane.ToLocal).ToList();
+                double area = 0;
+                for (int n = 0; n < uv.Count; n++) { var q = uv[n]; var r = uv[(n + 1) % uv.Count]; area += q.X * r.Y - r.X * q.Y; }
+                if (area < 0) { loop.Reverse(); uv.Reverse(); }
+                foreach (var t in Ears(uv))
+                {
+                    back.Add(new[] { loop[t[0]], loop[t[1]], loop[t[2]] });
+                    front.Add(new[] { loop[t[0]], loop[t[2]], loop[t[1]] });
+                }
+            }
+        }
+
+        /// <summary>Triangles (corner indices) of a counter-clockwise polygon in the XY of its points.</summary>
+        static IEnumerable<int[]> Ears(List<Point3D> q)
+        {
+            var idx = Enumerable.Range(0, q.Count).ToList();
+            double Cross(int o, int a, int b) => (q[a].X - q[o].X) * (q[b].Y - q[o].Y) - (q[a].Y - q[o].Y) * (q[b].X - q[o].X);
+            int guard = q.Count * q.Count;
+            while (idx.Count > 3 && guard-- > 0)
+            {
+                for (int n = 0; n < idx.Count; n++)
+                {
+                    int a = idx[(n + idx.Count - 1) % idx.Count], b = idx[n], c = idx[(n + 1) % idx.Count];
+                    if (Cross(a, b, c) <= 1e-12) continue;
+                    if (idx.Any(o => o != a && o != b && o != c && Cross(a, b, o) > 0 && Cross(b, c, o) > 0 && Cross(c, a, o) > 0)) continue;
+                    yield return new[] { a, b, c };
+                    idx.RemoveAt(n);
+                    break;
+                }
+            }
+            if (idx.Count == 3) yield return idx.ToArray();
+        }
+
         /// <summary>Möller–Trumbore: does the segment p0-p1 cross triangle abc? param is the position along the segment (0..1).</summary>
         public static bool SegmentTriangle(Point3D p0, Point3D p1, Point3D a, Point3D b, Point3D c, out Point3D ip, out double param)
         {

@@ -498,6 +498,53 @@ Public Class CommTests
     End Sub
 
     ''' <summary>
+    ''' Job list menu "KOM-MICS command auto insert" on job 1 (code BRIDAVEL01); the job-mode switch then sends the
+    ''' changed jobs (SendChangedJobs) to the controller's job port, hosted here: the rewritten job arrives.
+    ''' </summary>
+    <Fact>
+    Public Sub JobRewrittenByKomMicsAutoInsertIsSentOnTheModeSwitch()
+        Init()
+        StartProgram()
+        Dim robot As String = Path.Combine(Path.GetTempPath(), "bjcomm_robot_" & Guid.NewGuid().ToString("N"))
+        Dim user As String = Path.Combine(Path.GetTempPath(), "bjcomm_user_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(robot)
+        ImportJob(user, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+                         "MOVE,POINT,V,F2,P,1", "WAITTIME,,,1.5,SEC,", "ENDJOB,",
+                         "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+        Dim port As Integer = FreePort()
+        Dim jobs As New JobPort(robot, IPAddress.Loopback, port)
+        jobs.Start()
+        Dim restore As Action = UseJobPort(port)
+        Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
+        Assert.Equal(0, Mgr.EditorStart(0, user))
+        Dim Frm As FrmMain = Mgr.EditMain(0)
+        Try
+            Application.DoEvents()
+            ' The dialog: job 1 checked with its code, OK; then OK to the reminder to save the job list.
+            Dim ask As Windows.Forms.Timer = Answer(Of FrmKomMicsInsert)(Sub(f)
+                                                                          f.Controls.OfType(Of CheckedListBox).Single().SetItemChecked(0, True)
+                                                                          f.Controls.OfType(Of TextBox).Single().Text = "BRIDAVEL01"
+                                                                          f.Controls.OfType(Of Button).Single(Function(b) b.Text = "OK").PerformClick()
+                                                                          Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.OK, "MessageBoxForm")
+                                                                      End Sub)
+            Frm.ToolStripMenuItem_1_9.PerformClick()
+            ask.Dispose()
+            Assert.Equal("5", CStr(Frm.DataGridView1.Rows(0).Cells(5).Value))    ' the job list's step count
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.OK, "MessageBoxForm")  ' "the jobs were sent"
+            Assert.Equal(DialogResult.OK, Frm.SendChangedJobs(False, True))
+            ' The controller's job 1: the code before the first step, the end command before the job's end.
+            Dim job As ClsJobFile = ReadJob(robot, 1)
+            Assert.Equal({"121,1", "1,2", "20,0", "121,4", "57,0"}, Enumerable.Range(0, job.GetSetpCnt).Select(Function(i) job.GetCmdInfo(i)).ToArray())
+        Finally
+            CloseEditor()
+            jobs.Stop()
+            restore()
+            Directory.Delete(robot, True)
+            Directory.Delete(user, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A byte garbled on the line (in the first frame of the job, between the controller and the program)
     ''' fails the frame's sum check: the receive ends with the transfer error, the controller is told to quit,
     ''' and no job file is taken.

@@ -327,7 +327,7 @@ Public Class ToolJobsTests
         StartProgram()
         ' A job whose weld line runs through the A registers 1-4: approach (F2), two welding moves, retreat (F2).
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "bopen_" & Guid.NewGuid().ToString("N"))
-        ImportJob(Folder, {HEADER, "EXSMOVE,AREG,,1,V,F2,PASS,0", "EXSMOVE,AREG,,2,V,50,PASS,0", "EXSMOVE,AREG,,3,V,50,PASS,0", "EXSMOVE,AREG,,4,V,F2,PASS,0", "ENDJOB,"})
+        Dim JobNo As Integer = ImportJob(Folder, {HEADER, "EXSMOVE,AREG,,1,V,F2,PASS,0", "EXSMOVE,AREG,,2,V,50,PASS,0", "EXSMOVE,AREG,,3,V,50,PASS,0", "EXSMOVE,AREG,,4,V,F2,PASS,0", "ENDJOB,"})
 
         Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
         Assert.Equal(0, Mgr.EditorStart(0, Folder))
@@ -360,10 +360,11 @@ Public Class ToolJobsTests
             Gen.ButtonConditionGeneration.PerformClick()
             Assert.Equal(4, Gen.WeldingConditionDataList.Count)
 
-            ' Job output: the dialog lists the weld line (start at register 1, end at 3); OK writes the steps.
+            ' Job output: the dialog lists the weld line (start at register 1, end at 3); with "add labels", OK writes the steps.
             Dim Starts As Integer = -1
             Dim tm As Timer = Answer(Of frmJobOutput)(Sub(o)
                                                         Starts = o.DataGridView.Rows.Cast(Of DataGridViewRow).ToList().FindIndex(Function(x) CStr(x.Cells(6).Value) = Bridavel.My.Resources.JO_WeldStart)
+                                                        o.CheckBoxAddLabel.Checked = True
                                                         o.ButtonOK.PerformClick()
                                                     End Sub)
             Gen.ButtonJobOutput.PerformClick()
@@ -385,7 +386,12 @@ Public Class ToolJobsTests
             Assert.Equal(1, Dgv.SelectedRows.Cast(Of DataGridViewRow).Min(Function(x) x.Index))
             Assert.Equal("57,0", Cmds.Last())
             Assert.StartsWith("* ", Frm.TabControl1.TabPages(1).Text)
+            ' Each pass starts with its label "*layer*pass"; the save writes them into the RBT.
+            Assert.Equal(4, Cmds.Where(Function(c) c = "15,0").Count)
             Frm.ToolStripMenuItem_2_1.PerformClick()              ' save
+            Dim Job As ClsJobFile = ReadJob(Folder, JobNo)
+            Dim Labels As List(Of String) = Enumerable.Range(0, Job.GetSetpCnt).Select(Function(i) Job.GetJobText(i)).Where(Function(t) t.StartsWith("LABEL")).ToList()
+            Assert.Equal({"*1*1", "*2*1", "*2*2", "*2*3"}, Labels.Select(Function(t) t.Split(" "c).First(Function(w) w.StartsWith("*")).TrimEnd(ChrW(2))).ToArray())
         Finally
             If Gen IsNot Nothing AndAlso Not Gen.IsDisposed Then Gen.Close()
             CloseEditor()

@@ -84,6 +84,22 @@ Public Class ViewJobsTests
     End Function
 
     <Fact>
+    Public Sub WorkFileOfThreePartsShowsEachPartWithItsOwnNameAndColour()
+        ' the test work (Plate, Web) and a rib behind the web
+        Dim work As String = TempFile(".txt")
+        File.WriteAllLines(work, File.ReadAllLines(DataFile("work.txt")).Concat(Part("0,Rib,0,0,0,C0A0A0,1.0", 1320, 500, -10, 1500, 700, 10)))
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), work, TempFile(".TCH")))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        Try
+            Dim parts = v.Model1.Blocks("1_0_0_0_0").Entities.OfType(Of Mesh)().
+                Select(Function(m) CStr(m.EntityData).Split(","c)(1) & " " & (m.Color.ToArgb() And &HFFFFFF).ToString("X6"))
+            Assert.Equal({"Plate A0A0C0", "Web A0C0A0", "Rib C0A0A0"}, parts)
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ToolMenuChangesTheRobotsTool()
         ' a second torch on the sixth axis: tool 2 (field 20)
         Dim v As Bridavel.frmView = OpenCell("###RobotInfo###", Part("0,Torch2,7,4,31,808080,1.0,0,1,0,0,0,1,1100,1100,0,1,0,0,0,1", 900, 1090, -10, 1100, 1110, 10))
@@ -149,14 +165,7 @@ Public Class ViewJobsTests
             If d(1) = "CableE" Then d(3) = "46"
             e.EntityData = String.Join(",", d)
         Next
-        mk._tlsb_Save.PerformClick()
-        mk.UnderEdit = False
-        mk.Close()
-
-        Bridavel.g_ModelPath.ZipPath = tch
-        Assert.True(Bridavel.frmView.Instance.ShowParts(False, tch, "", True))
-        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
-        v.m_bRender = False
+        Dim v As Bridavel.frmView = SaveAndView(mk, tch)
         Try
             ' Settings, "cable" on: the curve hangs in the upper arm's block from start to end
             Bridavel.g_RegData.DisplayCable = "True"
@@ -308,6 +317,55 @@ Public Class ViewJobsTests
             Dim hige = v.Model1.Blocks(blocks(0).Name).Entities.OfType(Of Line)().Where(Function(l) CStr(l.EntityData).Split(","c)(3) = "25").ToList()
             Assert.Equal(41, hige.Count)
             Assert.Equal(10, hige(0).Length(), 6)
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KommicsPoseMovesRobotOneAfterTheViewIsClosedAndOpenedAgain()
+        ' KOM-MICS on (settings): opening the cell starts the pose listener on 50000; File > Close ends it
+        Bridavel.g_RegData.KOMMICSConnect(0) = "True"
+        Dim tch As String = TempFile(".TCH")
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), DataFile("work.txt"), tch))
+        Bridavel.frmView.Instance._mnSubFile_5.PerformClick()
+        Assert.True(Bridavel.frmView.Instance.ShowParts(False, tch, "", True))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Try
+            ' a pose 50 mm off a posture's tool point (x,y,z in 1/100000 m, a,b,c in 1/100°, posture byte 25)
+            Dim k As Bridavel.CKinematic = CType(Bridavel.g_RobotKinematic(0, 0), Bridavel.CKinematic)
+            Array.Copy(New Double() {0, 10, -10, 0, -60, 0}, k.angle, 6)
+            Assert.True(k.Cptob())
+            Dim x As Double = k.X - 0.05, y As Double = k.Y + 0.05, z As Double = k.Z - 0.05
+            Dim payload(25 + 1 + 12 + 6 + 12 + 24 - 1) As Byte
+            payload(25) = CByte(k.sp)
+            BitConverter.GetBytes(CInt(x * 100000)).CopyTo(payload, 26)
+            BitConverter.GetBytes(CInt(y * 100000)).CopyTo(payload, 30)
+            BitConverter.GetBytes(CInt(z * 100000)).CopyTo(payload, 34)
+            BitConverter.GetBytes(CShort(Math.Round(k.a) * 100)).CopyTo(payload, 38)
+            BitConverter.GetBytes(CShort(Math.Round(k.b) * 100)).CopyTo(payload, 40)
+            BitConverter.GetBytes(CShort(Math.Round(k.c) * 100)).CopyTo(payload, 42)
+            Dim head() As Byte = {0, AscW("A"c), 0, 0}
+            BitConverter.GetBytes(CShort(payload.Length)).CopyTo(head, 2)
+            Bridavel.g_RobotPosition(0, 0) = 99
+            Using client As New Net.Sockets.TcpClient()
+                client.Connect("127.0.0.1", 50000)
+                client.GetStream().Write(head, 0, head.Length)
+                client.GetStream().Write(payload, 0, payload.Length)
+                Dim t As DateTime = Now
+                Do While Bridavel.g_RobotPosition(0, 0) = 99 AndAlso (Now - t).TotalSeconds < 5
+                    Threading.Thread.Sleep(50)
+                Loop
+            End Using
+            ' robot 1's joints reach the pushed tool point
+            For i As Integer = 0 To 5
+                k.angle(i) = Bridavel.g_RobotPosition(0, i)
+            Next
+            Assert.True(k.Cptob())
+            Assert.Equal(x, k.X, 3)
+            Assert.Equal(y, k.Y, 3)
+            Assert.Equal(z, k.Z, 3)
         Finally
             v.Close()
         End Try

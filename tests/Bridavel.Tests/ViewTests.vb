@@ -184,42 +184,69 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub ToolPathMakesAnEdgeWithItsPointsAndTorchVectors()
-        OpenCell()
-        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
-        ' the seam of the T-joint as a weld line of the work
+    Public Sub ToolPathSearchListsTheWeldLinesAndEDoubleClickMakesAnEdge()
+        ' the work's T-joint seam as a weld line (kind 15), saved into the cell by the model editor
+        Dim tch As String = OpenCell()
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
         Dim seam As New Line(New Point3D(1300, -200, 500), New Point3D(1300, 200, 500))
-        Dim d() As String = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine).Split(","c)
-        d(19) = "W1"
-        seam.EntityData = String.Join(",", d)
-        v.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
-        Dim lines As New List(Of Entity), blocks As New List(Of Block)
-        Assert.True(Bridavel.frmToolPath.Instance.SearchWeldLine(lines, blocks))
+        seam.EntityData = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine)
+        mk.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
+        Dim v As Bridavel.frmView = SaveAndView(mk, tch)
+        Try
+            ' Tools > Tool Path > Weld Tool Path; E held, a double-click on the seam (the view looking at it from the web's side)
+            v.ToolStripMenuItem_weldToolPath.PerformClick()
+            Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+            Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+            vp.Camera.Target = New Point3D(1300, 0, 500)
+            vp.Camera.Location = New Point3D(700, -300, 1100)
+            Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.E))
+            Raise(v.Model1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2, 0))
+            Assert.Equal(2, tp._ListBox_Edge.Items.Count)
+            ' one point per millimetre of the seam, a torch vector for each
+            Assert.Equal(401, v.m_Edges.Length)
+            Assert.Equal(401, v.m_V1s.Count)
 
-        v.EdgeCreate(blocks(0).Name, CType(lines(0).Clone, Entity), False, 0)
-        Dim key As String = CStr(Bridavel.frmToolPath.Instance._ListBox_Edge.Items(1))
-        Dim parent As String = "", items As New List(Of Entity)
-        Assert.True(v.EdgeGetItems(key, True, parent, items))
-        Assert.Equal("1_0_0_0_0", parent)
-        ' one point per millimetre and a torch vector for each
-        Assert.Equal(401, v.m_Edges.Length)
-        Assert.Equal(v.m_Edges.Length, v.m_V1s.Count)
+            ' Search Weld Lines, its question answered OK: the weld lines' edges replace the list and
+            ' the first one's path is the current one again
+            v.m_Edges = Nothing
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.OK, "MessageBoxForm")
+            tp._btn_WeldLineSearch.PerformClick()
+            Assert.Equal(2, tp._ListBox_Edge.Items.Count)
+            Assert.Equal(401, v.m_Edges.Length)
+            Assert.Equal(401, v.m_V1s.Count)
+            tp.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
 
-        ' the edge list goes into a tool path CSV and comes back from it
-        Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
-        tp.Show(v)
-        Dim csv As String = Path.Combine(Path.GetTempPath(), "bview_" & Guid.NewGuid().ToString("N") & ".csv")
-        tp.SaveEdgeCsv(csv)
-        Dim rows() As String = File.ReadAllLines(csv)
-        Assert.Equal(2, rows.Length)
-        Assert.Equal(120, rows(1).Split(","c).Length)
-        tp.OpenEdgeCsv(csv)
-        Assert.Equal(2, tp._ListBox_Edge.Items.Count)
-        Assert.Equal(key, CStr(tp._ListBox_Edge.Items(1)))
-        Assert.Single(v.m_EdgeList)
-        Assert.Equal(401, v.m_EdgeList(0).Length)
-        tp.Close()
+    ''' <summary>Raises an event of the control as its own input does (OnKeyDown, OnMouseDoubleClick).</summary>
+    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
+    End Sub
+
+    <Fact>
+    Public Sub MarksOfAModelSavedTwiceFromTheMakeToolbarComeBackOnce()
+        ' a cell with one mark, made in the view and kept when it closes
+        Dim tch As String = OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.robotBasicPosture()
+        v.MarkCreate(New System.Drawing.Point(0, 0), Nothing, Nothing, True)
         v.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        mk._tlsb_Save.PerformClick()
+        mk._tlsb_Save.PerformClick()
+        Assert.False(mk.UnderEdit)
+        mk.Close()
+
+        Assert.True(Bridavel.frmMake.Instance.ShowParts(tch))
+        mk = Bridavel.frmMake.Instance
+        Assert.Single(mk.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of Joint)()))
+        mk.UnderEdit = False
+        mk.Close()
     End Sub
 
     <Fact>

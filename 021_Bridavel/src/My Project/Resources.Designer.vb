@@ -470,7 +470,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Collisions found: .
+        '''  Looks up a localized string similar to Weld lines found: .
         '''</summary>
         Friend ReadOnly Property FF_ToolPath_66() As String
             Get
@@ -479,7 +479,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Check the highlighted edges..
+        '''  Looks up a localized string similar to Make edges of them?.
         '''</summary>
         Friend ReadOnly Property FF_ToolPath_67() As String
             Get
@@ -488,7 +488,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Checking collisions....
+        '''  Looks up a localized string similar to Making the edges....
         '''</summary>
         Friend ReadOnly Property FF_ToolPath_68() As String
             Get
@@ -794,7 +794,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Total.
+        '''  Looks up a localized string similar to Weld.
         '''</summary>
         Friend ReadOnly Property frmInstantCalc_014() As String
             Get
@@ -803,7 +803,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Weld.
+        '''  Looks up a localized string similar to Move.
         '''</summary>
         Friend ReadOnly Property frmInstantCalc_015() As String
             Get
@@ -812,7 +812,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Move.
+        '''  Looks up a localized string similar to Wait.
         '''</summary>
         Friend ReadOnly Property frmInstantCalc_016() As String
             Get
@@ -821,7 +821,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Wait.
+        '''  Looks up a localized string similar to Search.
         '''</summary>
         Friend ReadOnly Property frmInstantCalc_017() As String
             Get
@@ -830,7 +830,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Other.
+        '''  Looks up a localized string similar to Total.
         '''</summary>
         Friend ReadOnly Property frmInstantCalc_018() As String
             Get

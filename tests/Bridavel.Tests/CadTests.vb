@@ -1,0 +1,150 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports devDept.Eyeshot
+Imports devDept.Eyeshot.Entities
+Imports devDept.Geometry
+Imports Xunit
+
+''' <summary>
+''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
+''' them: the point grid, the solid difference, the XY split and the package kept after a failed open.
+''' Needs a display (xvfb-run) and MONO_IOMAP=all.
+''' </summary>
+<Collection("Bridavel")>
+Public Class CadTests
+
+    Public Sub New()
+        StartProgram(False)
+    End Sub
+
+    ''' <summary>A click of the mouse on the model at p, as the control takes it.</summary>
+    Private Shared Sub ClickModel(m As devDept.Eyeshot.Control.Design, p As Global.System.Drawing.Point)
+        GetType(devDept.Eyeshot.Control.Workspace).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(m, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub CadToolGridEditWithEnterMovesThePointAndTheToolStaysOpen()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            m.ActiveViewport.SetView(viewType.Top)
+            m.ActiveViewport.Camera.ProjectionMode = projectionType.Orthographic
+            Dim ln As New Line(0, 0, 0, 100, 0, 0)
+            m.Entities.Add(ln)
+            m.ZoomFit()
+            Application.DoEvents()
+            ' the line picked with a click on its middle (the view's centre): the grid shows its two points
+            ClickModel(m, New Global.System.Drawing.Point(m.Width \ 2, m.Height \ 2))
+            Dim grid As DataGridView = f.DataGridView1
+            Assert.Equal(2, grid.Rows.Count)
+
+            ' X of the first point typed over and Enter pressed
+            grid.Focus()
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Assert.True(grid.BeginEdit(True))
+            grid.EditingControl.Text = "20"
+            GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {Keys.Enter})
+            UnansweredBoxes.LetTimersRun(300)
+
+            Assert.Equal(20.0, ln.StartPoint.X)
+            Assert.Equal("20", CStr(grid.Rows(0).Cells(0).Value))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadToolDifferenceOfBoxesSharingFacesIsClosed()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' A: "box" 100 x 100 x 10 moved to (50..150, 0..100, 5..15); B: "box" at (0..100, 0..100, 0..10)
+            f.Z_value.Text = "10"
+            f.Button1.PerformClick()
+            Dim a As Mesh = m.Entities.OfType(Of Mesh)().Last()
+            a.Selected = True
+            f.DX_TXT.Text = "50" : f.DY_TXT.Text = "0" : f.DZ_TXT.Text = "5"
+            f.movebutton.PerformClick()
+            a.Selected = False
+            f.Button1.PerformClick()
+            Dim b As Mesh = m.Entities.OfType(Of Mesh)().Last()
+            Assert.Equal(New Double() {50, 0, 5, 150, 100, 15}, {a.BoxMin.X, a.BoxMin.Y, a.BoxMin.Z, a.BoxMax.X, a.BoxMax.Y, a.BoxMax.Z})
+            Assert.Equal(New Double() {0, 0, 0, 100, 100, 10}, {b.BoxMin.X, b.BoxMin.Y, b.BoxMin.Z, b.BoxMax.X, b.BoxMax.Y, b.BoxMax.Z})
+
+            ' "差": A - B keeps 50 x 100 x 10 + 50 x 100 x 5, and its surface closes (the oriented areas
+            ' add up to nothing, so the volume does not depend on where it is measured from)
+            a.Selected = True : b.Selected = True
+            f.DifButton.PerformClick()
+            Dim cut As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
+            Assert.InRange(Bridavel.CadTools.Volume(cut), 75000 * 0.995, 75000 * 1.005)
+            Dim sum As New Vector3D(0, 0, 0), area As Double = 0
+            For Each t In Bridavel.CadTools.Triangles(cut)
+                Dim n As Vector3D = Vector3D.Cross(t(1) - t(0), t(2) - t(0))
+                sum = sum + n : area += n.Length
+            Next
+            Assert.InRange(sum.Length / area, 0, 0.001)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorSplitCutsTheBoxAtTheXYPlane()
+        Dim f As Bridavel.frmEditCAD = Bridavel.frmEditCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' "ボックス" 100 x 60 x 100 from (0, 0, -40), cut by "XY面分割" (in the group "デバック用" shows)
+            f.CheckBox2.Checked = True
+            f.Xposi.Text = "0" : f.Yposi.Text = "0" : f.Zposi.Text = "-40"
+            f.boxX.Text = "100" : f.boxY.Text = "60" : f.boxZ.Text = "100"
+            f.Button9.PerformClick()
+            Assert.Single(m.Entities.OfType(Of Mesh)()).Selected = True
+            f.splitPlaneBtn.PerformClick()
+            Dim pieces = m.Entities.OfType(Of Mesh)().OrderBy(Function(p) p.BoxMin.Z).ToList()
+            Assert.Equal(2, pieces.Count)
+            Assert.Equal(New Double() {0, 0, -40, 100, 60, 0}, {pieces(0).BoxMin.X, pieces(0).BoxMin.Y, pieces(0).BoxMin.Z, pieces(0).BoxMax.X, pieces(0).BoxMax.Y, pieces(0).BoxMax.Z})
+            Assert.Equal(New Double() {0, 0, 0, 100, 60, 60}, {pieces(1).BoxMin.X, pieces(1).BoxMin.Y, pieces(1).BoxMin.Z, pieces(1).BoxMax.X, pieces(1).BoxMax.Y, pieces(1).BoxMax.Z})
+            ' each piece closed at the cut
+            Assert.Equal(100 * 60 * 40, Bridavel.CadTools.Volume(pieces(0)), 6)
+            Assert.Equal(100 * 60 * 60, Bridavel.CadTools.Volume(pieces(1)), 6)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorFailedOpenKeepsTheCellModelOnSave()
+        Dim f As Bridavel.frmEditCAD = Bridavel.frmEditCAD.Instance
+        f.Show()
+        Dim m As devDept.Eyeshot.Control.Design = f.Model1
+        Dim tch As String = Path.Combine(Path.GetTempPath(), "bcad_" & Guid.NewGuid().ToString("N") & ".TCH")
+        Dim bad As String = Path.ChangeExtension(tch, ".eye")
+        Try
+            ' a cell with a box, opened in the editor ("Save[.TCH]" is in the group "デバック用" shows)
+            f.CheckBox2.Checked = True
+            Bridavel.CadTools.AddBox(m, 0, 0, 0, 30, 20, 10)
+            Bridavel.CadTools.SaveTch(m, tch, Nothing, Nothing)
+            f.OpenFile(tch)
+            ' an .eye the 3D library can't read: the error box, then "Save[.TCH]"
+            File.WriteAllText(bad, "not a model")
+            Dim box As Timer = Answer(Of Form)(Sub(b) b.Close(), "MessageBoxForm")
+            f.OpenFile(bad)
+            Assert.False(box.Enabled)
+            f.saveTCHbtn.PerformClick()
+
+            Dim again As New devDept.Eyeshot.Control.Design()
+            Dim eye As String = Nothing
+            Directory.Delete(Bridavel.CadTools.OpenTch(again, tch, eye), True)
+            Assert.Equal(30 * 20 * 10, Bridavel.CadTools.Volume(Assert.Single(again.Entities.OfType(Of Mesh)())), 6)
+        Finally
+            f.Close()
+            File.Delete(tch) : File.Delete(bad)
+        End Try
+    End Sub
+
+End Class
