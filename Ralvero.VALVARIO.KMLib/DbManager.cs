@@ -34,9 +34,9 @@ namespace Ralvero.VALVARIO.KMLib
 		/// The machines the user can see.
 		/// </summary>
 		/// <param name="reload">read the server again instead of the kept list</param>
-		/// <param name="accessableOnly">only machines the user may open</param>
+		/// <param name="accessableOnly">only machines the user may open (not those whose PC was removed)</param>
 		/// <param name="myCompanyOnly">only machines of the user's company</param>
-		/// <param name="includeDisabled">include machines marked disabled</param>
+		/// <param name="includeDisabled">include machines switched to disabled (<see cref="MachineInfoKey.IsDisable"/>)</param>
 		/// <param name="sort">sort by name</param>
 		public List<MachineInfo> GetMcList(bool reload = false, bool accessableOnly = true, bool myCompanyOnly = false,
 			bool includeDisabled = false, bool sort = false)
@@ -47,7 +47,10 @@ namespace Ralvero.VALVARIO.KMLib
 				mcCache = service.GetMcInfoList().Select(x => new MachineInfo(x) { IsMyCompany = mine.Contains(x.McId) }).ToList();
 			}
 			IEnumerable<MachineInfo> ret = mcCache;
+			// A machine whose PC was removed (a disposed one too) has no owner left: nobody opens its data.
+			if (accessableOnly) ret = ret.Where(x => x.PcRemovalDate == null);
 			if (myCompanyOnly) ret = ret.Where(x => x.IsMyCompany);
+			if (includeDisabled == false) ret = ret.Where(x => x.IsDisable == false);
 			if (sort) ret = ret.OrderBy(x => x.Name);
 			return ret.ToList();
 		}

@@ -16,15 +16,12 @@ namespace Ralvero.VALVARIO.KMLib
 	/// <summary>Small helpers the viewer's windows share.</summary>
 	public static class AnyClass
 	{
-		/// <summary>Lets the user pick some of the items; the items picked (none on cancel).</summary>
+		/// <summary>
+		/// Lets the user enter the values (keywords, numbers), starting from the items given: one a row, a blank row
+		/// adds one. The values entered; on cancel the items as they were.
+		/// </summary>
 		public static List<T> SelectItems<T>(this IWin32Window owner, string title, List<T> items)
-		{
-			var form = new KmListSelectForm<T> { MultiSelect = true, Values = items, Message = title };
-			using (form)
-			{
-				return form.ShowDialog(owner) == DialogResult.OK ? form.GetSelectedValues() : new List<T>();
-			}
-		}
+			=> InputDataGridViewForm<T>.Show(owner, title, items, null) ?? items.ToList();
 
 		public static double MmToInch(double mm) => mm / 25.4;
 

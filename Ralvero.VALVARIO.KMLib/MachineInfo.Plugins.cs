@@ -10,9 +10,6 @@ namespace Ralvero.VALVARIO.KMLib
 		/// <summary>The machine is in use (not disabled, not disposed).</summary>
 		public bool IsValidMc => IsDisable == false && MachineDisposalDate == null;
 
-		/// <summary>The machine works the same processes as others (it stays in lists even with no schedule).</summary>
-		public bool SameWorkProcessMc { get; set; }
-
 		/// <summary>The machine's data all belong to one path (<see cref="DataPathNo"/>).</summary>
 		public bool DataPathNoEnabled { get; set; }
 

@@ -85,8 +85,12 @@ namespace Ralvero.VALVARIO.ViewerPluginBase
 			else form.BeginInvoke((System.Action)(() => ShowErrMsgBox(message)));
 		}
 
-		/// <summary>The last error a plug-in recorded or threw through <see cref="ThrowException(string)"/>.</summary>
-		public static Exception LastError { get; set; }
+		/// <summary>The last error recorded (the viewer's and the libraries' one place), or thrown through <see cref="ThrowException(string)"/>.</summary>
+		public static Exception LastError
+		{
+			get => Ralvero.Common.Data.Err.Common.LastErr;
+			set => Ralvero.Common.Data.Err.Common.SetErr(value);
+		}
 
 		public static void ThrowException(string message)
 		{
@@ -110,11 +114,7 @@ namespace Ralvero.VALVARIO.ViewerPluginBase
 		public static void AddLog(string title, string message, bool important) => Log.Add(title, message, important);
 
 		/// <summary>Records the error (the last error) and adds it to the log.</summary>
-		public static void SetErr(Exception x)
-		{
-			LastError = x;
-			Log.Add(x);
-		}
+		public static void SetErr(Exception x) => LastError = x;
 	}
 }
 

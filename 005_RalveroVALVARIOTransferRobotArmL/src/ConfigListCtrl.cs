@@ -14,7 +14,11 @@ namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin.Ctrls
     internal class ConfigListCtrl : NavigationBase
     {
         private readonly KmDataGridView dgvInfos = new KmDataGridView() { Dock = DockStyle.Left, Width = 320 };
-        private readonly ConfigDetCtrl detCtrl = new ConfigDetCtrl() { Dock = DockStyle.Fill, AutoScroll = true };
+        /// <summary>
+        /// Kept wider than its scroll bar: a fill control squeezed narrower (the window starts small, the list
+        /// takes its width) makes Mono's scroll layout set a scroll bar out of its range and throw.
+        /// </summary>
+        private readonly ConfigDetCtrl detCtrl = new ConfigDetCtrl() { Dock = DockStyle.Fill, AutoScroll = true, MinimumSize = new Size(200, 0) };
         private readonly LinerPanel pnlButtons = new LinerPanel() { Dock = DockStyle.Top, Height = 40 };
         private readonly KmButton btnAdd = new KmButton() { Dock = DockStyle.Left, Width = 110 };
         private readonly KmButton btnEdit = new KmButton() { Dock = DockStyle.Left, Width = 110 };

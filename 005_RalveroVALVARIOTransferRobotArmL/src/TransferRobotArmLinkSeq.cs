@@ -87,8 +87,9 @@ namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin
         /// <summary>Drops the edit; a new link is not kept and an edited one stays as it was.</summary>
         public void EditCancel(bool isNew)
         {
-            EditSeq = null;
+            // The edit page closes with its edit still there (its controls' last events read it).
             Form?.ShowList();
+            EditSeq = null;
         }
 
         /// <summary>Sends the edited link to the server and shows the list again.</summary>
@@ -98,9 +99,9 @@ namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin
             info.InfoName = EditSeq.EditLinkInfo.InfoName;
             info.Config = EditSeq.EditLinkInfo.ToConfigString();
             Program.Viewer.Service.UpdateTransferLinkInfo(new UpdateTransferLinkInfoArgs() { Infos = new List<TransferLinkInfo>() { info } });
-            EditSeq = null;
             Refresh();
             Form?.ShowList();
+            EditSeq = null;
         }
 
         /// <summary>Deletes a link from the server.</summary>

@@ -17,10 +17,10 @@ namespace Ralvero.VALVARIO.MailNotifications
         public bool RemarksFilterEnabled { get; set; }
         public List<string> SelectedRemarksList { get; set; } = new List<string>();
 
-        /// <summary>No keyword of a filter that is on is blank (a blank one would match every rule).</summary>
+        /// <summary>A keyword filter that is on has keywords and none of them is blank (a blank one would match every rule).</summary>
         public bool Valid
-            => (MailAddressFilterEnabled.Not() || SelectedMailAddressList.All(x => x.IsNullOrWhiteSpace().Not()))
-            && (RemarksFilterEnabled.Not() || SelectedRemarksList.All(x => x.IsNullOrWhiteSpace().Not()));
+            => (MailAddressFilterEnabled.Not() || SelectedMailAddressList.Any() && SelectedMailAddressList.All(x => x.IsNullOrWhiteSpace().Not()))
+            && (RemarksFilterEnabled.Not() || SelectedRemarksList.Any() && SelectedRemarksList.All(x => x.IsNullOrWhiteSpace().Not()));
 
         IniFlow<FilterCondition> Flow
         {

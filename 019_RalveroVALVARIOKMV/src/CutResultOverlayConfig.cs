@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using GalleVio;
 using GalleVio.AzureDb;
 using GalleVio.SqlServerModel;
@@ -46,7 +47,11 @@ namespace Ralvero.VALVARIO.KMV
 			var f = new IniFlow<CutResultOverlayConfig>(this);
 			f.AddRead(() =>
 			{
-				TargetMc = new MachineInfo { McId = f.Ini.GetValue("TargetMc", "") };
+				// The machine as the user's machine list has it (name and place), once signed in.
+				var mcId = f.Ini.GetValue("TargetMc", "");
+				TargetMc = new MachineInfo { McId = mcId };
+				var known = Program.Service?.IsConnected == true ? Program.DbManager.GetMcList().FirstOrDefault(x => x.McId == mcId) : null;
+				if (known != null) TargetMc.CopyFrom(known);
 				TargetProcess = new PipeProcessInfo
 				{
 					ProcessKey = f.Ini.GetValue("ProcessKey", ""),
@@ -70,6 +75,13 @@ namespace Ralvero.VALVARIO.KMV
 			f.Add(x => x.MaxCount, 10);
 			f.AddChildConfig(SelectedHighSpeedSampling, nameof(SelectedHighSpeedSampling));
 			return f;
+		}
+
+		/// <summary>Copies the saved values; the machine comes over whole (the ini keeps only its id).</summary>
+		public override void CopyFrom(ConfigBase src)
+		{
+			base.CopyFrom(src);
+			if (src is CutResultOverlayConfig config && config.TargetMc != null && config.TargetMc.McId == TargetMc.McId) TargetMc.CopyFrom(config.TargetMc);
 		}
 
 		protected override bool ReadInner(IniBase ini) => CreateFlow().Read(ini);

@@ -56,7 +56,7 @@ namespace Ralvero.VALVARIO.KMV
 				try
 				{
 					var asm = Assembly.LoadFrom(file);
-					foreach (var type in GetLoadableTypes(asm).Where(x => typeof(PluginBase).IsAssignableFrom(x) && x.IsAbstract.Not() && x.IsPublic))
+					foreach (var type in GetLoadableTypes(asm).Where(IsPluginType))
 					{
 						var plugin = (PluginBase)Activator.CreateInstance(type);
 						if (plugin.Init())
@@ -71,6 +71,22 @@ namespace Ralvero.VALVARIO.KMV
 					LoadErrors.Add(name + ": " + x.Message);
 					Program.AddLog(nameof(PluginMng), "Not loaded " + name + ": " + x.Message);
 				}
+			}
+		}
+
+		/// <summary>
+		/// True for a plug-in class. A type whose fields need an assembly this runtime lacks (a WPF
+		/// host control under Mono) throws here; it is no plug-in, and the assembly's other types still load.
+		/// </summary>
+		private static bool IsPluginType(Type x)
+		{
+			try
+			{
+				return typeof(PluginBase).IsAssignableFrom(x) && x.IsAbstract.Not() && x.IsPublic;
+			}
+			catch (TypeLoadException)
+			{
+				return false;
 			}
 		}
 

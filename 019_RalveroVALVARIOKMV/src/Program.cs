@@ -58,7 +58,8 @@ namespace Ralvero.VALVARIO.KMV
 		public static Manual Manual { get; private set; }
 		public static AdminFunctionsSeq AdminFunctionsSeq { get; private set; }
 		public static MenuNeckProcessConfig MenuNeckProcessConfig { get; private set; }
-		public static HistoryExportConfig HistoryExportConfig { get; private set; }
+		/// <summary>The automatic history export's settings, kept with the viewer's settings.</summary>
+		public static HistoryExportConfig HistoryExportConfig => EditedConfig.HistoryExport;
 		public static MainForm MainForm { get; private set; }
 
 		public static StartupUriInfo StartupUri { get; } = new StartupUriInfo();
@@ -79,8 +80,8 @@ namespace Ralvero.VALVARIO.KMV
 		/// <summary>The string table beside the program (the texts of the windows, "Section_No_Language,text" a line).</summary>
 		public const string StringTableFileName = "Ralvero.VALVARIO.KMV.string.txt";
 
-		/// <summary>The last error recorded with <see cref="SetErr"/>.</summary>
-		public static Exception LastError { get; private set; }
+		/// <summary>The last error recorded, here or by the libraries (Skin.ExceptionResult).</summary>
+		public static Exception LastError => Ralvero.Common.Data.Err.Common.LastErr;
 
 		[STAThread]
 		public static int Main(string[] args)
@@ -101,13 +102,33 @@ namespace Ralvero.VALVARIO.KMV
 			{
 				RestartEnabled = false;
 				MainForm = new MainForm();
-				Application.Run(MainForm);
+				Run(MainForm);
 				EditedConfig.Write();
 				Config.CopyFrom(EditedConfig);
 			} while (RestartEnabled);
 
 			Term();
 			return 0;
+		}
+
+		/// <summary>
+		/// Runs the main window's messages. An error that leaves the loop is shown as ThreadException shows one, and the
+		/// window goes on: on Mono a button pressed with Enter runs outside the window procedure that raises ThreadException.
+		/// </summary>
+		private static void Run(Form form)
+		{
+			while (true)
+			{
+				try
+				{
+					Application.Run(form);
+					return;
+				}
+				catch (Exception x) when (form.IsDisposed.Not())
+				{
+					ShowErrMsgBox(x);
+				}
+			}
 		}
 
 		/// <summary>
@@ -139,7 +160,6 @@ namespace Ralvero.VALVARIO.KMV
 			Manual = new Manual();
 			AdminFunctionsSeq = new AdminFunctionsSeq();
 			MenuNeckProcessConfig = new MenuNeckProcessConfig();
-			HistoryExportConfig = new HistoryExportConfig();
 			PluginMng = new PluginMng();
 			PluginMng.Load(ExePath);
 		}
@@ -170,22 +190,26 @@ namespace Ralvero.VALVARIO.KMV
 			}
 		}
 
-		/// <summary>Opens a window inside the main window.</summary>
+		/// <summary>Opens a window inside the main window; a window that fails to open is closed (no tab is left for it).</summary>
 		public static void AddChildForm(Form form)
 		{
-			if (form.MdiParent == null && MainForm != null && MainForm.IsMdiContainer)
+			try
 			{
-				form.MdiParent = MainForm;
+				if (form.MdiParent == null && MainForm != null && MainForm.IsMdiContainer)
+				{
+					form.MdiParent = MainForm;
+				}
+				form.Show();
+				form.Activate();
 			}
-			form.Show();
-			form.Activate();
+			catch
+			{
+				form.Dispose();
+				throw;
+			}
 		}
 
-		public static void SetErr(Exception x)
-		{
-			LastError = x;
-			Log.Add(x);
-		}
+		public static void SetErr(Exception x) => Ralvero.Common.Data.Err.Common.SetErr(x);
 
 		public static void AddLog(params object[] items)
 		{

@@ -50,6 +50,7 @@ namespace Ralvero.VALVARIO.KMV
 		public CutResultGraphFftConfig CutResultGraphFftConfig { get; } = new CutResultGraphFftConfig();
 		public CutResultGraphLoadConfig CutResultGraphLoadConfig { get; } = new CutResultGraphLoadConfig();
 		public BackendWebLoadingConfig BackendWebLoading { get; } = new BackendWebLoadingConfig();
+		public HistoryExportConfig HistoryExport { get; } = new HistoryExportConfig();
 
 		private IniFlow<ViewerConfig> CreateFlow()
 		{
@@ -79,6 +80,7 @@ namespace Ralvero.VALVARIO.KMV
 			f.AddChildConfig(CutResultGraphFftConfig, "CutResultGraphFft");
 			f.AddChildConfig(CutResultGraphLoadConfig, "CutResultGraphLoad");
 			f.AddChildConfig(BackendWebLoading, "BackendWebLoading");
+			f.AddChildConfig(HistoryExport, "HistoryExport");
 			return f;
 		}
 

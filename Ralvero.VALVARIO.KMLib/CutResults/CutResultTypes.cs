@@ -277,6 +277,13 @@ namespace Ralvero.VALVARIO.KMLib.CutResults
 	{
 		public MachineInfo SelectedMachine { get; set; }
 
+		/// <summary>Takes the machine too (it is kept in no file, so it does not pass through the ini).</summary>
+		public override void CopyFrom(ConfigBase src)
+		{
+			base.CopyFrom(src);
+			if (src is CutResultSearchConfig c) SelectedMachine = c.SelectedMachine;
+		}
+
 		protected override bool ReadInner(IniBase ini) => true;
 
 		protected override bool WriteInner(IniBase ini, bool all) => true;

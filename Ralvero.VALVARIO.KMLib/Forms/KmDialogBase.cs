@@ -32,6 +32,12 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 			BackColor = Gui.BackColor;
 		}
 
+		/// <summary>
+		/// An AutoSize dialog keeps its MinimumSize: Mono sizes it to its docked content alone (a few pixels wide).
+		/// </summary>
+		protected override void SetBoundsCore(int x, int y, int width, int height, BoundsSpecified specified)
+			=> base.SetBoundsCore(x, y, Math.Max(width, MinimumSize.Width), Math.Max(height, MinimumSize.Height), specified);
+
 		/// <summary>The main area (for windows built in code).</summary>
 		public Panel MainPanel => pnlMain;
 

@@ -47,6 +47,14 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 			configSplitter = new Splitter { Dock = DockStyle.Right, Width = 4 };
 			pnlConfig.Controls.Add(pnlConfigTool);
 			pnlConfig.Controls.Add(lblConfigTitle);
+			// What a window adds to the settings panel comes below its title and tool bar: docking places the
+			// last controls first, so those two are kept at the end of the list.
+			pnlConfig.ControlAdded += (_, e) =>
+			{
+				if (e.Control == pnlConfigTool || e.Control == lblConfigTitle) return;
+				pnlConfigTool.SendToBack();
+				lblConfigTitle.SendToBack();
+			};
 			Controls.Add(pnlMain);
 			Controls.Add(configSplitter);
 			Controls.Add(pnlConfig);

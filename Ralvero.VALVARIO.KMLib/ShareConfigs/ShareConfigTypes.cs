@@ -43,6 +43,9 @@ namespace Ralvero.VALVARIO.KMLib.ShareConfigs
 			using (var ini = new IniOnMemory())
 			{
 				ini.FromBytes(System.Text.Encoding.UTF8.GetBytes(string.Join(Environment.NewLine, lines)));
+				// Reading starts at the top, as ToIni leaves it (FromBytes stops in the last section).
+				ini.Section = "";
+				ini.SubKey = "";
 				return Read(ini);
 			}
 		}
@@ -90,14 +93,13 @@ namespace Ralvero.VALVARIO.KMLib.ShareConfigs
 	/// <summary>Writing shortcut files and checking their machines.</summary>
 	public static class ShareFileMngLib
 	{
-		/// <summary>Asks where to save and writes the shortcut; true when written.</summary>
+		/// <summary>Asks where to save and writes the shortcut; false when writing failed (the error is the last error).</summary>
 		public static bool OutputShareConfig(DataShareConfigBase config)
 		{
 			using (var dlg = new SaveFileDialog { Filter = "Shortcut|*." + DataShareConfigBase.Extension, DefaultExt = DataShareConfigBase.Extension })
 			{
-				if (dlg.ShowDialog() != DialogResult.OK) return false;
-				config.WriteShareFile(dlg.FileName);
-				return true;
+				if (dlg.ShowDialog() != DialogResult.OK) return true;
+				return Skin.ExceptionResult(() => config.WriteShareFile(dlg.FileName));
 			}
 		}
 

@@ -121,12 +121,16 @@ namespace Ralvero.VALVARIO.KMLib.Work
 
 		public void CreateDisplayTrends(LengthUnitType unit) => LengthUnit = unit;
 
-		/// <summary>A run of a machine that starts at a time, set up from the load-result settings.</summary>
+		/// <summary>A run of a machine that starts at a time, read from the server and set up from the load-result settings.</summary>
 		public static CutResult Create(DateTime cutBeginDate, MachineInfo mc, LoadResultConfig config)
 		{
 			var ret = new CutResult { Mc = mc, BeginDate = cutBeginDate, EndDate = cutBeginDate };
 			ret.LoadResult.Config.CopyFrom(config);
-			ret.HighSamplingMeasInfos.Read(mc.McId, cutBeginDate);
+			using (var reader = new CutResultFileReader(cutBeginDate))
+			{
+				// The run's trends and programs; its high-speed measurements also when it has no trends.
+				if (reader.ReadAll(ret, mc.McId, true) == false) ret.HighSamplingMeasInfos.Read(mc.McId, cutBeginDate);
+			}
 			return ret;
 		}
 	}
@@ -252,8 +256,8 @@ namespace Ralvero.VALVARIO.KMLib.Work
 	/// <summary>
 	/// Reads a run's cut-result files from the server. A run is kept in the folder
 	/// "{mcId}/CutResult/{begin yyyyMMddHHmmss}/" as "trend.csv" (a header "Date,Path,PrgName,BlockNo"
-	/// followed by one column per trend type, one row per sample) and one "{program}.nc" file per
-	/// program.
+	/// followed by one column per trend type, one row per sample at even intervals, its time in Date) and one
+	/// "{program}.nc" file per program.
 	/// </summary>
 	public partial class CutResultFileReader : IDisposable
 	{
@@ -368,9 +372,13 @@ namespace Ralvero.VALVARIO.KMLib.Work
 			result.PrgCodes.Clear();
 			foreach (var kv in paths.OrderBy(x => x.Key))
 			{
-				result.PathResults.Add(kv.Value);
+				// The samples' interval is the one their Date column holds.
+				var path = kv.Value;
+				if (path.SampleSpans.Count > 1) path.TrendInterval = (path.PrgSpans.Last().EndDate - path.BeginDate).TotalMilliseconds / (path.SampleSpans.Count - 1);
+				result.PathResults.Add(path);
 				result.PrgCodes.Add(new Dictionary<string, McPrgCode>());
 			}
+			if (result.PathResults.Count > 0) result.TrendInterval = result.PathResults[0].TrendInterval;
 			result.BeginDate = first ?? result.BeginDate;
 			result.EndDate = last ?? result.BeginDate;
 		}

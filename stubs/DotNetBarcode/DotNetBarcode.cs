@@ -25,8 +25,11 @@ public class DotNetBarcode
     public string FontName { get; set; } = "Arial";
     public float FontSize { get; set; } = 10;
 
-    /// <summary>Draws the text as a QR code with its top left at (x, y), each module dotSize pixels wide.</summary>
-    public void QRWriteBar(string text, int x, int y, int dotSize, Graphics g)
+    /// <summary>
+    /// Draws the text as a QR code with its top left at (x, y) in a square of SizeUnits × size pixels, whatever its version
+    /// (as the viewer's machine information lays it out: size 20 is the 900 px square above the machine's text).
+    /// </summary>
+    public void QRWriteBar(string text, int x, int y, int size, Graphics g)
     {
         var options = new QrCodeEncodingOptions
         {
@@ -38,14 +41,18 @@ public class DotNetBarcode
         };
         if (QRSetVersion != QRVersions.Automatic) options.QrVersion = (int)QRSetVersion;
         var matrix = new QRCodeWriter().encode(text, BarcodeFormat.QR_CODE, 0, 0, options.Hints);
+        var module = (float)SizeUnits * size / matrix.Width;
         for (var row = 0; row < matrix.Height; row++)
         {
             for (var col = 0; col < matrix.Width; col++)
             {
-                if (matrix[col, row]) g.FillRectangle(Brushes.Black, x + col * dotSize, y + row * dotSize, dotSize, dotSize);
+                if (matrix[col, row]) g.FillRectangle(Brushes.Black, x + col * module, y + row * module, module, module);
             }
         }
     }
+
+    /// <summary>The side of a QR code in units of its size argument.</summary>
+    public const int SizeUnits = 45;
 
     /// <summary>Draws the text as a barcode of this writer's type into the rectangle, with the text under the bars.</summary>
     public void WriteBar(string text, int x, int y, int width, int height, Graphics g)

@@ -117,7 +117,7 @@ namespace KmsServer
                     .Where(x => condition.MainProgramFilterEnabled == false || condition.SelectedMainProgramList.Contains(x.MainPrgNo));
                 var prop = typeof(ProcessEnd).GetProperty(string.IsNullOrEmpty(condition.SortColumn) ? nameof(ProcessEnd.StartDate) : condition.SortColumn) ?? typeof(ProcessEnd).GetProperty(nameof(ProcessEnd.StartDate));
                 var sorted = (condition.Acending ? rows.OrderBy(x => prop.GetValue(x)) : rows.OrderByDescending(x => prop.GetValue(x))).ToList();
-                var page = sorted.Skip(Math.Max(offset, 0)).Take(limit <= 0 ? int.MaxValue : limit).Select(Copy).ToList();
+                var page = sorted.Skip(Math.Max(offset, 0)).Take(limit <= 0 ? int.MaxValue : limit).Select(Copy).Select(WithMachine).ToList();
                 return new SearchResult<ProcessEnd>() { ResultList = page, Count = sorted.Count };
             });
 

@@ -53,7 +53,8 @@ namespace KmsServer
                     foreach (var run in dir.GetDirectories())
                     {
                         if (DateTime.TryParseExact(run.Name, "yyyyMMddHHmmss", CultureInfo.InvariantCulture, DateTimeStyles.None, out var start)
-                            && start >= from && start < to)
+                            && start >= from && start < to
+                            && (condition.ProcessInfoEnabled == false || IsProcessOf(RunProcess(mcId, start, run), condition.ProcessInfo)))
                         {
                             starts.Add(new ProcessStart() { McId = mcId, StartDate = start });
                         }
@@ -66,6 +67,29 @@ namespace KmsServer
                     Count = starts.Count,
                 };
             });
+
+        /// <summary>
+        /// A run's process: its process end's (the same start second), else the machine's state when it is the running run,
+        /// else only the main program of its trend (its first sample's).
+        /// </summary>
+        PipeProcessInfo RunProcess(string mcId, DateTime start, DirectoryInfo run)
+        {
+            var end = _processEnds.FirstOrDefault(x => x.McId == mcId && Math.Abs((x.StartDate - start).TotalSeconds) < 1);
+            if (end != null) return new PipeProcessInfo() { PartsNum = end.WorkPartsNo, ProcessName = end.ProcessName, PrgName = end.MainPrgNo };
+            if (_mcStates.TryGetValue(mcId, out var state) && Math.Abs((state.StartDate - start).TotalSeconds) < 1)
+            {
+                return new PipeProcessInfo() { PartsNum = state.PartsNum, ProcessName = state.ProcessName, PrgName = state.MainProgramNo };
+            }
+            var trend = Path.Combine(run.FullName, "trend.csv");
+            var lines = File.Exists(trend) ? File.ReadLines(trend).Take(2).Select(x => x.Split(',')).ToList() : new List<string[]>();
+            var column = lines.Count == 2 ? Array.IndexOf(lines[0], "PrgName") : -1;
+            return new PipeProcessInfo() { PrgName = column >= 0 && column < lines[1].Length ? lines[1][column] : "" };
+        }
+
+        /// <summary>The run is of the process: each of part, process name and program that the run tells is the same.</summary>
+        static bool IsProcessOf(PipeProcessInfo run, PipeProcessInfo process)
+            => new[] { (run.PartsNum, process.PartsNum), (run.ProcessName, process.ProcessName), (run.PrgName, process.PrgName) }
+                .All(x => string.IsNullOrEmpty(x.Item1) || x.Item1 == x.Item2);
         #endregion
 
         #region Abnormal-detection AI

@@ -162,6 +162,8 @@ namespace KmsServer
         public Dictionary<string, string> ApprovedPcs { get; } = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         /// <summary>Accounts of tool makers (they answer tool consultations).</summary>
         public HashSet<string> ToolMakers { get; } = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+        /// <summary>The date of the current terms of use (a user who agreed before it is asked again).</summary>
+        public DateTime TermsDate { get; set; }
 
         /// <summary>Reads the settings from the program's config (appSettings).</summary>
         public static KmsSettings FromConfig()
@@ -187,6 +189,7 @@ namespace KmsServer
             s.MasterId = app["MasterId"] ?? "";
             s.Company = app["Company"] ?? "";
             s.Country = app["Country"] ?? "";
+            s.TermsDate = DateTime.TryParse(app["TermsDate"], System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, out var terms) ? terms : s.TermsDate;
             return s;
         }
     }
@@ -206,8 +209,8 @@ namespace KmsServer
         readonly List<HighSpeedSamplingSetting> _samplingSettings = new List<HighSpeedSamplingSetting>();
         /// <summary>Machine id → target operation rate (%).</summary>
         readonly Dictionary<string, double> _targetOperationRates = new Dictionary<string, double>();
-        /// <summary>Each sign-in: user id and time.</summary>
-        readonly List<Tuple<string, DateTime>> _loginHistory = new List<Tuple<string, DateTime>>();
+        /// <summary>Each sign-in: user id, login key, time of sign-in and of sign-out (UTC; none while signed in).</summary>
+        readonly List<(string User, string Key, DateTime In, DateTime? Out)> _loginHistory = new List<(string, string, DateTime, DateTime?)>();
         /// <summary>User id → the PC authentication of the user.</summary>
         readonly Dictionary<string, PcAuthenticationInfo> _pcAuthentications = new Dictionary<string, PcAuthenticationInfo>();
         /// <summary>User id → (token, PC key) requested and not yet approved.</summary>
@@ -280,7 +283,7 @@ namespace KmsServer
             lock (_lock)
             {
                 _logins[key] = user.ToUpperInvariant();
-                _loginHistory.Add(Tuple.Create(user.ToUpperInvariant(), DateTime.UtcNow));
+                _loginHistory.Add((user.ToUpperInvariant(), key, DateTime.UtcNow, null));
             }
             return key;
         }
@@ -295,7 +298,12 @@ namespace KmsServer
 
         public void Logout(string loginKey)
         {
-            lock (_lock) _logins.Remove(loginKey ?? "");
+            lock (_lock)
+            {
+                _logins.Remove(loginKey ?? "");
+                var i = _loginHistory.FindIndex(x => x.Key == loginKey && x.Out == null);
+                if (i >= 0) _loginHistory[i] = (_loginHistory[i].User, loginKey, _loginHistory[i].In, DateTime.UtcNow);
+            }
         }
 
         public bool TestLoginKey(string loginKey)
@@ -308,7 +316,7 @@ namespace KmsServer
         public ServerInfo GetServerInfo(string loginKey)
         {
             User(loginKey);
-            lock (_lock) return new ServerInfo() { AccessableMcExists = _machines.Any(), IsToolMaker = _settings.ToolMakers.Contains(User(loginKey)) };
+            lock (_lock) return new ServerInfo() { AccessableMcExists = _machines.Any(), IsToolMaker = _settings.ToolMakers.Contains(User(loginKey)), TermsDates = new TermsDates() { Current = _settings.TermsDate } };
         }
 
         public PublicLoginInfo GetLoginInfo(string loginKey)
@@ -360,10 +368,24 @@ namespace KmsServer
         #endregion
 
         #region PC authentication and terms
+        /// <summary>
+        /// The user's PC authentication; an approved one carries its encrypted information, made from the user, the PC
+        /// and the user's password (it changes when the password is changed).
+        /// </summary>
         public PcAuthenticationInfo GetPcAuthentication(string loginKey)
         {
             var user = User(loginKey);
-            lock (_lock) return _pcAuthentications.TryGetValue(user, out var info) ? Copy(info) : new PcAuthenticationInfo();
+            lock (_lock)
+            {
+                if (!_pcAuthentications.TryGetValue(user, out var stored)) return new PcAuthenticationInfo();
+                var info = Copy(stored);
+                _settings.Accounts.TryGetValue(user, out var password);
+                using (var sha = System.Security.Cryptography.SHA256.Create())
+                {
+                    info.EncryptedInfo = Convert.ToBase64String(sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(user + "\n" + info.PcKey + "\n" + password)));
+                }
+                return info;
+            }
         }
 
         /// <summary>Makes a token for the PC; the real server mails it, this stand-in writes it to its console.</summary>
@@ -375,7 +397,7 @@ namespace KmsServer
             Console.WriteLine($"PC authentication token for {user} ({info.PcKey}): {token}");
         }
 
-        /// <summary>Approves the PC whose token the user enters; another token is refused.</summary>
+        /// <summary>Approves the PC whose token the user enters; another token approves nothing (the PC stays unapproved).</summary>
         public void ApprovePcAuthentication(string loginKey, string encryptedToken)
         {
             var user = User(loginKey);
@@ -383,7 +405,8 @@ namespace KmsServer
             {
                 if (!_pcTokens.TryGetValue(user, out var request) || request.Item1 != encryptedToken)
                 {
-                    throw Fault(WebServiceErrorType.None, "The token is not valid.");
+                    Console.WriteLine($"PC authentication of {user}: the token {encryptedToken} is not valid");
+                    return;
                 }
                 _pcTokens.Remove(user);
                 _pcAuthentications[user] = new PcAuthenticationInfo() { PcKey = request.Item2, IsApproved = true };
@@ -542,17 +565,20 @@ namespace KmsServer
         public void WakeUpRemoteSupportForMyMc(string loginKey, GalleVio.RemoteSupportFunc.WakeUpRemoteSupportForMyMcArgs args)
             => Console.WriteLine($"Remote support requested by {User(loginKey)} for machine {args.McId}");
 
-        /// <summary>Sign-ins between the dates, one row for each user.</summary>
+        /// <summary>Sign-ins between the dates, one row for each user, with the minutes from each sign-in to its sign-out (or until now).</summary>
         public SearchResult<ViewerLoginSummary> GetViewerLoginHistory(string loginKey, DateTime fromDate, DateTime toDate)
-            => Locked(loginKey, () => Result(_loginHistory.Where(x => x.Item2 >= fromDate && x.Item2 < toDate)
-                .GroupBy(x => x.Item1)
-                .Select(x => new ViewerLoginSummary() { CompanyName = _settings.Company, Place = x.Key, LoginCount = x.Count() })));
+            => Locked(loginKey, () => Result(_loginHistory.Where(x => x.In >= fromDate && x.In < toDate)
+                .GroupBy(x => x.User)
+                .Select(x => new ViewerLoginSummary() { CompanyName = _settings.Company, Place = x.Key, LoginCount = x.Count(), LoginMinutes = x.Sum(LoginMinutes) })));
 
         /// <summary>Sign-ins between the dates, one row for each user and day (UTC days).</summary>
         public SearchResult<ViewerLoginSummaryDaily> GetViewerLoginHistoryDailyUtc2(string loginKey, DateTime fromDate, DateTime toDate, string timeZoneStr)
-            => Locked(loginKey, () => Result(_loginHistory.Where(x => x.Item2 >= fromDate && x.Item2 < toDate)
-                .GroupBy(x => Tuple.Create(x.Item1, x.Item2.Date))
-                .Select(x => new ViewerLoginSummaryDaily() { LoginDate = x.Key.Item2, CompanyName = _settings.Company, Place = x.Key.Item1, LoginCount = x.Count() })));
+            => Locked(loginKey, () => Result(_loginHistory.Where(x => x.In >= fromDate && x.In < toDate)
+                .GroupBy(x => Tuple.Create(x.User, x.In.Date))
+                .Select(x => new ViewerLoginSummaryDaily() { LoginDate = x.Key.Item2, CompanyName = _settings.Company, Place = x.Key.Item1, LoginCount = x.Count(), LoginMinutes = x.Sum(LoginMinutes) })));
+
+        static double LoginMinutes((string User, string Key, DateTime In, DateTime? Out) login)
+            => Math.Round(((login.Out ?? DateTime.UtcNow) - login.In).TotalMinutes, 1);
 
         static SearchResult<T> Result<T>(IEnumerable<T> rows)
         {
@@ -640,19 +666,17 @@ namespace KmsServer
         #region History
         // The history is what the machines' loggers send; the searches below find nothing (the process ends, machine states and
         // tool lives, process pauses and process models that loggers send are kept by KmsServer.Plugins.cs; process starts and
-        // alarms come from the runs in the file folder, KmsServer.PluginsA.cs and KmsServer.Viewer.cs).
+        // alarms come from the runs in the file folder, KmsServer.PluginsA.cs and KmsServer.Viewer.cs; process stops and
+        // production volumes from the process ends and operations, KmsServer.Viewer.cs).
         public SearchResult<ProcessRecord> SearchDwhProcessRecord(string loginKey, ProcessRecordSearchCondition condition, int limit, int offset) => Empty<ProcessRecord>(loginKey);
         public SearchResult<Aggregate> SearchDwhAggregate2(string loginKey, AggregateSearchCondition condition, int limit, int offset) => Empty<Aggregate>(loginKey);
         public SearchResult<ConsumableChange> SearchDwhConsumableChange(string loginKey, ConsumableChangeSearchCondition condition, int limit, int offset) => Empty<ConsumableChange>(loginKey);
         public SearchResult<UnusualPcOff> SearchUnusualPcOffHistory(string loginKey, UnusualPcOffSearchCondition condition) => Empty<UnusualPcOff>(loginKey);
         public SearchResult<CraneInspection> SearchCraneInspection(string loginKey, CraneInspectionSearchCondition condition, int limit, int offset) => Empty<CraneInspection>(loginKey);
-        public SearchResult<AggDailyOperationRate> GetAggregatedDailyOperationRate(string loginKey, AggregateSearchCondition condition) => Empty<AggDailyOperationRate>(loginKey);
         public SearchResult<AiAlarm> SearchDwhAiAlarm(string loginKey, AiAlarmSearchCondition condition, int limit, int offset) => Empty<AiAlarm>(loginKey);
         public SearchResult<Photo> SearchDwhPhoto(string loginKey, PhotoSearchCondition condition, int limit, int offset) => Empty<Photo>(loginKey);
         public SearchResult<McIndicatorData> SearchDwhMcIndicatorData(string loginKey, McIndicatorDataSearchCondition condition, int limit, int offset) => Empty<McIndicatorData>(loginKey);
-        public SearchResult<ProcessStop> SearchDwhProcessStop(string loginKey, ProcessStopSearchCondition condition, int limit, int offset) => Empty<ProcessStop>(loginKey);
         public SearchResult<CuttingChipsChange> SearchDwhCuttingChipsChange(string loginKey, CuttingChipsChangeSearchCondition condition, int limit, int offset) => Empty<CuttingChipsChange>(loginKey);
-        public SearchResult<ProductionVolume> SearchDwhProductionVolume(string loginKey, ProductionVolumeSearchCondition condition, int limit, int offset) => Empty<ProductionVolume>(loginKey);
         public SearchResult<ToolingList> SearchDwhToolingList(string loginKey, ToolingListSearchCondition condition, int limit, int offset) => Empty<ToolingList>(loginKey);
         public SearchResult<WeldingCondition> SearchDwhWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset) => Empty<WeldingCondition>(loginKey);
         public SearchResult<LatestWeldingCondition> SearchDwhLatestWeldingCondition(string loginKey, WeldingConditionSearchCondition condition, int limit, int offset) => Empty<LatestWeldingCondition>(loginKey);
@@ -679,33 +703,38 @@ namespace KmsServer
         {
             User(loginKey);
             var ret = new GalleVio.LoadViews.LoadViewData();
-            foreach (var mcId in args.McIds)
+            ret.Operations = args.McIds.SelectMany(mcId => Operations(mcId, args.BeginDate, args.EndDate))
+                .OrderBy(x => x.McId).ThenBy(x => x.BeginDate).ToList();
+            return ret;
+        }
+
+        /// <summary>The operations of a machine that overlap the period, from its operation files (see GetLoadViewData).</summary>
+        List<GalleVio.LoadViews.LoadViewOperation> Operations(string mcId, DateTime begin, DateTime end)
+        {
+            var ret = new List<GalleVio.LoadViews.LoadViewOperation>();
+            for (var day = begin.Date; day <= end; day = day.AddDays(1))
             {
-                for (var day = args.BeginDate.Date; day <= args.EndDate; day = day.AddDays(1))
+                var file = ServerFile(mcId + "\\Operation\\" + day.ToString("yyyyMMdd") + ".csv");
+                if (!file.Exists) continue;
+                foreach (var line in File.ReadAllLines(file.FullName).Where(x => x.Trim().Length > 0))
                 {
-                    var file = ServerFile(mcId + "\\Operation\\" + day.ToString("yyyyMMdd") + ".csv");
-                    if (!file.Exists) continue;
-                    foreach (var line in File.ReadAllLines(file.FullName).Where(x => x.Trim().Length > 0))
+                    var c = line.Split(',');
+                    var op = new GalleVio.LoadViews.LoadViewOperation()
                     {
-                        var c = line.Split(',');
-                        var op = new GalleVio.LoadViews.LoadViewOperation()
-                        {
-                            McId = mcId,
-                            BeginDate = DateTime.Parse(c[0], System.Globalization.CultureInfo.InvariantCulture),
-                            EndDate = DateTime.Parse(c[1], System.Globalization.CultureInfo.InvariantCulture),
-                            PathNo = c.Length > 2 && c[2].Length > 0 ? int.Parse(c[2]) : 0,
-                            Type = c.Length > 3 ? (Ralvero.VALVARIO.KMLib.OperationType)Enum.Parse(typeof(Ralvero.VALVARIO.KMLib.OperationType), c[3], true) : default,
-                            PrgName = c.Length > 4 ? c[4] : "",
-                            ProcessName = c.Length > 5 ? c[5] : "",
-                            ToolNo = c.Length > 6 && c[6].Length > 0 ? int.Parse(c[6]) : -1,
-                            Load = c.Length > 7 && c[7].Length > 0 ? double.Parse(c[7], System.Globalization.CultureInfo.InvariantCulture) : double.NaN,
-                            VolumeCount = c.Length > 8 && c[8].Length > 0 ? int.Parse(c[8]) : 0,
-                        };
-                        if (op.EndDate > args.BeginDate && op.BeginDate < args.EndDate) ret.Operations.Add(op);
-                    }
+                        McId = mcId,
+                        BeginDate = DateTime.Parse(c[0], System.Globalization.CultureInfo.InvariantCulture),
+                        EndDate = DateTime.Parse(c[1], System.Globalization.CultureInfo.InvariantCulture),
+                        PathNo = c.Length > 2 && c[2].Length > 0 ? int.Parse(c[2]) : 0,
+                        Type = c.Length > 3 ? (Ralvero.VALVARIO.KMLib.OperationType)Enum.Parse(typeof(Ralvero.VALVARIO.KMLib.OperationType), c[3], true) : default,
+                        PrgName = c.Length > 4 ? c[4] : "",
+                        ProcessName = c.Length > 5 ? c[5] : "",
+                        ToolNo = c.Length > 6 && c[6].Length > 0 ? int.Parse(c[6]) : -1,
+                        Load = c.Length > 7 && c[7].Length > 0 ? double.Parse(c[7], System.Globalization.CultureInfo.InvariantCulture) : double.NaN,
+                        VolumeCount = c.Length > 8 && c[8].Length > 0 ? int.Parse(c[8]) : 0,
+                    };
+                    if (op.EndDate > begin && op.BeginDate < end) ret.Add(op);
                 }
             }
-            ret.Operations = ret.Operations.OrderBy(x => x.McId).ThenBy(x => x.BeginDate).ToList();
             return ret;
         }
         #endregion

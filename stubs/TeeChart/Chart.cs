@@ -125,7 +125,15 @@ namespace Steema.TeeChart
         public bool OtherSide { get; }
         public bool IsDepthAxis { get; internal set; }
         public bool Visible { get; set; }
-        public bool Automatic { get; set; } = true;
+        bool _Automatic = true;
+
+        /// <summary>Both ends from the series (setting it sets AutomaticMinimum and AutomaticMaximum too).</summary>
+        public bool Automatic
+        {
+            get => _Automatic;
+            set => _Automatic = AutomaticMinimum = AutomaticMaximum = value;
+        }
+
         public bool AutomaticMinimum { get; set; } = true;
         public bool AutomaticMaximum { get; set; } = true;
         public double Minimum { get; set; }
@@ -177,8 +185,8 @@ namespace Steema.TeeChart
         {
             double min = Minimum, max = Maximum;
             var series = MySeries.ToList();
-            bool autoMin = Automatic || AutomaticMinimum;
-            bool autoMax = Automatic || AutomaticMaximum;
+            bool autoMin = AutomaticMinimum;
+            bool autoMax = AutomaticMaximum;
             if ((autoMin || autoMax) && series.Count > 0)
             {
                 var values = series.SelectMany(s => Horizontal ? s.XRangeValues() : s.YRangeValues()).Where(v => !double.IsNaN(v)).ToList();

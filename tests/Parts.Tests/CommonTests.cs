@@ -236,6 +236,23 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void Config_AnEntryRemovedFromADictionaryIsGoneFromTheFileWrittenAgain()
+        {
+            // The viewer's server targets (WebApi.ini), written over the file that held one more.
+            var path = Path.Combine(_Dir, Ralvero.VALVARIO.KMLib.Configs.WebApiConfig.FileName);
+            var config = new Ralvero.VALVARIO.KMLib.Configs.WebApiConfig();
+            config.Targets["Out"] = "http://127.0.0.1:8731/KMS";
+            config.Targets["Dev"] = "http://127.0.0.1:8732/KMS";
+            Assert.True(config.Write(path));
+            config.Targets.Remove("Dev");
+            Assert.True(config.Write(path));
+
+            var read = new Ralvero.VALVARIO.KMLib.Configs.WebApiConfig();
+            Assert.True(read.Read(path));
+            Assert.Equal(new[] { "Out" }, read.Targets.Keys);
+        }
+
+        [Fact]
         public void Config_EqualsAnotherOfItsTypeThatSavesTheSameValues()
         {
             // As the history search: the condition of the last search is a clone, compared with the editor's before an export.

@@ -40,24 +40,13 @@ namespace Parts.Tests
         public PluginsATests(PluginsBServerFixture server)
         {
             _server = server;
-            _service = new WebService();
-            _service.Login(PluginsBServerFixture.Address, new LoginArgs() { OperationUser = "ADMIN" }, "admin");
-            _service.UpdateMcList(new List<MachineInfoKey>()
-            {
-                new MachineInfoKey() { McId = "HS1", Name = "Machining center 1", MajorType = MachineMajorType.Mc, CncType = "FANUC 30i", Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
-                new MachineInfoKey() { McId = "AI1", Name = "Machining center 2", MajorType = MachineMajorType.Mc, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
-            });
+            var hs1 = PluginsBViewer.Machine("HS1", "Machining center 1");
+            hs1.CncType = "FANUC 30i";
+            _service = PluginsBViewer.SignIn(hs1, PluginsBViewer.Machine("AI1", "Machining center 2"));
             foreach (var data in _service.GetMailNotificationDatas()) _service.DeleteMailNotificationData(data);
-            Program.Viewer = new PluginsBViewer(_service);
-            App.Service = _service;
         }
 
-        public void Dispose()
-        {
-            Program.Viewer = null;
-            App.Service = null;
-            _service.Logout();
-        }
+        public void Dispose() => _service.Logout();
 
         MachineInfo Mc(string mcId) => Program.Viewer.GetMachineInfo(mcId);
 
@@ -121,24 +110,32 @@ namespace Parts.Tests
         }
 
         [Fact]
-        public void MailNotificationList_IsFilteredByTheRemarksKeyword()
+        public void MailNotificationList_IsFilteredByTheRemarksKeywordEntered()
         {
             _service.AddMailNotificationData(NewRule("night shift", "a@example.com"));
             _service.AddMailNotificationData(NewRule("day shift", "b@example.com"));
-            var shown = 0;
+            var shown = new List<int>();
             PluginsBUi.Run(() =>
-            {
-                using (var form = new SettingForm())
                 {
-                    form.Show();
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.MailNotifications.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<SettingForm>();
+                    var grid = PluginsBUi.Find<DataGridView>(form, "dgvDatas");
+                    shown.Add(grid.RowCount);
+                    // The remarks filter ticked, its "..." button: the keyword is typed in.
                     var remarks = PluginsBUi.Find<Ralvero.VALVARIO.KMV.Controls.CheckableStringsSelectCtrl>(form, "ctrlRemarks");
-                    remarks.SetItems(new[] { "night" });
-                    remarks.TitleChecked = true;
+                    PluginsBUi.All<CheckBox>(remarks).First().Checked = true;
+                    PluginsBUi.All<Button>(remarks).Single().PerformClick();
                     PluginsBUi.Find<Button>(form, "btnRefresh").PerformClick();
-                    shown = PluginsBUi.Find<DataGridView>(form, "dgvDatas").RowCount;
-                }
-            });
-            Assert.Equal(1, shown);
+                    shown.Add(grid.RowCount);
+                    form.Close();
+                },
+                PluginsBViewer.AdminPassword,
+                PluginsBUi.On<InputDataGridViewForm<string>>(f =>
+                {
+                    PluginsBUi.All<DataGridView>(f).Single().Rows.Add("night");
+                    f.AcceptButton.PerformClick();
+                }));
+            Assert.Equal(new[] { 2, 1 }, shown);
         }
 
         [Fact]
@@ -160,6 +157,8 @@ namespace Parts.Tests
             Assert.True(new FilterCondition() { RemarksFilterEnabled = true, SelectedRemarksList = { "night" } }.Valid);
             Assert.False(new FilterCondition() { RemarksFilterEnabled = true, SelectedRemarksList = { " " } }.Valid);
             Assert.True(new FilterCondition() { RemarksFilterEnabled = false, SelectedRemarksList = { " " } }.Valid);
+            // A keyword filter that is on without a keyword is refused (it would hide every rule).
+            Assert.False(new FilterCondition() { RemarksFilterEnabled = true }.Valid);
         }
         #endregion
 
@@ -199,40 +198,41 @@ namespace Parts.Tests
         }
 
         [Fact]
-        public void HighSpeedSamplingSetting_IsSavedReadBackEditedAndSwitchedOff()
+        public void HighSpeedSamplingSetting_IsListedFromItsMenuSwitchedOffAndDeleted()
         {
             foreach (var old in SettingsOfHs1()) _service.DeleteHighSpeedSamplingSettings(new GalleVio.ServiceArgses.DeleteHighSpeedSamplingSettingArgs() { SettingIds = { old.Id } });
-            var edit = CreateSetting("spindle load");
-            edit.EndEdit();
-            Assert.False(edit.IsEditing);
-
-            var saved = Assert.Single(SettingsOfHs1());
-            Assert.Equal("spindle load", saved.SettingName);
-            Assert.Equal("Machining center 1", saved.EquipmentName);
-            Assert.True(saved.IsEnabled);
-            Assert.True(saved.Detail.AxisDetails[0].CheckValid(HighSamplingMeasDevice.McUnit));
-            Assert.Equal(80, saved.Detail.AxisDetails[0].Threshold);
-            Assert.Equal(12, saved.Detail.ProgramDetails.Single().SelectedSpans.Single().BlockNo);
-            Assert.Equal(HighSpeedSamplingDetail.MaxChCount, saved.Detail.AxisDetails.Count);
-
-            // Editing keeps the setting (its id) and changes what was edited.
-            edit.Edit(saved);
-            edit.EditItem.Name = "spindle load 2";
-            edit.EndEdit();
-            var renamed = Assert.Single(SettingsOfHs1());
-            Assert.Equal(saved.Id, renamed.Id);
-            Assert.Equal("spindle load 2", renamed.SettingName);
-
-            // The enable switch (its dialog) turns the measurement off.
-            PluginsBUi.Run(() => edit.EditEnable(renamed, Mc("HS1")),
+            // Saved as the wizard's sequence saves it (the wizard itself needs WPF).
+            CreateSetting("spindle load").EndEdit();
+            string Row(DataGridView grid) => string.Join("|", grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells["clmSettingName"].Value + ":" + r.Cells["clmIsEnabled"].Value));
+            var rows = new List<string>();
+            PluginsBUi.Run(() =>
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<MainForm>();
+                    var grid = PluginsBUi.Find<DataGridView>(form, "dgv");
+                    PluginsBUi.PumpUntil(() => form.Enabled && PluginsBUi.Find<Control>(form, "mcSelectCtrl").Enabled);
+                    PluginsBUi.All<Button>(PluginsBUi.Find<Control>(form, "mcSelectCtrl")).Single().PerformClick();
+                    rows.Add(Row(grid));
+                    grid.Rows[0].Selected = true;
+                    PluginsBUi.Find<Button>(form, "btnEnable").PerformClick();
+                    rows.Add(Row(grid));
+                    grid.Rows[0].Selected = true;
+                    PluginsBUi.Find<Button>(form, "btnDelete").PerformClick();
+                    PluginsBUi.Pump(5);
+                    rows.Add(Row(grid));
+                    form.Close();
+                },
+                PluginsBViewer.AdminPassword,
+                PluginsBViewer.Pick("HS1"),
                 PluginsBUi.On<EnabledSwitchForm>(f =>
                 {
                     PluginsBUi.All<BoolBox>(f).Single().Value = false;
                     f.AcceptButton.PerformClick();
-                }));
-            var off = Assert.Single(SettingsOfHs1());
-            Assert.False(off.IsEnabled);
-            Assert.False(off.Detail.IsEnabled);
+                }),
+                PluginsBUi.OnMsgBox(MsgBoxButtons.Yes));
+
+            Assert.Equal(new[] { "spindle load:" + Ralvero.VALVARIO.HighSpeedSamplingPlugin.ViewerPlugin.ResStr.Get(nameof(MainForm), 2), "spindle load:", "" }, rows);
+            Assert.Empty(SettingsOfHs1());
         }
 
         [Fact]

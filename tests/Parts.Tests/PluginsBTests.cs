@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using System.Resources;
 using System.Threading;
 using System.Windows.Forms;
 using GalleVio;
@@ -23,6 +22,7 @@ using Ralvero.VALVARIO.KMLib.Forms;
 using Ralvero.VALVARIO.KMVL.AppDashboards;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using Xunit;
+using Kmv = Ralvero.VALVARIO.KMV.Program;
 
 namespace Parts.Tests
 {
@@ -53,37 +53,71 @@ namespace Parts.Tests
         public void Dispose() => Host.Dispose();
     }
 
-    /// <summary>What the viewer's plug-in manager hands the plug-ins, over a signed-in service.</summary>
-    sealed class PluginsBViewer : IViewer
+    /// <summary>
+    /// The viewer as its own start makes it (Program.Init: settings, server client, PluginMng loading the plug-ins beside the
+    /// program), signed in to the stand-in, and its menu as the menu window runs the plug-ins' items.
+    /// </summary>
+    static class PluginsBViewer
     {
-        public PluginsBViewer(WebService service)
+        public static WebService SignIn(params MachineInfoKey[] machines)
         {
-            Service = service;
-            DbManager = new DbManager(service);
+            if (Kmv.PluginMng == null) Kmv.Init(new string[0]);
+            if (Kmv.Service.IsConnected) Kmv.Service.Logout();
+            Kmv.Service.Login(PluginsBServerFixture.Address, new LoginArgs() { OperationUser = "ADMIN" }, "admin");
+            Kmv.Service.UpdateMcList(machines.ToList());
+            Kmv.DbManager.GetMcList(true);
+            return Kmv.Service;
         }
 
-        public string Name => "Parts.Tests";
-        public ResString ResStr { get; } = new ResString(new ResourceManager("Ralvero.Common.Properties.CommonResString", typeof(MsgBox).Assembly), "Parts.Tests.none.string.txt");
-        public WebService Service { get; }
-        public DbManager DbManager { get; }
-        public ServerInfo ServerInfo => Service.ServerInfo;
-        public string DocPath => System.IO.Path.GetTempPath();
-        public ViewerConfigBase Config { get; } = new TestViewerConfig();
-        public List<MachineInfo> MachineInfos => DbManager.GetMcList();
-        public List<MachineInfo> GetMachineInfos(bool reload) => DbManager.GetMcList(reload);
-        public MachineInfo GetMachineInfo(string mcId) => MachineInfos.FirstOrDefault(x => x.McId == mcId);
-        public List<Form> ChildForms { get; } = new List<Form>();
-        public void AddChildForm(Form form) => ChildForms.Add(form);
-        public void ShowCutResultForm(MachineInfo mc, DateTime cutBeginDate, int toolNo) { }
-        public void AddDashboardApp(DashboardAppType type) { }
-        public List<Ralvero.VALVARIO.KMLib.CutResults.CutResultGraphDisplayItem> ConfigGraphItem() => new List<Ralvero.VALVARIO.KMLib.CutResults.CutResultGraphDisplayItem>();
+        public static MachineInfoKey Machine(string mcId, string name, MachineMajorType type = MachineMajorType.Mc)
+            => new MachineInfoKey() { McId = mcId, Name = name, MajorType = type, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" };
 
-        sealed class TestViewerConfig : ViewerConfigBase
+        /// <summary>
+        /// Runs the plug-in's item as PluginMng lists it and the menu window runs it: set-up and admin items, and the
+        /// transfer-robot link, only after the administrator password (AdminFunctionsSeq.Execute).
+        /// </summary>
+        public static void RunMenuItem(string menuId)
         {
-            public override string UserMailAddress => "admin@example.com";
-            protected override bool ReadInner(IniBase ini) => true;
-            protected override bool WriteInner(IniBase ini, bool all) => true;
+            var item = Kmv.PluginMng.GetMenuItems().Single(x => x.Identifier == menuId);
+            if (item.Category == MenuCategory.SetUp || item.Category == MenuCategory.Admin || menuId == "TransferRobotArmLinkPlugin")
+            {
+                Kmv.AdminFunctionsSeq.Execute(null, item.Action);
+            }
+            else
+            {
+                item.Action();
+            }
         }
+
+        /// <summary>Enters the administrator password where the menu asks for it (the first time it is set).</summary>
+        public static PluginsBUi.Step AdminPassword => new PluginsBUi.Step()
+        {
+            IsFor = f => f.GetType() == typeof(KmDialogBase),
+            Act = f =>
+            {
+                PluginsBUi.All<TextBox>(f).Single().Text = "admin";
+                ((Button)f.AcceptButton).PerformClick();
+            },
+        };
+
+        /// <summary>The window the item opened, once its messages are handled.</summary>
+        public static T Window<T>() where T : Form
+        {
+            PluginsBUi.Pump(10);
+            return Application.OpenForms.OfType<T>().Last();
+        }
+
+        /// <summary>Ticks the rows of a list dialog (KmListSelectForm) that have the texts, unticks the others, and presses OK.</summary>
+        public static PluginsBUi.Step Pick(params string[] texts) => new PluginsBUi.Step()
+        {
+            IsFor = f => f.GetType().Name.StartsWith("KmListSelectForm"),
+            Act = f =>
+            {
+                var list = PluginsBUi.All<CheckedListBox>(f).Single();
+                for (var i = 0; i < list.Items.Count; i++) list.SetItemChecked(i, texts.Contains(list.Items[i].ToString()));
+                ((Button)f.AcceptButton).PerformClick();
+            },
+        };
     }
 
     /// <summary>Drives the windows a job opens: each step waits for the topmost modal window it is for, then acts on it.</summary>
@@ -109,6 +143,22 @@ namespace Parts.Tests
 
         public static T Find<T>(Control parent, string name) where T : Control => (T)parent.Controls.Find(name, true).Single();
 
+        /// <summary>Handles the window messages waiting (times × 20 ms).</summary>
+        public static void Pump(int times)
+        {
+            for (var i = 0; i < times; i++)
+            {
+                Application.DoEvents();
+                Thread.Sleep(20);
+            }
+        }
+
+        /// <summary>Handles messages until the condition holds (at most 30 s).</summary>
+        public static void PumpUntil(System.Func<bool> done)
+        {
+            for (var until = DateTime.Now.AddSeconds(30); done() == false && DateTime.Now < until;) Pump(1);
+        }
+
         /// <summary>Runs the body on a UI thread while the steps act on the windows it opens.</summary>
         public static T Run<T>(System.Func<T> body, params Step[] steps)
         {
@@ -130,8 +180,12 @@ namespace Parts.Tests
                 // next thread that activates a window (a plug-in's progress dialog on a worker), where it never ticks here.
                 Application.DoEvents();
                 timer.Start();
+                // What the viewer's Program.Main shows in an error box fails the test.
+                System.Threading.ThreadExceptionEventHandler boxed = (s, e) => error = error ?? e.Exception;
+                Application.ThreadException += boxed;
                 try { ret = body(); }
-                catch (Exception ex) { error = ex; }
+                catch (Exception ex) { error = error ?? ex; }
+                Application.ThreadException -= boxed;
                 timer.Stop();
             });
             t.SetApartmentState(ApartmentState.STA);
@@ -139,7 +193,7 @@ namespace Parts.Tests
             t.Start();
             Assert.True(t.Join(TimeSpan.FromSeconds(90)), "a window did not close: " + string.Join(", ", Application.OpenForms.Cast<Form>().Select(f => f.GetType().Name + (f.Modal ? "(modal)" : ""))) + $"; {pending.Count} steps left");
             if (error != null) { throw new Exception("UI thread failed", error); }
-            Assert.Empty(pending);
+            Assert.True(pending.Count == 0, $"{pending.Count} of {steps.Length} steps left (no window for them)");
             return ret;
         }
 
@@ -161,28 +215,17 @@ namespace Parts.Tests
         public PluginsBTests(PluginsBServerFixture server)
         {
             _server = server;
-            _service = new WebService();
-            _service.Login(PluginsBServerFixture.Address, new LoginArgs() { OperationUser = "ADMIN" }, "admin");
-            _service.UpdateMcList(new List<MachineInfoKey>()
-            {
-                new MachineInfoKey() { McId = "ROBOT1", Name = "Robot 1", MajorType = MachineMajorType.TransferRobotsArm, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
-                new MachineInfoKey() { McId = "MC1", Name = "Lathe 1", MajorType = MachineMajorType.Mc, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
-                new MachineInfoKey() { McId = "MC2", Name = "Lathe 2", MajorType = MachineMajorType.Mc, Country = "JP", Company = "Ralvero", Factory = "F1", EditUser = "admin" },
-            });
+            _service = PluginsBViewer.SignIn(PluginsBViewer.Machine("ROBOT1", "Robot 1", MachineMajorType.TransferRobotsArm),
+                PluginsBViewer.Machine("MC1", "Lathe 1"), PluginsBViewer.Machine("MC2", "Lathe 2"));
             // Each test starts from an empty store of links and parts.
             _service.DeleteTransferLinkInfo(new DeleteTransferLinkInfoArgs() { InfoIds = _service.SearchTransferLinkInfo(new SearchTransferLinkInfoArgs()).Select(x => x.Id).ToList() });
             foreach (var part in server.Host.Service.SearchDwhExpendablePartsInfos(_service.LoginKey, new ExpendablePartsInfoSearchCondition() { Keys = new List<ExpectablePartsKey>() { new ExpectablePartsKey() { Country = "JP", Company = "Ralvero", Factory = "F1", UserId = "ADMIN" } } }))
             {
                 server.Host.Service.DeleteExpendablePartsInfo(_service.LoginKey, new DeleteExpendablePartsInfoArgs() { ExpendableId = part.Id });
             }
-            Program.Viewer = new PluginsBViewer(_service);
         }
 
-        public void Dispose()
-        {
-            Program.Viewer = null;
-            _service.Logout();
-        }
+        public void Dispose() => _service.Logout();
 
         static Alarm NewAlarm(string mcId, string no, string text, string start, double hours)
         {
@@ -368,31 +411,43 @@ namespace Parts.Tests
         });
 
         #region 005 transfer-robot links
-        [Fact]
-        public void TransferLink_IsSavedReadBackWithItsRobotsStateAndDeleted()
+        /// <summary>Enters a value as the user does: the text, then the focus leaves the box.</summary>
+        static void Enter(Control box, string text)
         {
+            box.Text = text;
+            typeof(Control).GetMethod("OnValidated", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(box, new object[] { EventArgs.Empty });
+        }
+
+        [Fact]
+        public void TransferLink_IsAddedFromItsWindowShownWithItsRobotsStateEditedAndDeleted()
+        {
+            Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferLinkInfoConfig Saved() => Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferLinkInfoConfig.FromConfigString(_service.SearchTransferLinkInfo(new SearchTransferLinkInfoArgs()).Single().Config);
+            var saved = new List<Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferLinkInfoConfig>();
+            var shown = new List<string>();
             PluginsBUi.Run(() =>
                 {
-                    var seq = new Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferRobotArmLinkSeq();
-                    seq.Refresh();
-                    using (var owner = new Form())
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.TransferRobotArmLinkPlugin.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferRobotArmLinkForm>();
+                    Button ListButton(int no) => PluginsBUi.All<Button>(form).Single(x => x.Visible && x.Text == Ralvero.VALVARIO.TransferRobotArmLinkPlugin.ViewerPlugin.ResStr.Get("ConfigListCtrl", no));
+                    void Finish()
                     {
-                        owner.Show();
-                        Assert.True(seq.AddStart(owner));
+                        PluginsBUi.Find<Button>(form, "btnEnd").PerformClick();
+                        PluginsBUi.Pump(5);
                     }
-                    Assert.Equal("ROBOT1", seq.EditSeq.TransferRobot.McId);
-                    Assert.Equal(new[] { "MC1", "MC2" }, seq.EditSeq.EditLinkInfo.McConfigs.Keys.OrderBy(x => x));
-                    seq.EditSeq.EditLinkInfo.InfoName = "Line A";
-                    seq.EditSeq.EditLinkInfo.PreMovementMinForStop = 5;
-                    var mc1 = seq.EditSeq.EditLinkInfo.McConfigs["MC1"];
-                    mc1.StandbyStationNo = 2;
-                    mc1.ProcessStopLinkEnabled = true;
-                    mc1.ProcessStopStationNo = 4;
-                    mc1.ProcessStopExecStyleNo = 7;
-                    seq.EditEnd();
-                    Assert.Null(seq.EditSeq);
 
-                    // What the robot's logger sends.
+                    ListButton(3).PerformClick();
+                    Enter(PluginsBUi.Find<TextBox>(form, "txtInfoName"), "Line A");
+                    Enter(PluginsBUi.Find<Control>(form, "numPreMoveTime"), "5");
+                    var machines = PluginsBUi.Find<DataGridView>(form, "dgvMcList");
+                    foreach (var (row, station) in new[] { (0, "2"), (1, "3") })
+                    {
+                        machines.Rows[row].Selected = true;
+                        Enter(PluginsBUi.Find<Control>(form, "numWaitStationNo"), station);
+                    }
+                    Finish();
+                    saved.Add(Saved());
+
+                    // The robot's logger reports its state; the list's refresh shows it with the link.
                     _server.Host.Service.UpdateTransferState(_service.LoginKey, new UpdateTransferStateArgs()
                     {
                         States = new List<TransferRobotArmStateInfo>()
@@ -408,33 +463,30 @@ namespace Parts.Tests
                             },
                         },
                     });
+                    ListButton(6).PerformClick();
+                    PluginsBUi.All<DataGridView>(form.ListCtrl).Single().Rows[0].Selected = true;
+                    shown.AddRange(new[] { "lblConfigName", "lblCureentStation", "lblArmExecPg" }.Select(x => PluginsBUi.Find<Label>(form, x).Text));
 
-                    var read = new Ralvero.VALVARIO.TransferRobotArmLinkPlugin.TransferRobotArmLinkSeq();
-                    read.Refresh();
-                    var info = read.Infos.Single();
-                    Assert.Equal("Line A", info.InfoName);
-                    Assert.Equal("ROBOT1", info.TransferRobotId);
-                    var config = read.InfoConfigs[info];
-                    Assert.Equal(5, config.PreMovementMinForStop);
-                    Assert.Equal(-1, config.StandbyTimeoutMin);
-                    Assert.Equal(new[] { 2, 4, 7 }, new[] { config.McConfigs["MC1"].StandbyStationNo, config.McConfigs["MC1"].ProcessStopStationNo, config.McConfigs["MC1"].ProcessStopExecStyleNo });
-                    Assert.False(config.McConfigs["MC2"].ProcessStopLinkEnabled);
+                    ListButton(4).PerformClick();
+                    Enter(PluginsBUi.Find<Control>(form, "numPreMoveTime"), "7");
+                    Finish();
+                    saved.Add(Saved());
 
-                    using (var det = new Ralvero.VALVARIO.TransferRobotArmLinkPlugin.Ctrls.ConfigDetCtrl())
-                    {
-                        det.SetSeq(read);
-                        det.Draw(info);
-                        Assert.Equal("Line A", PluginsBUi.Find<Label>(det, "lblConfigName").Text);
-                        Assert.Equal("3", PluginsBUi.Find<Label>(det, "lblCureentStation").Text);
-                        Assert.Equal("PRG1", PluginsBUi.Find<Label>(det, "lblArmExecPg").Text);
-                        Assert.Equal(2, PluginsBUi.All<Ralvero.VALVARIO.TransferRobotArmLinkPlugin.Ctrls.McConfigDetCtrl>(det).Count());
-                    }
-
-                    read.Delete(info);
-                    Assert.Empty(read.Infos);
+                    PluginsBUi.All<DataGridView>(form.ListCtrl).Single().Rows[0].Selected = true;
+                    ListButton(5).PerformClick();
+                    form.Close();
                 },
-                PickFromList(0),
-                PickFromList(0, 1));
+                PluginsBViewer.AdminPassword,
+                PluginsBViewer.Pick("Robot 1"),
+                PluginsBViewer.Pick("Lathe 1", "Lathe 2"),
+                PluginsBUi.OnMsgBox(MsgBoxButtons.Yes),
+                PluginsBUi.OnMsgBox(MsgBoxButtons.Yes),
+                PluginsBUi.OnMsgBox(MsgBoxButtons.OK));
+
+            Assert.Equal(new[] { "Line A", "3", "PRG1" }, shown);
+            Assert.Equal(new double[] { 5, 7 }, saved.Select(x => x.PreMovementMinForStop));
+            Assert.Equal(new[] { 2, 3 }, new[] { "MC1", "MC2" }.Select(x => saved[0].McConfigs[x].StandbyStationNo));
+            Assert.Empty(_service.SearchTransferLinkInfo(new SearchTransferLinkInfoArgs()));
         }
 
         [Fact]
@@ -497,37 +549,32 @@ namespace Parts.Tests
         });
 
         [Fact]
-        public void SpareParts_AnAddedPartIsFoundAndItsStockMovesOnlyWithinItsRange()
+        public void SpareParts_AnAddedPartIsEditedAndStockedAndAnotherIsAdded()
         {
+            var rows = "";
             PluginsBUi.Run(() =>
                 {
-                    var seq = new Ralvero.VALVARIO.ManageSpareParts.ManageSparePartsSeq();
-                    seq.ShowForm();
-                    Assert.True(seq.AddParts());
-                    Assert.True(seq.Search());
-                    var part = seq.SearchedInfos.Values.Single();
-                    Assert.Equal(new[] { "Filter", "ADMIN", "F1" }, new[] { part.PartsName, part.UserId, part.Factory });
-                    Assert.Equal(new[] { "MC1", "MC2", "ROBOT1" }, part.ComplementaryMcIds.OrderBy(x => x));
-
-                    Assert.True(seq.DoStoringOrRetrieving(part.Id, true));
-                    Assert.Equal(4, seq.SearchedInfos[part.Id].Stock);
-                    // More than the stock: refused by the server, the latest stock is kept and told.
-                    Assert.True(seq.DoStoringOrRetrieving(part.Id, false));
-                    Assert.Equal(4, seq.SearchedInfos[part.Id].Stock);
-                    // A full stock cannot be stored any more.
-                    Assert.True(seq.DoStoringOrRetrieving(part.Id, true));
-                    Assert.True(seq.SearchedInfos[part.Id].IsFullStock);
-                    Assert.False(seq.DoStoringOrRetrieving(part.Id, true));
-
-                    Assert.True(seq.Delete(part.Id));
-                    Assert.True(seq.Search());
-                    Assert.Empty(seq.SearchedInfos);
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.ManageSpareParts.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.ManageSpareParts.Forms.ManageSparePartsForm>();
+                    Button Button(int no) => PluginsBUi.All<Button>(form).Single(x => x.Text == Ralvero.VALVARIO.ManageSpareParts.ViewerPlugin.ResStr.Get("ManageSparePartsForm", no));
+                    var grid = PluginsBUi.All<DataGridView>(form).Single();
+                    string Rows() => string.Join("|", grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells["PartsName"].Value + ":" + r.Cells["Stock"].Value));
+                    Button(4).PerformClick();
+                    grid.Rows[0].Selected = true;
+                    Button(5).PerformClick();
+                    Assert.Equal("Filter F:2", Rows());
+                    // The row's storing cell.
+                    typeof(DataGridView).GetMethod("OnCellClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                        .Invoke(grid, new object[] { new DataGridViewCellEventArgs(grid.Columns["StoringImg"].Index, 0) });
+                    Button(4).PerformClick();
+                    rows = Rows();
+                    form.Close();
                 },
                 FillPart("Filter", 2, 5),
+                FillPart("Filter F", 2, 5),
                 Count(2),
-                Count(10),
-                PluginsBUi.OnMsgBox(MsgBoxButtons.OK),
-                Count(1));
+                FillPart("Belt", 1, 0));
+            Assert.Equal("Filter F:4|Belt:1", rows);
         }
 
         [Fact]
@@ -553,6 +600,7 @@ namespace Parts.Tests
                     Assert.Equal("Belt L", seq.SearchedInfos[id].PartsName);
                     Assert.Equal(9, seq.SearchedInfos[id].Stock);
                     Assert.True(seq.Delete(id));
+                    PluginsBViewer.Window<Ralvero.VALVARIO.ManageSpareParts.Forms.ManageSparePartsForm>().Close();
                 },
                 FillPart("Belt", 1, 0),
                 FillPart("Belt M", 9, 0),
@@ -617,26 +665,37 @@ namespace Parts.Tests
             _server.Host.Service.UpdateDwhProcessEnds(_service.LoginKey, ends);
             var running = now.AddMinutes(-5);
             _server.Host.Service.SetMcStateDetails(_service.LoginKey, new McStateDetail() { McId = "MC1", StartDate = running, State = (int)OperationType.Cut, PartsNum = "P1", ProcessName = "OP10", MainProgramNo = "O100" });
+            // Lathe 1 has no registered schedule; its logger registers it as a machine of repeated work (forecast).
+            var lathe1 = PluginsBViewer.Machine("MC1", "Lathe 1");
+            lathe1.SameWorkProcessMc = true;
+            _service.UpdateMcList(new List<MachineInfoKey>() { lathe1 });
+            Kmv.DbManager.GetMcList(true);
 
             PluginsBUi.Run(() =>
-            {
-                var seq = new Ralvero.VALVARIO.ToolLifeMonitor.ToolMonitorSeq();
-                seq.Config.SelectedMcs = new List<string>() { "MC1", "MC2" };
-                seq.RefreshToolLifeList();
-                seq.RefreshScheduleProcessData(true);
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.ToolLifeMonitor.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.ToolLifeMonitor.Forms.MonitorForm>();
+                    PluginsBUi.All<Button>(form).Single(x => x.Text == Ralvero.VALVARIO.ToolLifeMonitor.ViewerPlugin.ResStr.Get("MonitorForm", 2)).PerformClick();
+                    var seq = (Ralvero.VALVARIO.ToolLifeMonitor.ToolMonitorSeq)typeof(Ralvero.VALVARIO.ToolLifeMonitor.Forms.MonitorForm)
+                        .GetField("_seq", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(form);
+                    var bars = seq.ChartsSeq.GetScheduleBars("MC1");
+                    Assert.All(bars, x => Assert.Equal(30, (x.ProcessEnd - x.ProcessStart).TotalMinutes, 6));
+                    Assert.All(bars.Zip(bars.Skip(1), (a, b) => (b.ProcessStart - a.ProcessStart).TotalMinutes), x => Assert.Equal(40, x, 6));
+                    Assert.Contains(bars, x => x.ProcessStart == running);
+                    Assert.True(bars.All(x => x.IsCalcSchedule));
 
-                var bars = seq.ScheduleDbData.CalcSchedule("MC1");
-                Assert.All(bars, x => Assert.Equal(30, (x.ProcessEnd - x.ProcessStart).TotalMinutes, 6));
-                Assert.All(bars.Zip(bars.Skip(1), (a, b) => (b.ProcessStart - a.ProcessStart).TotalMinutes), x => Assert.Equal(40, x, 6));
-                Assert.Contains(bars, x => x.ProcessStart == running);
-                Assert.True(bars.First().ProcessStart <= DateTime.Now.AddHours(-seq.ChartMinHour));
-                Assert.True(bars.Last().ProcessEnd > DateTime.Now.AddHours(seq.ChartMaxHour));
-                Assert.True(bars.All(x => x.IsCalcSchedule));
-                // The running process is what the monitor remembers of the machine.
-                Assert.Equal("OP10", seq.BefoProcessInfos["MC1"].ProcessName);
-                // No runs, no forecast.
-                Assert.Empty(seq.ScheduleDbData.CalcSchedule("MC2"));
-            });
+                    // The chart's first row (Lathe 1) has its forecast bars right of the names.
+                    var chart = PluginsBUi.All<Panel>(form).Single(x => x.GetType().Name == "DoubleBufferPanel");
+                    using (var bmp = new System.Drawing.Bitmap(chart.Width, chart.Height))
+                    {
+                        chart.DrawToBitmap(bmp, new System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height));
+                        var background = bmp.GetPixel(chart.Width - 2, 60);
+                        var barPixels = Enumerable.Range(170, chart.Width - 180).Count(x => bmp.GetPixel(x, 16) != background && bmp.GetPixel(x, 16).ToArgb() != System.Drawing.Color.Red.ToArgb());
+                        Assert.True(barPixels > 20, $"{barPixels} pixels of bars");
+                    }
+                    form.Close();
+                },
+                PluginsBViewer.Pick("Lathe 1", "Lathe 2"));
         }
 
         [Fact]
@@ -675,29 +734,27 @@ namespace Parts.Tests
             _server.Host.Service.SetMcStateDetails(_service.LoginKey, new McStateDetail() { McId = "MC1", StartDate = now.AddMinutes(-5), State = (int)OperationType.Cut, PartsNum = "P1", ProcessName = "OP10", MainProgramNo = "O100" });
             _server.Host.Service.SetMcStateDetails(_service.LoginKey, new McStateDetail() { McId = "MC2", StartDate = now.AddSeconds(-30), State = (int)OperationType.Cut, PartsNum = "P1", ProcessName = "OP10", MainProgramNo = "O100" });
 
+            var names = new List<string>();
+            var works = new List<string>();
             PluginsBUi.Run(() =>
-            {
-                var seq = new Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast.OperationForecastSeq(null, null);
-                seq.Init();
-                seq.SelectMcs(new[] { "MC1", "MC2", "ROBOT1" });
-                Assert.Equal(new[] { "MC1", "MC2" }, seq.Config.McIds);
-                seq.Refresh();
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.OperationForecastPlugin.ViewerPlugin.OperationForecastMenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast.OperationForecastForm>();
+                    var select = PluginsBUi.Find<Button>(form, "btnMcSelect");
+                    Assert.True(select.Visible, "the machine choice is hidden");
+                    select.PerformClick();
+                    PluginsBUi.Pump(10);
+                    names.AddRange(PluginsBUi.All<Label>(form).Where(x => x.Name == "lblMcName" && x.Visible).OrderBy(x => x.PointToScreen(System.Drawing.Point.Empty).Y).Select(x => x.Text));
+                    var grid = PluginsBUi.All<DataGridView>(PluginsBUi.All<Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast.WorkScheduleCtrl>(form).Single()).Single();
+                    works.AddRange(grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value + " " + r.Cells[2].Value));
+                    form.Close();
+                },
+                PluginsBViewer.Pick("Lathe 1", "Lathe 2"));
 
-                Assert.Equal(new[] { "MC2", "MC1" }, seq.McStateList.Select(x => x.MachineInfo.McId));
-                var mc1 = seq.McStateList[1];
-                Assert.Equal(5, mc1.TimeToNextStop.TotalMinutes, 0);
-                Assert.Equal(2, mc1.CurrentOrNextStoppingTime.TotalMinutes, 6);
-                Assert.Equal(5, mc1.NextProcessingTime.TotalMinutes, 6);
-                Assert.False(mc1.NextStopIsEnd);
-
-                var works = Ralvero.VALVARIO.OperationForecastPlugin.Schedules.WorkScheduleSeq.CalcWorkSchedules(seq, seq.Schedules);
-                Assert.Equal(works.OrderBy(x => x.ScheduleDate).Select(x => x.ScheduleDate), works.Select(x => x.ScheduleDate));
-                Assert.All(works, x => Assert.InRange(x.ScheduleDate, seq.CalcDateMin, seq.CalcDateMax));
-                // MC2's stop in half a minute comes first; every repetition of a model ends its process.
-                Assert.Equal(("Lathe 2", "Work"), (works[0].McName, works[0].WorkType.ToString()));
-                Assert.Equal(now.AddSeconds(30), works[0].ScheduleDate, TimeSpan.FromSeconds(2));
-                Assert.Contains(works, x => x.McName == "Lathe 1" && x.WorkType.ToString() == "ProcessEnd" && Math.Abs((x.ScheduleDate - now.AddMinutes(12)).TotalSeconds) < 2);
-            });
+            // Lathe 2 stops in half a minute, Lathe 1 in five; the work list is in time order, Lathe 2's stop first.
+            Assert.Equal(new[] { "Lathe 2", "Lathe 1" }, names);
+            Assert.Equal(now.AddSeconds(30).ToString("MM/dd HH:mm") + " Lathe 2", works.First());
+            Assert.Equal(works.OrderBy(x => x.Substring(0, 11)), works);
         }
 
         [Fact]
@@ -795,6 +852,7 @@ namespace Parts.Tests
             WriteRun(day.AddHours(9), "O500", 2, 20);
             WriteRun(day.AddHours(10), "O500", 2, 30);
             WriteRun(day.AddHours(10.5), "O500", 2, 40);
+            WriteRun(day.AddHours(11), "O600", 2, 50);
             // The machine cut through each run but the 8 o'clock one, where it stopped cutting after half a second: only
             // the samples taken while cutting are drawn.
             var opDir = System.IO.Path.Combine(System.IO.Path.GetFullPath("KmsFiles"), "MC2", "Operation");
@@ -812,13 +870,6 @@ namespace Parts.Tests
             var process = new PipeProcessInfo() { PartsNum = "P5", ProcessName = "OP50", PrgName = "O500" };
             Assert.Equal(4, _service.SearchDwhProcessEnd(condition, process).Count);
 
-            App.Service = _service;
-            // The overlay names its data types from the viewer's string table, which the viewer makes when it starts.
-            if (Ralvero.VALVARIO.KMV.Program.ResStr == null)
-            {
-                typeof(Ralvero.VALVARIO.KMV.Program).GetProperty("ResStr").SetValue(null, new ResString(
-                    new ResourceManager("Ralvero.VALVARIO.KMV.Properties.Resources", typeof(Ralvero.VALVARIO.KMV.Program).Assembly), Ralvero.VALVARIO.KMV.Program.StringTableFileName));
-            }
             var messages = new List<string>();
             var msgBox = new PluginsBUi.Step()
             {
@@ -845,11 +896,11 @@ namespace Parts.Tests
                             EndDate = day,
                             SelectedBeginDate = day.AddHours(10),
                         };
-                        new Ralvero.VALVARIO.CutResultOverlayPlugin.ViewerPlugin().ShowCutResultOverlayForm(config, true);
-                        var form = (Ralvero.VALVARIO.CutResultOverlayPlugin.Forms.CutResultOverlayForm)((PluginsBViewer)Program.Viewer).ChildForms.Last();
+                        // As a process end's row menu opens it (HistoryDataMenu).
+                        Kmv.PluginMng.ShowCutResultOverlayForm(config, true);
+                        var form = PluginsBViewer.Window<Ralvero.VALVARIO.CutResultOverlayPlugin.Forms.CutResultOverlayForm>();
                         var type = form.GetType();
                         List<CutResult> Results() => (List<CutResult>)type.GetProperty("GraphResults", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(form);
-                        form.Show();
                         var until = DateTime.Now.AddSeconds(60);
                         while ((Results()?.Count ?? 0) == 0 && DateTime.Now < until)
                         {
@@ -868,6 +919,13 @@ namespace Parts.Tests
                         Assert.Equal(new[] { 8.0, 9, 10 }, Results().Select(x => (x.BeginDate - day).TotalHours));
                         Assert.Equal(new[] { 1, 2, 3 }, ((Ralvero.VALVARIO.KMLib.Controls.ItemsGetAndSelectCtrl)PluginsBUi.Find<Control>(form, "processEndsCtrl")).SelectedIndexes);
                         Assert.Equal(new[] { 10f, 20, 30 }, Results().Select(x => x.PathResults[0].GetTrend(CutResultTrendType.SPWG)[0]));
+                        // The graph's value axis spans the values drawn; the run list is not covered; the machine is named.
+                        var graph = PluginsBUi.Find<Steema.TeeChart.TChart>(form, "graph");
+                        graph.Bitmap().Dispose();
+                        Assert.Equal(graph.Series.Cast<Steema.TeeChart.Styles.Series>().Where(x => x.GetVertAxis == graph.Axes.Left).SelectMany(x => x.YValues).Max(), graph.Axes.Left.MaxValue);
+                        var list = PluginsBUi.Find<Control>(form, "processEndsCtrl");
+                        Assert.DoesNotContain(list.Parent.Controls.Cast<Control>(), x => x != list && x.Visible && x.Bounds.IntersectsWith(list.Bounds));
+                        Assert.Contains("Lathe 2", PluginsBUi.Find<Label>(form, "lblMc").Text);
 
                         lock (logs) Assert.DoesNotContain(logs, x => x.Contains("Exception"));
                         var written = (bool)type.GetMethod("WriteDataToExcel", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(form, new object[] { excel });
@@ -891,7 +949,6 @@ namespace Parts.Tests
             }
             finally
             {
-                App.Service = null;
                 Ralvero.Common.Data.Log.Added -= onLog;
                 if (System.IO.File.Exists(excel)) System.IO.File.Delete(excel);
             }

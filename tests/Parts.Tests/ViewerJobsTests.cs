@@ -13,6 +13,7 @@ using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Enums;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV;
+using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Controls;
 using Ralvero.VALVARIO.KMV.Forms;
 using Xunit;
@@ -116,6 +117,133 @@ namespace Parts.Tests
                     Assert.Equal("MC001", sheet.Cells[2, 1].Text);
                     Assert.Equal(ends.Count(x => x.EndDate.Month == now.Month).ToString(), sheet.Cells[2, 8].Text);
                 }
+            }
+        }
+
+        /// <summary>Handles the window messages until the condition holds (at most 20 s).</summary>
+        static void WaitFor(Func<bool> done)
+        {
+            for (var i = 0; i < 200 && done() == false; i++)
+            {
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(100);
+            }
+        }
+
+        /// <summary>A machine of the test's own, as the data manager reads it (so that its runs count in no other test's machine).</summary>
+        MachineInfo NewMachine(string mcId)
+        {
+            server.Host.Service.UpdateMcList(Program.Service.LoginKey, new List<MachineInfoKey>() { new MachineInfoKey() { McId = mcId, Name = "Machining centre " + mcId, MajorType = MachineMajorType.Mc } });
+            return Program.DbManager.GetMcList(true).Single(x => x.McId == mcId);
+        }
+
+        [Fact]
+        public void CuttingForceStabilisationReadsTheRunPickedInItsSearch()
+        {
+            // A run of a machine left its spindle load, feed and program on the server, and its logger sent the process end.
+            var mc = NewMachine("MC101");
+            var begin = DateTime.Today.AddDays(-1).AddHours(9);
+            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            Directory.CreateDirectory(run);
+            File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,MSPINDLE" }
+                .Concat(Enumerable.Range(0, 6).Select(i => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss},0,O2000,{2 + i / 3},500,{20 + 10 * i}")));
+            File.WriteAllLines(Path.Combine(run, "O2000.nc"), new[] { "O2000", "T1 M6", "G01 X10. F500", "G01 X20.", "M30" });
+            server.Host.Service.UpdateDwhProcessEnds(Program.Service.LoginKey, new List<ProcessEnd> { new ProcessEnd() { McId = mc.McId, StartDate = begin, EndDate = begin.AddSeconds(5), ProcessName = "OP20" } });
+
+            // As the menu opens it: the window with its search, the machine and run picked in the search dialog.
+            LoadEqualizeForm form = null;
+            PluginsBUi.Run(() =>
+                {
+                    form = new LoadEqualizeForm() { SearchEnabled = true };
+                    Program.AddChildForm(form);
+                    PluginsBUi.Find<Button>(form, "btnSearch").PerformClick();
+                },
+                PluginsBUi.On<CutResultSearchForm>(dlg =>
+                {
+                    var mcs = PluginsBUi.All<ComboBox>(dlg).Single();
+                    mcs.SelectedIndex = mcs.Items.Cast<MachineInfo>().ToList().FindIndex(x => x.McId == mc.McId);
+                    PluginsBUi.All<Button>(dlg).Single(x => x.Text == Program.ResStr.Get(nameof(CutResultSearchForm), 2)).PerformClick();
+                    var ends = PluginsBUi.All<ListBox>(dlg).Single();
+                    ends.SelectedIndex = ends.Items.Cast<object>().ToList().FindIndex(x => x.ToString().StartsWith(begin.ToString("yyyy/MM/dd HH:mm:ss")));
+                    ((Button)dlg.AcceptButton).PerformClick();
+                }));
+            using (form)
+            {
+                Assert.False(form.Result.IsNull);
+                Assert.Equal(new float[] { 20, 30, 40, 50, 60, 70 }, form.Result.PathResults[0].GetTrend(CutResultTrendType.MSPINDLE));
+                Assert.Contains("O2000", form.Result.PrgCodes[0].Keys);
+                Assert.Contains(form.DisplayGraphItems, x => x.TrendInfo.TrendType == CutResultTrendType.MSPINDLE);
+                Assert.True(PluginsBUi.Find<Button>(form, "btnCalcPg").Enabled);
+                // Its condition tab draws the run's load picked as the target.
+                var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
+                var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                targets.SelectedItem = targets.Items.Cast<CutResultTrendInfo>().Single(x => x.TrendType == CutResultTrendType.MSPINDLE);
+                var load = condition.GetGraph().Graph.Series[0];
+                Assert.Equal(new[] { 20.0, 30, 40, 50, 60, 70 }, Enumerable.Range(0, load.Count).Select(i => load.YValues[i]));
+            }
+        }
+
+        [Fact]
+        public void BottleneckSearchOffersThePartsNumbersAndDrawsTheCycleTimesOfTheirProcesses()
+        {
+            // The logger of a machine sent the process ends of two processes of a part.
+            var mc = NewMachine("MC102");
+            var day = DateTime.Today.AddDays(-2).AddHours(8);
+            server.Host.Service.UpdateDwhProcessEnds(Program.Service.LoginKey, new[] { ("OP10", 60.0), ("OP10", 80.0), ("OP30", 120.0) }
+                .Select((x, i) => new ProcessEnd() { McId = mc.McId, StartDate = day.AddHours(i), EndDate = day.AddHours(i).AddMinutes(2), WorkPartsNo = "P-100", WorkPartsName = "Bracket", ProcessName = x.Item1, CycleTime = x.Item2 }).ToList());
+
+            // As the menu opens it (MenuNeckProcessConfig.Show, without a main window to look in first): all machines, the part
+            // picked in its dialog, then the graph.
+            NeckProcessSearchForm form = null;
+            PluginsBUi.Run(() =>
+                {
+                    NeckProcessSearchConfigMixIn.Show(Program.MenuNeckProcessConfig, true);
+                    form = Application.OpenForms.OfType<NeckProcessSearchForm>().Single();
+                    // The window reads its machines disabled, then shows its settings.
+                    var enabledChanges = 0;
+                    form.EnabledChanged += (_, _) => enabledChanges++;
+                    WaitFor(() => enabledChanges >= 2);
+                    PluginsBUi.Find<CheckBox>(form, "chkNcSearch").Checked = false;
+                    PluginsBUi.Find<Button>(form, "btnWorkPartsNoList").PerformClick();
+                    PluginsBUi.Find<Button>(form, "btnRefleshGraph").PerformClick();
+                    WaitFor(() => PluginsBUi.Find<DataGridView>(form, "dgvCuttingCondition").Rows.Count == 3);
+                },
+                PluginsBUi.On<PartsNumAddForm>(dlg =>
+                {
+                    var parts = PluginsBUi.All<CheckedListBox>(dlg).Single();
+                    parts.SetItemChecked(parts.Items.Cast<object>().ToList().FindIndex(x => x.ToString() == "P-100  Bracket"), true);
+                    ((Button)dlg.AcceptButton).PerformClick();
+                }));
+            using (form)
+            {
+                Assert.Equal("P-100", form.NeckProcessSearchConfig.TargetPartsNo);
+                var bars = PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(form, "graph").Series[0];
+                Assert.Equal(new[] { 70.0, 120.0 }, Enumerable.Range(0, bars.Count).Select(i => bars.YValues[i]));
+                Assert.Equal(3, PluginsBUi.Find<DataGridView>(form, "dgvCuttingCondition").Rows.Count);
+            }
+        }
+
+        [Fact]
+        public void TheOperatingStatusMonitorShowsTheDailyRatesOfTheOperations()
+        {
+            // MC001's logger left the operations of a day: 6 hours of cutting, then a stop.
+            var day = DateTime.Today.AddDays(-3);
+            var dir = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "Operation");
+            Directory.CreateDirectory(dir);
+            File.WriteAllLines(Path.Combine(dir, day.ToString("yyyyMMdd") + ".csv"), new[]
+            {
+                $"{day.AddHours(8):yyyy-MM-dd HH:mm:ss},{day.AddHours(14):yyyy-MM-dd HH:mm:ss},0,Cut,O1000,OP10,1,50,3",
+                $"{day.AddHours(14):yyyy-MM-dd HH:mm:ss},{day.AddHours(15):yyyy-MM-dd HH:mm:ss},0,Stop,O1000,OP10,1,0,0",
+            });
+
+            // As the menu opens it, then its update button.
+            using (var form = new OperationRateForm())
+            {
+                Program.AddChildForm(form);
+                All(form).OfType<Button>().Single(x => x.Text == Program.ResStr.Get(nameof(OperationRateForm), 5)).PerformClick();
+                var rows = (List<RunningTimeRateModel>)All(form).OfType<DataGridView>().Single().DataSource;
+                Assert.Equal(25.0, rows.Single(x => x.McId == "MC001" && x.Date == day).OperationRate);
+                Assert.Equal(0.0, rows.Single(x => x.McId == "MC001" && x.Date == day.AddDays(1)).OperationRate);
             }
         }
     }

@@ -24,6 +24,22 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
         }
     }
 
+    /// <summary>A page that goes back and on; on, it takes its controls into the settings first.</summary>
+    class NextCommonLearningPage : CommonLearningPageBase
+    {
+        public override bool CanUsePrevButton => true;
+        public override bool CanUseNextButton => true;
+        public override void GoForward() { OnCtlChange(true); NavigateNext(); }
+    }
+
+    /// <summary>自動学習: as <see cref="NextCommonLearningPage"/>.</summary>
+    class NextAutoLearningPage : AutoLearningPageBase
+    {
+        public override bool CanUsePrevButton => true;
+        public override bool CanUseNextButton => true;
+        public override void GoForward() { OnCtlChange(true); NavigateNext(); }
+    }
+
     /// <summary>自動学習: the machine whose automatic learning is set (its settings are read from the server).</summary>
     class McPage : AutoLearningPageBase
     {
@@ -61,7 +77,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>自動学習: the period of runs learnt.</summary>
-    class DatePage : AutoLearningPageBase
+    class DatePage : NextAutoLearningPage
     {
         private readonly DateTimePicker dtpMin = new DateTimePicker { Format = DateTimePickerFormat.Short, Width = 140, Dock = DockStyle.Left };
         private readonly DateTimePicker dtpMax = new DateTimePicker { Format = DateTimePickerFormat.Short, Width = 140, Dock = DockStyle.Left };
@@ -77,15 +93,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             dtpMin.ValueChanged += (_, _) => OnCtlChange(true);
             dtpMax.ValueChanged += (_, _) => OnCtlChange(true);
             Gui.Init(this);
-        }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
-
-        public override void GoForward()
-        {
-            OnCtlChange(true);
-            NavigateNext();
         }
 
         protected override EditorFlow<AutoLearningSeq> Flow
@@ -111,7 +118,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>自動学習: the trends of the machine that are learnt.</summary>
-    class TrendTypesForAutoPage : AutoLearningPageBase
+    class TrendTypesForAutoPage : NextAutoLearningPage
     {
         private readonly CheckedListBox lstTrends = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
         private List<CutResultTrendInfo> trendInfos = new List<CutResultTrendInfo>();
@@ -123,9 +130,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             lstTrends.ItemCheck += (_, _) => BeginInvoke((Action)(() => OnCtlChange(true)));
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         /// <summary>Lists the trends the server knows for the machine.</summary>
         protected override void OnNavigatingInner()
@@ -168,7 +172,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>How much of the normal data is learnt (the rest evaluates the learning).</summary>
-    class LearningRatioPage : CommonLearningPageBase
+    class LearningRatioPage : NextCommonLearningPage
     {
         private readonly NumericBox numRatio = new NumericBox { Width = 100, Dock = DockStyle.Left };
 
@@ -181,15 +185,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             pnlMain.Controls.Add(SimplePage.Caption(this, ResStr(1)));
             numRatio.Validated += (_, _) => OnCtlChange(true);
             Gui.Init(this);
-        }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
-
-        public override void GoForward()
-        {
-            OnCtlChange(true);
-            NavigateNext();
         }
 
         protected override EditorFlow<ICommonLearningSeq> Flow
@@ -206,7 +201,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>The AI program that learns (the ones the server offers).</summary>
-    class AiSelectPage : CommonLearningPageBase
+    class AiSelectPage : NextCommonLearningPage
     {
         private readonly ListBox lstProgram = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, FormattingEnabled = true };
 
@@ -217,15 +212,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             lstProgram.Format += (_, e) => e.Value = ProgramText(e.ListItem as string);
             lstProgram.SelectedIndexChanged += (_, _) => OnCtlChange(true);
             Gui.Init(this);
-        }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
-
-        public override void GoForward()
-        {
-            OnCtlChange(true);
-            NavigateNext();
         }
 
         protected override EditorFlow<ICommonLearningSeq> Flow

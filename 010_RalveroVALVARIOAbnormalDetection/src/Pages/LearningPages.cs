@@ -15,8 +15,16 @@ using Ralvero.VALVARIO.ViewerPluginBase;
 
 namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
 {
+    /// <summary>学習: a page that goes back and on; on, it takes its controls into the settings first.</summary>
+    class NextLearningPage : LearningPageBase
+    {
+        public override bool CanUsePrevButton => true;
+        public override bool CanUseNextButton => true;
+        public override void GoForward() { OnCtlChange(true); NavigateNext(); }
+    }
+
     /// <summary>学習: the machine and the period whose data is learnt.</summary>
-    class McAndDatePage : LearningPageBase
+    class McAndDatePage : NextLearningPage
     {
         private readonly ListBox lstMc = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, FormattingEnabled = true };
         private readonly DateTimePicker dtpMin = new DateTimePicker { Format = DateTimePickerFormat.Short, Width = 140, Dock = DockStyle.Left };
@@ -34,9 +42,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             lstMc.Format += (_, e) => e.Value = (e.ListItem as MachineInfo)?.McStr(" ") ?? "";
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         protected override void OnNavigatingInner()
         {
@@ -77,7 +82,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>学習: the process (part, process, program) of the runs, and the runs found.</summary>
-    class ProcessPage : LearningPageBase
+    class ProcessPage : NextLearningPage
     {
         private readonly TextBox txtPartsNo = new TextBox { Dock = DockStyle.Top };
         private readonly TextBox txtProcess = new TextBox { Dock = DockStyle.Top };
@@ -95,9 +100,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             pnlMain.Controls.Add(SimplePage.Caption(this, ResStr(1)));
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         /// <summary>Finds the runs; there must be some.</summary>
         public override void GoForward()
@@ -125,7 +127,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>学習: the folder of the CSV files (one file one item).</summary>
-    class CsvDirPage : LearningPageBase
+    class CsvDirPage : NextLearningPage
     {
         private readonly TextBox txtDir = new TextBox { Dock = DockStyle.Fill };
         private readonly KmButton btnDir = new KmButton { Text = "...", Width = 60, Dock = DockStyle.Right };
@@ -146,9 +148,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             };
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         public override void GoForward()
         {
@@ -173,7 +172,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>学習: the high-speed sampling setting whose measurements are learnt (all its channels).</summary>
-    class HighSamplingPage : LearningPageBase
+    class HighSamplingPage : NextLearningPage
     {
         private readonly ListBox lstSetting = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, FormattingEnabled = true };
 
@@ -184,9 +183,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             lstSetting.Format += (_, e) => e.Value = (e.ListItem as GalleVio.SqlServerModel.HighSpeedSamplingSetting)?.SettingName ?? "";
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         protected override void OnNavigatingInner()
         {
@@ -217,7 +213,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>学習: the log number the data is limited to (-1: all).</summary>
-    class LogNoPage : LearningPageBase
+    class LogNoPage : NextLearningPage
     {
         private readonly NumericBox numLogNo = new NumericBox { Width = 120, Dock = DockStyle.Top };
 
@@ -227,15 +223,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             pnlMain.Controls.Add(SimplePage.Caption(this, ResStr(1)));
             numLogNo.Validated += (_, _) => OnCtlChange(true);
             Gui.Init(this);
-        }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
-
-        public override void GoForward()
-        {
-            OnCtlChange(true);
-            NavigateNext();
         }
 
         protected override EditorFlow<LearningSeq> Flow
@@ -255,7 +242,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     /// 学習: abnormal data made from normal items (a spike, a gain change …) to evaluate the
     /// learning when there is no abnormal data.
     /// </summary>
-    class SimulatedNgDataPage : LearningPageBase
+    class SimulatedNgDataPage : NextLearningPage
     {
         private readonly ListBox lstType = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, FormattingEnabled = true };
 
@@ -267,15 +254,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             lstType.Format += (_, e) => e.Value = e.ListItem is AiSimulatedNgType t ? t.Name() : "";
             lstType.SelectedIndexChanged += (_, _) => OnCtlChange(true);
             Gui.Init(this);
-        }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
-
-        public override void GoForward()
-        {
-            OnCtlChange(true);
-            NavigateNext();
         }
 
         protected override EditorFlow<LearningSeq> Flow
@@ -293,7 +271,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     }
 
     /// <summary>学習: which items are normal (OK), which abnormal (NG) and which are left out.</summary>
-    class GroupingPage : LearningPageBase
+    class GroupingPage : NextLearningPage
     {
         private readonly KmDataGridView dgv = new KmDataGridView { Dock = DockStyle.Fill, AllowUserToAddRows = false };
         private readonly DataGridViewComboBoxColumn clmGroup = new DataGridViewComboBoxColumn { Width = 120 };
@@ -310,9 +288,6 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             pnlMain.Controls.Add(SimplePage.Caption(this, ResStr(1)));
             Gui.Init(this);
         }
-
-        public override bool CanUsePrevButton => true;
-        public override bool CanUseNextButton => true;
 
         /// <summary>Every item starts as OK the first time the items are grouped.</summary>
         protected override void OnNavigatingInner()

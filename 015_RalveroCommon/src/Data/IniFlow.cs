@@ -189,6 +189,11 @@ namespace Ralvero.Common.Data
                 }),
                 () => InSection(key, () =>
                 {
+                    // The section holds what the dictionary holds: a removed entry leaves the file too.
+                    foreach (var old in Ini.GetItems().Keys)
+                    {
+                        (Ini as IniOnMemory)?.RemoveKey(old);
+                    }
                     foreach (var pair in dic)
                     {
                         Ini.SetValue(IniBase.ToStr(pair.Key, typeof(TKey)), pair.Value);

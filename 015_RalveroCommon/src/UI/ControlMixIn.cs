@@ -36,10 +36,20 @@ namespace Ralvero.Common.UI
         {
             var name = FontName;
             if (name.IsNullOrEmpty() && ForcedFontSizeRate == 1f) { return; }
-            foreach (var c in ctl.GetAllControls().Prepend(ctl))
+            // No layout while the fonts change: a window still in its constructor (its fields not yet set) would run its
+            // resize handlers; one that is shown lays out once at the end.
+            ctl.SuspendLayout();
+            try
             {
-                if (c.Font.Name == (name.IsNullOrEmpty() ? c.Font.Name : name) && ForcedFontSizeRate == 1f) { continue; }
-                c.Font = new Font(name.IsNullOrEmpty() ? c.Font.FontFamily.Name : name, c.Font.Size * ForcedFontSizeRate, c.Font.Style);
+                foreach (var c in ctl.GetAllControls().Prepend(ctl))
+                {
+                    if (c.Font.Name == (name.IsNullOrEmpty() ? c.Font.Name : name) && ForcedFontSizeRate == 1f) { continue; }
+                    c.Font = new Font(name.IsNullOrEmpty() ? c.Font.FontFamily.Name : name, c.Font.Size * ForcedFontSizeRate, c.Font.Style);
+                }
+            }
+            finally
+            {
+                ctl.ResumeLayout(ctl.Visible);
             }
         }
 

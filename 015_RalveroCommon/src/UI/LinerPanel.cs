@@ -11,7 +11,7 @@ namespace Ralvero.Common.UI
     /// <summary>LinerPanel の子の横の置き方</summary>
     public enum LinerPanelHorizontalDock
     {
-        /// <summary>Location のまま</summary>
+        /// <summary>幅のまま、並びの順に置く</summary>
         None,
         /// <summary>左から詰める</summary>
         Left,
@@ -155,40 +155,34 @@ namespace Ralvero.Common.UI
             area = new Rectangle(area.Left + Padding.Left + Header.LayoutWidth, area.Top + Padding.Top,
                 Math.Max(area.Width - Padding.Horizontal - Header.LayoutWidth, 0), Math.Max(area.Height - Padding.Vertical, 0));
 
+            // One row in docking order: Left and None keep their width, Fill shares what the others leave
+            // (the designers place a None or Left item between two fills); Right items are pinned to the right end.
             int left = area.Left;
             int right = area.Right;
-            var fills = new List<Control>();
+            var row = new List<Control>();
             var centers = new List<Control>();
             foreach (var c in LayoutChildren)
             {
                 switch (Normalize(GetHorizontalDock(c)))
                 {
-                    case LinerPanelHorizontalDock.Left:
-                        left += c.Margin.Left;
-                        Place(c, left, c.Width, area);
-                        left += c.Width + c.Margin.Right;
-                        break;
                     case LinerPanelHorizontalDock.Right:
                         right -= c.Margin.Right + c.Width;
                         Place(c, right, c.Width, area);
                         right -= c.Margin.Left;
                         break;
-                    case LinerPanelHorizontalDock.Fill: fills.Add(c); break;
                     case LinerPanelHorizontalDock.Center: centers.Add(c); break;
-                    default: Place(c, c.Left, c.Width, area); break;
+                    default: row.Add(c); break;
                 }
             }
 
-            if (fills.Count > 0)
+            bool IsFill(Control c) => Normalize(GetHorizontalDock(c)) == LinerPanelHorizontalDock.Fill;
+            var fillCount = row.Count(IsFill);
+            int each = fillCount == 0 ? 0 : Math.Max(right - left - row.Where(x => IsFill(x).Not()).Sum(x => x.Width + x.Margin.Horizontal), 0) / fillCount;
+            foreach (var c in row)
             {
-                int rest = Math.Max(right - left, 0);
-                int each = rest / fills.Count;
-                foreach (var c in fills)
-                {
-                    var w = Math.Max(each - c.Margin.Horizontal, 0);
-                    Place(c, left + c.Margin.Left, w, area);
-                    left += each;
-                }
+                var w = IsFill(c) ? Math.Max(each - c.Margin.Horizontal, 0) : c.Width;
+                Place(c, left + c.Margin.Left, w, area);
+                left += w + c.Margin.Horizontal;
             }
 
             if (centers.Count > 0)

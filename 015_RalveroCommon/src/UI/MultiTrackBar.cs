@@ -168,6 +168,13 @@ namespace Ralvero.Common.UI
                 var c = new T();
                 CtlInitMathod?.Invoke(c);
                 _Items.Add(c);
+                // In a shown parent a new child would load (and draw) as it is added, before the caller gives it
+                // its data: it joins hidden and is shown with the parent's next message.
+                if (_Parent.IsHandleCreated && c.Visible)
+                {
+                    c.Visible = false;
+                    _Parent.BeginInvoke((System.Action)(() => { if (c.IsDisposed.Not()) c.Visible = true; }));
+                }
                 _Parent.Controls.Add(c);
             }
         }

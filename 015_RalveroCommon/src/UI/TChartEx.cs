@@ -346,19 +346,17 @@ namespace Ralvero.Common.UI
 
     public static class AxisMixIn
     {
-        /// <summary>Fixes the lower end of the axis at the value.</summary>
+        /// <summary>Fixes the lower end of the axis at the value (the upper end stays as it is).</summary>
         public static void SetLimitMin(this Axis axis, double value)
         {
-            axis.Automatic = false;
             axis.AutomaticMinimum = false;
             axis.Minimum = value;
             axis.Chart?.Invalidate();
         }
 
-        /// <summary>Fixes the upper end of the axis at the value.</summary>
+        /// <summary>Fixes the upper end of the axis at the value (the lower end stays as it is).</summary>
         public static void SetLimitMax(this Axis axis, double value)
         {
-            axis.Automatic = false;
             axis.AutomaticMaximum = false;
             axis.Maximum = value;
             axis.Chart?.Invalidate();

@@ -18,7 +18,7 @@ namespace Ralvero.VALVARIO.KMV.ConfigFuncs
 	{
 		public string LoginId { get; set; } = "";
 
-		/// <summary>What the server handed back at the last approval (kept in the settings).</summary>
+		/// <summary>What the server handed back at the last approval (kept in the settings; compared with the server's at each start).</summary>
 		public string EncryptedPcAuthenticationInfo { get; set; } = "";
 
 		/// <summary>The personal information sent with the request.</summary>
@@ -34,8 +34,11 @@ namespace Ralvero.VALVARIO.KMV.ConfigFuncs
 			var info = Program.Service.GetPcAuthentication();
 			if (IsApproved(info, pcKey))
 			{
+				// The server's information differs from the one kept at the last approval when the
+				// password was changed since: the viewer then restarts.
+				var passwordChanged = EncryptedPcAuthenticationInfo.IsNullOrEmpty().Not() && EncryptedPcAuthenticationInfo != info.EncryptedInfo;
 				EncryptedPcAuthenticationInfo = info.EncryptedInfo;
-				return (true, false);
+				return (true, passwordChanged);
 			}
 
 			if (MsgBox.Show(ResStr(1), Program.Name, MsgBoxButtons.OKCancel, MessageBoxIcon.Information).IsNotOk())

@@ -120,9 +120,9 @@ namespace Ralvero.VALVARIO.KMV.Configs
 		public void ValidateAll()
 		{
 			Validate();
-			if (string.IsNullOrWhiteSpace(PersonalName)) throw new InvalidOperationException(nameof(PersonalName));
-			if (string.IsNullOrWhiteSpace(UserCompanyName)) throw new InvalidOperationException(nameof(UserCompanyName));
-			if (MailAddressHelper.IsValid(UserMailAddress) == false) throw new InvalidOperationException(nameof(UserMailAddress));
+			if (string.IsNullOrWhiteSpace(PersonalName)) throw new InvalidOperationException(Program.ResStr.Get(nameof(AppConfig), 1));
+			if (string.IsNullOrWhiteSpace(UserCompanyName)) throw new InvalidOperationException(Program.ResStr.Get(nameof(AppConfig), 2));
+			if (MailAddressHelper.IsValid(UserMailAddress) == false) throw new InvalidOperationException(Program.ResStr.Get(nameof(AppConfig), 3));
 		}
 	}
 

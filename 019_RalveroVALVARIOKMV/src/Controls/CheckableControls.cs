@@ -12,21 +12,25 @@ namespace Ralvero.VALVARIO.KMV.Controls
 {
 	/// <summary>
 	/// A group of search controls under a title with a check box: the check box tells whether the
-	/// group's condition applies.
+	/// group's condition applies, and what the group holds shows while it is checked. Without the
+	/// check box the title is only a caption and the group always shows. The title sits in the
+	/// top padding; the group keeps the size its designer gives it unless AutoSize is set.
 	/// </summary>
 	public class CheckablePanel : Panel
 	{
-		private readonly CheckBox chkTitle = new CheckBox { Dock = DockStyle.Top, Height = 24, Font = new Font(SystemFonts.DefaultFont, FontStyle.Bold) };
-		protected readonly Panel body = new Panel { Dock = DockStyle.Top, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
+		private readonly CheckBox chkTitle = new CheckBox { Location = new Point(4, 6), AutoSize = true };
+		private readonly Label lblTitle = new Label { Location = new Point(4, 8), AutoSize = true, Visible = false };
+		private bool titleCheckBoxVisible = true;
 
 		public CheckablePanel()
 		{
-			AutoSize = true;
-			AutoSizeMode = AutoSizeMode.GrowAndShrink;
-			base.Controls.Add(body);
-			base.Controls.Add(chkTitle);
+			Padding = new Padding(10, 32, 0, 0);
+			Controls.Add(chkTitle);
+			Controls.Add(lblTitle);
+			OnFontChanged(EventArgs.Empty);
 			chkTitle.CheckedChanged += (_, _) =>
 			{
+				ShowContent();
 				TitleCheckedChanged(this, EventArgs.Empty);
 				OnCtlChange();
 			};
@@ -43,7 +47,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 		public override string Text
 		{
 			get => chkTitle.Text;
-			set => chkTitle.Text = value;
+			set => chkTitle.Text = lblTitle.Text = value;
 		}
 
 		public bool TitleChecked
@@ -55,18 +59,37 @@ namespace Ralvero.VALVARIO.KMV.Controls
 		/// <summary>Without the check box the title is only a caption.</summary>
 		public bool TitleCheckBoxVisible
 		{
-			get => chkTitle.AutoCheck;
+			get => titleCheckBoxVisible;
 			set
 			{
-				chkTitle.AutoCheck = value;
-				chkTitle.Appearance = value ? Appearance.Normal : Appearance.Button;
-				chkTitle.FlatStyle = value ? FlatStyle.Standard : FlatStyle.Flat;
-				chkTitle.FlatAppearance.BorderSize = 0;
+				titleCheckBoxVisible = value;
+				chkTitle.Visible = value;
+				lblTitle.Visible = !value;
+				ShowContent();
 			}
 		}
 
-		/// <summary>What the group holds (controls the designer adds go under the title).</summary>
-		public new ControlCollection Controls => body.Controls;
+		/// <summary>What the group holds shows while the title is checked or is a caption.</summary>
+		private void ShowContent()
+		{
+			foreach (Control c in Controls)
+			{
+				if (c != chkTitle && c != lblTitle) c.Visible = TitleChecked || TitleCheckBoxVisible == false;
+			}
+		}
+
+		/// <summary>Once the designer's settings are made (its content may start hidden).</summary>
+		protected override void OnCreateControl()
+		{
+			ShowContent();
+			base.OnCreateControl();
+		}
+
+		protected override void OnFontChanged(EventArgs e)
+		{
+			base.OnFontChanged(e);
+			chkTitle.Font = lblTitle.Font = new Font(Font, FontStyle.Bold);
+		}
 	}
 
 	/// <summary>A checkable list of strings picked with a button (the owner supplies the picking).</summary>

@@ -85,6 +85,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
 		/// <summary>Draws the condition's graph again (the run's target load with its line).</summary>
 		public void Draw()
 		{
+			// A single run's window: the run's target load (the multi-run window draws its runs itself).
+			if (owner?.IsMultiEqualize == false && Result is CutResult run) graph.DrawMultiDataGraph(new List<CutResult> { run }, KMLib.ToolRelated.Tool.InvalidNo, null, Config.TargetLoad);
 			graph.DrawTargetLineForMultiEqualize();
 			graph.Invalidate();
 		}
@@ -101,6 +103,13 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			this.owner = owner;
 			Config.CopyFrom(owner.Config.Conditions);
 			ConfigCtrlInit();
+			// A single run's window hands its run on through the owner; the multi-run window sets its runs itself.
+			if (owner.IsMultiEqualize.Not() && owner.Result.IsNull.Not())
+			{
+				SetResult(owner.Result);
+				UpdateTargetLoadCombobox();
+				UpdatePrgCtrl();
+			}
 		}
 
 		public void ConfigCtrlInit() => configGrid.SelectedObject = Config;

@@ -497,6 +497,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			// pnlMessageType
 			this.pnlMessageType.Dock = DockStyle.Top;
 			this.pnlMessageType.Text = "History type";
+			this.pnlMessageType.TitleCheckBoxVisible = false;
 			this.cboMessageType.Dock = DockStyle.Top; this.cboMessageType.DropDownStyle = ComboBoxStyle.DropDownList;
 			this.pnlMessageType.Controls.AddRange(new Control[] { this.cboMessageType });
 			// pnlMcSearch
@@ -506,6 +507,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			// pnlAggregateUnit
 			this.pnlAggregateUnit.Dock = DockStyle.Top;
 			this.pnlAggregateUnit.Text = "Aggregate by";
+			this.pnlAggregateUnit.TitleCheckBoxVisible = false;
 			this.rb15Min.Dock = DockStyle.Top; this.rb15Min.Height = 24; this.rb15Min.Text = "15 minutes";
 			this.rbMonthly.Dock = DockStyle.Top; this.rbMonthly.Height = 24; this.rbMonthly.Text = "Monthly";
 			this.rbWeekly.Dock = DockStyle.Top; this.rbWeekly.Height = 24; this.rbWeekly.Text = "Weekly";
@@ -665,6 +667,11 @@ namespace Ralvero.VALVARIO.KMV.Forms
 				this.pnlPcName, this.pnlAlarmContent, this.pnlAlarmNo, this.pnlAggregateUnit,
 				this.pnlMcSearch, this.sortColumnCtrl, this.dateRangeCtrl, this.pnlMessageType,
 			});
+			foreach (var group in System.Linq.Enumerable.OfType<CheckablePanel>(this.Controls))
+			{
+				group.AutoSize = true;
+				group.AutoSizeMode = AutoSizeMode.GrowAndShrink;
+			}
 			this.AutoSize = true;
 			this.AutoSizeMode = AutoSizeMode.GrowAndShrink;
 			this.Padding = new Padding(4);

@@ -374,6 +374,10 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
 		/// <summary>Maps the period, the sort column and the machines of a condition to the controls.</summary>
 		private void CommonConfigToCtl<TColumns>(HistorySearchConditionBase c) where TColumns : ColumnsBase
+			=> CommonConfigToCtl<TColumns, HistorySearchConditionBase>(c);
+
+		private void CommonConfigToCtl<TColumns, TCondition>(TCondition c) where TColumns : ColumnsBase
+			where TCondition : IDateRangeCondition, ISortableCondition, IMcIdSelectableCondition
 		{
 			dateRangeCtrl.SetValue(c.FromDate, c.ToDate);
 			SetSortColumn<TColumns>(c.SortColumn, c.Acending);
@@ -382,13 +386,50 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		}
 
 		/// <summary>The reverse of CommonConfigToCtl.</summary>
-		private void CommonCtlToConfig(HistorySearchConditionBase c)
+		private void CommonCtlToConfig<TCondition>(TCondition c) where TCondition : IDateRangeCondition, ISortableCondition, IMcIdSelectableCondition
 		{
 			(c.FromDate, c.ToDate) = dateRangeCtrl.GetValue();
 			c.SortColumn = sortColumnCtrl.PropertyName;
 			c.Acending = sortColumnCtrl.Ascending;
 			c.McIdFilterEnabled = pnlMcSearch.TitleChecked;
 			c.SelectedMcIdList = GetSelectedMcIds();
+		}
+
+		/// <summary>Maps the process filters of a condition (work id, part number and name, process, main program) to the controls.</summary>
+		private void ProcessFiltersToCtl(IProcessFilterCondition c)
+		{
+			SetLabelList(chkWorkId, lblSelectedWorkId, c.WorkIdFilterEnabled, SelectedWorkIds = c.SelectedWorkIdList?.ToList() ?? new List<string>());
+			workPartsNoSelectCtrl.TitleChecked = c.WorkPartsNoFilterEnabled;
+			workPartsNoSelectCtrl.SetItems(c.SelectedWorkPartsNoList);
+			SetLabelList(chkWorkPartsName, lblSelectedWorkPartsName, c.WorkPartsNameFilterEnabled, SelectedWorkPartsNames = c.SelectedWorkPartsNameList?.ToList() ?? new List<string>());
+			processNameSelectCtrl.TitleChecked = c.ProcessNameFilterEnabled;
+			processNameSelectCtrl.SetItems(c.SelectedProcessNameList);
+			SetLabelList(chkMainProgram, lblSelectedMainProgram, c.MainProgramFilterEnabled, SelectedMainPrograms = c.SelectedMainProgramList?.ToList() ?? new List<string>());
+		}
+
+		/// <summary>The reverse of ProcessFiltersToCtl.</summary>
+		private void ProcessFiltersToConfig(IProcessFilterCondition c)
+		{
+			c.WorkIdFilterEnabled = chkWorkId.Checked;
+			c.SelectedWorkIdList = c.WorkIdFilterEnabled ? SelectedWorkIds.ToList() : null;
+			c.WorkPartsNoFilterEnabled = workPartsNoSelectCtrl.TitleChecked;
+			c.SelectedWorkPartsNoList = c.WorkPartsNoFilterEnabled ? workPartsNoSelectCtrl.GetItems() : null;
+			c.WorkPartsNameFilterEnabled = chkWorkPartsName.Checked;
+			c.SelectedWorkPartsNameList = c.WorkPartsNameFilterEnabled ? SelectedWorkPartsNames.ToList() : null;
+			c.ProcessNameFilterEnabled = processNameSelectCtrl.TitleChecked;
+			c.SelectedProcessNameList = c.ProcessNameFilterEnabled ? processNameSelectCtrl.GetItems() : null;
+			c.MainProgramFilterEnabled = chkMainProgram.Checked;
+			c.SelectedMainProgramList = c.MainProgramFilterEnabled ? SelectedMainPrograms.ToList() : null;
+		}
+
+		/// <summary>Shows the controls of the process filters.</summary>
+		private void ShowProcessFilters()
+		{
+			pnlWorkId.Visible = true;
+			workPartsNoSelectCtrl.Visible = true;
+			pnlWorkPartsName.Visible = true;
+			processNameSelectCtrl.Visible = true;
+			pnlMainProgram.Visible = true;
 		}
 
 		/// <summary>One page of the server's search result as display rows.</summary>

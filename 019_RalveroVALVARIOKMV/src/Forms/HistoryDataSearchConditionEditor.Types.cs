@@ -47,21 +47,12 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		void IHistoryDataSearchConditionEditor<PhotoSearchCondition>.ConfigToCtl()
 		{
 			var c = Photo.Config;
-			dateRangeCtrl.SetValue(c.FromDate, c.ToDate);
-			SetSortColumn<PhotoColumns>(c.SortColumn, c.Acending);
-			pnlMcSearch.TitleChecked = c.McIdFilterEnabled;
-			RefreshSelectedMcInfos(c);
-			SetLabelList(chkWorkId, lblSelectedWorkId, c.WorkIdFilterEnabled, SelectedWorkIds = c.SelectedWorkIdList?.ToList() ?? new List<string>());
-			workPartsNoSelectCtrl.TitleChecked = c.WorkPartsNoFilterEnabled;
-			workPartsNoSelectCtrl.SetItems(c.SelectedWorkPartsNoList);
-			SetLabelList(chkWorkPartsName, lblSelectedWorkPartsName, c.WorkPartsNameFilterEnabled, SelectedWorkPartsNames = c.SelectedWorkPartsNameList?.ToList() ?? new List<string>());
-			processNameSelectCtrl.TitleChecked = c.ProcessNameFilterEnabled;
-			processNameSelectCtrl.SetItems(c.SelectedProcessNameList);
+			CommonConfigToCtl<PhotoColumns, PhotoSearchCondition>(c);
+			ProcessFiltersToCtl(c);
 			toolNoSelectCtrl.TitleChecked = c.ToolNoFilterEnabled;
 			toolNoSelectCtrl.SetItems(c.SelectedToolNoList?.Select(x => x.ToString()));
 			toolSelectCtrl.TitleChecked = c.ToolNameFilterEnabled;
 			toolSelectCtrl.SetItems(c.SelectedToolNameList);
-			SetLabelList(chkMainProgram, lblSelectedMainProgram, c.MainProgramFilterEnabled, SelectedMainPrograms = c.SelectedMainProgramList?.ToList() ?? new List<string>());
 			cameraNameSelectCtrl.TitleChecked = c.CameraNameFilterEnabled;
 			cameraNameSelectCtrl.SetItems(c.SelectedCameraNameList);
 			photoTimingSelectCtrl.TitleChecked = c.TimingFilterEnabled;
@@ -79,25 +70,12 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		void IHistoryDataSearchConditionEditor<PhotoSearchCondition>.CtlToConfig()
 		{
 			var c = Photo.Config;
-			(c.FromDate, c.ToDate) = dateRangeCtrl.GetValue();
-			c.SortColumn = sortColumnCtrl.PropertyName;
-			c.Acending = sortColumnCtrl.Ascending;
-			c.McIdFilterEnabled = pnlMcSearch.TitleChecked;
-			c.SelectedMcIdList = GetSelectedMcIds();
-			c.WorkIdFilterEnabled = chkWorkId.Checked;
-			c.SelectedWorkIdList = c.WorkIdFilterEnabled ? SelectedWorkIds.ToList() : null;
-			c.WorkPartsNoFilterEnabled = workPartsNoSelectCtrl.TitleChecked;
-			c.SelectedWorkPartsNoList = c.WorkPartsNoFilterEnabled ? workPartsNoSelectCtrl.GetItems() : null;
-			c.WorkPartsNameFilterEnabled = chkWorkPartsName.Checked;
-			c.SelectedWorkPartsNameList = c.WorkPartsNameFilterEnabled ? SelectedWorkPartsNames.ToList() : null;
-			c.ProcessNameFilterEnabled = processNameSelectCtrl.TitleChecked;
-			c.SelectedProcessNameList = c.ProcessNameFilterEnabled ? processNameSelectCtrl.GetItems() : null;
+			CommonCtlToConfig(c);
+			ProcessFiltersToConfig(c);
 			c.ToolNoFilterEnabled = toolNoSelectCtrl.TitleChecked;
 			c.SelectedToolNoList = c.ToolNoFilterEnabled ? toolNoSelectCtrl.GetItems().Select(x => x.ToInt()).ToList() : null;
 			c.ToolNameFilterEnabled = toolSelectCtrl.TitleChecked;
 			c.SelectedToolNameList = c.ToolNameFilterEnabled ? toolSelectCtrl.GetItems() : null;
-			c.MainProgramFilterEnabled = chkMainProgram.Checked;
-			c.SelectedMainProgramList = c.MainProgramFilterEnabled ? SelectedMainPrograms.ToList() : null;
 			c.CameraNameFilterEnabled = cameraNameSelectCtrl.TitleChecked;
 			c.SelectedCameraNameList = c.CameraNameFilterEnabled ? cameraNameSelectCtrl.GetItems() : null;
 			c.TimingFilterEnabled = photoTimingSelectCtrl.TitleChecked;
@@ -116,13 +94,9 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
 		void IHistoryDataSearchConditionEditor<PhotoSearchCondition>.SetConditionVisibility()
 		{
-			pnlWorkId.Visible = true;
-			workPartsNoSelectCtrl.Visible = true;
-			pnlWorkPartsName.Visible = true;
-			processNameSelectCtrl.Visible = true;
+			ShowProcessFilters();
 			toolNoSelectCtrl.Visible = true;
 			toolSelectCtrl.Visible = true;
-			pnlMainProgram.Visible = true;
 			cameraNameSelectCtrl.Visible = true;
 			photoTimingSelectCtrl.Visible = true;
 			isDriveRecorderSelectCtrl.Visible = true;
@@ -145,19 +119,10 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		void IHistoryDataSearchConditionEditor<AiAlarmSearchCondition>.ConfigToCtl()
 		{
 			var c = AiAlarm.Config;
-			dateRangeCtrl.SetValue(c.FromDate, c.ToDate);
-			SetSortColumn<AiAlarmColumns>(c.SortColumn, c.Acending);
-			pnlMcSearch.TitleChecked = c.McIdFilterEnabled;
-			SelectedMcInfos = Mcs.Where(x => c.SelectedMcIdList?.Contains(x.McId) == true).ToList();
-			SetLabelList(chkWorkId, lblSelectedWorkId, c.WorkIdFilterEnabled, SelectedWorkIds = c.SelectedWorkIdList?.ToList() ?? new List<string>());
-			workPartsNoSelectCtrl.TitleChecked = c.WorkPartsNoFilterEnabled;
-			workPartsNoSelectCtrl.SetItems(c.SelectedWorkPartsNoList);
-			SetLabelList(chkWorkPartsName, lblSelectedWorkPartsName, c.WorkPartsNameFilterEnabled, SelectedWorkPartsNames = c.SelectedWorkPartsNameList?.ToList() ?? new List<string>());
-			processNameSelectCtrl.TitleChecked = c.ProcessNameFilterEnabled;
-			processNameSelectCtrl.SetItems(c.SelectedProcessNameList);
+			CommonConfigToCtl<AiAlarmColumns, AiAlarmSearchCondition>(c);
+			ProcessFiltersToCtl(c);
 			toolNoSelectCtrl.TitleChecked = c.ToolNoFilterEnabled;
 			toolNoSelectCtrl.SetItems(c.SelectedToolNoList?.Select(x => x.ToString()));
-			SetLabelList(chkMainProgram, lblSelectedMainProgram, c.MainProgramFilterEnabled, SelectedMainPrograms = c.SelectedMainProgramList?.ToList() ?? new List<string>());
 			pnlLearningResultNameSelect.TitleChecked = c.LearningResultNameFilterEnabled;
 			SelectedLearningResultNames = c.SelectedLearningResultNameList?.ToList() ?? new List<string>();
 			lblLearningResultNameSelect.Text = SelectedLearningResultNames.JoinStr(", ");
@@ -168,23 +133,10 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		void IHistoryDataSearchConditionEditor<AiAlarmSearchCondition>.CtlToConfig()
 		{
 			var c = AiAlarm.Config;
-			(c.FromDate, c.ToDate) = dateRangeCtrl.GetValue();
-			c.SortColumn = sortColumnCtrl.PropertyName;
-			c.Acending = sortColumnCtrl.Ascending;
-			c.McIdFilterEnabled = pnlMcSearch.TitleChecked;
-			c.SelectedMcIdList = GetSelectedMcIds();
-			c.WorkIdFilterEnabled = chkWorkId.Checked;
-			c.SelectedWorkIdList = c.WorkIdFilterEnabled ? SelectedWorkIds.ToList() : null;
-			c.WorkPartsNoFilterEnabled = workPartsNoSelectCtrl.TitleChecked;
-			c.SelectedWorkPartsNoList = c.WorkPartsNoFilterEnabled ? workPartsNoSelectCtrl.GetItems() : null;
-			c.WorkPartsNameFilterEnabled = chkWorkPartsName.Checked;
-			c.SelectedWorkPartsNameList = c.WorkPartsNameFilterEnabled ? SelectedWorkPartsNames.ToList() : null;
-			c.ProcessNameFilterEnabled = processNameSelectCtrl.TitleChecked;
-			c.SelectedProcessNameList = c.ProcessNameFilterEnabled ? processNameSelectCtrl.GetItems() : null;
+			CommonCtlToConfig(c);
+			ProcessFiltersToConfig(c);
 			c.ToolNoFilterEnabled = toolNoSelectCtrl.TitleChecked;
 			c.SelectedToolNoList = c.ToolNoFilterEnabled ? toolNoSelectCtrl.GetItems().Select(x => x.ToInt()).ToList() : null;
-			c.MainProgramFilterEnabled = chkMainProgram.Checked;
-			c.SelectedMainProgramList = c.MainProgramFilterEnabled ? SelectedMainPrograms.ToList() : null;
 			c.LearningResultNameFilterEnabled = pnlLearningResultNameSelect.TitleChecked;
 			c.SelectedLearningResultNameList = c.LearningResultNameFilterEnabled ? SelectedLearningResultNames.ToList() : null;
 			c.ResultEnabled = aiAlarmResultPanel.TitleChecked;
@@ -196,12 +148,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
 		void IHistoryDataSearchConditionEditor<AiAlarmSearchCondition>.SetConditionVisibility()
 		{
-			pnlWorkId.Visible = true;
-			workPartsNoSelectCtrl.Visible = true;
-			pnlWorkPartsName.Visible = true;
-			processNameSelectCtrl.Visible = true;
+			ShowProcessFilters();
 			toolNoSelectCtrl.Visible = true;
-			pnlMainProgram.Visible = true;
 			pnlLearningResultNameSelect.Visible = true;
 			aiAlarmResultPanel.Visible = true;
 		}
@@ -272,21 +220,14 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		/// <summary>The period, sort column, machines and tool diameter of a cutting condition.</summary>
 		private void CuttingConfigToCtl(CuttingConditionSearchCondition c)
 		{
-			dateRangeCtrl.SetValue(c.FromDate, c.ToDate);
-			SetSortColumn<CuttingCondition2Columns>(c.SortColumn, c.Acending);
-			pnlMcSearch.TitleChecked = c.McIdFilterEnabled;
-			RefreshSelectedMcInfos(c);
+			CommonConfigToCtl<CuttingCondition2Columns, CuttingConditionSearchCondition>(c);
 			DiaRangeCtrl.TitleChecked = c.ToolDiameterFilterEnabled;
 			DiaRangeCtrl.SetValue(c.ToolDiameterMin, c.ToolDiameterMax, ToolDiameterRange);
 		}
 
 		private void CuttingCtlToConfig(CuttingConditionSearchCondition c)
 		{
-			(c.FromDate, c.ToDate) = dateRangeCtrl.GetValue();
-			c.SortColumn = sortColumnCtrl.PropertyName;
-			c.Acending = sortColumnCtrl.Ascending;
-			c.McIdFilterEnabled = pnlMcSearch.TitleChecked;
-			c.SelectedMcIdList = GetSelectedMcIds();
+			CommonCtlToConfig(c);
 			c.ToolDiameterFilterEnabled = DiaRangeCtrl.TitleChecked;
 			(c.ToolDiameterMin, c.ToolDiameterMax) = DiaRangeCtrl.GetValue();
 		}
@@ -343,29 +284,14 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		{
 			var c = ProcessEnd.Config;
 			CommonConfigToCtl<ProcessEndColumns>(c);
-			SetLabelList(chkWorkId, lblSelectedWorkId, c.WorkIdFilterEnabled, SelectedWorkIds = c.SelectedWorkIdList?.ToList() ?? new List<string>());
-			workPartsNoSelectCtrl.TitleChecked = c.WorkPartsNoFilterEnabled;
-			workPartsNoSelectCtrl.SetItems(c.SelectedWorkPartsNoList);
-			SetLabelList(chkWorkPartsName, lblSelectedWorkPartsName, c.WorkPartsNameFilterEnabled, SelectedWorkPartsNames = c.SelectedWorkPartsNameList?.ToList() ?? new List<string>());
-			processNameSelectCtrl.TitleChecked = c.ProcessNameFilterEnabled;
-			processNameSelectCtrl.SetItems(c.SelectedProcessNameList);
-			SetLabelList(chkMainProgram, lblSelectedMainProgram, c.MainProgramFilterEnabled, SelectedMainPrograms = c.SelectedMainProgramList?.ToList() ?? new List<string>());
+			ProcessFiltersToCtl(c);
 		}
 
 		void IHistoryDataSearchConditionEditor<ProcessEndSearchCondition>.CtlToConfig()
 		{
 			var c = ProcessEnd.Config;
 			CommonCtlToConfig(c);
-			c.WorkIdFilterEnabled = chkWorkId.Checked;
-			c.SelectedWorkIdList = c.WorkIdFilterEnabled ? SelectedWorkIds.ToList() : null;
-			c.WorkPartsNoFilterEnabled = workPartsNoSelectCtrl.TitleChecked;
-			c.SelectedWorkPartsNoList = c.WorkPartsNoFilterEnabled ? workPartsNoSelectCtrl.GetItems() : null;
-			c.WorkPartsNameFilterEnabled = chkWorkPartsName.Checked;
-			c.SelectedWorkPartsNameList = c.WorkPartsNameFilterEnabled ? SelectedWorkPartsNames.ToList() : null;
-			c.ProcessNameFilterEnabled = processNameSelectCtrl.TitleChecked;
-			c.SelectedProcessNameList = c.ProcessNameFilterEnabled ? processNameSelectCtrl.GetItems() : null;
-			c.MainProgramFilterEnabled = chkMainProgram.Checked;
-			c.SelectedMainProgramList = c.MainProgramFilterEnabled ? SelectedMainPrograms.ToList() : null;
+			ProcessFiltersToConfig(c);
 		}
 
 		void IHistoryDataSearchConditionEditor<ProcessStartSearchCondition>.ConfigToCtl() => CommonConfigToCtl<ProcessStartColumns>(ProcessStart.Config);
@@ -400,11 +326,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
 		void IHistoryDataSearchConditionEditor<ProcessEndSearchCondition>.SetConditionVisibility()
 		{
-			pnlWorkId.Visible = true;
-			workPartsNoSelectCtrl.Visible = true;
-			pnlWorkPartsName.Visible = true;
-			processNameSelectCtrl.Visible = true;
-			pnlMainProgram.Visible = true;
+			ShowProcessFilters();
 		}
 		void IHistoryDataSearchConditionEditor<ProcessStartSearchCondition>.SetConditionVisibility() { }
 		void IHistoryDataSearchConditionEditor<ProcessPauseSearchCondition>.SetConditionVisibility() => pnlPauseFactor.Visible = true;

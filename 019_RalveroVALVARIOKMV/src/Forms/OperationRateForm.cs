@@ -23,8 +23,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 	/// </summary>
 	public class OperationRateForm : MdiChildFormBase
 	{
-		private readonly CheckableDateRangeCtrl dateRange = new CheckableDateRangeCtrl { Dock = DockStyle.Top, TitleCheckBoxVisible = false };
-		private readonly CheckableMcSelectCtrl mcSelect = new CheckableMcSelectCtrl { Dock = DockStyle.Top };
+		private readonly CheckableDateRangeCtrl dateRange = new CheckableDateRangeCtrl { Dock = DockStyle.Top, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, TitleCheckBoxVisible = false };
+		private readonly CheckableMcSelectCtrl mcSelect = new CheckableMcSelectCtrl { Dock = DockStyle.Top, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
 		private readonly KmButton btnUpdate = new KmButton { Dock = DockStyle.Right, Width = 100 };
 		private readonly KmButton btnThreshold = new KmButton { Dock = DockStyle.Right, Width = 100 };
 		private readonly KmDataGridView dgv = new KmDataGridView { Dock = DockStyle.Fill, ReadOnly = true, AutoGenerateColumns = false };

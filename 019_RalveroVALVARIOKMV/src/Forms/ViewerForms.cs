@@ -99,12 +99,22 @@ namespace Ralvero.VALVARIO.KMV.Forms
 	/// <summary>The machine information app (the machine list of the user).</summary>
 	public class McInfoViewForm : MdiChildFormBase
 	{
+		private readonly McInfoView view = new McInfoView { Dock = DockStyle.Fill };
+
 		public McInfoViewForm()
 		{
 			Text = Program.ResStr.Get(nameof(McInfoViewForm), 1);
 			ConfigPanelVisible = false;
 			ToolPanelVisible = false;
-			pnlMain.Controls.Add(new McInfoView { Dock = DockStyle.Fill });
+			pnlMain.Controls.Add(view);
+		}
+
+		/// <summary>Opens on the machines of a shortcut file.</summary>
+		public static void Show(KMLib.ShareConfigs.MachineInfoShareConfig config)
+		{
+			var form = new McInfoViewForm();
+			Program.AddChildForm(form);
+			form.view.DrawMcInfos(config.McIds);
 		}
 
 		public static string GetMenuId() => "2E7F5B3A-61C8-4A9D-B0E4-53A8C1D6F274";
@@ -146,21 +156,56 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		}
 	}
 
-	/// <summary>The history types and folder of the automatic history export.</summary>
+	/// <summary>
+	/// The history types and folder of the automatic history export: the types offered are those
+	/// whose search condition serves an export (<see cref="IHistoryExportCondition"/>).
+	/// </summary>
 	public class HistoryExportForm : KmDialogBase
 	{
-		private readonly PropertyGrid grid = new PropertyGrid { Dock = DockStyle.Fill, ToolbarVisible = false };
+		private readonly CheckBox chkEnabled = new CheckBox { Dock = DockStyle.Top, Height = 30 };
+		private readonly Label lblFolder = new Label { Dock = DockStyle.Top, Height = 24, TextAlign = ContentAlignment.BottomLeft };
+		private readonly TextBox txtFolder = new TextBox { Dock = DockStyle.Fill };
+		private readonly KmButton btnFolder = new KmButton { Dock = DockStyle.Right, Width = 60, Text = "..." };
+		private readonly Label lblTypes = new Label { Dock = DockStyle.Top, Height = 24, TextAlign = ContentAlignment.BottomLeft };
+		private readonly CheckedListBox lstTypes = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
+		private readonly List<MessageType> types = HistoryDataSearches.HistoryDataSearchHelper.GetAllConditions().Where(x => x.Value is IHistoryExportCondition).Select(x => x.Key).ToList();
 
 		public HistoryExportForm()
 		{
-			Text = Program.ResStr.Get(nameof(HistoryExportForm), 1);
+			Text = ResStr(1);
+			chkEnabled.Text = ResStr(2);
+			lblFolder.Text = ResStr(3);
+			lblTypes.Text = ResStr(4);
 			ClientSize = new Size(480, 360);
-			pnlMain.Controls.Add(grid);
-			AddButtons();
-			Load += (_, _) => grid.SelectedObject = Config;
+			var folder = new Panel { Dock = DockStyle.Top, Height = 28 };
+			folder.Controls.Add(txtFolder);
+			folder.Controls.Add(btnFolder);
+			pnlMain.Padding = new Padding(10);
+			pnlMain.Controls.AddRange(new Control[] { lstTypes, lblTypes, folder, lblFolder, chkEnabled });
+			lstTypes.Items.AddRange(types.Select(x => (object)x.Name(null)).ToArray());
+			btnFolder.Click += (_, _) =>
+			{
+				var path = Ralvero.Common.Utils.SelectFolder2(this, txtFolder.Text);
+				if (path.IsNullOrEmpty().Not()) txtFolder.Text = path;
+			};
+			AddOkCancelButtons(() =>
+			{
+				Config.Enabled = chkEnabled.Checked;
+				Config.OutputDirectory = txtFolder.Text.Trim();
+				Config.MessageTypes = lstTypes.CheckedIndices.Cast<int>().Select(i => types[i].ToString()).ToList();
+				return true;
+			});
+			Load += (_, _) =>
+			{
+				chkEnabled.Checked = Config.Enabled;
+				txtFolder.Text = Config.OutputDirectory;
+				for (var i = 0; i < types.Count; i++) lstTypes.SetItemChecked(i, Config.MessageTypes.Contains(types[i].ToString()));
+			};
 		}
 
 		public HistoryExportConfig Config { get; } = new HistoryExportConfig();
+
+		private static string ResStr(int no) => Program.ResStr.Get(nameof(HistoryExportForm), no);
 	}
 
 	/// <summary>The power values of a process (a history row).</summary>

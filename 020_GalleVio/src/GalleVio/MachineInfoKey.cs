@@ -39,6 +39,10 @@ namespace GalleVio
         [DataMember]
         public string LineName { get; set; } = "";
 
+        /// <summary>The machine works the same processes as others (the tool-life monitor forecasts it even with no schedule).</summary>
+        [DataMember]
+        public bool SameWorkProcessMc { get; set; }
+
         /// <summary>無効(廃棄・撤去)か</summary>
         [DataMember]
         public bool IsDisable { get; set; }

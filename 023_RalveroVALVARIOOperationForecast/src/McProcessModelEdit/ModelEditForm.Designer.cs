@@ -105,7 +105,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
             this.pnlTool.Controls.Add(this.btnRefresh);
             this.pnlTool.Controls.Add(this.btnModelSelect);
             this.pnlTool.Controls.Add(this.mcSelectCtrl);
-            this.pnlTool.Height = 44;
+            this.pnlTool.Height = 64;
             // 
             // mcSelectCtrl
             // 

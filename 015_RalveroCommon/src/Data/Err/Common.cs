@@ -22,10 +22,9 @@ namespace Ralvero.Common.Data.Err
     /// <summary>共通のエラー処理</summary>
     public static class Common
     {
-        [ThreadStatic]
-        static Exception _LastErr;
+        static volatile Exception _LastErr;
 
-        /// <summary>The last error set on this thread (null when none).</summary>
+        /// <summary>The last error set (null when none): the one the programs' error boxes show.</summary>
         public static Exception LastErr => _LastErr;
 
         public static void SetErr(Exception ex)
@@ -40,7 +39,7 @@ namespace Ralvero.Common.Data.Err
 
         public static void ThrowCancel() => throw new CancelException();
 
-        /// <summary>Throws the error last set on this thread, or a general one.</summary>
+        /// <summary>Throws the error last set, or a general one.</summary>
         public static void ThrowException() => throw new ErrException(_LastErr?.Message ?? "Error.", "", _LastErr);
 
         public static void ThrowException(string msg) => throw new ErrException(msg);

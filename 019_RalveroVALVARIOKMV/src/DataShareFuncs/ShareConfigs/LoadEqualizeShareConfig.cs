@@ -47,6 +47,12 @@ namespace Ralvero.VALVARIO.KMV.DataShareFuncs.ShareConfigs
 			f.Add(x => x.Calculated, false);
 			f.AddChildConfig(LoadEqConfig, "LoadEqConfig");
 			f.AddConfigList(LoadEqConfitionConfigs, "Conditions");
+			// The spans of each condition tab (the form reads one list a tab).
+			f.AddAction(() =>
+			{
+				while (TabPrgSpans.Count < LoadEqConfitionConfigs.Count) TabPrgSpans.Add(new List<PrgSpan>());
+				for (var i = 0; i < LoadEqConfitionConfigs.Count; i++) f.AddConfigList(TabPrgSpans[i], "Spans" + i);
+			});
 			return f;
 		}
 

@@ -28,6 +28,24 @@ namespace GalleVio.AzureDb
         [DataMember] public string WorkId { get; set; } = "";
     }
 
+    /// <summary>加工停止 (from the end of one process of a machine to the start of its next)</summary>
+    [DataContract]
+    public class ProcessStop
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime StartDate { get; set; }
+        [DataMember] public DateTime EndDate { get; set; }
+    }
+
+    /// <summary>生産数 (the pieces a machine finished, as its counter reported them)</summary>
+    [DataContract]
+    public class ProductionVolume
+    {
+        [DataMember] public string McId { get; set; } = "";
+        [DataMember] public DateTime Date { get; set; }
+        [DataMember] public int Volume { get; set; }
+    }
+
     /// <summary>加工開始</summary>
     [DataContract]
     public class ProcessStart
@@ -85,7 +103,8 @@ namespace GalleVio.AzureDb
     [DataContract]
     public class ExpendablePartsInfo
     {
-        [DataMember] public string Id { get; set; } = "";
+        /// <summary>A new part comes with its own id, which the server keeps.</summary>
+        [DataMember] public string Id { get; set; } = Guid.NewGuid().ToString();
         [DataMember] public string UserId { get; set; } = "";
         [DataMember] public string Country { get; set; } = "";
         [DataMember] public string Company { get; set; } = "";

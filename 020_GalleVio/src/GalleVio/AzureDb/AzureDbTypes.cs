@@ -23,9 +23,7 @@ namespace GalleVio.AzureDb
     [DataContract] public class PotentialAggregate { }
     [DataContract] public class ProcessInfoKey { }
     [DataContract] public class ProcessRecord { }
-    [DataContract] public class ProcessStop { }
     [DataContract] public class ProcessTimeInfo { }
-    [DataContract] public class ProductionVolume { }
     [DataContract] public class ProductionVolumeForExitBarcode { }
     [DataContract] public class ProductionVolumeForProcessEnd { }
     [DataContract] public class ProductionVolumeForStartBarcode { }

@@ -16,6 +16,7 @@ namespace GalleVio.AzureDb.SearchConditions
         , IDateRangeCondition
         , IWorkPartsNoCondition
         , IProcessNameCondition
+        , IProcessFilterCondition
     {
         private IniFlow<AiAlarmSearchCondition> Flow { get; }
 

@@ -4,18 +4,8 @@ using Ralvero.Common.Data;
 namespace GalleVio.AzureDb.SearchConditions
 {
     /// <summary>工程記録の検索条件</summary>
-    public class ProcessRecordSearchCondition : HistorySearchConditionBase
+    public class ProcessRecordSearchCondition : ProcessFilterSearchConditionBase
     {
-        public bool WorkIdFilterEnabled { get; set; }
-        public List<string> SelectedWorkIdList { get; set; } = new List<string>();
-        public bool WorkPartsNoFilterEnabled { get; set; }
-        public List<string> SelectedWorkPartsNoList { get; set; } = new List<string>();
-        public bool WorkPartsNameFilterEnabled { get; set; }
-        public List<string> SelectedWorkPartsNameList { get; set; } = new List<string>();
-        public bool ProcessNameFilterEnabled { get; set; }
-        public List<string> SelectedProcessNameList { get; set; } = new List<string>();
-        public bool MainProgramFilterEnabled { get; set; }
-        public List<string> SelectedMainProgramList { get; set; } = new List<string>();
         public bool DataNameFilterEnabled { get; set; }
         public List<string> SelectedDataNameList { get; set; } = new List<string>();
 
@@ -25,17 +15,7 @@ namespace GalleVio.AzureDb.SearchConditions
             : base("Date")
         {
             Flow = new IniFlow<ProcessRecordSearchCondition>(this);
-            Flow.AddFlow(BaseFlow);
-            Flow.Add(x => x.WorkIdFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkIdList, new List<string>());
-            Flow.Add(x => x.WorkPartsNoFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkPartsNoList, new List<string>());
-            Flow.Add(x => x.WorkPartsNameFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkPartsNameList, new List<string>());
-            Flow.Add(x => x.ProcessNameFilterEnabled, false);
-            Flow.Add(x => x.SelectedProcessNameList, new List<string>());
-            Flow.Add(x => x.MainProgramFilterEnabled, false);
-            Flow.Add(x => x.SelectedMainProgramList, new List<string>());
+            Flow.AddFlow(ProcessFlow);
             Flow.Add(x => x.DataNameFilterEnabled, false);
             Flow.Add(x => x.SelectedDataNameList, new List<string>());
         }

@@ -3,6 +3,21 @@ using System.Collections.Generic;
 
 namespace GalleVio.AzureDb.SearchConditions
 {
+    /// <summary>加工(ワークID・品番・品名・工程名・メインプログラム)で絞り込める検索条件</summary>
+    public interface IProcessFilterCondition
+    {
+        bool WorkIdFilterEnabled { get; set; }
+        List<string> SelectedWorkIdList { get; set; }
+        bool WorkPartsNoFilterEnabled { get; set; }
+        List<string> SelectedWorkPartsNoList { get; set; }
+        bool WorkPartsNameFilterEnabled { get; set; }
+        List<string> SelectedWorkPartsNameList { get; set; }
+        bool ProcessNameFilterEnabled { get; set; }
+        List<string> SelectedProcessNameList { get; set; }
+        bool MainProgramFilterEnabled { get; set; }
+        List<string> SelectedMainProgramList { get; set; }
+    }
+
     /// <summary>機械IDで絞り込める検索条件</summary>
     public interface IMcIdSelectableCondition
     {

@@ -12,7 +12,7 @@ namespace GalleVio.AzureDb.SearchConditions
     /// 写真の検索条件を格納するクラスです。
     /// </summary>
     public class PhotoSearchCondition : ConfigBase, IWorkPartsNoCondition, IProcessNameCondition, IUserOperationInfo, IHistoryExportCondition,
-        IMcIdSelectableCondition, ISortableCondition, IDateRangeCondition
+        IMcIdSelectableCondition, ISortableCondition, IDateRangeCondition, IProcessFilterCondition
     {
         /// <summary>
         /// Screen name used in operation logs.

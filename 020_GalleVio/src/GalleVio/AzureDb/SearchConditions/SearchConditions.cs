@@ -45,8 +45,8 @@ namespace GalleVio.AzureDb.SearchConditions
         public bool Valid => FromDate <= ToDate;
     }
 
-    /// <summary>加工終了の検索条件</summary>
-    public class ProcessEndSearchCondition : HistorySearchConditionBase, IWorkPartsNoCondition, IProcessNameCondition, Plugin.IProcessEndSearchCondition
+    /// <summary>加工(ワークID・品番・品名・工程名・メインプログラム)で絞り込める検索条件の基底</summary>
+    public abstract class ProcessFilterSearchConditionBase : HistorySearchConditionBase, IProcessFilterCondition
     {
         public bool WorkIdFilterEnabled { get; set; }
         public List<string> SelectedWorkIdList { get; set; } = new List<string>();
@@ -59,28 +59,43 @@ namespace GalleVio.AzureDb.SearchConditions
         public bool MainProgramFilterEnabled { get; set; }
         public List<string> SelectedMainProgramList { get; set; } = new List<string>();
 
-        private IniFlow<ProcessEndSearchCondition> Flow { get; }
+        /// <summary>The base's values, then the filters.</summary>
+        protected IniFlow<ProcessFilterSearchConditionBase> ProcessFlow { get; }
 
+        /// <summary>For the service's serializer (as the base's).</summary>
+        protected ProcessFilterSearchConditionBase() : this("")
+        {
+        }
+
+        protected ProcessFilterSearchConditionBase(string sortColumn)
+            : base(sortColumn)
+        {
+            ProcessFlow = new IniFlow<ProcessFilterSearchConditionBase>(this);
+            ProcessFlow.AddFlow(BaseFlow);
+            ProcessFlow.Add(x => x.WorkIdFilterEnabled, false);
+            ProcessFlow.Add(x => x.SelectedWorkIdList, new List<string>());
+            ProcessFlow.Add(x => x.WorkPartsNoFilterEnabled, false);
+            ProcessFlow.Add(x => x.SelectedWorkPartsNoList, new List<string>());
+            ProcessFlow.Add(x => x.WorkPartsNameFilterEnabled, false);
+            ProcessFlow.Add(x => x.SelectedWorkPartsNameList, new List<string>());
+            ProcessFlow.Add(x => x.ProcessNameFilterEnabled, false);
+            ProcessFlow.Add(x => x.SelectedProcessNameList, new List<string>());
+            ProcessFlow.Add(x => x.MainProgramFilterEnabled, false);
+            ProcessFlow.Add(x => x.SelectedMainProgramList, new List<string>());
+        }
+
+        protected override bool ReadInner(IniBase ini) => ProcessFlow.Read(ini);
+
+        protected override bool WriteInner(IniBase ini, bool all) => ProcessFlow.Write(ini, all);
+    }
+
+    /// <summary>加工終了の検索条件</summary>
+    public class ProcessEndSearchCondition : ProcessFilterSearchConditionBase, IWorkPartsNoCondition, IProcessNameCondition, Plugin.IProcessEndSearchCondition
+    {
         public ProcessEndSearchCondition()
             : base("StartDate")
         {
-            Flow = new IniFlow<ProcessEndSearchCondition>(this);
-            Flow.AddFlow(BaseFlow);
-            Flow.Add(x => x.WorkIdFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkIdList, new List<string>());
-            Flow.Add(x => x.WorkPartsNoFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkPartsNoList, new List<string>());
-            Flow.Add(x => x.WorkPartsNameFilterEnabled, false);
-            Flow.Add(x => x.SelectedWorkPartsNameList, new List<string>());
-            Flow.Add(x => x.ProcessNameFilterEnabled, false);
-            Flow.Add(x => x.SelectedProcessNameList, new List<string>());
-            Flow.Add(x => x.MainProgramFilterEnabled, false);
-            Flow.Add(x => x.SelectedMainProgramList, new List<string>());
         }
-
-        protected override bool ReadInner(IniBase ini) => Flow.Read(ini);
-
-        protected override bool WriteInner(IniBase ini, bool all) => Flow.Write(ini, all);
     }
 
     /// <summary>加工開始の検索条件</summary>
