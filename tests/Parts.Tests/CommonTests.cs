@@ -302,7 +302,7 @@ namespace Parts.Tests
                         result.Show();
                         Form progress = null;
                         WaitUntil(() => (progress = ProgressWindow()) != null);
-                        windowOwnThread = progress.InvokeRequired && (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible));
+                        windowOwnThread = progress.InvokeRequired && WaitUntil(() => (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible)));
                         progress.Invoke((System.Action)(() => progress.Controls.OfType<Button>().Single().PerformClick()));
                         cancelled = WaitUntil(() => args.CancellationPending);
                         result.Close();
