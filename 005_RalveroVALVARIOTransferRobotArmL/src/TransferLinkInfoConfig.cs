@@ -55,14 +55,7 @@ namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin
         public static TransferLinkInfoConfig FromConfigString(string text)
         {
             var ret = new TransferLinkInfoConfig();
-            using (var ini = new IniOnMemory())
-            {
-                ini.FromStrings((text ?? "").Split('\n').ToList());
-                // Reading starts at the top, as ToIni leaves it.
-                ini.Section = "";
-                ini.SubKey = "";
-                ret.Read(ini);
-            }
+            ret.ReadConfigString(text);
             return ret;
         }
     }

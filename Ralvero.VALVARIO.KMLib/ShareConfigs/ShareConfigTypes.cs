@@ -37,18 +37,7 @@ namespace Ralvero.VALVARIO.KMLib.ShareConfigs
 		}
 
 		/// <summary>Reads the settings of a shortcut file.</summary>
-		public bool ReadShareFile(string path)
-		{
-			var lines = File.ReadAllLines(path).Skip(1);
-			using (var ini = new IniOnMemory())
-			{
-				ini.FromBytes(System.Text.Encoding.UTF8.GetBytes(string.Join(Environment.NewLine, lines)));
-				// Reading starts at the top, as ToIni leaves it (FromBytes stops in the last section).
-				ini.Section = "";
-				ini.SubKey = "";
-				return Read(ini);
-			}
-		}
+		public bool ReadShareFile(string path) => ReadConfigString(string.Join("\n", File.ReadAllLines(path).Skip(1)));
 
 		protected IniFlow<T> CreateBaseFlow<T>(T owner) where T : DataShareConfigBase
 		{

@@ -302,8 +302,8 @@ namespace Parts.Tests
                         result.Show();
                         Form progress = null;
                         WaitUntil(() => (progress = ProgressWindow()) != null);
-                        // listed before its handle is made (Mono tells InvokeRequired only from then on) and shown
-                        windowOwnThread = WaitUntil(() => progress.IsHandleCreated) && progress.InvokeRequired && WaitUntil(() => (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible)));
+                        // listed before its handle is made (Mono tells InvokeRequired only once it is made) and shown
+                        windowOwnThread = WaitUntil(() => progress.InvokeRequired) && WaitUntil(() => (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible)));
                         progress.Invoke((System.Action)(() => progress.Controls.OfType<Button>().Single().PerformClick()));
                         cancelled = WaitUntil(() => args.CancellationPending);
                         result.Close();

@@ -64,14 +64,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin
         public static SearchConfig FromText(string text)
         {
             var config = new SearchConfig();
-            using (var ini = new IniOnMemory())
-            {
-                ini.FromStrings((text ?? "").Split('\n'));
-                // Reading starts at the top, as ToIni leaves it.
-                ini.Section = "";
-                ini.SubKey = "";
-                config.Read(ini);
-            }
+            config.ReadConfigString(text);
             return config;
         }
     }

@@ -135,6 +135,18 @@ namespace Ralvero.Common.Data
             using (var ini = ToIni()) { return ini.ToStrings().JoinStr("\n"); }
         }
 
+        /// <summary>Reads what ToConfigString gave, from the top as ToIni leaves it (FromStrings stops in the last section).</summary>
+        public bool ReadConfigString(string text)
+        {
+            using (var ini = new IniOnMemory())
+            {
+                ini.FromStrings((text ?? "").Split('\n'));
+                ini.Section = "";
+                ini.SubKey = "";
+                return Read(ini);
+            }
+        }
+
         /// <summary>Copies what src saves into this config.</summary>
         public virtual void CopyFrom(ConfigBase src)
         {

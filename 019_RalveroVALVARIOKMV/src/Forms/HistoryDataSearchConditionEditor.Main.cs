@@ -261,11 +261,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 				}
 				else if (searches.Texts.TryGetValue(type.ToString(), out var text))
 				{
-					using (var ini = new IniOnMemory())
-					{
-						ini.FromStrings(text.Split('\n'));
-						condition.Read(ini);
-					}
+					condition.ReadConfigString(text);
 				}
 			}
 		}

@@ -73,14 +73,7 @@ namespace GalleVio.SqlServerModel
         internal static T ConfigFromString<T>(string text) where T : ConfigBase, new()
         {
             var config = new T();
-            using (var ini = new IniOnMemory())
-            {
-                ini.FromStrings((text ?? "").Split('\n'));
-                // Reading starts at the top, as ToIni leaves it.
-                ini.Section = "";
-                ini.SubKey = "";
-                config.Read(ini);
-            }
+            config.ReadConfigString(text);
             return config;
         }
 
