@@ -99,6 +99,7 @@ Public Class ClsC4_C5Mgr
             Frm.SetRbtNo = m_RbtNo
             Frm.ShowDialog()
             Ret = Frm.GetKind                                                   '戻り値取得
+            Frm.Dispose()
         End If
 
         Return Ret

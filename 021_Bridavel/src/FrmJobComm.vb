@@ -387,6 +387,7 @@ Partial Public Class FrmJobComm
         If m_DelgRes = DialogResult.OK Then
             m_JobNo = DlgIpt.JobNo
         End If
+        DlgIpt.Dispose()
     End Sub
     'Comfirm dialog
     'Delegate since it may be called from a separate thread
@@ -415,6 +416,7 @@ Partial Public Class FrmJobComm
 
         'Display Dialog
         m_DelgRes = DlgIpt.ShowDialog()
+        DlgIpt.Dispose()
     End Sub
 #Region "Get Job List from Robot"
     'Get Job List from Robot

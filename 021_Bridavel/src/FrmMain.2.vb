@@ -101,6 +101,7 @@ Partial Public Class FrmMain
                 FailedEmptyDirCount += 1
             End Try
         Next
+        Msg.Dispose()
         ' When nothing was deleted, the list and tab table are left untouched.
         If DeletedFileCount = 0 Then
             If FailedCount > 0 Then MessageBox.Show(My.Resources.ResourceManager.GetString("JO_JobRemoveFailed"), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -143,6 +144,7 @@ Partial Public Class FrmMain
         ProgForm.ReceiveJobFile = ""
 
         Dim DiaRslt As DialogResult = ProgForm.ShowDialog()
+        ProgForm.Dispose()
 
         If DiaRslt = DialogResult.OK Then
             Msg = ProgForm.JobNo
@@ -207,6 +209,7 @@ Partial Public Class FrmMain
         ProgForm.JobMap = JobMap
         ProgForm.SendInterval = ReadJobSendInterval()
         ProgForm.ShowDialog()
+        ProgForm.Dispose()
     End Sub
     Private Sub TSMenuItem_1_7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_1_7.Click
         If m_Data.Rows.Count <= 0 Then Exit Sub
@@ -235,6 +238,7 @@ Partial Public Class FrmMain
         Dim FrmSetIpAddr As New FrmSetIpAddr
         FrmSetIpAddr.RbtNo = m_RbtNo
         FrmSetIpAddr.ShowDialog()
+        FrmSetIpAddr.Dispose()
     End Sub
     Private Sub ToolStripMenuItem_1_9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem_1_9.Click
         'エミュレータ動作中は実行不可
@@ -268,6 +272,7 @@ Partial Public Class FrmMain
             m_Data.AcceptChanges()
             ShowJobMustSaveMessage()
         End If
+        f.Dispose()
     End Sub
     Private Sub TSMenuItem_2_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_1.Click
         ' SaveJobStepNo returns early while this flag is set, so selection changes made during
@@ -478,6 +483,7 @@ Partial Public Class FrmMain
                 SetJobTabCol(Dgv)
             Next
         End If
+        frmColor.Dispose()
     End Sub
     Private Sub TSMenuItem_2_15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_15.Click
         CmdAdd()
@@ -760,6 +766,7 @@ Partial Public Class FrmMain
         f.SetDgv = Dgv
         f.RbtNo = m_RbtNo
         f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub TSMenuItem_2_19_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_2_19.Click
         FilterProc()
@@ -819,6 +826,7 @@ Partial Public Class FrmMain
         F.SetDgv = Dgv
 
         Dim DiaRes As DialogResult = F.ShowDialog()
+        F.Dispose()
 
         If DiaRes = Windows.Forms.DialogResult.Cancel Then
             Exit Sub

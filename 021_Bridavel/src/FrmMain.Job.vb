@@ -653,6 +653,7 @@ Partial Public Class FrmMain
         ProgForm.JobMap = JobMap
         ProgForm.SendInterval = ReadJobSendInterval()
         Dim res As DialogResult = ProgForm.ShowDialog()
+        ProgForm.Dispose()
         Return res
     End Function
 
@@ -686,8 +687,9 @@ Partial Public Class FrmMain
         f.SetKind = m_Kind
         Dim MdFile As String = ""
         If ChkMachineFile(MdFile) Then f.Mdfile = MdFile
-        If f.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If f.ShowDialog() <> DialogResult.OK Then f.Dispose() : Exit Sub
         AfterJobFileChange(f.GetJobFile, f.GetJobNo)
+        f.Dispose()
     End Sub
 
     ''' <summary>ジョブコピー(Rename=False, メニュー1_2)・名前変更(Rename=True, メニュー1_3)</summary>
@@ -708,7 +710,7 @@ Partial Public Class FrmMain
         f.JobFile = CStr(m_Data.Rows(Row)(0))
         f.JobNo = CStr(m_Data.Rows(Row)(1))
         f.JobName = CStr(m_Data.Rows(Row)(2)).Replace(ChrW(2), " ")
-        If f.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If f.ShowDialog() <> DialogResult.OK Then f.Dispose() : Exit Sub
         If Rename AndAlso f.GetJobNoChg Then
             RemoveUserFile(CStr(m_Data.Rows(Row)(0)))
             m_JobTabList.RemoveAt(Row)
@@ -716,6 +718,7 @@ Partial Public Class FrmMain
             m_JobTabList.RemoveAt(Row)
         End If
         AfterJobFileChange(f.JobFile, f.JobNo)
+        f.Dispose()
     End Sub
 
     ''' <summary>ジョブを作成・変更した後: 一覧・タブ表・インデックスを更新し、ユーザーフォルダへ</summary>
@@ -958,7 +961,8 @@ Partial Public Class FrmMain
         Dim Dgv As DataGridView = CurrentJobGrid()
         If Dgv Is Nothing Then Exit Sub
         Dim fc As New FrmCmdFilter With {.RbtNo = m_RbtNo}
-        If fc.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        If fc.ShowDialog(Me) <> DialogResult.OK Then fc.Dispose() : Exit Sub
+        fc.Dispose()
         Dim f As New FrmJobFilter
         f.SetParent = Me
         f.RbtNo = m_RbtNo
@@ -972,6 +976,7 @@ Partial Public Class FrmMain
             f.ShowDialog(Me)
         Finally
             SetEnable(True, True)
+            f.Dispose()
         End Try
     End Sub
 
@@ -981,9 +986,10 @@ Partial Public Class FrmMain
         If Dgv Is Nothing Then Exit Sub
         If ChkSelRow(Dgv, True, True) = False Then Exit Sub
         Dim f As New FrmWeldCond With {.RbtNo = m_RbtNo}
-        If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
         Dim Info As New ClsWeldCond.WeldData
         f.GetInfo(Info)
+        f.Dispose()
         Dim Cond As New ClsWeldCond
         ChangeSelectedSteps(Dgv, Function(CmdNo, TypeNo, Param, ByRef NewParam)
                                      Try
@@ -1019,8 +1025,9 @@ Partial Public Class FrmMain
         If Dgv Is Nothing Then Exit Sub
         If ChkSelRow(Dgv, True, True) = False Then Exit Sub
         Dim f As New FrmSrchSpeed With {.RbtNo = m_RbtNo}
-        If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
         Dim Srch As New ClsSrchSpeed With {.SetData = f.GetData, .SetFlg = f.GetSetFlg}
+        f.Dispose()
         ChangeSelectedSteps(Dgv, Function(CmdNo, TypeNo, Param, ByRef NewParam)
                                      Dim r As Integer = Srch.ChgSpeed(CmdNo, TypeNo, Param)
                                      NewParam = Srch.GetParam
@@ -1076,27 +1083,31 @@ Partial Public Class FrmMain
         Select Case Kind
             Case 1
                 Dim f As New FrmParallel With {.SetTitleNo = 1, .SetHeader = Header, .RbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim d() As Double = CType(f.GetData.Clone, Double())
+                f.Dispose()
                 Transform = Function(p) AddAxis(p, d)
             Case 2
                 Dim f As New FrmMirror With {.SetHeader = Header, .SetRbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim d() As Double = CType(f.GetData.Clone, Double())
                 Dim Flg() As Boolean = CType(f.GetAxisFlg.Clone, Boolean())
+                f.Dispose()
                 Transform = Function(p) MirrorAxis(p, d, Flg)
             Case 3
                 Dim f As New FrmToolDir With {.SetHeader = Header, .SetRbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim d() As Double = CType(f.GetData.Clone, Double())
+                f.Dispose()
                 Transform = Function(p) ToolShift(p, d)
             Case 4
                 Dim f As New FrmAxisInput2 With {.SetHeader = Header, .SetRbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim d() As Double = CType(f.GetData.Clone, Double())
                 Dim Flg() As Boolean = CType(f.GetSetFlg.Clone, Boolean())
                 SetFlg = Flg
                 SetSp = f.GetSetSp
+                f.Dispose()
                 Transform = Function(p)
                                 Dim r() As Double = CType(p.Clone, Double())
                                 For i As Integer = 0 To Math.Min(r.Length, d.Length) - 1
@@ -1106,13 +1117,15 @@ Partial Public Class FrmMain
                             End Function
             Case 5
                 Dim f As New FrmExtChange With {.SetHeader = Header, .SetRbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim Map() As Integer = CType(f.GetData.Clone, Integer())
+                f.Dispose()
                 Transform = Function(p) SwapExtAxis(p, Map)
             Case 6
                 Dim f As New FrmAxisInput With {.SetTitleNo = 2, .SetHeader = Header, .SetRbtNo = m_RbtNo}
-                If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If f.ShowDialog(Me) <> DialogResult.OK Then f.Dispose() : Exit Sub
                 Dim d() As Double = CType(f.GetData.Clone, Double())
+                f.Dispose()
                 Transform = Function(p)
                                 Dim r() As Double = CType(p.Clone, Double())
                                 For i As Integer = 0 To Math.Min(r.Length, d.Length) - 1

@@ -306,6 +306,7 @@ Public Class frmJobOutput
         ' 開先補正フォームのオープン
         Dim f As New frmGrooveCorrection(m_GrooveCorrectionDataList)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     ''' <summary>
@@ -317,6 +318,7 @@ Public Class frmJobOutput
         ' V直線フォームのオープン
         Dim f As New frmVLine(m_VLineData)
         f.ShowDialog()
+        f.Dispose()
     End Sub
     ''' <summary>
     ''' 待ち時間パネルのクリックされた時の処理
@@ -1641,6 +1643,7 @@ Public Class frmJobOutput
         ' ラインシフトフォームのオープン
         Dim f As New frmLineShift(Me, m_LineShiftY_WeldStart, m_LineShiftY_WeldEnd)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     ''' <summary>

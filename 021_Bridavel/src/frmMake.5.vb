@@ -23,10 +23,12 @@ Partial Public Class frmMake
         ' With no selectable torches, the dialog starts with an empty selection.
         vDialog.SelectedText = If(vTorchList.Count > 0, vTorchList(0), "")
 
-        Dim vResult As DialogResult = vDialog.ShowDialog
-        If vResult = Windows.Forms.DialogResult.OK Then
-            Return vDialog.SelectedText
-        End If
+        Using vDialog
+            Dim vResult As DialogResult = vDialog.ShowDialog
+            If vResult = Windows.Forms.DialogResult.OK Then
+                Return vDialog.SelectedText
+            End If
+        End Using
         ' A cancelled dialog returns an empty string, which CreateNewRobo treats as no torch.
         Return ""
     End Function

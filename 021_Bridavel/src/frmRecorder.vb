@@ -1262,6 +1262,7 @@ SaveExit:
         frm.ShowDialog()
 
         item = frm.InpName
+        frm.Dispose()
         ' An empty input leaves the name unchanged, so a new entry keeps its timestamp name.
         If item <> "" Then
             Select Case System.Threading.Thread.CurrentThread.CurrentCulture.IetfLanguageTag

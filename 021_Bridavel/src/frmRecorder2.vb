@@ -1098,6 +1098,7 @@ ErrHand1:
         frm.Text = My.Resources.str6460
         frm.ShowDialog()
         str = frm.InpName
+        frm.Dispose()
         If str <> "" Then
             ' The byte count depends on the code page, so it is measured in the encoding of the
             ' current culture.

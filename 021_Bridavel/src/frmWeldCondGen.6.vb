@@ -127,6 +127,7 @@ Partial Public Class frmWeldCondGen
         If mFrmJobOutput.m_LoadOK Then
             If mFrmJobOutput.ShowDialog(Me) = DialogResult.OK Then Me.Close()
         End If
+        mFrmJobOutput.Dispose()
     End Sub
 
     Private Sub ButtonLoad_Click(sender As Object, e As EventArgs) Handles ButtonLoad.Click

@@ -167,6 +167,37 @@ Public Class JobEditTests
     End Sub
 
     <Fact>
+    Public Sub NewJobCancelledAfterAWarningLeavesTheProgramRunningThroughACollection()
+        StartEditor()
+        Try
+            ' OK with no system: Mono makes the warning box the dialog's own form; then Cancel
+            Dim Dlg As WeakReference = Nothing, Disposed As Boolean
+            Answer(Of FrmNewJobFile)(Sub(f)
+                                         Dlg = New WeakReference(f)
+                                         AddHandler f.Disposed, Sub() Disposed = True
+                                         f.ComboBox1.SelectedIndex = -1
+                                         Answer(Of Form)(Sub(m) m.Close(), "MessageBoxForm")
+                                         f.Button1.PerformClick()
+                                         f.Button2.PerformClick()
+                                     End Sub)
+            m_Frm.ToolStripMenuItem_1_1.PerformClick()
+            ' Left undisposed, the box's finalizer lays the dialog out on the finalizer thread, which can end the
+            ' program (here the test run): disposed here instead, the test fails and the run goes on.
+            If Not Disposed Then
+                CType(Dlg.Target, Form).Dispose()
+                Assert.Fail("The New Job dialog was left undisposed.")
+            End If
+            UnansweredBoxes.LetTimersRun(300)
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            Assert.False(Dlg.IsAlive)
+            Assert.Equal({"1:JOB1"}, JobNos())
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheEditorAfterAStepIsSelectedLeavesTheProgramRunning()
         StartEditor()
         Assert.True(m_Frm.OpenJob(0))

@@ -36,6 +36,10 @@ Public Class UnansweredBoxes
     End Sub
 
     Private Shared Sub Tick(sender As Object, e As EventArgs)
+        ' Windows no longer waiting are forgotten, so that the timer keeps none of them from the collector.
+        For Each f As Form In t_Seen.Keys.Where(Function(x) Not (x.Modal AndAlso x.Visible)).ToArray()
+            t_Seen.Remove(f)
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Not (f.Modal AndAlso f.Visible) Then Continue For
             If Not t_Seen.ContainsKey(f) Then t_Seen(f) = Now
