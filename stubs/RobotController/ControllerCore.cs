@@ -397,7 +397,8 @@ namespace StandIns
             {
                 var e = Error(target, Forward(q, tool));
                 double n = 0; foreach (var v in e) n += v * v;
-                if (n < 1e-16)
+                // within 1e-6 (m, rad): a pose given in 1/100 mm and deg is met only so near while the wrist is straight (J5 0)
+                if (n < 1e-12)
                 {
                     for (int k = 0; k < 6; k++) if (Min[k] < Max[k] && (q[k] < Min[k] - 1e-6 || q[k] > Max[k] + 1e-6)) return null;
                     return q;
