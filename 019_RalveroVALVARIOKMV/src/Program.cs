@@ -128,6 +128,12 @@ namespace Ralvero.VALVARIO.KMV
 				{
 					ShowErrMsgBox(x);
 				}
+				catch (ObjectDisposedException) when (form.IsDisposed)
+				{
+					// Closed while it was being shown (MainForm_Load ends or restarts the viewer): Mono's loop then
+					// touches the disposed window.
+					return;
+				}
 			}
 		}
 

@@ -1,5 +1,7 @@
 using System;
+using System.Linq;
 using System.Windows.Forms;
+using GalleVio;
 using KmsServer;
 using Ralvero.VALVARIO.KMLib.Configs;
 using Ralvero.VALVARIO.KMV;
@@ -54,6 +56,36 @@ namespace Parts.Tests
                 Assert.Equal("Ralvero", Program.Service.UserCompany);
                 // The machines the menu and the apps read come through the data manager Init created.
                 Assert.NotNull(Program.DbManager.GetMcList(true));
+            }
+            finally
+            {
+                Program.Service.Logout();
+            }
+        }
+
+        [Fact]
+        public void TheMenuWindowOpensAnAppFromItsButton()
+        {
+            if (Program.PluginMng == null) Program.Init(new string[0]);
+            if (Program.Service.IsConnected) Program.Service.Logout();
+            Program.Service.Login(ViewerServerFixture.Address, new LoginArgs() { OperationUser = "USER1" }, "user1");
+            try
+            {
+                var opened = PluginsBUi.Run(() =>
+                {
+                    // As MainForm_Load opens it after the sign-in; the user statistics app's button is clicked.
+                    using (var menu = new MenuForm())
+                    {
+                        Program.AddChildForm(menu);
+                        var item = menu.CurrentMenus.Single(x => x.Identifier == LoginAggregateForm.GetMenuId());
+                        PluginsBUi.All<Button>(menu).First(x => x.Text.StartsWith(item.Text)).PerformClick();
+                        using (var app = Application.OpenForms.OfType<LoginAggregateForm>().Single())
+                        {
+                            return app.Visible;
+                        }
+                    }
+                });
+                Assert.True(opened);
             }
             finally
             {

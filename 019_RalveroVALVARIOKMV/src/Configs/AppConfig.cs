@@ -102,14 +102,17 @@ namespace Ralvero.VALVARIO.KMV.Configs
 		/// <summary>Drops history entries whose app no longer exists.</summary>
 		public void ValidateHistory(List<string> validIds)
 		{
-			UsageHistory = UsageHistory.Where(validIds.Contains).ToList();
+			UsageHistory.RemoveAll(x => validIds.Contains(x) == false);
 			Validate();
 		}
 
 		/// <summary>Keeps each app once in the history, at most <see cref="UsageHistoryMax"/>.</summary>
 		public override void Validate()
 		{
-			UsageHistory = UsageHistory.Where(x => string.IsNullOrEmpty(x) == false).Distinct().Take(UsageHistoryMax).ToList();
+			// In place: the app menu shows this list as it was handed to it.
+			var history = UsageHistory.Where(x => string.IsNullOrEmpty(x) == false).Distinct().Take(UsageHistoryMax).ToList();
+			UsageHistory.Clear();
+			UsageHistory.AddRange(history);
 			if (Language != ResStringLanguage.Japanese && Language != ResStringLanguage.English)
 			{
 				Language = ResStringLanguage.Japanese;

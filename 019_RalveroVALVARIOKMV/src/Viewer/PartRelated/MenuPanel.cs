@@ -1,49 +1,51 @@
 using System;
 using System.Collections.Generic;
-using System.IO;
+using System.Drawing;
 using System.Linq;
-using System.Windows;
-using System.Windows.Controls;
-using System.Windows.Media;
-using System.Windows.Media.Imaging;
+using System.Windows.Forms;
 using GalleVio;
 using Ralvero.Common;
-using Action = System.Action;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Forms;
+using Action = System.Action;
 using MenuItem = Ralvero.VALVARIO.KMLib.MenuItem;
-using WpfButton = System.Windows.Controls.Button;
-using WpfImage = System.Windows.Controls.Image;
 
 namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 {
 	/// <summary>
-	/// The app menu (a WPF panel hosted in <see cref="MenuForm"/>): favourites and recently used
-	/// apps, then one group per menu category, a tool bar (manuals, tutorial, AI chat, bulletin
-	/// board, version, end) and the support contact. WPF: the menu window needs it to run.
+	/// The app menu hosted in <see cref="MenuForm"/>: favourites and recently used apps, then one
+	/// group per menu category, a tool bar (manuals, tutorial, AI chat, bulletin board, version,
+	/// end), the bulletin board posts and the support contact.
 	/// </summary>
 	public class MenuPanel : UserControl
 	{
 		private readonly MenuForm owner;
-		private readonly StackPanel groups = new StackPanel();
-		private readonly WrapPanel toolBar = new WrapPanel();
-		private readonly TextBlock support = new TextBlock { Margin = new Thickness(8) };
-		private readonly Dictionary<MenuCategory, TextBlock> subTitles = new Dictionary<MenuCategory, TextBlock>();
+		private readonly FlowLayoutPanel groups = new FlowLayoutPanel();
+		private readonly FlowLayoutPanel toolBar = new FlowLayoutPanel();
+		private readonly Label support = new Label();
+		private readonly ToolTip toolTip = new ToolTip();
+		private readonly Dictionary<MenuCategory, Label> subTitles = new Dictionary<MenuCategory, Label>();
 		private List<MenuItem> items = new List<MenuItem>();
-		private System.Drawing.Size buttonSize = new System.Drawing.Size(300, 70);
+		private List<BbsPost> bbsPosts = new List<BbsPost>();
+		private Size buttonSize = new Size(300, 70);
 		private System.Func<bool> canRun = () => true;
 
 		public MenuPanel(MenuForm owner)
 		{
 			this.owner = owner;
-			var root = new DockPanel();
-			DockPanel.SetDock(toolBar, Dock.Top);
-			DockPanel.SetDock(support, Dock.Bottom);
-			root.Children.Add(toolBar);
-			root.Children.Add(support);
-			root.Children.Add(new ScrollViewer { Content = groups, VerticalScrollBarVisibility = ScrollBarVisibility.Auto });
-			Content = root;
+			BackColor = Color.White;
+			toolBar.Dock = DockStyle.Top;
+			toolBar.AutoSize = true;
+			support.Dock = DockStyle.Bottom;
+			support.AutoSize = true;
+			support.Padding = new Padding(8);
+			// One flow: each group's title row and its last button end their line.
+			groups.Dock = DockStyle.Fill;
+			groups.AutoScroll = true;
+			Controls.Add(groups);
+			Controls.Add(support);
+			Controls.Add(toolBar);
 		}
 
 		public event EventHandler VersionClick = delegate { };
@@ -69,7 +71,7 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 		public System.Func<bool> GetAiChatActiveFunc { get; set; } = () => false;
 
 		/// <summary>Builds the menu from the apps.</summary>
-		public void Init(List<MenuItem> menuItems, System.Drawing.Size size, bool showCategory, System.Func<bool> canRunFunc, bool showHistory)
+		public void Init(List<MenuItem> menuItems, Size size, bool showCategory, System.Func<bool> canRunFunc, bool showHistory)
 		{
 			items = menuItems.ToList();
 			buttonSize = size;
@@ -87,76 +89,86 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 
 		public void SetSubTitle(MenuCategory category, string text)
 		{
-			if (subTitles.TryGetValue(category, out var block)) block.Text = text;
+			if (subTitles.TryGetValue(category, out var label)) label.Text = text;
 		}
 
 		/// <summary>Shows the bulletin board posts that came in since the last start.</summary>
 		public void ShowBbsPostHistories(List<BbsPost> posts)
 		{
-			Dispatcher.BeginInvoke((Action)(() =>
-			{
-				var panel = new StackPanel();
-				foreach (var post in posts)
-				{
-					var p = post;
-					var link = new WpfButton { Content = p.Title, Margin = new Thickness(2) };
-					link.Click += (_, _) => BbsPostClick(this, new EventArgs<BbsPost>(p));
-					panel.Children.Add(link);
-				}
-				groups.Children.Insert(0, new GroupBox { Header = "BBS", Content = panel, Margin = new Thickness(6) });
-			}));
+			bbsPosts = posts.ToList();
+			Draw();
 		}
 
-		/// <summary>Redraws the groups (favourites, recent apps, categories).</summary>
+		/// <summary>Redraws the groups (bulletin board posts, favourites, recent apps, categories).</summary>
 		public void Draw()
 		{
-			groups.Children.Clear();
+			if (InvokeRequired)
+			{
+				BeginInvoke((Action)Draw);
+				return;
+			}
+			groups.SuspendLayout();
+			var old = groups.Controls.Cast<Control>().ToList();
+			groups.Controls.Clear();
+			old.ForEach(x => x.Dispose());
 			subTitles.Clear();
+			AddGroup("BBS", bbsPosts.Select(CreatePostButton), null);
 			var favorites = FavoriteAppConfig.GetFavorites();
-			AddGroup("★", items.Where(x => favorites.Contains(x.Identifier)), null);
-			AddGroup("🕒", UsageHistory.Select(id => items.FirstOrDefault(x => x.Identifier == id)).Where(x => x != null), null);
+			AddGroup("★", items.Where(x => favorites.Contains(x.Identifier)).Select(CreateButton), null);
+			AddGroup("↻", UsageHistory.Select(id => items.FirstOrDefault(x => x.Identifier == id)).Where(x => x != null).Select(CreateButton), null);
 			foreach (var category in items.Select(x => x.Category).Distinct().OrderBy(x => x))
 			{
-				AddGroup(category.ToString(), items.Where(x => x.Category == category).OrderBy(x => x.PriorityNo), category);
+				AddGroup(category.ToString(), items.Where(x => x.Category == category).OrderBy(x => x.PriorityNo).Select(CreateButton), category);
 			}
+			groups.ResumeLayout();
 			support.Text = string.Join("   ", new[] { SupportMailAddress, SupportPhone }.Where(x => string.IsNullOrEmpty(x) == false));
 		}
 
-		private void AddGroup(string title, IEnumerable<MenuItem> groupItems, MenuCategory? category)
+		private void AddGroup(string title, IEnumerable<Control> buttons, MenuCategory? category)
 		{
-			var list = groupItems.ToList();
+			var list = buttons.ToList();
 			if (list.Count == 0) return;
-			var header = new StackPanel { Orientation = Orientation.Horizontal };
-			header.Children.Add(new TextBlock { Text = title, FontWeight = FontWeights.Bold });
+			var header = new Label { Text = title, AutoSize = true, Font = new Font(Font, FontStyle.Bold), Margin = new Padding(6, 12, 6, 4) };
+			groups.Controls.Add(header);
 			if (category != null)
 			{
-				var sub = new TextBlock { Margin = new Thickness(12, 0, 0, 0), Foreground = Brushes.Gray };
+				var sub = new Label { AutoSize = true, ForeColor = Color.Gray, Margin = new Padding(12, 12, 6, 4) };
 				subTitles[category.Value] = sub;
-				header.Children.Add(sub);
+				groups.Controls.Add(sub);
+				header = sub;
 			}
-			var wrap = new WrapPanel();
-			foreach (var item in list) wrap.Children.Add(CreateButton(item));
-			groups.Children.Add(new GroupBox { Header = header, Content = wrap, Margin = new Thickness(6) });
+			groups.SetFlowBreak(header, true);
+			list.ForEach(groups.Controls.Add);
+			groups.SetFlowBreak(list.Last(), true);
 		}
 
-		private UIElement CreateButton(MenuItem item)
+		private Button CreatePostButton(BbsPost post)
 		{
-			var content = new StackPanel { Orientation = Orientation.Horizontal };
-			var icon = ToImageSource(item.Icon);
-			if (icon != null) content.Children.Add(new WpfImage { Source = icon, Width = 40, Height = 40, Margin = new Thickness(4) });
-			var texts = new StackPanel { VerticalAlignment = VerticalAlignment.Center };
-			texts.Children.Add(new TextBlock { Text = item.Text, FontWeight = FontWeights.Bold, TextWrapping = TextWrapping.Wrap });
-			texts.Children.Add(new TextBlock { Text = item.Summary, Foreground = Brushes.Gray, TextWrapping = TextWrapping.Wrap, FontSize = 11 });
-			content.Children.Add(texts);
-			var button = new WpfButton
+			var button = new Button { Text = post.Title, AutoSize = true, Margin = new Padding(4) };
+			button.Click += (_, _) => BbsPostClick(this, new EventArgs<BbsPost>(post));
+			return button;
+		}
+
+		private Button CreateButton(MenuItem item)
+		{
+			var button = new Button
 			{
-				Content = content,
-				Width = buttonSize.Width,
-				Height = buttonSize.Height,
-				Margin = new Thickness(4),
-				HorizontalContentAlignment = HorizontalAlignment.Left,
-				ToolTip = item.Summary,
+				Text = item.Text + Environment.NewLine + item.Summary,
+				Size = buttonSize,
+				// Smaller than the menu's font: the name and its summary fit the button.
+				Font = new Font(Font.FontFamily, Font.Size * 0.85f),
+				Margin = new Padding(4),
+				// The icon is drawn in the left padding (Mono's ImageBeforeText cuts off text that would wrap).
+				Padding = new Padding(48, 0, 0, 0),
+				TextAlign = ContentAlignment.MiddleLeft,
 			};
+			if (item.Icon != null)
+			{
+				var icon = new Bitmap(item.Icon, 40, 40);
+				button.Paint += (_, e) => e.Graphics.DrawImage(icon, 4, (button.Height - icon.Height) / 2);
+				button.Disposed += (_, _) => icon.Dispose();
+			}
+			toolTip.SetToolTip(button, item.Summary);
 			button.Click += (_, _) =>
 			{
 				if (canRun() == false) return;
@@ -169,28 +181,28 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 					Program.ShowErrMsgBox(x);
 				}
 			};
-			var menu = new ContextMenu();
-			var fav = new System.Windows.Controls.MenuItem { Header = "★" };
-			fav.Click += (_, _) =>
+			var menu = new ContextMenuStrip();
+			menu.Items.Add("★", null, (_, _) =>
 			{
 				if (FavoriteAppConfig.GetFavorites().Contains(item.Identifier)) FavoriteAppConfig.RemoveFromFavorite(item.Identifier);
 				else FavoriteAppConfig.AddToFavorite(item.Identifier);
-				Draw();
-			};
-			menu.Items.Add(fav);
-			button.ContextMenu = menu;
+				// After the menu has closed: the redraw disposes the button that owns it.
+				BeginInvoke((Action)Draw);
+			});
+			button.ContextMenuStrip = menu;
+			button.Disposed += (_, _) => menu.Dispose();
 			return button;
 		}
 
 		private void BuildToolBar()
 		{
-			toolBar.Children.Clear();
+			toolBar.Controls.Clear();
 			void Add(string text, bool visible, Action click)
 			{
 				if (visible == false) return;
-				var b = new WpfButton { Content = text, Margin = new Thickness(4), Padding = new Thickness(8, 2, 8, 2) };
+				var b = new Button { Text = text, AutoSize = true, Margin = new Padding(4) };
 				b.Click += (_, _) => click();
-				toolBar.Children.Add(b);
+				toolBar.Controls.Add(b);
 			}
 			Add("Viewer manual", ManualButtonVisible, () => ViewerManualClick(this, EventArgs.Empty));
 			Add("Logger manual", ManualButtonVisible, () => LoggerManualClick(this, EventArgs.Empty));
@@ -199,23 +211,6 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 			Add("BBS", true, () => BbsClick(this, EventArgs.Empty));
 			Add("Version", true, () => VersionClick(this, EventArgs.Empty));
 			Add("End", true, () => EndClick(this, EventArgs.Empty));
-		}
-
-		private static ImageSource ToImageSource(System.Drawing.Image image)
-		{
-			if (image == null) return null;
-			using (var ms = new MemoryStream())
-			{
-				image.Save(ms, System.Drawing.Imaging.ImageFormat.Png);
-				ms.Position = 0;
-				var bmp = new BitmapImage();
-				bmp.BeginInit();
-				bmp.CacheOption = BitmapCacheOption.OnLoad;
-				bmp.StreamSource = ms;
-				bmp.EndInit();
-				bmp.Freeze();
-				return bmp;
-			}
 		}
 	}
 }
