@@ -87,7 +87,7 @@ namespace Ralvero.Valvario.TORDAVEX
             {
                 if (IsConnected)
                 {
-                    Skin.ExceptionIgnore(() => MainService.Logout(LoginKey));
+                    Skin.ExceptionIgnore(() => WithoutSynchronizationContext(() => { MainService.Logout(LoginKey); return true; })());
                 }
                 Close();
             });

@@ -377,6 +377,8 @@ namespace Ralvero.VALVARIO.KMLib.Work
 				if (path.SampleSpans.Count > 1) path.TrendInterval = (path.PrgSpans.Last().EndDate - path.BeginDate).TotalMilliseconds / (path.SampleSpans.Count - 1);
 				result.PathResults.Add(path);
 				result.PrgCodes.Add(new Dictionary<string, McPrgCode>());
+				// The path's tools (the files name none: a tool is known by its number).
+				result.Tools.GetPathTools(result.PathResults.Count - 1);
 			}
 			if (result.PathResults.Count > 0) result.TrendInterval = result.PathResults[0].TrendInterval;
 			result.BeginDate = first ?? result.BeginDate;

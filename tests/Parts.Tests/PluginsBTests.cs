@@ -104,7 +104,7 @@ namespace Parts.Tests
         public static T Window<T>() where T : Form
         {
             PluginsBUi.Pump(10);
-            return Application.OpenForms.OfType<T>().Last();
+            return PluginsBUi.OpenForms().OfType<T>().Last();
         }
 
         /// <summary>Ticks the rows of a list dialog (KmListSelectForm) that have the texts, unticks the others, and presses OK.</summary>
@@ -143,6 +143,16 @@ namespace Parts.Tests
 
         public static T Find<T>(Control parent, string name) where T : Control => (T)parent.Controls.Find(name, true).Single();
 
+        /// <summary>The open windows (read again when another thread opened one meanwhile).</summary>
+        public static Form[] OpenForms()
+        {
+            while (true)
+            {
+                try { return Application.OpenForms.Cast<Form>().ToArray(); }
+                catch (InvalidOperationException) { }
+            }
+        }
+
         /// <summary>Handles the window messages waiting (times × 20 ms).</summary>
         public static void Pump(int times)
         {
@@ -165,14 +175,17 @@ namespace Parts.Tests
             T ret = default;
             Exception error = null;
             var pending = new Queue<Step>(steps);
+            Form acted = null;
             var t = new Thread(() =>
             {
                 var timer = new System.Windows.Forms.Timer() { Interval = 100 };
                 timer.Tick += (s, e) =>
                 {
                     if (pending.Count == 0) { timer.Stop(); return; }
-                    var top = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Modal && f.Visible);
-                    if (top == null || top.IsHandleCreated == false || pending.Peek().IsFor(top) == false) return;
+                    var top = OpenForms().LastOrDefault(f => f.Modal && f.Visible);
+                    // A window acted on is not acted on again (a busy machine runs the act after the next tick).
+                    if (top == null || top == acted || top.IsHandleCreated == false || pending.Peek().IsFor(top) == false) return;
+                    acted = top;
                     var step = pending.Dequeue();
                     top.BeginInvoke((System.Action)(() => step.Act(top)));
                 };
@@ -191,7 +204,7 @@ namespace Parts.Tests
             t.SetApartmentState(ApartmentState.STA);
             t.IsBackground = true;
             t.Start();
-            Assert.True(t.Join(TimeSpan.FromSeconds(90)), "a window did not close: " + string.Join(", ", Application.OpenForms.Cast<Form>().Select(f => f.GetType().Name + (f.Modal ? "(modal)" : ""))) + $"; {pending.Count} steps left");
+            Assert.True(t.Join(TimeSpan.FromSeconds(90)), "a window did not close: " + string.Join(", ", OpenForms().Select(f => f.GetType().Name + (f.Modal ? "(modal)" : ""))) + $"; {pending.Count} steps left");
             if (error != null) { throw new Exception("UI thread failed", error); }
             Assert.True(pending.Count == 0, $"{pending.Count} of {steps.Length} steps left (no window for them)");
             return ret;
@@ -926,6 +939,14 @@ namespace Parts.Tests
                         var list = PluginsBUi.Find<Control>(form, "processEndsCtrl");
                         Assert.DoesNotContain(list.Parent.Controls.Cast<Control>(), x => x != list && x.Visible && x.Bounds.IntersectsWith(list.Bounds));
                         Assert.Contains("Lathe 2", PluginsBUi.Find<Label>(form, "lblMc").Text);
+                        // Pointing at the chart tells the values there with the tool then cutting (the run names no tools).
+                        var (plot, pointer, values) = (graph.Chart.ChartRect, Cursor.Position, PluginsBUi.All<Label>(graph).Single());
+                        Cursor.Position = graph.PointToScreen(new System.Drawing.Point(plot.Left - 2, plot.Top - 2));
+                        PluginsBUi.PumpUntil(() => values.Visible == false);
+                        Cursor.Position = graph.PointToScreen(new System.Drawing.Point(plot.Left + plot.Width / 4, plot.Top + plot.Height / 2));
+                        PluginsBUi.PumpUntil(() => values.Visible);
+                        Cursor.Position = pointer;
+                        Assert.Contains("T1", values.Text);
 
                         lock (logs) Assert.DoesNotContain(logs, x => x.Contains("Exception"));
                         var written = (bool)type.GetMethod("WriteDataToExcel", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(form, new object[] { excel });

@@ -83,7 +83,7 @@ namespace Parts.Tests
             loadResult.Config.TargetMc = mc;
             new CutResult(loadResult).Show(begin, -1, mc.McId, -1, -1);
 
-            using (var form = Application.OpenForms.OfType<CutResultForm>().SingleOrDefault())
+            using (var form = PluginsBUi.OpenForms().OfType<CutResultForm>().SingleOrDefault())
             {
                 Assert.NotNull(form);
                 Assert.Contains(mc.Name + " 2026/02/04 08:00", form.Text);
@@ -198,7 +198,7 @@ namespace Parts.Tests
             PluginsBUi.Run(() =>
                 {
                     NeckProcessSearchConfigMixIn.Show(Program.MenuNeckProcessConfig, true);
-                    form = Application.OpenForms.OfType<NeckProcessSearchForm>().Single();
+                    form = PluginsBUi.OpenForms().OfType<NeckProcessSearchForm>().Single();
                     // The window reads its machines disabled, then shows its settings.
                     var enabledChanges = 0;
                     form.EnabledChanged += (_, _) => enabledChanges++;

@@ -79,9 +79,13 @@ namespace Parts.Tests
                         Program.AddChildForm(menu);
                         var item = menu.CurrentMenus.Single(x => x.Identifier == LoginAggregateForm.GetMenuId());
                         PluginsBUi.All<Button>(menu).First(x => x.Text.StartsWith(item.Text)).PerformClick();
-                        using (var app = Application.OpenForms.OfType<LoginAggregateForm>().Single())
+                        using (var app = PluginsBUi.OpenForms().OfType<LoginAggregateForm>().Single())
                         {
-                            return app.Visible;
+                            // It reads the sign-ins as it opens; it is closed once they are shown and its progress window is gone.
+                            var summary = typeof(LoginAggregateForm).GetField("_summary", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+                            var empty = summary.GetValue(app);
+                            PluginsBUi.PumpUntil(() => summary.GetValue(app) != empty && PluginsBUi.OpenForms().All(x => x.GetType().Name != "SkinProgressForm"));
+                            return app.Visible && summary.GetValue(app) != empty;
                         }
                     }
                 });

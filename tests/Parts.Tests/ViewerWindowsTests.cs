@@ -30,7 +30,7 @@ namespace Parts.Tests
             Program.Service.Login(PluginServerFixture.Address, new LoginArgs() { OperationUser = "USER1" }, "user1");
         }
 
-        static T Opened<T>() where T : Form => Application.OpenForms.OfType<T>().Single();
+        static T Opened<T>() where T : Form => PluginsBUi.OpenForms().OfType<T>().Single();
 
         [Fact]
         public void TheForecastShowsItsMachineChoiceAndTheModelEditorItsPickerAndManualPanel()
