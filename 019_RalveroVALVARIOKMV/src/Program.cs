@@ -158,7 +158,6 @@ namespace Ralvero.VALVARIO.KMV
 			App.Service = Service;
 			App.ResStr = ResStr;
 			App.AppValues = EditedConfig.AppValues;
-			App.ExitAction = () => MainForm?.Close();
 			DevMng = new DevMng();
 			DbManager = new DbManager(Service);
 			KMLib.ToolRelated.ToolsEditForm.DbManager = DbManager;
