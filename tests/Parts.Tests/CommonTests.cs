@@ -272,11 +272,7 @@ namespace Parts.Tests
             Assert.False(new GalleVio.AzureDb.SearchConditions.ProcessStopSearchCondition().Equals(new GalleVio.AzureDb.SearchConditions.AlarmSearchCondition()));
         }
 
-        static Form ProgressWindow()
-        {
-            try { return Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.GetType().Name == "SkinProgressForm"); }
-            catch (InvalidOperationException) { return null; }
-        }
+        static Form ProgressWindow() => PluginsBUi.OpenForms().FirstOrDefault(x => x.GetType().Name == "SkinProgressForm");
 
         static bool WaitUntil(System.Func<bool> done)
         {

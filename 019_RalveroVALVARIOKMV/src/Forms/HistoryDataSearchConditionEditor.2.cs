@@ -346,29 +346,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
             config.McIdFilterEnabled = pnlMcSearch.TitleChecked;
             config.SelectedMcIdList = GetSelectedMcIds();
 
-            // 検査二次元ワークリスト
-            config.WorkIdFilterEnabled = chkWorkId.Checked;
-            // While the checkbox is unchecked the stored list is null; ToList hands the config its
-            // own copy, so later edits to SelectedWorkIds do not change the saved condition.
-            config.SelectedWorkIdList = config.WorkIdFilterEnabled ? SelectedWorkIds.ToList() : null;
-
-            // パーツ番号
-            config.WorkPartsNoFilterEnabled = workPartsNoSelectCtrl.TitleChecked;
-            // Every list filter follows the same rule: items are stored only when the filter is
-            // enabled, and null otherwise.
-            config.SelectedWorkPartsNoList = config.WorkPartsNoFilterEnabled ? workPartsNoSelectCtrl.GetItems() : null;
-
-            // パーツ名称
-            config.WorkPartsNameFilterEnabled = chkWorkPartsName.Checked;
-            config.SelectedWorkPartsNameList = config.WorkPartsNameFilterEnabled ? SelectedWorkPartsNames.ToList() : null;
-
-            // 加工名称
-            config.ProcessNameFilterEnabled = processNameSelectCtrl.TitleChecked;
-            config.SelectedProcessNameList = config.ProcessNameFilterEnabled ? processNameSelectCtrl.GetItems() : null;
-
-            // mainプログラム名
-            config.MainProgramFilterEnabled = chkMainProgram.Checked;
-            config.SelectedMainProgramList = config.MainProgramFilterEnabled ? SelectedMainPrograms.ToList() : null;
+            ProcessFiltersToConfig(config);
 
             // データ名称
             config.DataNameFilterEnabled = DataNameSelectCtrl.TitleChecked;

@@ -404,6 +404,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		}
 
 		/// <summary>The reverse of ProcessFiltersToCtl.</summary>
+		// A list is stored, as a copy, only while its filter is on; null otherwise.
 		private void ProcessFiltersToConfig(IProcessFilterCondition c)
 		{
 			c.WorkIdFilterEnabled = chkWorkId.Checked;
