@@ -51,6 +51,7 @@ namespace Ralvero.VALVARIO.KMV
 		public CutResultGraphLoadConfig CutResultGraphLoadConfig { get; } = new CutResultGraphLoadConfig();
 		public BackendWebLoadingConfig BackendWebLoading { get; } = new BackendWebLoadingConfig();
 		public HistoryExportConfig HistoryExport { get; } = new HistoryExportConfig();
+		public TimeChartBandConfig TimeChartBand { get; } = new TimeChartBandConfig();
 
 		private IniFlow<ViewerConfig> CreateFlow()
 		{
@@ -81,6 +82,7 @@ namespace Ralvero.VALVARIO.KMV
 			f.AddChildConfig(CutResultGraphLoadConfig, "CutResultGraphLoad");
 			f.AddChildConfig(BackendWebLoading, "BackendWebLoading");
 			f.AddChildConfig(HistoryExport, "HistoryExport");
+			f.AddChildConfig(TimeChartBand, "TimeChartBand");
 			return f;
 		}
 

@@ -39,7 +39,8 @@ namespace Ralvero.VALVARIO.KMLib.Work
 		public MachineInfo TargetMc { get; set; } = new MachineInfo();
 		public List<MachineInfo> AddMcList { get; } = new List<MachineInfo>();
 		public DateTime BeginDate { get; set; } = DateTime.Today;
-		public DateTime EndDate { get; set; } = DateTime.Today.AddDays(1);
+		/// <summary>The last day shown (its whole day, as the begin date's).</summary>
+		public DateTime EndDate { get; set; } = DateTime.Today;
 		public int ToolNo { get; set; } = -1;
 		public bool IsAutoUpdate { get; set; }
 		public bool EnableDayNightShiftTime { get; set; }
@@ -91,7 +92,7 @@ namespace Ralvero.VALVARIO.KMLib.Work
 			f.Add(x => x.TargetMcId, "");
 			f.Add(x => x.AddMcIds, new List<string>());
 			f.Add(x => x.BeginDate, DateTime.Today);
-			f.Add(x => x.EndDate, DateTime.Today.AddDays(1));
+			f.Add(x => x.EndDate, DateTime.Today);
 			f.Add(x => x.ToolNo, -1);
 			f.Add(x => x.IsAutoUpdate, false);
 			f.Add(x => x.EnableDayNightShiftTime, false);
@@ -107,7 +108,7 @@ namespace Ralvero.VALVARIO.KMLib.Work
 
 		public override void Validate()
 		{
-			if (EndDate <= BeginDate) EndDate = BeginDate.AddDays(1);
+			if (EndDate < BeginDate) EndDate = BeginDate;
 		}
 	}
 

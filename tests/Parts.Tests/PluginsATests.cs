@@ -424,6 +424,33 @@ namespace Parts.Tests
             Assert.True(result.Info.IsCompleted, result.Info.ErrorMessage);
             Assert.True(result.Items.Count >= 4);
         }
+
+        [Fact]
+        public void AutoLearning_OpensAMachineWithSavedSettingsAgain()
+        {
+            // AI1's automatic learning was set before, on its spindle load.
+            WriteRuns(3);
+            var saved = new AutoLearningSeq();
+            saved.SelectMc(Mc("AI1"));
+            saved.Config.Enabled = true;
+            saved.Config.TrendInfos = new List<CutResultTrendInfo>() { new CutResultTrendInfo(CutResultTrendType.MSPINDLE) { NameWithUnit = "MSPINDLE" } };
+            _service.SetAiAutoLearningConfig(saved.Config);
+
+            var ticked = PluginsBUi.Run(() =>
+            {
+                PluginsBViewer.RunMenuItem(AiConfig.AutoLearningMenuId);
+                using (var form = PluginsBViewer.Window<AutoLearningForm>())
+                {
+                    // The machine picked, then on page by page to its trends.
+                    var frame = PluginsBUi.All<NavigationFrame>(form).Single();
+                    var mcs = PluginsBUi.All<ListBox>(frame.CurrentPage).Single();
+                    mcs.SelectedItem = mcs.Items.Cast<MachineInfo>().Single(x => x.McId == "AI1");
+                    for (var i = 0; i < 5 && !(frame.CurrentPage is TrendTypesForAutoPage); i++) PluginsBUi.Find<Button>(frame.CurrentPage, "btnNext").PerformClick();
+                    return PluginsBUi.All<CheckedListBox>(frame.CurrentPage).Single().CheckedItems.Cast<object>().Select(x => x.ToString()).ToList();
+                }
+            });
+            Assert.Equal(new[] { "MSPINDLE" }, ticked);
+        }
         #endregion
     }
 }

@@ -15,7 +15,12 @@ using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV;
 using Ralvero.VALVARIO.KMV.Configs;
 using Ralvero.VALVARIO.KMV.Controls;
+using Ralvero.VALVARIO.KMV.DataSources;
 using Ralvero.VALVARIO.KMV.Forms;
+using Ralvero.VALVARIO.KMV.LoadResultForms;
+using Ralvero.VALVARIO.KMLib.Forms;
+using Steema.TeeChart.Styles;
+using Steema.TeeChart.Tools;
 using Xunit;
 
 namespace Parts.Tests
@@ -127,6 +132,18 @@ namespace Parts.Tests
             {
                 Application.DoEvents();
                 System.Threading.Thread.Sleep(100);
+            }
+        }
+
+        /// <summary>Runs the body with the viewer's main window made (not shown, no MDI: the apps it opens show as windows of their own).</summary>
+        static T WithMainForm<T>(Func<T> body)
+        {
+            var main = typeof(Program).GetProperty(nameof(Program.MainForm));
+            using (var form = new MainForm() { IsMdiContainer = false })
+            {
+                main.SetValue(null, form);
+                try { return body(); }
+                finally { main.SetValue(null, null); }
             }
         }
 
@@ -245,6 +262,66 @@ namespace Parts.Tests
                 Assert.Equal(25.0, rows.Single(x => x.McId == "MC001" && x.Date == day).OperationRate);
                 Assert.Equal(0.0, rows.Single(x => x.McId == "MC001" && x.Date == day.AddDays(1)).OperationRate);
             }
+        }
+
+        [Fact]
+        public void TheTimeChartDrawsTheBandSetInItsDialog()
+        {
+            Program.EditedConfig.TimeChartBand.Clear();
+            var bands = PluginsBUi.Run(() => WithMainForm(() =>
+                {
+                    // As the menu's time chart opens: its display button, then its band button.
+                    using (var menu = new MenuForm())
+                    {
+                        Program.AddChildForm(menu);
+                        menu.CurrentMenus.Single(x => x.Identifier == GalleVio.LoadViews.LoadGraphType.TimeChart.MenuId()).Action();
+                    }
+                    using (var form = PluginsBUi.OpenForms().OfType<LoadResultForm>().Single())
+                    {
+                        All(form).OfType<Button>().Single(x => x.Text == Program.ResStr.Get(nameof(LoadResultConfigEditor), 11)).PerformClick();
+                        var view = All(form).OfType<TimeChartView>().Single();
+                        PluginsBUi.Find<Button>(view, "btnBandEdit").PerformClick();
+                        return PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(view, "graph").Tools.OfType<ColorBand>().Select(x => (x.Start, x.End)).ToList();
+                    }
+                }),
+                PluginsBUi.On<TimeChartBandForm>(dlg =>
+                {
+                    // The second band in use, from 22:00 over midnight to 5 o'clock.
+                    var grid = PluginsBUi.All<DataGridView>(dlg).Single();
+                    grid.Rows[1].Cells[0].Value = true;
+                    grid.Rows[1].Cells[1].Value = "22:00";
+                    grid.Rows[1].Cells[2].Value = "5";
+                    ((Button)dlg.AcceptButton).PerformClick();
+                }));
+            Assert.Equal(new[] { (22.0, 24.0), (0.0, 5.0) }, bands);
+            Assert.True(Program.EditedConfig.TimeChartBand.Items[1].Use);
+        }
+
+        [Fact]
+        public void TheTimeChartOfAnAlarmRowShowsTheAlarmsDay()
+        {
+            // MC001's logger left the operations of the alarm's day: cutting from 8 to 10 o'clock.
+            var day = DateTime.Today.AddDays(-5);
+            var dir = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "Operation");
+            Directory.CreateDirectory(dir);
+            File.WriteAllLines(Path.Combine(dir, day.ToString("yyyyMMdd") + ".csv"), new[] { $"{day.AddHours(8):yyyy-MM-dd HH:mm:ss},{day.AddHours(10):yyyy-MM-dd HH:mm:ss},0,Cut,O1000,OP10,1,50,3" });
+
+            var bars = PluginsBUi.Run(() => WithMainForm(() =>
+            {
+                // The alarm history's row menu on the alarm (with the machines of the history window): its time chart item.
+                var menu = new HistoryDataMenu { TargetMessage = MessageType.Alarm, TargetValue = new AlarmColumns { McId = "MC001", AlarmStartDate = day.AddHours(9), AlarmEndDate = day.AddHours(9.5) } };
+                var flags = System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance;
+                typeof(HistoryDataMenu).GetProperty("AllMcs", flags).SetValue(menu, Program.DbManager.GetMcList(true));
+                var items = (IEnumerable<KmSelectFormItem<Action>>)typeof(HistoryDataMenu).GetMethod("MessageActions", flags).Invoke(menu, new object[] { MessageType.Alarm });
+                items.Single().Value();
+                using (var form = PluginsBUi.OpenForms().OfType<LoadResultForm>().Single())
+                {
+                    var view = All(form).OfType<TimeChartView>().Single();
+                    WaitFor(() => view.DoDraw);
+                    return PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(view, "graph").Series.OfType<Shape>().Select(x => (x.X0, x.X1)).ToList();
+                }
+            }));
+            Assert.Equal(new[] { (8.0, 10.0) }, bars);
         }
     }
 }

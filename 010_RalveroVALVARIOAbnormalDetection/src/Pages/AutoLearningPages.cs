@@ -127,7 +127,8 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
         {
             pnlMain.Controls.Add(lstTrends);
             pnlMain.Controls.Add(SimplePage.Caption(this, ResStr(1)));
-            lstTrends.ItemCheck += (_, _) => BeginInvoke((Action)(() => OnCtlChange(true)));
+            // Ticked by the user: taken once the list holds the tick. The saved ticks set before the page is shown need nothing.
+            lstTrends.ItemCheck += (_, _) => { if (IsHandleCreated) BeginInvoke((Action)(() => OnCtlChange(true))); };
             Gui.Init(this);
         }
 

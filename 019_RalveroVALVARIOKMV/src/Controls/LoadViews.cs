@@ -41,11 +41,11 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			}
 		}
 
-		/// <summary>The groups of the period, in order.</summary>
+		/// <summary>The groups of the period (its end date's day included), in order.</summary>
 		protected List<DateTime> GroupKeys()
 		{
 			var ret = new List<DateTime>();
-			for (var d = Config.BeginDate.Date; d < Config.EndDate; d = d.AddDays(1))
+			for (var d = Config.BeginDate.Date; d <= Config.EndDate; d = d.AddDays(1))
 			{
 				var k = GroupKey(d);
 				if (ret.Contains(k) == false) ret.Add(k);

@@ -104,6 +104,18 @@ namespace Ralvero.VALVARIO.KMV.Controls
             }
 
             graph.Series.Clear();
+            // The bands in use, behind the operations (one that ends before it starts runs over midnight).
+            foreach (var band in graph.Tools.OfType<Steema.TeeChart.Tools.ColorBand>().ToList()) graph.Tools.Remove(band);
+            foreach (var item in Program.EditedConfig.TimeChartBand.Items.Where(x => x.Use))
+            {
+                var spans = item.EndTime < item.StartTime ? new[] { (item.StartTime, 1.Day()), (0.Day(), item.EndTime) } : new[] { (item.StartTime, item.EndTime) };
+                foreach (var (start, end) in spans)
+                {
+                    var band = new Steema.TeeChart.Tools.ColorBand { Axis = graph.XAxis, Start = start.TotalHours, End = end.TotalHours, DrawBehind = true };
+                    band.Brush.Color = item.Color;
+                    graph.Tools.Add(band);
+                }
+            }
             var labels = new List<string>();
             for (var i = 0; i < VisibleInfos.Count; i++)
             {
@@ -147,7 +159,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
                 var paths = mcOps.PathItems.Keys.DefaultIfEmpty(0).OrderBy(x => x).ToList();
                 foreach (var path in paths)
                 {
-                    for (var day = Config.BeginDate.Date; day < Config.EndDate; day = day.AddDays(1))
+                    for (var day = Config.BeginDate.Date; day <= Config.EndDate; day = day.AddDays(1))
                     {
                         var dayOps = mcOps.PathItems.TryGetValue(path, out var days) && days.TryGetValue(day, out var list) ? list : new List<Operation>();
                         RowVisibles[new TimeChartRowInfo { McInfo = mc, PathNo = path, Date = day, Operations = dayOps }] = new GraphVisible { Checked = true, PrgNoRefine = true };

@@ -351,28 +351,54 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		}
 	}
 
-	/// <summary>Edits the bands of the time chart (colours of the operation states).</summary>
+	/// <summary>Edits the bands of the time chart: ten spans of the day (use, start, end, colour) drawn behind the operations.</summary>
 	public class TimeChartBandForm : KmDialogBase
 	{
-		private readonly PropertyGrid grid = new PropertyGrid { Dock = DockStyle.Fill, ToolbarVisible = false };
+		private readonly DataGridView grid = new DataGridView
+		{
+			Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
+			RowHeadersVisible = false, AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill,
+		};
+		private readonly DataGridViewTextBoxColumn colColor = new DataGridViewTextBoxColumn { ReadOnly = true };
 
 		public TimeChartBandForm()
 		{
 			Text = Program.ResStr.Get(nameof(TimeChartBandForm), 1);
 			ClientSize = new Size(420, 400);
+			grid.Columns.Add(new DataGridViewCheckBoxColumn { DataPropertyName = nameof(TimeChartBandItemConfig.Use), HeaderText = Program.ResStr.Get(nameof(TimeChartBandForm), 2) });
+			grid.Columns.Add(new DataGridViewTextBoxColumn { DataPropertyName = nameof(TimeChartBandItemConfig.StartTimeStr), HeaderText = Program.ResStr.Get(nameof(TimeChartBandForm), 3) });
+			grid.Columns.Add(new DataGridViewTextBoxColumn { DataPropertyName = nameof(TimeChartBandItemConfig.EndTimeStr), HeaderText = Program.ResStr.Get(nameof(TimeChartBandForm), 4) });
+			colColor.HeaderText = Program.ResStr.Get(nameof(TimeChartBandForm), 5);
+			grid.Columns.Add(colColor);
+			grid.CellFormatting += (_, e) =>
+			{
+				if (e.ColumnIndex == colColor.Index) e.CellStyle.BackColor = e.CellStyle.SelectionBackColor = Config.Items[e.RowIndex].Color;
+			};
+			// A click on the colour picks it.
+			grid.CellClick += (_, e) =>
+			{
+				if (e.ColumnIndex != colColor.Index || e.RowIndex < 0) return;
+				using (var dlg = new ColorDialog { Color = Config.Items[e.RowIndex].Color })
+				{
+					if (dlg.ShowDialog(this) != DialogResult.OK) return;
+					Config.Items[e.RowIndex].Color = dlg.Color;
+					grid.InvalidateRow(e.RowIndex);
+				}
+			};
+			grid.DataSource = Config.Items;
 			pnlMain.Controls.Add(grid);
 			AddOkCancelButtons(() =>
 			{
+				grid.EndEdit();
+				Program.EditedConfig.TimeChartBand.CopyFrom(Config);
+				Program.EditedConfig.Write();
 				ApplyAction?.Invoke();
 				return true;
 			});
 		}
 
-		public object Config
-		{
-			get => grid.SelectedObject;
-			set => grid.SelectedObject = value;
-		}
+		/// <summary>The bands as edited (the viewer's bands on OK).</summary>
+		public TimeChartBandConfig Config { get; } = (TimeChartBandConfig)Program.EditedConfig.TimeChartBand.Clone();
 
 		/// <summary>Redraws the chart with the edited bands.</summary>
 		public Action ApplyAction { get; set; }

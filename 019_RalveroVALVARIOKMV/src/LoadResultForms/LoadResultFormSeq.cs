@@ -63,14 +63,14 @@ namespace Ralvero.VALVARIO.KMV.LoadResultForms
 		/// <summary>Where the window keeps its values.</summary>
 		public AppValuesConfig AppValues => App.AppValues;
 
-		/// <summary>The operations of the shown machines in the shown period (read from the server once per machines and period).</summary>
+		/// <summary>The operations of the shown machines on the days of the shown period, its end date's day too (read from the server once per machines and period).</summary>
 		public List<Operation> GetOperations(bool reload = false)
 		{
 			var mcs = Config.GetTargetMcs();
 			var key = string.Join(",", mcs.Select(x => x.McId)) + "|" + Config.BeginDate.Ticks + "|" + Config.EndDate.Ticks;
 			if (reload || operations == null || key != operationsKey)
 			{
-				operations = Operations.ReadAll(mcs, Config.BeginDate, Config.EndDate);
+				operations = Operations.ReadAll(mcs, Config.BeginDate.Date, Config.EndDate.Date.AddDays(1));
 				operationsKey = key;
 			}
 			return operations;
