@@ -25,6 +25,10 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 		public event EventHandler OutputShortcut = delegate { };
 
+		/// <summary>At least as wide as the button's text (the windows' designers give it an icon's width).</summary>
+		protected override void SetBoundsCore(int x, int y, int width, int height, BoundsSpecified specified)
+			=> base.SetBoundsCore(x, y, Math.Max(width, TextRenderer.MeasureText(button.Text, button.Font).Width + 16), height, specified);
+
 		public bool FlatButtonEnabled { get; set; }
 
 		public bool TextVisible

@@ -11,6 +11,7 @@ using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Enums;
+using Ralvero.VALVARIO.KMLib.Mc;
 using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.KMV;
 using Ralvero.VALVARIO.KMV.Configs;
@@ -21,6 +22,9 @@ using Ralvero.VALVARIO.KMV.LoadResultForms;
 using Ralvero.VALVARIO.KMLib.Forms;
 using Steema.TeeChart.Styles;
 using Steema.TeeChart.Tools;
+using Ralvero.VALVARIO.KMV.DataShareFuncs;
+using Ralvero.VALVARIO.KMV.DataShareFuncs.ShareConfigs;
+using Ralvero.VALVARIO.KMV.LoadEqualizeFuncs;
 using Xunit;
 
 namespace Parts.Tests
@@ -198,6 +202,111 @@ namespace Parts.Tests
                 var load = condition.GetGraph().Graph.Series[0];
                 Assert.Equal(new[] { 20.0, 30, 40, 50, 60, 70 }, Enumerable.Range(0, load.Count).Select(i => load.YValues[i]));
             }
+        }
+
+        /// <summary>A run of the machine (spindle load and feed F500 in blocks 2 and 3 of O3000) and its process end.</summary>
+        DateTime NewRun(MachineInfo mc)
+        {
+            var begin = DateTime.Today.AddDays(-1).AddHours(10);
+            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            Directory.CreateDirectory(run);
+            File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,MSPINDLE" }
+                .Concat(new[] { 30, 40, 30, 40, 80, 80 }.Select((x, i) => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss},0,O3000,{(i < 4 ? 2 : 3)},500,{x}")));
+            File.WriteAllLines(Path.Combine(run, "O3000.nc"), new[] { "O3000", "T1 M6", "G01 X10. F500", "G01 X20.", "M30" });
+            server.Host.Service.UpdateDwhProcessEnds(Program.Service.LoginKey, new List<ProcessEnd> { new ProcessEnd() { McId = mc.McId, StartDate = begin, EndDate = begin.AddSeconds(5), ProcessName = "OP30" } });
+            return begin;
+        }
+
+        [Fact]
+        public void CuttingForceStabilisationDrawsTheLoadAfterWithTheNewFeeds()
+        {
+            var mc = NewMachine("MC103");
+            var begin = NewRun(mc);
+
+            // As the menu opens it: the run picked in the search dialog, the spindle load as the target, block 2 selected, "calculate".
+            LoadEqualizeForm form = null;
+            PluginsBUi.Run(() =>
+                {
+                    form = new LoadEqualizeForm() { SearchEnabled = true };
+                    Program.AddChildForm(form);
+                    PluginsBUi.Find<Button>(form, "btnSearch").PerformClick();
+                    var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
+                    var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                    targets.SelectedItem = targets.Items.Cast<CutResultTrendInfo>().Single(x => x.TrendType == CutResultTrendType.MSPINDLE);
+                    condition.GetPrgCtrl().SelectBlocks("O3000", new[] { 2 });
+                    PluginsBUi.Find<Button>(form, "btnCalcPg").PerformClick();
+                },
+                PluginsBUi.On<CutResultSearchForm>(dlg =>
+                {
+                    var mcs = PluginsBUi.All<ComboBox>(dlg).Single();
+                    mcs.SelectedIndex = mcs.Items.Cast<MachineInfo>().ToList().FindIndex(x => x.McId == mc.McId);
+                    PluginsBUi.All<Button>(dlg).Single(x => x.Text == Program.ResStr.Get(nameof(CutResultSearchForm), 2)).PerformClick();
+                    var ends = PluginsBUi.All<ListBox>(dlg).Single();
+                    ends.SelectedIndex = ends.Items.Cast<object>().ToList().FindIndex(x => x.ToString().StartsWith(begin.ToString("yyyy/MM/dd HH:mm:ss")));
+                    ((Button)dlg.AcceptButton).PerformClick();
+                }));
+            using (form)
+            {
+                // Block 2 runs at F1000 (its peak 40 of the target 80, twice the feed at most): its load doubles in half the time.
+                var graph = PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(PluginsBUi.Find<LoadEqualizeResultCtrl>(form, "ctrlResult"), "graph");
+                var (before, after) = (graph.Series[0], graph.Series[1]);
+                Assert.Equal(new[] { 60.0, 60, 80, 80 }, Enumerable.Range(0, after.Count).Select(i => after.YValues[i]));
+                Assert.Equal(new[] { 3.0 / 60, 5.0 / 60 }, new[] { after.XValues[after.Count - 1], before.XValues[before.Count - 1] });
+            }
+        }
+
+        [Fact]
+        public void ACuttingForceShortcutReopensWithItsTargetLoadLinesAndResult()
+        {
+            var mc = NewMachine("MC104");
+            var begin = NewRun(mc);
+            var path = Path.Combine(Path.GetTempPath(), "equalize.komv");
+            var saved = new LoadEqualizeShareConfig() { McId = mc.McId, BeginDate = begin, Calculated = true };
+            saved.LoadEqConfitionConfigs.Add(new LoadEqualizeConditionsConfig() { TargetLoad = new CutResultTrendInfo(CutResultTrendType.MSPINDLE) });
+            saved.TabPrgSpans.Add(new List<PrgSpan> { new PrgSpan() { PrgName = "O3000", BlockNo = 2, BeginDate = begin, EndDate = begin.AddSeconds(3) } });
+            saved.WriteShareFile(path);
+
+            // As the menu's "open a shortcut file".
+            var (target, lines, programs) = PluginsBUi.Run(() =>
+            {
+                ShareFileMng.OpenForm(path);
+                using (var form = PluginsBUi.OpenForms().OfType<LoadEqualizeForm>().Single())
+                {
+                    var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
+                    var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                    return (((CutResultTrendInfo)targets.SelectedItem).TrendType, condition.GetPrgCtrl().SelectedSpans.Select(x => x.BlockNo).ToList(),
+                        PluginsBUi.Find<LoadEqualizeResultCtrl>(form, "ctrlResult").CurrentResult?.Prg.Keys.ToList());
+                }
+            });
+            Assert.Equal(CutResultTrendType.MSPINDLE, target);
+            Assert.Equal(new[] { 2 }, lines);
+            Assert.Equal(new[] { "O3000" }, programs);
+        }
+
+        [Fact]
+        public void ExportingAllProcessDataNamesTheFilesAfterTheMachine()
+        {
+            var mc = NewMachine("MC105");
+            var begin = NewRun(mc);
+            var file = Path.Combine(Program.DocPath, $"CutResult_{mc.Name}_{begin:yyyyMMdd_HHmmss}_Path1.xlsx");
+            File.Delete(file);
+
+            // The process-end history with the machine's condition, then its "export all process data" button.
+            PluginsBUi.Run(() =>
+                {
+                    using (var form = new HistoryDataSearchForm())
+                    {
+                        form.ResetConditions();
+                        form.InitTypeAndCondition(MessageType.ProcessEnd, new ProcessEndSearchCondition() { FromDate = begin.Date, ToDate = begin.Date, McIdFilterEnabled = true, SelectedMcIdList = new List<string> { mc.McId } });
+                        form.Init(false);
+                        Program.AddChildForm(form);
+                        var export = PluginsBUi.Find<Button>(form, "btnAllProcessDataExport");
+                        WaitFor(() => export.Visible);
+                        export.PerformClick();
+                    }
+                },
+                PluginsBUi.On<BatchOutputCutResultForm>(dlg => PluginsBUi.Find<Button>(dlg, "btnOk").PerformClick()));
+            Assert.True(File.Exists(file), file);
         }
 
         [Fact]

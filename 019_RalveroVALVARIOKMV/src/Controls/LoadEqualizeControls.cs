@@ -62,6 +62,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			cboTargetLoad.SelectedIndexChanged += (_, _) =>
 			{
 				if (cboTargetLoad.SelectedItem is CutResultTrendInfo info) Config.TargetLoad = info;
+				configGrid.Refresh();
 				UpdateControlNotification?.Invoke(this);
 			};
 			prgCtrl.SelectionChange += (_, _) =>
@@ -146,7 +147,12 @@ namespace Ralvero.VALVARIO.KMV.Controls
 
 		public void UpdateControlStateForced() => Enabled = Result.IsNull.Not();
 
-		public void SetHighLight(List<PrgSpan> spans) => TargetSpans = spans?.ToList() ?? new List<PrgSpan>();
+		/// <summary>The spans to equalise, their lines selected in the program view.</summary>
+		public void SetHighLight(List<PrgSpan> spans)
+		{
+			TargetSpans = spans?.ToList() ?? new List<PrgSpan>();
+			prgCtrl.SetSelectedSpans(TargetSpans);
+		}
 
 		/// <summary>Draws the target-load line over the graph.</summary>
 		public void DrawLine() => graph.DrawTargetLineForMultiEqualize();
@@ -169,6 +175,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			var ret = new LoadEqualizeResult { Config = Config };
 			var path = Result.TargetPathResult;
 			var codes = Result.PrgCodes.ElementAtOrDefault(Result.TargetPathNo) ?? new Dictionary<string, McPrgCode>();
+			var newFeeds = new Dictionary<(string, int), double>();
 			foreach (var group in TargetSpans.GroupBy(x => x.PrgName))
 			{
 				if (codes.TryGetValue(group.Key, out var code).Not()) continue;
@@ -185,12 +192,26 @@ namespace Ralvero.VALVARIO.KMV.Controls
 					if (max > Config.TargetValue && Config.EnabledTargetOverEqualize.Not()) continue;
 					var feed = Config.MaxFeedRateIsValue ? Math.Min(feeds.Max() * rate, Config.MaxFeedRateValue) : feeds.Max() * Math.Min(rate, Config.MaxFeedRateTimes);
 					if (feed >= Config.MaxFeedRateValue) ret.MaxFeedRateBlocks.Add($"{span.PrgName} N{span.BlockNo}");
+					newFeeds[(span.PrgName, span.BlockNo)] = Math.Round(feed, 1);
 					lines[span.BlockNo] = McPrgCode.RemoveComment(lines[span.BlockNo]).Split(' ').Where(x => x.StartsWith("F").Not()).JoinStr(" ")
 						+ " F" + NcValueHelper.GetDotString(Math.Round(feed, 1));
 				}
 				ret.Prg[group.Key] = new LoadEqualizePrg(before, lines);
 			}
 			ret.CutForce[Config.TargetLoad] = path.GetTrend(Config.TargetLoad);
+			// The load after: a sample of a rewritten block runs at the block's new feed, its load in proportion to
+			// the feed and its time in inverse proportion (resampled at the run's interval).
+			var targetLoads = path.GetTrend(Config.TargetLoad);
+			var modalFs = path.GetTrend(KMLib.Enums.CutResultTrendType.ModalF);
+			var after = new List<float>();
+			var end = 0.0;
+			for (var i = 0; i < targetLoads.Count; i++)
+			{
+				var s = path.SampleSpans.ElementAtOrDefault(i);
+				var ratio = s != null && newFeeds.TryGetValue((s.PrgName, s.BlockNo), out var f) && i < modalFs.Count && modalFs[i] > 0 ? f / modalFs[i] : 1;
+				for (end += 1 / ratio; after.Count < end - 1e-6;) after.Add((float)(targetLoads[i] * ratio));
+			}
+			ret.AftForce[Config.TargetLoad] = after;
 			return ret;
 		}
 	}

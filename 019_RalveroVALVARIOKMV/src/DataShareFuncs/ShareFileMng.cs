@@ -58,13 +58,15 @@ namespace Ralvero.VALVARIO.KMV.DataShareFuncs
 			return true;
 		}
 
-		/// <summary>The equalisation of the run opens with its conditions and spans.</summary>
+		/// <summary>The equalisation of the run opens with its conditions, spans and result.</summary>
 		private static void OpenLoadEqualize(LoadEqualizeShareConfig config)
 		{
 			var mc = Program.DbManager.GetMcList().First(x => x.McId == config.McId);
 			var form = new LoadEqualizeForm(config.PathIndex);
 			form.SetConfigFromShareConfig(config, mc);
 			Program.AddChildForm(form);
+			// Saved after the calculation: the result is shown again.
+			if (config.Calculated) form.CalcProgram();
 		}
 	}
 }

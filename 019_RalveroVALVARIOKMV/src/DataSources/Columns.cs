@@ -136,8 +136,13 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		/// <summary>The process (machine, work, program) of the row.</summary>
 		public PipeProcessInfo GetProcessInfo() => CommonColumns.Copy<PipeProcessInfo>(this);
 
-		/// <summary>The machine of the row (the fields the row carries).</summary>
-		public MachineInfo CreateMachineInfo() => CommonColumns.Copy<MachineInfo>(this);
+		/// <summary>The machine of the row (the fields the row carries; its name is the row's equipment name).</summary>
+		public MachineInfo CreateMachineInfo()
+		{
+			var ret = CommonColumns.Copy<MachineInfo>(this);
+			ret.Name = EquipmentName;
+			return ret;
+		}
 	}
 
 	public class ProcessStartColumns : ColumnsBase, IProcessColumns

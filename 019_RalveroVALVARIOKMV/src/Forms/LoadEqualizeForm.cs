@@ -618,6 +618,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     result.LoadFromShareCutResultInfo(config, cancelObj);
                     Result = result;
                     MachineName = result.Mc.McStr(",");
+                    Calculated = config.Calculated;
                     Program.Config.LoadEqualize.Conditions.ModalFBackEnabled = true;
                     this.Config.CopyFrom(Program.Config.LoadEqualize);
 

@@ -39,6 +39,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		public OperationRateForm()
 		{
 			Text = ResStr(1);
+			ClientSize = new Size(1264, 681);
 			ConfigTitle = ResStr(2);
 			dateRange.Text = ResStr(3);
 			mcSelect.Text = ResStr(4);

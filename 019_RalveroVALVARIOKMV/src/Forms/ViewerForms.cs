@@ -104,6 +104,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 		public McInfoViewForm()
 		{
 			Text = Program.ResStr.Get(nameof(McInfoViewForm), 1);
+			ClientSize = new Size(1264, 681);
 			ConfigPanelVisible = false;
 			ToolPanelVisible = false;
 			pnlMain.Controls.Add(view);

@@ -41,6 +41,9 @@ namespace Ralvero.VALVARIO.KMV.LoadEqualizeFuncs
 		private IniFlow<LoadEqualizeConditionsConfig> CreateFlow()
 		{
 			var f = new IniFlow<LoadEqualizeConditionsConfig>(this);
+			// The target load is kept as its trend type (the run's trend of that type is picked again).
+			f.AddRead(() => TargetLoad = new CutResultTrendInfo { TrendType = f.Ini.GetValue<KMLib.Enums.CutResultTrendType?>(nameof(TargetLoad), null) });
+			f.AddWrite(() => f.Ini.SetValue(nameof(TargetLoad), TargetLoad?.TrendType));
 			f.Add(x => x.TargetValue, 80d);
 			f.Add(x => x.EnabledTargetOverEqualize, false);
 			f.Add(x => x.MaxFeedRateIsValue, false);

@@ -22,9 +22,11 @@ namespace Ralvero.VALVARIO.KMLib.Work
         [DataMember]
         public CutResultTrendType? TrendType { get; set; }
 
-        /// <summary>単位付きの名前</summary>
+        /// <summary>単位付きの名前 (the type's name where none is given, as for the trends of a trend.csv)</summary>
         [DataMember]
-        public string NameWithUnit { get; set; } = "";
+        public string NameWithUnit { get => string.IsNullOrEmpty(nameWithUnit) ? TrendType?.ToString() ?? "" : nameWithUnit; set => nameWithUnit = value; }
+
+        private string nameWithUnit = "";
 
         /// <summary>異常値を示すトレンドか</summary>
         [DataMember]
