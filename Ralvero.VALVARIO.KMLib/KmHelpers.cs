@@ -178,7 +178,8 @@ namespace Ralvero.VALVARIO.KMLib
 		public static List<T> SelectItems<T>(this List<T> items, IWin32Window owner, List<T> selected, bool single, int max = int.MaxValue, bool sort = true,
 			Func<IMachineInfoLite, bool> selectable = null, bool allowEmpty = true) where T : MachineInfoKey
 		{
-			var form = new KmListSelectForm<T> { MultiSelect = single == false, Values = items, ValueNameSelector = x => x.McId };
+			var form = new KmListSelectForm<T> { MultiSelect = single == false, Values = items, ValueNameSelector = x => x.Name, SortOrder = sort ? SortOrder.Ascending : SortOrder.None,
+				Selectable = x => selectable == null || selectable(x as IMachineInfoLite ?? x.ToMachineInfo()), AllowEmpty = allowEmpty };
 			form.SetSelectedValues(selected ?? new List<T>());
 			using (form)
 			{
@@ -189,7 +190,7 @@ namespace Ralvero.VALVARIO.KMLib
 		/// <summary>Lets the user pick one machine of the list (null on cancel).</summary>
 		public static T SelectItem<T>(List<T> items, IWin32Window owner, T selected, bool sort) where T : MachineInfoKey
 		{
-			var form = new KmListSelectForm<T> { MultiSelect = false, Values = items, ValueNameSelector = x => x.McId, SortOrder = sort ? SortOrder.Ascending : SortOrder.None };
+			var form = new KmListSelectForm<T> { MultiSelect = false, Values = items, ValueNameSelector = x => x.Name, SortOrder = sort ? SortOrder.Ascending : SortOrder.None };
 			if (selected != null) form.SetSelectedValues(new[] { selected });
 			using (form)
 			{

@@ -9,7 +9,7 @@ namespace Ralvero.VALVARIO.KMLib
 	/// A machine as the viewer shows it: the server's machine record (<see cref="MachineInfoKey"/>)
 	/// and what the viewer adds about it.
 	/// </summary>
-	public partial class MachineInfo : MachineInfoKey
+	public partial class MachineInfo : MachineInfoKey, IMachineInfoLite
 	{
 		public MachineInfo()
 		{

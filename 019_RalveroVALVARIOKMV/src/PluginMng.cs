@@ -219,12 +219,12 @@ namespace Ralvero.VALVARIO.KMV
 		/// <summary>Opens the bulletin board (a post's page, or the board when url is empty).</summary>
 		public void ShowBbs(string url)
 		{
-			if (Provides(nameof(ShowBbs), url))
+			if (Provides(nameof(ShowBbs), url) || url.IsNullOrEmpty())
 			{
-				Call<object>(nameof(ShowBbs), false, url);
+				Call<object>(nameof(ShowBbs), true, url);
 				return;
 			}
-			if (url.IsNullOrEmpty().Not()) OpenUrl(url);
+			OpenUrl(url);
 		}
 
 		/// <summary>Opens the first page a web search for one of the keyword lists finds.</summary>

@@ -116,12 +116,16 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 			list.ItemCheck += List_ItemCheck;
 			pnlMain.Controls.Add(list);
 			pnlMain.Controls.Add(lblMessage);
-			AddOkCancelButtons(() => list.CheckedItems.Count > 0);
+			AddOkCancelButtons(() => AllowEmpty || list.CheckedItems.Count > 0);
 			Size = new Size(420, 480);
 			StartPosition = FormStartPosition.CenterParent;
 		}
 
 		public bool MultiSelect { get; set; }
+		/// <summary>OK with nothing picked.</summary>
+		public bool AllowEmpty { get; set; }
+		/// <summary>The values that can be picked (the others are listed only).</summary>
+		public Func<T, bool> Selectable { get; set; } = _ => true;
 		public string Message { get => lblMessage.Text; set => lblMessage.Text = value; }
 		public Func<T, string> ValueNameSelector { get; set; } = x => x?.ToString();
 		public SortOrder SortOrder { get; set; } = SortOrder.None;
@@ -153,6 +157,7 @@ namespace Ralvero.VALVARIO.KMLib.Forms
 
 		private void List_ItemCheck(object sender, ItemCheckEventArgs e)
 		{
+			if (e.NewValue == CheckState.Checked && Selectable(((Entry)list.Items[e.Index]).Value) == false) e.NewValue = e.CurrentValue;
 			if (MultiSelect || e.NewValue != CheckState.Checked) return;
 			for (var i = 0; i < list.Items.Count; i++)
 			{

@@ -37,7 +37,8 @@ namespace KmsServer
         #region Process starts
         /// <summary>
         /// The runs that began in the period (days from FromDate to ToDate, both included) on the machines: each run is a
-        /// folder {mcId}\CutResult\{yyyyMMddHHmmss} of the server's files (where the loggers put a run's cut result).
+        /// folder {mcId}\CutResult\{yyyyMMddHHmmss} of the server's files (where the loggers put a run's cut result), with the
+        /// part, process and program of the run.
         /// </summary>
         public SearchResult<ProcessStart> SearchDwhProcessStart(string loginKey, ProcessStartSearchCondition condition, int limit, int offset)
             => Locked(loginKey, () =>
@@ -53,10 +54,11 @@ namespace KmsServer
                     foreach (var run in dir.GetDirectories())
                     {
                         if (DateTime.TryParseExact(run.Name, "yyyyMMddHHmmss", CultureInfo.InvariantCulture, DateTimeStyles.None, out var start)
-                            && start >= from && start < to
-                            && (condition.ProcessInfoEnabled == false || IsProcessOf(RunProcess(mcId, start, run), condition.ProcessInfo)))
+                            && start >= from && start < to)
                         {
-                            starts.Add(new ProcessStart() { McId = mcId, StartDate = start });
+                            var process = RunProcess(mcId, start, run);
+                            if (condition.ProcessInfoEnabled && !IsProcessOf(process, condition.ProcessInfo)) continue;
+                            starts.Add(new ProcessStart() { McId = mcId, StartDate = start, WorkPartsNo = process.PartsNum, ProcessName = process.ProcessName, MainPrgNo = process.PrgName });
                         }
                     }
                 }

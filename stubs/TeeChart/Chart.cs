@@ -948,7 +948,7 @@ namespace Steema.TeeChart
 
         List<(double, string)> LabelValues(Axis a)
         {
-            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Any(x => x.Length > 0) && (a.Horizontal ? s.GetHorizAxis : s.GetVertAxis) == a);
+            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Any(x => x.Length > 0) && (s is HorizBar ? s.GetVertAxis : s.GetHorizAxis) == a);
             if (textSeries != null && a.Labels.Style != AxisLabelStyle.Value)
             {
                 return Enumerable.Range(0, textSeries.Count)

@@ -223,7 +223,7 @@ namespace Parts.Tests
                     form.Close();
                 },
                 PluginsBViewer.AdminPassword,
-                PluginsBViewer.Pick("HS1"),
+                PluginsBViewer.Pick("Machining center 1"),
                 PluginsBUi.On<EnabledSwitchForm>(f =>
                 {
                     PluginsBUi.All<BoolBox>(f).Single().Value = false;

@@ -74,6 +74,65 @@ namespace Parts.Tests
             }
         }
 
+        /// <summary>
+        /// Runs the menu with the main window made as Program.Main makes it; that is not shown (its start would sign in
+        /// again), so the apps open as windows of their own.
+        /// </summary>
+        static T InMainWindow<T>(Func<MenuForm, T> body)
+        {
+            var mainForm = typeof(Program).GetProperty(nameof(Program.MainForm));
+            using (var main = new MainForm() { IsMdiContainer = false })
+            using (var menu = new MenuForm())
+            {
+                mainForm.SetValue(null, main);
+                try { return body(menu); }
+                finally { mainForm.SetValue(null, null); }
+            }
+        }
+
+        /// <summary>Opens the history app of the type as its menu item does, and searches with its update button.</summary>
+        static HistoryDataSearchForm SearchHistory(MenuForm menu, MessageType type)
+        {
+            menu.CurrentMenus.Single(x => x.Identifier == type.MenuId()).Action();
+            var form = PluginsBUi.OpenForms().OfType<HistoryDataSearchForm>().Last();
+            PluginsBUi.Find<Button>(form, "btnUpdate").PerformClick();
+            PluginsBUi.PumpUntil(() => PluginsBUi.Find<Panel>(form, "pnlGrid").Visible);
+            return form;
+        }
+
+        [Fact]
+        public void EachHistoryTypeOpensWithItsOwnColumns()
+        {
+            // The process-end history opened, then the alarm history: each shows all its own columns.
+            var hidden = PluginsBUi.Run(() => InMainWindow(menu =>
+            {
+                using (var ends = SearchHistory(menu, MessageType.ProcessEnd))
+                using (var alarms = SearchHistory(menu, MessageType.Alarm))
+                {
+                    return new[] { ends, alarms }.SelectMany(x => PluginsBUi.Find<DataGridView>(x, "dgv").Columns.Cast<DataGridViewColumn>()).Where(x => x.Visible == false).Select(x => x.Name).ToArray();
+                }
+            }));
+            Assert.Empty(hidden);
+        }
+
+        [Fact]
+        public void TheStopInProgramHistoryDrawsItsPausesInItsGraph()
+        {
+            // MC001's logger sent a pause of today.
+            server.Host.Service.UpdateDwhProcessPauses(Program.Service.LoginKey, new List<ProcessPause> { new ProcessPause() { McId = "MC001", StartDate = DateTime.Today, EndDate = DateTime.Today.AddMinutes(5), PauseTime = 5 } });
+
+            var (rows, points) = PluginsBUi.Run(() => InMainWindow(menu =>
+            {
+                using (var pauses = SearchHistory(menu, MessageType.InStop))
+                {
+                    var graph = PluginsBUi.All<HistoryDataSearchGraphCtrl>(pauses).Single();
+                    return (PluginsBUi.Find<DataGridView>(pauses, "dgv").Rows.Count, PluginsBUi.All<Steema.TeeChart.TChart>(graph).Single().Series[0].Count);
+                }
+            }));
+            Assert.NotEqual(0, rows);
+            Assert.Equal(rows, points);
+        }
+
         [Fact]
         public void TheRowMenuShowsTheProcessDataOfTheRun()
         {
@@ -136,18 +195,6 @@ namespace Parts.Tests
             {
                 Application.DoEvents();
                 System.Threading.Thread.Sleep(100);
-            }
-        }
-
-        /// <summary>Runs the body with the viewer's main window made (not shown, no MDI: the apps it opens show as windows of their own).</summary>
-        static T WithMainForm<T>(Func<T> body)
-        {
-            var main = typeof(Program).GetProperty(nameof(Program.MainForm));
-            using (var form = new MainForm() { IsMdiContainer = false })
-            {
-                main.SetValue(null, form);
-                try { return body(); }
-                finally { main.SetValue(null, null); }
             }
         }
 
@@ -377,7 +424,7 @@ namespace Parts.Tests
         public void TheTimeChartDrawsTheBandSetInItsDialog()
         {
             Program.EditedConfig.TimeChartBand.Clear();
-            var bands = PluginsBUi.Run(() => WithMainForm(() =>
+            var bands = PluginsBUi.Run(() => InMainWindow(_ =>
                 {
                     // As the menu's time chart opens: its display button, then its band button.
                     using (var menu = new MenuForm())
@@ -415,7 +462,7 @@ namespace Parts.Tests
             Directory.CreateDirectory(dir);
             File.WriteAllLines(Path.Combine(dir, day.ToString("yyyyMMdd") + ".csv"), new[] { $"{day.AddHours(8):yyyy-MM-dd HH:mm:ss},{day.AddHours(10):yyyy-MM-dd HH:mm:ss},0,Cut,O1000,OP10,1,50,3" });
 
-            var bars = PluginsBUi.Run(() => WithMainForm(() =>
+            var bars = PluginsBUi.Run(() => InMainWindow(_ =>
             {
                 // The alarm history's row menu on the alarm (with the machines of the history window): its time chart item.
                 var menu = new HistoryDataMenu { TargetMessage = MessageType.Alarm, TargetValue = new AlarmColumns { McId = "MC001", AlarmStartDate = day.AddHours(9), AlarmEndDate = day.AddHours(9.5) } };

@@ -4,6 +4,7 @@ using System.Drawing;
 using System.Linq;
 using GalleVio.AzureDb;
 using Ralvero.Common.Data;
+using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.CutResults;
 using Ralvero.VALVARIO.KMLib.Enums;
 using Ralvero.VALVARIO.KMLib.Work;
@@ -35,10 +36,10 @@ namespace Ralvero.VALVARIO.KMV.Configs
 		public override void Validate()
 		{
 			DisplayInfo ??= new Dictionary<MessageType, HashSet<string>>();
-			// Every type has its set: the history window indexes it, and fills an empty one with all columns.
+			// Every type has its set (the history window indexes it), at first its own shown columns.
 			foreach (MessageType type in Enum.GetValues(typeof(MessageType)))
 			{
-				if (DisplayInfo.ContainsKey(type).Not()) DisplayInfo[type] = new HashSet<string>();
+				if (DisplayInfo.ContainsKey(type).Not()) DisplayInfo[type] = new HashSet<string>(GridDisplayInfo.GetDisplayColumns(type.ColumnsType(), null).Where(x => x.IsObsolate.Not()).Select(x => x.DisplayProperty));
 			}
 		}
 	}

@@ -72,7 +72,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			cboY.Items.Clear();
 			cboY.Items.AddRange(yProps.Select(x => (object)x.Name).ToArray());
 			cboY.Visible = yProps.Count > 1;
-			if (cboY.Items.Count > 0) cboY.SelectedIndex = Math.Max(0, cboY.Items.IndexOf(selected));
+			if (cboY.Items.Count > 0) cboY.SelectedIndex = selected == null ? 0 : Math.Max(0, cboY.Items.IndexOf(selected));
 			DrawPoints();
 		}
 

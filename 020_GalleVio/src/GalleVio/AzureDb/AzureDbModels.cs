@@ -52,6 +52,9 @@ namespace GalleVio.AzureDb
     {
         [DataMember] public string McId { get; set; } = "";
         [DataMember] public DateTime StartDate { get; set; }
+        [DataMember] public string ProcessName { get; set; } = "";
+        [DataMember] public string WorkPartsNo { get; set; } = "";
+        [DataMember] public string MainPrgNo { get; set; } = "";
     }
 
     /// <summary>アラーム (one alarm of a machine, from its start to its end)</summary>
