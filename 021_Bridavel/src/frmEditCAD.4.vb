@@ -91,7 +91,7 @@ Partial Public Class frmEditCAD
     End Sub
 
     Private Sub RevolveButton_Click(sender As Object, e As EventArgs) Handles RevolveButton.Click
-        If CadTools.RevolveSelected(Model1, 36) > 0 Then back_upmodel()
+        If CadTools.RevolveSelected(Model1) > 0 Then back_upmodel() Else MsgBox("閉じた輪郭を選択してください (select a closed outline)")
     End Sub
 
     Private Sub split_Click(sender As Object, e As EventArgs) Handles split.Click

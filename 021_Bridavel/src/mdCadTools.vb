@@ -119,48 +119,58 @@ Friend Module CadTools
 
     ''' <summary>
     ''' The closed outlines made by the given curves: each closed curve alone, and open curves
-    ''' chained end to end until the chain comes back to its start.
+    ''' chained end to end until the chain comes back to its start (the first curve runs the way
+    ''' the chain does).
     ''' </summary>
-    Function ClosedLoops(curves As IEnumerable(Of CurveEntity)) As List(Of List(Of Point3D))
-        Dim loops As New List(Of List(Of Point3D))
-        Dim open As New List(Of List(Of Point3D))
+    Function ClosedLoops(curves As IEnumerable(Of CurveEntity)) As List(Of List(Of CurveEntity))
+        Dim loops As New List(Of List(Of CurveEntity))
+        Dim open As New List(Of CurveEntity)
         For Each c In curves
-            Dim pts = CurvePoints(c)
-            If pts.Count < 2 Then Continue For
             If c.IsClosed Then
-                If pts.Count >= 3 Then loops.Add(pts)
-            Else
-                open.Add(pts)
+                loops.Add(New List(Of CurveEntity) From {c})
+            ElseIf c.StartPoint.DistanceTo(c.EndPoint) > Tol Then
+                open.Add(c)
             End If
         Next
         While open.Count > 0
-            Dim chain As New List(Of Point3D)(open(0))
+            Dim chain As New List(Of CurveEntity) From {open(0)}
+            Dim head = open(0).StartPoint, tail = open(0).EndPoint
             open.RemoveAt(0)
             Dim grown As Boolean = True
-            While grown AndAlso chain(0).DistanceTo(chain(chain.Count - 1)) > Tol
+            While grown AndAlso head.DistanceTo(tail) > Tol
                 grown = False
                 For i As Integer = 0 To open.Count - 1
-                    Dim seg = open(i)
-                    Dim tail = chain(chain.Count - 1)
-                    If seg(0).DistanceTo(tail) <= Tol Then
-                        chain.AddRange(seg.Skip(1))
-                    ElseIf seg(seg.Count - 1).DistanceTo(tail) <= Tol Then
-                        Dim rev As New List(Of Point3D)(seg) : rev.Reverse()
-                        chain.AddRange(rev.Skip(1))
+                    Dim c = open(i)
+                    If c.StartPoint.DistanceTo(tail) <= Tol Then
+                        tail = c.EndPoint
+                    ElseIf c.EndPoint.DistanceTo(tail) <= Tol Then
+                        tail = c.StartPoint
                     Else
                         Continue For
                     End If
+                    chain.Add(c)
                     open.RemoveAt(i)
                     grown = True
                     Exit For
                 Next
             End While
-            If chain.Count >= 4 AndAlso chain(0).DistanceTo(chain(chain.Count - 1)) <= Tol Then
-                chain.RemoveAt(chain.Count - 1)
-                loops.Add(chain)
-            End If
+            If chain.Count >= 2 AndAlso head.DistanceTo(tail) <= Tol Then loops.Add(chain)
         End While
         Return loops
+    End Function
+
+    ''' <summary>The points around an outline of ClosedLoops, each curve taken the way the outline runs.</summary>
+    Function LoopPoints(outline As List(Of CurveEntity)) As List(Of Point3D)
+        Dim pts As New List(Of Point3D)
+        For Each c In outline
+            Dim cp = CurvePoints(c)
+            If pts.Count > 0 Then
+                If cp(0).DistanceTo(pts(pts.Count - 1)) > Tol Then cp.Reverse()
+                cp.RemoveAt(0)
+            End If
+            pts.AddRange(cp)
+        Next
+        Return pts
     End Function
 
     ''' <summary>Newell normal of a polygon (length = twice its area).</summary>
@@ -175,78 +185,6 @@ Friend Module CadTools
         Return New Vector3D(nx, ny, nz)
     End Function
 
-    ''' <summary>Ear-clipping triangulation of a simple polygon, counter-clockwise about normal n.</summary>
-    Function Triangulate(pts As List(Of Point3D), n As Vector3D) As List(Of Integer())
-        Dim res As New List(Of Integer())
-        Dim u As Vector3D = If(Math.Abs(n.Z) < 0.9 * n.Length, Vector3D.Cross(Vector3D.AxisZ, n), Vector3D.Cross(Vector3D.AxisX, n))
-        u.Normalize()
-        Dim nn As New Vector3D(n.X, n.Y, n.Z) : nn.Normalize()
-        Dim v = Vector3D.Cross(nn, u)
-        Dim xs(pts.Count - 1) As Double, ys(pts.Count - 1) As Double
-        For i As Integer = 0 To pts.Count - 1
-            xs(i) = pts(i).X * u.X + pts(i).Y * u.Y + pts(i).Z * u.Z
-            ys(i) = pts(i).X * v.X + pts(i).Y * v.Y + pts(i).Z * v.Z
-        Next
-        Dim idx As New List(Of Integer)(Enumerable.Range(0, pts.Count))
-        Dim guard As Integer = pts.Count * pts.Count + 10
-        While idx.Count > 3 AndAlso guard > 0
-            guard -= 1
-            Dim clipped As Boolean = False
-            For k As Integer = 0 To idx.Count - 1
-                Dim a = idx((k + idx.Count - 1) Mod idx.Count), b = idx(k), c = idx((k + 1) Mod idx.Count)
-                Dim cross = (xs(b) - xs(a)) * (ys(c) - ys(a)) - (ys(b) - ys(a)) * (xs(c) - xs(a))
-                If cross <= 1.0E-12 Then Continue For
-                Dim inside As Boolean = False
-                For Each q In idx
-                    If q = a OrElse q = b OrElse q = c Then Continue For
-                    If InTri(xs(q), ys(q), xs(a), ys(a), xs(b), ys(b), xs(c), ys(c)) Then inside = True : Exit For
-                Next
-                If inside Then Continue For
-                res.Add(New Integer() {a, b, c})
-                idx.RemoveAt(k)
-                clipped = True
-                Exit For
-            Next
-            If Not clipped Then Exit While
-        End While
-        If idx.Count = 3 Then res.Add(New Integer() {idx(0), idx(1), idx(2)})
-        Return res
-    End Function
-
-    Private Function InTri(px As Double, py As Double, ax As Double, ay As Double, bx As Double, by As Double, cx As Double, cy As Double) As Boolean
-        Dim d1 = (bx - ax) * (py - ay) - (by - ay) * (px - ax)
-        Dim d2 = (cx - bx) * (py - by) - (cy - by) * (px - bx)
-        Dim d3 = (ax - cx) * (py - cy) - (ay - cy) * (px - cx)
-        Return d1 >= 0 AndAlso d2 >= 0 AndAlso d3 >= 0
-    End Function
-
-    ''' <summary>The closed prism of a polygon swept by the vector h (caps and sides, normals outwards).</summary>
-    Function Prism(loopPts As List(Of Point3D), h As Vector3D) As Mesh
-        Dim pts As New List(Of Point3D)(loopPts)
-        Dim n = PolygonNormal(pts)
-        If n.Length < 1.0E-12 Then Return Nothing
-        If Vector3D.Dot(n, h) < 0 Then pts.Reverse() : n = PolygonNormal(pts)
-        Dim cnt = pts.Count
-        Dim verts As New List(Of Point3D)
-        For Each p In pts
-            verts.Add(Copy(p))
-        Next
-        For Each p In pts
-            verts.Add(New Point3D(p.X + h.X, p.Y + h.Y, p.Z + h.Z))
-        Next
-        Dim tris As New List(Of IndexTriangle)
-        For Each t In Triangulate(pts, n)
-            tris.Add(New IndexTriangle(t(0), t(2), t(1)))
-            tris.Add(New IndexTriangle(t(0) + cnt, t(1) + cnt, t(2) + cnt))
-        Next
-        For i As Integer = 0 To cnt - 1
-            Dim j = (i + 1) Mod cnt
-            tris.Add(New IndexTriangle(i, j, j + cnt))
-            tris.Add(New IndexTriangle(i, j + cnt, i + cnt))
-        Next
-        Return New Mesh(verts, tris)
-    End Function
-
     Private Sub Paint(ent As Entity, c As Drawing.Color)
         ent.Color = c
         ent.ColorMethod = colorMethodType.byEntity
@@ -254,24 +192,24 @@ Friend Module CadTools
 
     ''' <summary>
     ''' "Z押し出し": extrudes the closed outlines of the selected curves by height along +Z (the
-    ''' outline's normal when it does not lie flat) into solids added to the root block.
-    ''' Returns how many solids were made.
+    ''' outline's normal when it does not lie flat) into solids added to the root block: Breps with
+    ''' a face per cap and per side and the outline's curves as edges. Returns how many were made.
     ''' </summary>
     Function ExtrudeSelected(m As Design, height As Double) As Integer
         Dim curves = SelectedItems(m).Select(Function(s) TryCast(s.Ent, CurveEntity)).Where(Function(c) c IsNot Nothing).ToList()
         Dim made As Integer = 0
         For Each lp In ClosedLoops(curves)
-            Dim n = PolygonNormal(lp)
+            Dim n = PolygonNormal(LoopPoints(lp))
+            If n.Length < 0.000000000001 Then Continue For
             Dim dirv As Vector3D
             If Math.Abs(n.Z) > 0.999 * n.Length Then
                 dirv = New Vector3D(0, 0, height)
             Else
                 dirv = New Vector3D(n.X, n.Y, n.Z) : dirv.Normalize() : dirv = dirv * height
             End If
-            Dim msh = Prism(lp, dirv)
-            If msh Is Nothing Then Continue For
-            Paint(msh, Drawing.Color.SteelBlue)
-            m.Entities.Add(msh)
+            Dim br = New Entities.Region(New CompositeCurve(lp)).ExtrudeAsBrep(dirv)
+            Paint(br, Drawing.Color.SteelBlue)
+            m.Entities.Add(br)
             made += 1
         Next
         Finish(m)
@@ -279,39 +217,18 @@ Friend Module CadTools
     End Function
 
     ''' <summary>
-    ''' "X軸:回転押し出し": turns each selected curve once about the X axis into a surface mesh
-    ''' (steps slices). Returns how many were made.
+    ''' "X軸:回転押し出し": turns the closed outlines of the selected curves once about the X axis
+    ''' into solids: Breps with a face per curve of the outline and its curves as edges. Returns how
+    ''' many were made.
     ''' </summary>
-    Function RevolveSelected(m As Design, steps As Integer) As Integer
+    Function RevolveSelected(m As Design) As Integer
+        Dim curves = SelectedItems(m).Select(Function(s) TryCast(s.Ent, CurveEntity)).Where(Function(c) c IsNot Nothing).ToList()
         Dim made As Integer = 0
-        For Each s In SelectedItems(m)
-            Dim c = TryCast(s.Ent, CurveEntity)
-            If c Is Nothing Then Continue For
-            Dim prof = CurvePoints(c)
-            If c.IsClosed AndAlso prof.Count > 2 Then prof.Add(Copy(prof(0)))
-            If prof.Count < 2 Then Continue For
-            Dim np = prof.Count
-            Dim verts As New List(Of Point3D)
-            For k As Integer = 0 To steps - 1
-                Dim a = 2 * Math.PI * k / steps
-                Dim ca = Math.Cos(a), sa = Math.Sin(a)
-                For Each p In prof
-                    verts.Add(New Point3D(p.X, p.Y * ca - p.Z * sa, p.Y * sa + p.Z * ca))
-                Next
-            Next
-            Dim tris As New List(Of IndexTriangle)
-            For k As Integer = 0 To steps - 1
-                Dim k2 = (k + 1) Mod steps
-                For i As Integer = 0 To np - 2
-                    Dim a = k * np + i, b = k * np + i + 1, c2 = k2 * np + i + 1, d = k2 * np + i
-                    tris.Add(New IndexTriangle(a, b, c2))
-                    tris.Add(New IndexTriangle(a, c2, d))
-                Next
-            Next
-            Dim msh As New Mesh(verts, tris)
-            msh.Weld(0.000001, False)
-            Paint(msh, Drawing.Color.SteelBlue)
-            m.Entities.Add(msh)
+        For Each lp In ClosedLoops(curves)
+            If PolygonNormal(LoopPoints(lp)).Length < 0.000000000001 Then Continue For
+            Dim br = New Entities.Region(New CompositeCurve(lp)).RevolveAsBrep(0, 2 * Math.PI, Vector3D.AxisX, Point3D.Origin)
+            Paint(br, Drawing.Color.SteelBlue)
+            m.Entities.Add(br)
             made += 1
         Next
         Finish(m)

@@ -1,7 +1,8 @@
 // Stand-in for the commercial 3D CAD control library (namespaces devDept.*), written from the way
 // 021_Bridavel calls it. This file: devDept.Eyeshot.Entities, the model's entities with their real
-// geometry (meshes with vertices and triangles, lines, arcs, curves, marks, block references),
-// bounding boxes, transformations and the triangle hits the program reads back.
+// geometry (meshes with vertices and triangles, solids of faces and edges swept from regions, lines,
+// arcs, curves, marks, block references), bounding boxes, transformations and the triangle hits the
+// program reads back.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -349,6 +350,15 @@ namespace devDept.Eyeshot.Entities
         public class Face
         {
             internal Mesh Tess = new Mesh();
+            // How Regen makes the face from the edges as they are then: the flat area inside the loop of
+            // edges E (Kind 0), the strip between edges E[0] and E[1] (1), or edge E[0] turned through Angle
+            // about the axis Axis[0]-Axis[1] (2); Flip turns it over. A face of a split (-1) keeps its triangles.
+            internal int Kind = -1;
+            internal int[] E;
+            internal Point3D[] Axis;
+            internal double Angle;
+            internal bool Flip;
+            internal Face Copy() { var f = (Face)MemberwiseClone(); f.Tess = (Mesh)Tess.Clone(); f.Axis = Axis?.Select(Point3D.Copy).ToArray(); return f; }
             public Mesh ConvertToMesh(Mesh.natureType nature = Mesh.natureType.Smooth, object options = null, bool weld = false, double tol = 0)
             {
                 var m = (Mesh)Tess.Clone(); m.Nature = nature; return m;
@@ -376,15 +386,151 @@ namespace devDept.Eyeshot.Entities
 
         public override void TransformBy(Transformation t)
         {
-            foreach (var f in Faces) f.Tess.TransformBy(t);
+            foreach (var f in Faces) { f.Tess.TransformBy(t); if (f.Axis != null) foreach (var p in f.Axis) p.TransformBy(t); }
             foreach (var e in Edges) (e.Curve as Entity)?.TransformBy(t);
+            // a mirroring turns the faces inside out: they are turned back
+            var m = t.Matrix;
+            double det = m[0, 0] * (m[1, 1] * m[2, 2] - m[1, 2] * m[2, 1]) - m[0, 1] * (m[1, 0] * m[2, 2] - m[1, 2] * m[2, 0]) + m[0, 2] * (m[1, 0] * m[2, 1] - m[1, 1] * m[2, 0]);
+            if (det < 0)
+                foreach (var f in Faces)
+                {
+                    f.Flip = !f.Flip; f.Angle = -f.Angle;
+                    foreach (var tr in f.Tess.Triangles) (tr.V2, tr.V3) = (tr.V3, tr.V2);
+                }
         }
 
         internal override void CopyDeep()
         {
-            Faces = Faces.Select(f => new Face { Tess = (Mesh)f.Tess.Clone() }).ToArray();
+            Faces = Faces.Select(f => f.Copy()).ToArray();
             Edges = Edges.Select(e => new Edge { Curve = (ICurve)e.Curve?.Clone() }).ToArray();
         }
+
+        /// <summary>The faces made again from the edges (those that know how, see Face).</summary>
+        public override void Regen(double chordalErr)
+        {
+            if (chordalErr <= 0) chordalErr = 0.1;
+            foreach (var f in Faces)
+            {
+                if (f.Kind < 0) continue;
+                var tris = new List<Point3D[]>();
+                if (f.Kind == 0)
+                {
+                    var loop = Loop(f.E.Select(i => Edges[i].Curve).ToList(), chordalErr, out _);
+                    var n = Newell(loop);
+                    if (n.Length > 1e-12)
+                    {
+                        var pl = new Plane(loop[0], n);
+                        foreach (var t in Tess.Ears(loop.Select(pl.ToLocal).ToList())) tris.Add(new[] { loop[t[0]], loop[t[1]], loop[t[2]] });
+                    }
+                }
+                else
+                {
+                    var a = (CurveEntity)Edges[f.E[0]].Curve;
+                    var rows = new List<List<Point3D>>();
+                    if (f.Kind == 1)
+                    {
+                        var b = (CurveEntity)Edges[f.E[1]].Curve;
+                        int n = Math.Max(Count(a, chordalErr), Count(b, chordalErr));
+                        rows.Add(Along(a, n)); rows.Add(Along(b, n));
+                    }
+                    else
+                    {
+                        var row = Along(a, Count(a, chordalErr));
+                        var seg = new Segment3D(f.Axis[0], f.Axis[1]);
+                        int n = Slices(row.Max(p => p.DistanceTo(seg.P0 + (seg.P1 - seg.P0) * seg.Project(p))), Math.Abs(f.Angle), chordalErr);
+                        for (int k = 0; k <= n; k++)
+                        {
+                            var r = new Transformation(); r.Rotation(f.Angle * k / n, new Vector3D(f.Axis[0], f.Axis[1]), f.Axis[0]);
+                            rows.Add(row.Select(p => { var q = Point3D.Copy(p); q.TransformBy(r); return q; }).ToList());
+                        }
+                    }
+                    for (int k = 0; k + 1 < rows.Count; k++)
+                        for (int i = 0; i + 1 < rows[k].Count; i++)
+                        {
+                            tris.Add(new[] { rows[k][i], rows[k][i + 1], rows[k + 1][i + 1] });
+                            tris.Add(new[] { rows[k][i], rows[k + 1][i + 1], rows[k + 1][i] });
+                        }
+                }
+                if (f.Flip) foreach (var t in tris) (t[1], t[2]) = (t[2], t[1]);
+                f.Tess = new Mesh().Part(tris);
+            }
+        }
+
+        /// <summary>
+        /// The solid that the closed contour (curves joined end to end) sweeps when moved by move, or else
+        /// turned through angle about the axis axis[0]-axis[1]: a face per side and, but for a full turn,
+        /// per cap; its edges the contour's curves, and their swept copies and the lines between the corners.
+        /// </summary>
+        internal static Brep Sweep(IList<ICurve> contour, Vector3D move, Point3D[] axis, double angle)
+        {
+            var b = new Brep();
+            var edges = contour.Select(c => new Edge { Curve = (ICurve)c.Clone() }).ToList();
+            var loop = Loop(contour, 0.1, out var rev);
+            var n = Newell(loop);
+            var mid = loop.Aggregate(new Point3D(), (s, p) => s + p) / loop.Count;
+            var dir = move ?? Vector3D.Cross(new Vector3D(axis[0], axis[1]), new Vector3D(axis[0], mid));
+            // the way the contour runs about the direction it sweeps in tells which side of each face is outside
+            bool ccw = Vector3D.Dot(n, dir) > 0;
+            int k = contour.Count;
+            var faces = new List<Face>();
+            if (move != null || Math.Abs(angle) < 2 * Math.PI - 1e-9)
+            {
+                var t = new Transformation();
+                if (move != null) t.Translation(move); else t.Rotation(angle, new Vector3D(axis[0], axis[1]), axis[0]);
+                foreach (var c in contour) { var e = (Entity)c.Clone(); e.TransformBy(t); edges.Add(new Edge { Curve = (ICurve)e }); }
+                faces.Add(new Face { Kind = 0, E = Enumerable.Range(0, k).ToArray(), Flip = ccw });
+                faces.Add(new Face { Kind = 0, E = Enumerable.Range(k, k).ToArray(), Flip = !ccw });
+                if (move != null && k > 1)
+                    for (int i = 0; i < k; i++)
+                    {
+                        var p = rev[i] ? contour[i].EndPoint : contour[i].StartPoint;
+                        edges.Add(new Edge { Curve = new Line(p, p + move) });
+                    }
+            }
+            for (int i = 0; i < k; i++)
+                faces.Add(move != null ? new Face { Kind = 1, E = new[] { i, k + i }, Flip = ccw == rev[i] }
+                                       : new Face { Kind = 2, E = new[] { i }, Axis = axis.Select(Point3D.Copy).ToArray(), Angle = angle, Flip = ccw == rev[i] });
+            b.Faces = faces.ToArray(); b.Edges = edges.ToArray();
+            b.Regen(0.1);
+            return b;
+        }
+
+        /// <summary>Points around the curves joined end to end, each taken the way the chain runs (rev: against its own direction).</summary>
+        internal static List<Point3D> Loop(IList<ICurve> curves, double chord, out bool[] rev)
+        {
+            rev = new bool[curves.Count];
+            var pts = new List<Point3D>();
+            double Gap(Point3D p, ICurve c) => Math.Min(p.DistanceTo(c.StartPoint), p.DistanceTo(c.EndPoint));
+            for (int i = 0; i < curves.Count; i++)
+            {
+                var c = (CurveEntity)curves[i];
+                if (i == 0) rev[0] = curves.Count > 1 && Gap(c.StartPoint, curves[1]) < Gap(c.EndPoint, curves[1]);
+                else rev[i] = pts[pts.Count - 1].DistanceTo(c.EndPoint) < pts[pts.Count - 1].DistanceTo(c.StartPoint);
+                var s = Along(c, Count(c, chord));
+                if (rev[i]) s.Reverse();
+                pts.AddRange(pts.Count > 0 ? s.Skip(1) : s);
+            }
+            if (pts.Count > 1 && pts[0].DistanceTo(pts[pts.Count - 1]) < 1e-6) pts.RemoveAt(pts.Count - 1);
+            return pts;
+        }
+
+        /// <summary>Newell normal of a polygon (its length twice the area).</summary>
+        static Vector3D Newell(List<Point3D> pts)
+        {
+            var n = new Vector3D();
+            for (int i = 0; i < pts.Count; i++)
+            {
+                Point3D a = pts[i], b = pts[(i + 1) % pts.Count];
+                n = n + new Vector3D((a.Y - b.Y) * (a.Z + b.Z), (a.Z - b.Z) * (a.X + b.X), (a.X - b.X) * (a.Y + b.Y));
+            }
+            return n;
+        }
+
+        /// <summary>Pieces a curve is drawn in: one for a line, by the chordal error for arcs and circles.</summary>
+        static int Count(CurveEntity c, double chord) => c is Line ? 1 : c is Circle ci ? Slices(ci.Radius, Math.Abs(ci.Angle), chord) : c.Samples;
+        static int Slices(double radius, double angle, double chord) =>
+            radius < 1e-9 ? 1 : Math.Min(128, Math.Max(8, (int)Math.Ceiling(angle / (2 * Math.Acos(Math.Max(-1, 1 - chord / radius))))));
+        static List<Point3D> Along(CurveEntity c, int n) => Enumerable.Range(0, n + 1).Select(i => c.PointAt(c.T0 + (c.T1 - c.T0) * i / n)).ToList();
 
         public bool IsPointInside(Point3D p, bool onBoundary) => Tess.IsInside(LocalTriangles(), p);
 
@@ -432,7 +578,6 @@ namespace devDept.Eyeshot.Entities
             return solids.Select(s =>
             {
                 var c = (Brep)s.Clone(); c.TransformBy(t);
-                foreach (var f in c.Faces) foreach (var tr in f.Tess.Triangles) (tr.V2, tr.V3) = (tr.V3, tr.V2);
                 return c;
             }).ToArray();
         }
@@ -647,6 +792,42 @@ namespace devDept.Eyeshot.Entities
             first = new Line(StartPoint, m) { Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData };
             second = new Line(m, EndPoint) { Color = Color, ColorMethod = ColorMethod, LayerName = LayerName, EntityData = EntityData };
             return true;
+        }
+    }
+
+    /// <summary>Curves joined end to end, each taken the way the chain runs.</summary>
+    public class CompositeCurve : CurveEntity
+    {
+        internal List<ICurve> CurveList { get; }
+        readonly bool[] rev;
+        public CompositeCurve(IEnumerable<ICurve> curves) { CurveList = curves.ToList(); Brep.Loop(CurveList, 0.1, out rev); }
+        internal override double T0 => 0;
+        internal override double T1 => CurveList.Count;
+        public override Point3D StartPoint { get => PointAt(T0); set { } }
+        public override Point3D EndPoint { get => PointAt(T1); set { } }
+        public override Point3D PointAt(double t)
+        {
+            int i = Math.Max(0, Math.Min(CurveList.Count - 1, (int)Math.Floor(t)));
+            var c = (CurveEntity)CurveList[i];
+            double u = rev[i] ? 1 - (t - i) : t - i;
+            return c.PointAt(c.T0 + (c.T1 - c.T0) * u);
+        }
+    }
+
+    /// <summary>The flat area inside a closed contour, made into a solid by extrusion or revolution.</summary>
+    public class Region : Entity
+    {
+        readonly List<ICurve> contour;
+        public Region(ICurve contour) { this.contour = contour is CompositeCurve cc ? cc.CurveList : new List<ICurve> { contour }; }
+
+        public Brep ExtrudeAsBrep(Vector3D amount) => Brep.Sweep(contour, amount, null, 0);
+
+        /// <summary>The solid the area sweeps turning from startAngle through deltaAngle (radians) about the axis through center.</summary>
+        public Brep RevolveAsBrep(double startAngle, double deltaAngle, Vector3D axis, Point3D center)
+        {
+            var t = new Transformation(); t.Rotation(startAngle, axis, center);
+            var start = contour.Select(c => { var e = (Entity)c.Clone(); e.TransformBy(t); return (ICurve)e; }).ToList();
+            return Brep.Sweep(start, null, new[] { Point3D.Copy(center), center + axis }, deltaAngle);
         }
     }
 
@@ -975,7 +1156,7 @@ namespace devDept.Eyeshot.Entities
         }
 
         /// <summary>Triangles (corner indices) of a counter-clockwise polygon in the XY of its points.</summary>
-        static IEnumerable<int[]> Ears(List<Point3D> q)
+        internal static IEnumerable<int[]> Ears(List<Point3D> q)
         {
             var idx = Enumerable.Range(0, q.Count).ToList();
             double Cross(int o, int a, int b) => (q[a].X - q[o].X) * (q[b].Y - q[o].Y) - (q[a].Y - q[o].Y) * (q[b].X - q[o].X);

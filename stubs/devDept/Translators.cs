@@ -185,7 +185,8 @@ namespace devDept.Eyeshot.Translators
     /// matrix (16 numbers, row by row); Arc/Circle have plane (origin, X axis, Y axis), radius and
     /// angle; Curve has degree; Joint radius and slices; Bar/ConicalBar radius, endRadius and slices;
     /// Text text, height and billboard; Mesh nature and edgeStyle; Brep holds &lt;Face&gt; elements (each
-    /// with V and T) and &lt;Edge&gt; elements (each holding one curve element).
+    /// with V and T, and how it is made from the edges: kind, edges, axis, angle, flip) and &lt;Edge&gt;
+    /// elements (each holding one curve element).
     /// </summary>
     internal static class EyeFormat
     {
@@ -242,7 +243,19 @@ namespace devDept.Eyeshot.Translators
             switch (e)
             {
                 case Brep br:
-                    foreach (var f in br.Faces) { w.WriteStartElement("Face"); WriteMesh(w, f.Tess); w.WriteEndElement(); }
+                    foreach (var f in br.Faces)
+                    {
+                        w.WriteStartElement("Face");
+                        if (f.Kind >= 0)
+                        {
+                            w.WriteAttributeString("kind", f.Kind.ToString(CultureInfo.InvariantCulture));
+                            w.WriteAttributeString("edges", string.Join(" ", f.E));
+                            if (f.Axis != null) { w.WriteAttributeString("axis", Pts(f.Axis)); w.WriteAttributeString("angle", S(f.Angle)); }
+                            w.WriteAttributeString("flip", f.Flip ? "1" : "0");
+                        }
+                        WriteMesh(w, f.Tess);
+                        w.WriteEndElement();
+                    }
                     foreach (var ed in br.Edges) { w.WriteStartElement("Edge"); if (ed.Curve is Entity c) WriteEntity(w, c); w.WriteEndElement(); }
                     break;
                 case Mesh m:
@@ -352,7 +365,15 @@ namespace devDept.Eyeshot.Translators
                 case "Brep":
                     e = new Brep
                     {
-                        Faces = x.ChildNodes.OfType<XmlElement>().Where(c => c.Name == "Face").Select(c => new Brep.Face { Tess = ReadMesh(c) }).ToArray(),
+                        Faces = x.ChildNodes.OfType<XmlElement>().Where(c => c.Name == "Face").Select(c => new Brep.Face
+                        {
+                            Tess = ReadMesh(c),
+                            Kind = c.HasAttribute("kind") ? int.Parse(c.GetAttribute("kind"), CultureInfo.InvariantCulture) : -1,
+                            E = c.GetAttribute("edges").Split((char[])null, StringSplitOptions.RemoveEmptyEntries).Select(int.Parse).ToArray(),
+                            Axis = c.HasAttribute("axis") ? ParsePts(c.GetAttribute("axis")) : null,
+                            Angle = c.HasAttribute("angle") ? D(c.GetAttribute("angle")) : 0,
+                            Flip = c.GetAttribute("flip") == "1"
+                        }).ToArray(),
                         Edges = x.ChildNodes.OfType<XmlElement>().Where(c => c.Name == "Edge").Select(c => new Brep.Edge { Curve = c.FirstChild is XmlElement ce ? ReadEntity(ce) as ICurve : null }).ToArray()
                     };
                     break;

@@ -8,7 +8,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
-''' them: the point grid, the solid difference, the XY split and the package kept after a failed open.
+''' them: the point grid, the solid difference, the XY split (of a box, and of an extruded profile) and
+''' the package kept after a failed open.
 ''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
 <Collection("Bridavel")>
@@ -87,6 +88,42 @@ Public Class CadTests
                 sum = sum + n : area += n.Length
             Next
             Assert.InRange(sum.Length / area, 0, 0.001)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadToolSplitsAnExtrudedProfileAtTheXYPlane()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' a rectangle 100 x 60 of four lines, "Z押し出し" 40 high, moved 10 down to cross z = 0
+            Dim lines = {New Line(0, 0, 0, 100, 0, 0), New Line(100, 0, 0, 100, 60, 0), New Line(100, 60, 0, 0, 60, 0), New Line(0, 60, 0, 0, 0, 0)}
+            For Each l In lines
+                m.Entities.Add(l) : l.Selected = True
+            Next
+            f.Z_value.Text = "40"
+            f.Make3D.PerformClick()
+            Dim solid As Brep = Assert.Single(m.Entities.OfType(Of Brep)())
+            For Each l In lines
+                l.Selected = False
+            Next
+            solid.Selected = True
+            f.DX_TXT.Text = "0" : f.DY_TXT.Text = "0" : f.DZ_TXT.Text = "-10"
+            f.movebutton.PerformClick()
+
+            ' "XY面分割" and its box: two closed pieces meeting at z = 0
+            Dim box As Timer = Answer(Of Form)(Sub(b) b.Close(), "MessageBoxForm")
+            f.splitPlaneBtn.PerformClick()
+            Assert.False(box.Enabled)
+            Dim pieces = m.Entities.OfType(Of Brep)().OrderBy(Function(p) p.BoxMin.Z).ToList()
+            Assert.Equal(2, pieces.Count)
+            Assert.Equal(New Double() {0, 0, -10, 100, 60, 0}, {pieces(0).BoxMin.X, pieces(0).BoxMin.Y, pieces(0).BoxMin.Z, pieces(0).BoxMax.X, pieces(0).BoxMax.Y, pieces(0).BoxMax.Z})
+            Assert.Equal(New Double() {0, 0, 0, 100, 60, 30}, {pieces(1).BoxMin.X, pieces(1).BoxMin.Y, pieces(1).BoxMin.Z, pieces(1).BoxMax.X, pieces(1).BoxMax.Y, pieces(1).BoxMax.Z})
+            Assert.Equal(100 * 60 * 10, Bridavel.CadTools.Volume(pieces(0)), 6)
+            Assert.Equal(100 * 60 * 30, Bridavel.CadTools.Volume(pieces(1)), 6)
         Finally
             f.Close()
         End Try

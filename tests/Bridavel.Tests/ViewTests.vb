@@ -339,7 +339,7 @@ Public Class ViewTests
         Next
         f.Z_value.Text = "30"
         f.Make3D.PerformClick()
-        Dim solid As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
+        Dim solid As Brep = Assert.Single(m.Entities.OfType(Of Brep)())
         Dim area As Double = Math.Abs((pb.X - pa.X) * (pb.Y - pa.Y))
         Assert.True(area > 0)
         Assert.Equal(area * 30, Bridavel.CadTools.Volume(solid), 3)
@@ -354,7 +354,7 @@ Public Class ViewTests
         m.Entities(m.Entities.Count - 1).Selected = True
         Assert.True(Bridavel.CadTools.BooleanSelected(m, Bridavel.CadTools.BoolOp.Difference))
         Dim cut As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
-        ' (the stand-in's solids are meshes, split along the other solid: within 1 % of the 250 mm³)
+        ' (the boolean works on the solids' triangles, split along the other solid: within 1 % of the 250 mm³)
         Dim expected As Double = area * 30 - 5 * 5 * 10
         Assert.InRange(Bridavel.CadTools.Volume(cut), expected - 2.5, expected + 2.5)
 
