@@ -22,12 +22,12 @@ namespace Ralvero.VALVARIO.MailNotifications
     {
         private readonly Label lblMcs = new Label { Dock = DockStyle.Fill, AutoEllipsis = true, TextAlign = ContentAlignment.MiddleLeft };
         private readonly KmButton btnMcs = new KmButton { Dock = DockStyle.Right, Width = 60, Text = "..." };
-        private readonly TextBox txtAddresses = new TextBox { Multiline = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
+        private readonly TextBox txtAddresses = new TextBox { Multiline = true, AcceptsReturn = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
         private readonly CheckedListBox lstGroups = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
         private readonly CheckedListBox lstNotifications = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
-        private readonly TextBox txtStartProcesses = new TextBox { Multiline = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
-        private readonly TextBox txtEndProcesses = new TextBox { Multiline = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
-        private readonly TextBox txtPgChangeProcesses = new TextBox { Multiline = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
+        private readonly TextBox txtStartProcesses = new TextBox { Multiline = true, AcceptsReturn = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
+        private readonly TextBox txtEndProcesses = new TextBox { Multiline = true, AcceptsReturn = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
+        private readonly TextBox txtPgChangeProcesses = new TextBox { Multiline = true, AcceptsReturn = true, ScrollBars = ScrollBars.Vertical, Dock = DockStyle.Fill };
         private readonly TextBox txtAlarms = new TextBox { Dock = DockStyle.Fill };
         private readonly CheckedListBox lstSensors = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
         private readonly TextBox txtRemarks = new TextBox { Dock = DockStyle.Fill };

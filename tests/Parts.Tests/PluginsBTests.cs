@@ -621,6 +621,29 @@ namespace Parts.Tests
                 FillPart("Belt L", 9, 0),
                 PluginsBUi.OnMsgBox(MsgBoxButtons.Yes));
         }
+
+        [Fact]
+        public void SpareParts_TheStockTypedIntoItsBoxIsKept()
+        {
+            PluginsBUi.Run(() =>
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.ManageSpareParts.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.ManageSpareParts.Forms.ManageSparePartsForm>();
+                    PluginsBUi.All<Button>(form).Single(x => x.Text == Ralvero.VALVARIO.ManageSpareParts.ViewerPlugin.ResStr.Get("ManageSparePartsForm", 4)).PerformClick();
+                    form.Close();
+                    return true;
+                },
+                PluginsBUi.On<Ralvero.VALVARIO.ManageSpareParts.Forms.ExpendablePartsInfoVariableForm>(f =>
+                {
+                    PluginsBUi.All<TextBox>(f).First().Text = "Gasket";
+                    // Typed into the stock box's text, as a user types it (not set through Value).
+                    PluginsBUi.All<TextBox>(PluginsBUi.All<NumericUpDown>(f).ElementAt(1)).Single().Text = "6";
+                    OkButton(f).PerformClick();
+                }));
+            var key = new ExpectablePartsKey() { Country = "JP", Company = "Ralvero", Factory = "F1", UserId = "ADMIN" };
+            var part = _server.Host.Service.SearchDwhExpendablePartsInfos(_service.LoginKey, new ExpendablePartsInfoSearchCondition() { Keys = new List<ExpectablePartsKey>() { key } }).Single();
+            Assert.Equal(6, part.Stock);
+        }
         #endregion
 
         #region 009 tool life monitor
@@ -973,6 +996,70 @@ namespace Parts.Tests
                 Ralvero.Common.Data.Log.Added -= onLog;
                 if (System.IO.File.Exists(excel)) System.IO.File.Delete(excel);
             }
+        }
+
+        [Fact]
+        public void CutResultOverlay_DrawsTheRunsThatCanBeReadWhenAnotherDaysRunCannotBe()
+        {
+            var day = new DateTime(2023, 5, 12);
+            // Two runs of the day; the one of the day before left no data on the server.
+            WriteRun(day.AddHours(8), "O700", 2, 10);
+            WriteRun(day.AddHours(9), "O700", 2, 20);
+            _server.Host.Service.UpdateDwhProcessEnds(_service.LoginKey, new List<ProcessEnd>()
+            {
+                OverlayRun(day.AddHours(-14), "P7", "OP70", "O700"), OverlayRun(day.AddHours(8), "P7", "OP70", "O700"), OverlayRun(day.AddHours(9), "P7", "OP70", "O700"),
+            });
+            var drawn = new List<DateTime>();
+            PluginsBUi.Run(() =>
+                {
+                    var config = new Ralvero.VALVARIO.KMV.CutResultOverlayConfig()
+                    {
+                        TargetMc = Program.Viewer.GetMachineInfo("MC2"),
+                        TargetProcess = new PipeProcessInfo() { PartsNum = "P7", ProcessName = "OP70", PrgName = "O700" },
+                        BeginDate = day.AddDays(-1),
+                        EndDate = day,
+                        SelectedBeginDate = day.AddHours(9),
+                    };
+                    // As a process end's row menu opens it.
+                    Kmv.PluginMng.ShowCutResultOverlayForm(config, true);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.CutResultOverlayPlugin.Forms.CutResultOverlayForm>();
+                    var results = (List<CutResult>)form.GetType().GetProperty("GraphResults", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(form);
+                    PluginsBUi.PumpUntil(() => results.Count > 0);
+                    drawn.AddRange(results.Select(x => x.BeginDate));
+                    form.Close();
+                    return true;
+                },
+                PluginsBUi.OnMsgBox(MsgBoxButtons.OK));
+            Assert.Equal(new[] { day.AddHours(8), day.AddHours(9) }, drawn);
+        }
+
+        [Fact]
+        public void CutResultOverlay_TheProcessChoiceOffersTheTargetMachinesProcessesOnly()
+        {
+            var day = new DateTime(2023, 5, 11);
+            _server.Host.Service.UpdateDwhProcessEnds(_service.LoginKey, new List<ProcessEnd>()
+            {
+                new ProcessEnd() { McId = "MC1", StartDate = day.AddHours(7), EndDate = day.AddHours(8), WorkPartsNo = "P1", ProcessName = "OP10", MainPrgNo = "O100" },
+                new ProcessEnd() { McId = "MC2", StartDate = day.AddHours(9), EndDate = day.AddHours(10), WorkPartsNo = "P2", ProcessName = "OP20", MainPrgNo = "O200" },
+            });
+            var offered = new List<string>();
+            PluginsBUi.Run(() =>
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.CutResultOverlayPlugin.ViewerPlugin.MenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.CutResultOverlayPlugin.Forms.CutResultOverlayForm>();
+                    // The machine and the day, as the window's choices set them.
+                    form.OverlayConfig.TargetMc = Program.Viewer.GetMachineInfo("MC2");
+                    form.OverlayConfig.BeginDate = form.OverlayConfig.EndDate = day;
+                    PluginsBUi.Find<Button>(form, "btnProcessList").PerformClick();
+                    form.Close();
+                    return true;
+                },
+                PluginsBUi.On<KmSelectForm<PipeProcessInfo>>(f =>
+                {
+                    offered.AddRange(PluginsBUi.All<ListBox>(f).Single().Items.Cast<object>().Select(x => x.ToString()));
+                    f.DialogResult = DialogResult.Cancel;
+                }));
+            Assert.Equal(new[] { "P2 OP20 O200" }, offered);
         }
         #endregion
     }

@@ -383,9 +383,10 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 					var res = resList1[i];
 					if (null == res)
 					{
-                        // One missing result ends the whole load before GraphResults is cleared,
-                        // so the previous graph data stays as it was.
-                        return;
+                        // A run the server does not have is left out (CheckGraphData tells the user);
+                        // the others are drawn.
+                        resList1.RemoveAt(i--);
+                        continue;
 					}
 					cr.SetPercentage(100 * (i + 1) / resList1.Count);
 				}

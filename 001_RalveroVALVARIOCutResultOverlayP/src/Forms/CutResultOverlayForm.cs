@@ -736,6 +736,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 
             var config = this.OverlayConfig;
             // The search is always limited to the one target machine.
+            res.McIdFilterEnabled = true;
             res.SelectedMcIdList = new List<string> { config.TargetMc.McId };
 
             res.FromDate = config.BeginDate;

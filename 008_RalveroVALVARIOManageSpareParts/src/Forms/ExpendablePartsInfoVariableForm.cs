@@ -9,6 +9,7 @@ using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Forms;
+using Ralvero.Common.UI;
 
 namespace Ralvero.VALVARIO.ManageSpareParts.Forms
 {
@@ -125,10 +126,10 @@ namespace Ralvero.VALVARIO.ManageSpareParts.Forms
             info.ModelNo = txtModelNo.Text.Trim();
             info.Maker = txtMaker.Text.Trim();
             info.StorageLocation = txtStorageLocation.Text.Trim();
-            info.UnitPrice = (double)numUnitPrice.Value;
+            info.UnitPrice = (double)numUnitPrice.TypedValue();
             info.CurrencySymbol = txtCurrency.Text.Trim();
-            info.Stock = (int)numStock.Value;
-            info.MaxStock = (int)numMaxStock.Value;
+            info.Stock = (int)numStock.TypedValue();
+            info.MaxStock = (int)numMaxStock.TypedValue();
             info.WarehouseManagerMailAddress = txtMail.Text.Trim();
             info.Remarks = txtRemarks.Text;
             // A newly picked PDF goes up with the part; the server gives it its file id.

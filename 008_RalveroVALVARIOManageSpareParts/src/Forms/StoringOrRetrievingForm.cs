@@ -4,6 +4,7 @@ using GalleVio.AzureDb;
 using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMLib.Forms;
+using Ralvero.Common.UI;
 
 namespace Ralvero.VALVARIO.ManageSpareParts.Forms
 {
@@ -38,7 +39,7 @@ namespace Ralvero.VALVARIO.ManageSpareParts.Forms
         }
 
         /// <summary>入庫・出庫する数</summary>
-        public int Count => (int)numCount.Value;
+        public int Count => (int)numCount.TypedValue();
 
         private static string ResStr(int no) => ViewerPlugin.ResStr.Get(nameof(StoringOrRetrievingForm), no);
     }

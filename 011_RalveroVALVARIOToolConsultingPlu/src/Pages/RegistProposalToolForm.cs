@@ -47,7 +47,7 @@ namespace Ralvero.VALVARIO.ToolConsultingPlugin.Pages
 			var tools = db.ToolInfos;
 			if (tools.Paths.Count == 0) tools.AddDefaultPath();
 			var items = tools.GetPathTools(0).Items;
-			items.RemoveAll(x => x.No == (int)numToolNo.Value);
+			items.RemoveAll(x => x.No == (int)numToolNo.TypedValue());
 			items.Add(new Tool { No = (int)numToolNo.Value, Name = txtName.Text.Trim() });
 			tools.Write(db.EditedToolsPath(mcId));
 			Toast.Show(ResStr(5));

@@ -125,8 +125,8 @@ namespace Ralvero.VALVARIO.ToolConsultingPlugin.Pages
 			current.TargetValue = txtTargetValue.Text.Trim();
 			current.Tool.Name = txtToolName.Text.Trim();
 			current.Tool.Maker = txtToolMaker.Text.Trim();
-			current.Tool.Diameter = (double)numDiameter.Value;
-			current.Tool.CutterCount = (int)numCutterCount.Value;
+			current.Tool.Diameter = (double)numDiameter.TypedValue();
+			current.Tool.CutterCount = (int)numCutterCount.TypedValue();
 			current.ValidateTheme();
 			var spans = lstSpans.CheckedItems.Cast<Nameable<PrgSpan>>().Select(x => x.Value).ToList();
 			if (Result != null && spans.Count > 0)

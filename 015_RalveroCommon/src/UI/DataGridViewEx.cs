@@ -50,6 +50,24 @@ namespace Ralvero.Common.UI
         public DataGridViewEx()
         {
             DoubleBuffered = true;
+            RowTemplate = new RowEx();
+        }
+
+        /// <summary>
+        /// A row sized to its cells' text keeps room for the cell border and the text margins (4 pixels): Mono sizes it
+        /// to the text alone, while its text cells draw inside those margins and leave out a line that does not fit whole.
+        /// </summary>
+        class RowEx : DataGridViewRow
+        {
+            public override int GetPreferredHeight(int rowIndex, DataGridViewAutoSizeRowMode autoSizeRowMode, bool fixedWidth)
+                => base.GetPreferredHeight(rowIndex, autoSizeRowMode, fixedWidth) + 4;
+        }
+
+        /// <summary>Rows bound to data are sized as AutoSizeRowsMode asks (Mono sizes rows only when the mode is set).</summary>
+        protected override void OnDataBindingComplete(DataGridViewBindingCompleteEventArgs e)
+        {
+            base.OnDataBindingComplete(e);
+            if (AutoSizeRowsMode != DataGridViewAutoSizeRowsMode.None) { AutoResizeRows(AutoSizeRowsMode); }
         }
 
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]

@@ -128,7 +128,7 @@ namespace Ralvero.Common.UI
                 case BoolBox b: return b.Value;
                 case CheckBox c: return c.Checked;
                 case NumericBox n: return n.Value;
-                case NumericUpDown n: return n.Value;
+                case NumericUpDown n: return n.TypedValue();
                 case TrackBar t: return t.Value;
                 case ComboBox cbo: return cbo.SelectedItem<object>() ?? cbo.Text;
                 default: return ctl.Text;

@@ -64,6 +64,17 @@ namespace Ralvero.Common.UI
 	public static class NumericUpDownMixIn
 	{
 		/// <summary>
+		/// The number in the box, what was typed taken in first: Mono's box takes typed text into Value only once it has
+		/// marked the text as the user's, which it misses for the first change after the box wrote its own text (Value
+		/// then keeps the number before).
+		/// </summary>
+		public static decimal TypedValue(this NumericUpDown num)
+		{
+			if (decimal.TryParse(num.Text, out var typed)) num.Value = Math.Min(Math.Max(typed, num.Minimum), num.Maximum);
+			return num.Value;
+		}
+
+		/// <summary>
 		/// Sets Minimum before Maximum; if the new Min is above the old Max, NumericUpDown raises
 		/// an error here.
 		/// </summary>

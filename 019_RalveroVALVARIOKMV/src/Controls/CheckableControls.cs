@@ -7,6 +7,7 @@ using System.Windows.Forms;
 using Ralvero.Common.Data;
 using Ralvero.VALVARIO.KMLib;
 using Ralvero.VALVARIO.KMLib.Controls;
+using Ralvero.Common.UI;
 
 namespace Ralvero.VALVARIO.KMV.Controls
 {
@@ -235,7 +236,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			numMax.Value = Clamp(max);
 		}
 
-		public (double Min, double Max) GetValue() => ((double)numMin.Value, (double)numMax.Value);
+		public (double Min, double Max) GetValue() => ((double)numMin.TypedValue(), (double)numMax.TypedValue());
 
 		private void SetLimits(decimal min, decimal max, int decimals)
 		{

@@ -134,7 +134,7 @@ namespace Ralvero.VALVARIO.KMV.DataSources
 		public DateTime ProcessBeginDate => StartDate;
 
 		/// <summary>The process (machine, work, program) of the row.</summary>
-		public PipeProcessInfo GetProcessInfo() => CommonColumns.Copy<PipeProcessInfo>(this);
+		public PipeProcessInfo GetProcessInfo() => new PipeProcessInfo { PartsNum = WorkPartsNo, ProcessName = ProcessName, PrgName = MainPrgNo };
 
 		/// <summary>The machine of the row (the fields the row carries; its name is the row's equipment name).</summary>
 		public MachineInfo CreateMachineInfo()

@@ -71,6 +71,13 @@ namespace Ralvero.VALVARIO.KMV.LoadResultForms
 
 		private static ComboBox NewCombo() => new ComboBox { Dock = DockStyle.Top, DropDownStyle = ComboBoxStyle.DropDownList };
 
+		/// <summary>
+		/// Makes the rows of the drop-down list as high as their texts: Mono makes them as high as the font, while Japanese
+		/// text is drawn in a fallback font of higher lines, and it leaves out a line that does not fit its row whole.
+		/// </summary>
+		private static void FitItemHeight(ComboBox cbo)
+			=> cbo.ItemHeight = cbo.Items.Cast<object>().Select(x => TextRenderer.MeasureText(cbo.GetItemText(x), cbo.Font).Height).Append(cbo.ItemHeight).Max();
+
 		private static DateTimePicker NewDate() => new DateTimePicker { Dock = DockStyle.Top, Format = DateTimePickerFormat.Custom, CustomFormat = "yyyy/MM/dd HH:mm" };
 
 		private static CheckBox NewCheck() => new CheckBox { Dock = DockStyle.Top, Height = 26 };
@@ -150,6 +157,7 @@ namespace Ralvero.VALVARIO.KMV.LoadResultForms
 				lstAddMcs.Items.Clear();
 				foreach (var mc in McInfos.Value) lstAddMcs.Items.Add(new Nameable<MachineInfo>(mc.Name, mc));
 				cboAggregateType.Items.Set(Enum.GetValues(typeof(LoadAggregateType)).Cast<LoadAggregateType>().ToList(), x => x.Name());
+				foreach (var cbo in new[] { cboGraphType, cboTargetMc, cboAggregateType }) FitItemHeight(cbo);
 			}
 			finally
 			{
@@ -230,7 +238,7 @@ namespace Ralvero.VALVARIO.KMV.LoadResultForms
 			Config.AggregateType = cboAggregateType.SelectedItem<LoadAggregateType>();
 			Config.EnableDayNightShiftTime = chkShift.Checked;
 			Config.IsAutoUpdate = chkAutoUpdate.Checked;
-			Config.ToolNo = (int)numToolNo.Value;
+			Config.ToolNo = (int)numToolNo.TypedValue();
 		}
 
 		public void ValidateConfig() => Config.Validate();
