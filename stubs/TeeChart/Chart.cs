@@ -772,12 +772,14 @@ namespace Steema.TeeChart
 
             // Room for labels and titles of the visible axes.
             var leftAxis = Axes.Left;
+            // A chart of pies only has no axes.
+            var axesVisible = Axes.Visible && (Series.Any(x => x.Active).Not() || Series.Any(x => x.Active && (x is Pie).Not()));
             int labelH;
             using (var f = Axes.Bottom.Labels.Font.Create()) { labelH = (int)g.MeasureString("0", f).Height; }
-            if (leftAxis.Visible && Axes.Visible) { left += 45 + (leftAxis.Title.Text.Length > 0 ? labelH + 2 : 0); }
-            if (Axes.Right.Visible && Axes.Visible) { right -= 45; }
-            if (Axes.Bottom.Visible && Axes.Visible) { bottom -= labelH + 6 + (Axes.Bottom.Title.Text.Length > 0 ? labelH + 2 : 0); }
-            if (Axes.Top.Visible && Axes.Visible) { top += labelH + 6; }
+            if (leftAxis.Visible && axesVisible) { left += 45 + (leftAxis.Title.Text.Length > 0 ? labelH + 2 : 0); }
+            if (Axes.Right.Visible && axesVisible) { right -= 45; }
+            if (Axes.Bottom.Visible && axesVisible) { bottom -= labelH + 6 + (Axes.Bottom.Title.Text.Length > 0 ? labelH + 2 : 0); }
+            if (Axes.Top.Visible && axesVisible) { top += labelH + 6; }
 
             var rect = Rectangle.FromLTRB(left, top, Math.Max(right, left + 1), Math.Max(bottom, top + 1));
             ChartRect = rect;
@@ -797,7 +799,7 @@ namespace Steema.TeeChart
             {
                 using (var b = new SolidBrush(Walls.Back.Brush.Color)) { g.FillRectangle(b, rect); }
             }
-            if (Axes.Visible)
+            if (axesVisible)
             {
                 foreach (var a in Axes.Where(x => x.Visible)) { DrawGrid(g, a, rect); }
             }
@@ -809,7 +811,7 @@ namespace Steema.TeeChart
             foreach (var s in Series.Where(x => x.Active)) { s.Draw(g3, rect); }
             g.Clip = clip;
 
-            if (Axes.Visible)
+            if (axesVisible)
             {
                 foreach (var a in Axes.Where(x => x.Visible)) { DrawAxis(g, a, rect); }
             }

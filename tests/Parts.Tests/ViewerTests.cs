@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using GalleVio;
@@ -61,6 +62,50 @@ namespace Parts.Tests
             {
                 Program.Service.Logout();
             }
+        }
+
+        [Fact]
+        public void APasswordKeptAtSignInLeavesTheSettingsReadableAtTheNextStart()
+        {
+            if (Program.PluginMng == null) Program.Init(new string[0]);
+            if (Program.Service.IsConnected) Program.Service.Logout();
+            WebApiConfig.Default.Targets[WebApiConfig.OutTarget] = ViewerServerFixture.Address;
+            var path = Path.Combine(Path.GetTempPath(), "KeptPasswordViewer.ini");
+            var kept = Program.EditedConfig.App.LastPasswd;
+            try
+            {
+                // Signed in with "Keep the password" ticked: MainForm_Load keeps it, the viewer writes its settings as it ends.
+                using (var dlg = new LoginForm())
+                {
+                    dlg.Init("USER1", WebApiConfig.OutTarget, "user1");
+                    dlg.Show();
+                    ((Button)dlg.AcceptButton).PerformClick();
+                    Program.EditedConfig.App.SetPasswd(dlg.LastPasswd);
+                }
+                Program.EditedConfig.Write(path);
+
+                // The next start, a program of its own, reads all of them as Program.Init does: the histories keep 1000 rows a page.
+                var next = AppDomain.CreateDomain("next start", null, AppDomain.CurrentDomain.SetupInformation);
+                next.SetData("path", path);
+                next.DoCallBack(ReadAtStart);
+                Assert.Equal(1000, next.GetData("max"));
+                Assert.Equal("user1", next.GetData("passwd"));
+            }
+            finally
+            {
+                Program.EditedConfig.App.SetPasswd(kept);
+                File.Delete(path);
+                Program.Service.Logout();
+            }
+        }
+
+        static void ReadAtStart()
+        {
+            var config = new ViewerConfig();
+            config.Read((string)AppDomain.CurrentDomain.GetData("path"));
+            config.Validate();
+            AppDomain.CurrentDomain.SetData("passwd", config.App.LastPasswd);
+            AppDomain.CurrentDomain.SetData("max", config.Search.MaxDisplayRowNum);
         }
 
         [Fact]

@@ -98,7 +98,7 @@ namespace Ralvero.Common.Data
 
 		private static string ResStr(int no) => ResString.GetStr("CryptoString", no);
 
-		private static bool IsCacheSupport => true;
+		private static bool IsCacheSupport { get; } = Des.CreateEncryptor().CanReuseTransform;
 
 		private static byte[] ResizeBytes(byte[] bytes, int newSize)
 		{
