@@ -444,7 +444,7 @@ Partial Public Class FrmMain
                     ' A freshly inserted row has default cell styles, so the step number column is
                     ' right-aligned again.
                     Dgv.Rows.Item(StepRowNo).Cells.Item(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
-                    For i As Integer = 0 To DataGridView1.ColumnCount - 1
+                    For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
 
@@ -452,7 +452,7 @@ Partial Public Class FrmMain
 
                     Dgv.Rows.RemoveAt(StepRowNo)
                 Case 2 '•ÏX
-                    For i As Integer = 0 To DataGridView1.ColumnCount - 1
+                    For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
 
@@ -528,11 +528,11 @@ Partial Public Class FrmMain
                 Case 1 'ÝÄÞ
                     Dgv.Rows.Insert(StepRowNo)
                     Dgv.Rows.Item(StepRowNo).Cells.Item(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
-                    For i As Integer = 0 To DataGridView1.ColumnCount - 1
+                    For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
                 Case 2  '•ÏX
-                    For i As Integer = 0 To DataGridView1.ColumnCount - 1
+                    For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
 

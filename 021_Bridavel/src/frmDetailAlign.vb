@@ -19,10 +19,7 @@ Partial Public Class frmDetailAlign
     ''' </summary>
     Private PreviewEnt As List(Of Entity)
     Private CheckBtnStr As String
-    ''' <summary>
-    ''' It is Nothing until assigned, like PreviewEnt.
-    ''' </summary>
-    Private m_ChildrenList As List(Of BlockReference)
+    Private m_ChildrenList As List(Of BlockReference) = New List(Of BlockReference)
 
 #Region "Get/Set"
     ''' <summary>

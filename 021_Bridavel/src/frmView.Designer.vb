@@ -444,31 +444,37 @@ Partial Public Class frmView
         '_mnSubLayer_0
         '
         Me._mnSubLayer_0.Name = "_mnSubLayer_0"
+        Me._mnSubLayer_0.CheckOnClick = True
         Me._mnSubLayer_0.Text = "Layer 1"
         '
         '_mnSubLayer_1
         '
         Me._mnSubLayer_1.Name = "_mnSubLayer_1"
+        Me._mnSubLayer_1.CheckOnClick = True
         Me._mnSubLayer_1.Text = "Layer 2"
         '
         '_mnSubLayer_2
         '
         Me._mnSubLayer_2.Name = "_mnSubLayer_2"
+        Me._mnSubLayer_2.CheckOnClick = True
         Me._mnSubLayer_2.Text = "Layer 3"
         '
         '_mnSubLayer_3
         '
         Me._mnSubLayer_3.Name = "_mnSubLayer_3"
+        Me._mnSubLayer_3.CheckOnClick = True
         Me._mnSubLayer_3.Text = "Layer 4"
         '
         '_mnSubLayer_4
         '
         Me._mnSubLayer_4.Name = "_mnSubLayer_4"
+        Me._mnSubLayer_4.CheckOnClick = True
         Me._mnSubLayer_4.Text = "Layer 5"
         '
         '_mnSubLayer_5
         '
         Me._mnSubLayer_5.Name = "_mnSubLayer_5"
+        Me._mnSubLayer_5.CheckOnClick = True
         Me._mnSubLayer_5.Text = "Layer 6"
         '
         'mnTool

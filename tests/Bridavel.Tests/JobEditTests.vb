@@ -235,6 +235,33 @@ Public Class JobEditTests
     End Sub
 
     <Fact>
+    Public Sub UndoAndRedoOfAParallelShiftPutTheWholePointRowBack()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            Dim Dgv As DataGridView = JobGrid()
+            Dim P1 As Integer = Dgv.Rows.Count - 2
+            Dim Row = Function() Dgv.Rows(P1).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray()
+            Dim Before() As String = Row()
+            SelectRow(Dgv, 1)
+            Answer(Of FrmParallel)(Sub(f)
+                                       f.NumUpDown1.Value = 10
+                                       f.NumUpDown4.Value = 5
+                                       f.Button1.PerformClick()
+                                   End Sub)
+            m_Frm.ToolStripMenuItem_3_1_1.PerformClick()
+            Dim Shifted() As String = Row()
+            m_Frm.ToolStripMenuItem_2_7.PerformClick()
+            Assert.Equal(Before, Row())
+            m_Frm.ToolStripMenuItem_2_8.PerformClick()
+            Assert.Equal(Shifted, Row())
+            Assert.NotEqual(Before, Shifted)
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterListsTheStepsOfTheChosenCommandsOnly()
         StartEditor()
         Try

@@ -100,6 +100,29 @@ Public Class ViewJobsTests
     End Sub
 
     <Fact>
+    Public Sub LayerMenuShowsAndHidesAPartOnLayerTwo()
+        ' a rib on layer 2 (field 7), the layer off when the view opens
+        Bridavel.g_RegData.LayerIndex(1) = False
+        Dim work As String = TempFile(".txt")
+        File.WriteAllLines(work, File.ReadAllLines(DataFile("work.txt")).Concat(Part("0,Rib,0,0,0,C0A0A0,1.0,2", 1320, 500, -10, 1500, 700, 10)))
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), work, TempFile(".TCH")))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        Try
+            Dim rib As Mesh = v.Model1.Blocks("1_0_0_0_0").Entities.OfType(Of Mesh)().Single(Function(m) CStr(m.EntityData).Split(","c)(1) = "Rib")
+            Assert.False(rib.Visible)
+            ' Layer > Layer 2, twice
+            v._mnSubLayer_1.PerformClick()
+            Assert.True(v._mnSubLayer_1.Checked)
+            Assert.True(rib.Visible)
+            v._mnSubLayer_1.PerformClick()
+            Assert.False(v._mnSubLayer_1.Checked)
+            Assert.False(rib.Visible)
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ToolMenuChangesTheRobotsTool()
         ' a second torch on the sixth axis: tool 2 (field 20)
         Dim v As Bridavel.frmView = OpenCell("###RobotInfo###", Part("0,Torch2,7,4,31,808080,1.0,0,1,0,0,0,1,1100,1100,0,1,0,0,0,1", 900, 1090, -10, 1100, 1110, 10))

@@ -184,6 +184,35 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub PositionLayoutMovesTheWorkPickedInTheTree()
+        Dim tch As String = OpenCell()
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        Try
+            ' the work block clicked in the tree, Position Layout from the pop-up, X -25
+            Dim tree As devDept.CustomControls.AssemblyTreeView = mk.AssemblyTreeViewEx1.AssemblyTreeView
+            Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "1_0_0_0_0")
+            GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+            Dim plate As Mesh = mk.Model1.Blocks("1_0_0_0_0").Entities.OfType(Of Mesh)().First()
+            Dim x0 As Double = plate.BoxMin.X
+            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(mk._ContextMenu, {New ToolStripItemClickedEventArgs(mk.ToolStripMenuItem_POSLAYOUT)})
+            Dim al As Bridavel.frmDetailAlign = Bridavel.frmDetailAlign.Instance
+            Assert.Equal(x0.ToString("0.00"), al._page1_box0.Text)
+            al._txtTrans_0.Text = "-25" : al._txtTrans_1.Text = "0" : al._txtTrans_2.Text = "0"
+            al._page1_btnOK.PerformClick()
+            Assert.Equal(x0 - 25, plate.BoxMin.X, 3)
+            Assert.Equal((x0 - 25).ToString("0.00"), al._page1_box0.Text)
+        Finally
+            Bridavel.frmDetailAlign.Instance.Close()
+            mk.UnderEdit = False
+            mk.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ToolPathSearchListsTheWeldLinesAndEDoubleClickMakesAnEdge()
         ' the work's T-joint seam as a weld line (kind 15), saved into the cell by the model editor
         Dim tch As String = OpenCell()
