@@ -484,7 +484,8 @@ Partial Public Class FrmMain
     Private Function ChkArc3(ByVal Dgv As DataGridView) As Boolean
         If Dgv.CurrentCell Is Nothing Then Return False
         Dim Row As Integer = Dgv.CurrentCell.RowIndex
-        If Row < 1 Then Return False
+        ' Row 0 is the job's header line (no command): step 1 has no arc start above it.
+        If Row < 2 Then Return False
         Dim Start() As Integer = {&H4, &H54, &HC, &H5C}
         Dim CmdNo As Integer, TypeNo As Integer
         GetCmdType(CStr(Dgv.Rows(Row - 1).Cells(0).Value), CmdNo, TypeNo)

@@ -4,7 +4,19 @@
 Partial Public Class frmView
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The pop-up of a right click opens once the double-click time has passed without a second right
+    ''' click, so that the second click of a right double-click reaches the view (mark delete).
+    ''' </summary>
+    Private WithEvents m_PopupTimer As New System.Windows.Forms.Timer With {.Interval = SystemInformation.DoubleClickTime}
+    Private m_PopupPos As Point
+    Private m_bPopupSecond As Boolean
+
     Private Sub Model1_MouseDownView(sender As Object, e As MouseEventArgs) Handles Model1.MouseDown
+        If e.Button = MouseButtons.Right Then
+            m_bPopupSecond = m_PopupTimer.Enabled
+            m_PopupTimer.Stop()
+        End If
         MouseDownPosi = e.Location
         m_MouseDownbtn = e.Button
         m_CursorPos = e.Location
@@ -22,7 +34,8 @@ Partial Public Class frmView
 
     ''' <summary>
     ''' Ends a splitter drag; a right click that did not move the view opens the pop-up menu at
-    ''' the cursor (its moves and marks act on that point).
+    ''' the cursor (its moves and marks act on that point), unless it is the second click of a
+    ''' double-click.
     ''' </summary>
     Private Sub Model1_MouseUpView(sender As Object, e As MouseEventArgs) Handles Model1.MouseUp
         m_MouseDownbtn = MouseButtons.None
@@ -33,10 +46,16 @@ Partial Public Class frmView
             Return
         End If
         L_MouseUP()
-        If e.Button = MouseButtons.Right AndAlso Math.Abs(e.X - MouseDownPosi.X) + Math.Abs(e.Y - MouseDownPosi.Y) < 4 Then
-            m_CursorPos = e.Location
-            _PopupMenu.Show(Model1, e.Location)
+        If e.Button = MouseButtons.Right AndAlso Not m_bPopupSecond AndAlso Math.Abs(e.X - MouseDownPosi.X) + Math.Abs(e.Y - MouseDownPosi.Y) < 4 Then
+            m_PopupPos = e.Location
+            m_PopupTimer.Start()
         End If
+    End Sub
+
+    Private Sub m_PopupTimer_Tick(sender As Object, e As EventArgs) Handles m_PopupTimer.Tick
+        m_PopupTimer.Stop()
+        m_CursorPos = m_PopupPos
+        _PopupMenu.Show(Model1, m_PopupPos)
     End Sub
 
     ''' <summary>File, save marks: writes TMP\model1.MARK and the package.</summary>

@@ -9,7 +9,8 @@
 //       unpacks the .ram into a job folder beside it (RAMTMP/R{N}) and serves it at the job port
 //       TCP 30N1 (the controller's job transfer, JobPort.cs), where the job editor sends changed jobs;
 //       "start" (mode key 6) plays each job file as move, weld, wait and search phases timed from
-//       its steps (a search asks the host's touch simulation); packs the job folder into the
+//       its steps (a search asks the host's touch simulation); the arm goes to each step's point
+//       (a search step: its start) when the machine data names the arm; packs the job folder into the
 //       .ramout on a RAM-out request and before it exits; exits when the host stops it (mode key 7)
 //       and ends the stream ("BRIDAVEL,End").
 using System;
@@ -129,6 +130,9 @@ static class Program
                         {
                             state.RawLimits = Enumerable.Range(350, 30).Select(k => BitConverter.ToInt32(b, 256 + k * 4)).ToArray();
                             for (int k = 0; k < 6; k++) state.SelfCheck[k] = BitConverter.ToInt32(b, 256 + (410 + k) * 4) / 100000.0;
+                            // The arm: its axis lengths (constants 101-108, 1/100 mm) and tool 1 (401-406: TX,TY,TZ 1/100 mm, TA,TB,TC 1/100 deg).
+                            state.Model = Arm(Enumerable.Range(100, 8).Select(k => BitConverter.ToInt32(b, 256 + k * 4)).ToArray());
+                            state.Tool = new[] { 1 }.Concat(Enumerable.Range(400, 6).Select(k => BitConverter.ToInt32(b, 256 + k * 4))).ToArray();
                         }
                     }
             }
@@ -166,6 +170,25 @@ static class Program
         return 0;
     }
 
+    /// <summary>
+    /// The arm whose row of the program's master+robot.csv (beside the program, above this folder) has the machine data's
+    /// axis lengths (jiku0-7); null when the lengths are not set or no row has them. Its joints for a pose are solved as the
+    /// controller stand-in solves a written pose (ArmModel).
+    /// </summary>
+    static ArmModel Arm(int[] lengths)
+    {
+        var csv = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "master+robot.csv");
+        if (lengths.All(l => l == 0) || !File.Exists(csv)) return null;
+        foreach (var w in File.ReadAllLines(csv).Skip(1).Select(l => l.Split(',')).Where(w => w.Length >= 32))
+        {
+            double v = 0;
+            if (Enumerable.Range(0, 8).All(i => double.TryParse(w[24 + i], System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out v)
+                                                && (int)Math.Round(v * 100) == lengths[i]))
+                return ArmModel.FromCsv(csv, w[0]);
+        }
+        return null;
+    }
+
     static void WriteRamOut()
     {
         if (s_RamOut == null) return;
@@ -180,15 +203,16 @@ static class Program
                         .OrderBy(f => f).ToList();
     }
 
-    /// <summary>A played step: operation status (1 weld, 2 move, 3 wait, 4 search), emulated time, slot of the calc times (weld, wait, search, move).</summary>
-    class Phase { public byte Status; public uint Ms; public int Slot, Step; public byte[] Search; public double[] Start; }
+    /// <summary>A played step: operation status (1 weld, 2 move, 3 wait, 4 search), emulated time, slot of the calc times (weld, wait, search, move), the pose the arm goes to (x, y, z mm, a, b, c deg).</summary>
+    class Phase { public byte Status; public uint Ms; public int Slot, Step; public byte[] Search; public double[] Start, Target; }
 
     // Move commands whose types 1 (position) and 2 (point) carry the target: V at +5, the position's X,Y,Z at +10 or the point number at +7.
     static readonly HashSet<int> Moves = new HashSet<int> { 1, 2, 3, 4, 5, 8, 9, 10, 11, 12, 13, 82, 83, 84, 85, 88, 90, 91, 92, 93 };
     static readonly int[] FSpeeds = { 1000, 2000, 4000, 6000 };    // F1-F4 (speed codes 10001-10004), cm/min
 
     // SRCHSFT (46) fields by search type: V, BACK, RANGE, DOWN, DETECT, FEED, FMAX, CHK (1 byte), the direction's X
-    // (Y, Z follow, 1/100), the start point's X (Y, Z follow, 1/100 mm); 0 = not in that type.
+    // (Y, Z follow, 1/100; the shift SX, SY, SZ after them, 1/100 mm), the step's point X (Y, Z follow, 1/100 mm;
+    // A, B, C after them); 0 = not in that type.
     static readonly Dictionary<int, int[]> SearchFields = new Dictionary<int, int[]>
     {
         { 1, new[] { 8, 10, 12, 0, 0, 0, 0, 0, 14, 35 } },
@@ -200,13 +224,15 @@ static class Program
     };
 
     static double[] Xyz(byte[] b, int at) { return new[] { BitConverter.ToInt32(b, at) / 100.0, BitConverter.ToInt32(b, at + 4) / 100.0, BitConverter.ToInt32(b, at + 8) / 100.0 }; }
+    /// <summary>A pose: X, Y, Z at at (4 bytes, 1/100 mm), A, B, C after them (2 bytes, 1/100 deg).</summary>
+    static double[] Pose(byte[] b, int at) { return Xyz(b, at).Concat(new[] { BitConverter.ToInt16(b, at + 12) / 100.0, BitConverter.ToInt16(b, at + 14) / 100.0, BitConverter.ToInt16(b, at + 16) / 100.0 }).ToArray(); }
     static double Distance(double[] a, double[] b) { return Math.Sqrt((a[0] - b[0]) * (a[0] - b[0]) + (a[1] - b[1]) * (a[1] - b[1]) + (a[2] - b[2]) * (a[2] - b[2])); }
 
     /// <summary>
     /// The phases of a job file (256-byte header; commands of [previous size, size, command, type, 0, data] up to
     /// ENDJOB 57; point records [P, CNTL, SP, X, Y, Z ...] of the header's size from its start address + 256):
     /// a move its distance from the last target over its speed (V cm/min), welding between WELD (50) and WELDEND (51),
-    /// WAITTIME (20) its 1/10 s, SRCHSFT (46) a search from its start point. last: the last target reached.
+    /// WAITTIME (20) its 1/10 s, SRCHSFT (46) a search from its start. last: the last target reached.
     /// </summary>
     static List<Phase> ReadJob(byte[] b, ref double[] last)
     {
@@ -214,7 +240,7 @@ static class Program
         var points = new Dictionary<int, double[]>();
         int size = b[70] + 2, addr = BitConverter.ToInt32(b, 60);
         for (int p = 256 + addr; p + size <= b.Length && p <= 256 + BitConverter.ToInt32(b, 64); p += size)
-            points[BitConverter.ToInt16(b, p)] = Xyz(b, p + 5);
+            points[BitConverter.ToInt16(b, p)] = Pose(b, p + 5);
         bool arc = false;
         for (int at = 256, step = 1; at + 16 <= b.Length && b[at + 1] >= 5 && b[at + 2] != 57; at += b[at + 1], step++)
         {
@@ -225,10 +251,10 @@ static class Program
             else if (Moves.Contains(cmd) && (type == 1 || type == 2))
             {
                 double[] to;
-                if (type == 1) to = Xyz(b, at + 10);
+                if (type == 1) to = Pose(b, at + 10);
                 else if (!points.TryGetValue(BitConverter.ToInt16(b, at + 7), out to)) continue;
                 double mmPerS = (v >= 10001 && v <= 10004 ? FSpeeds[v - 10001] : Math.Max(v, 1)) / 6.0;
-                phases.Add(new Phase { Status = (byte)(arc ? 1 : 2), Slot = arc ? 0 : 3, Step = step, Ms = last == null ? 0 : (uint)Math.Round(Distance(last, to) / mmPerS * 1000) });
+                phases.Add(new Phase { Status = (byte)(arc ? 1 : 2), Slot = arc ? 0 : 3, Step = step, Ms = last == null ? 0 : (uint)Math.Round(Distance(last, to) / mmPerS * 1000), Target = to });
                 last = to;
             }
         }
@@ -247,8 +273,30 @@ static class Program
             int value = k < 3 ? BitConverter.ToInt16(b, at + f[8] + 2 * k) : f[k - 3] == 0 ? 0 : k == 10 ? b[at + f[7]] : BitConverter.ToInt16(b, at + f[k - 3]);
             BitConverter.GetBytes(value).CopyTo(block, 3 + 4 * k);
         }
-        last = Xyz(b, at + f[9]);
-        return new Phase { Status = 4, Slot = 2, Step = step, Search = block, Start = last };
+        last = Pose(b, at + f[9]);
+        var start = SearchStart(last, Enumerable.Range(0, 3).Select(k => (double)BitConverter.ToInt16(b, at + f[8] + 2 * k)).ToArray(), Xyz(b, at + f[8] + 6), type,
+                                f[1] == 0 ? 0 : BitConverter.ToInt16(b, at + f[1]), f[4] == 0 ? 0 : BitConverter.ToInt16(b, at + f[4]));
+        return new Phase { Status = 4, Slot = 2, Step = step, Search = block, Start = start, Target = start };
+    }
+
+    /// <summary>
+    /// The start of a search step, where the program's job editor moves to it: its point less its shift (SX, SY, SZ), the
+    /// shift taken in the search frame (x the direction; y across it, horizontal, X for a vertical direction; z = x × y) with
+    /// the back-off or the detect distance as the type counts them. Its orientation is the point's.
+    /// </summary>
+    static double[] SearchStart(double[] point, double[] dir, double[] shift, int type, double back, double detect)
+    {
+        double[] t = type == 1 ? new[] { shift[0] - back, shift[1], shift[2] }
+                   : type == 2 || type == 8 ? new[] { shift[0], 0, 0 }
+                   : type >= 3 && type <= 5 ? new[] { shift[0] - back, shift[1], shift[2] - back }
+                   : type == 11 ? shift : new[] { shift[0], shift[1], shift[2] + detect };
+        Func<double[], double[]> unit = v => { double n = Math.Sqrt(v[0] * v[0] + v[1] * v[1] + v[2] * v[2]); return v.Select(c => c / n).ToArray(); };
+        var x = unit(dir);
+        var y = x[0] == 0 && x[1] == 0 ? new double[] { 1, 0, 0 } : unit(new[] { x[1], -x[0], 0 });
+        var z = unit(new[] { x[1] * y[2] - x[2] * y[1], x[2] * y[0] - x[0] * y[2], x[0] * y[1] - x[1] * y[0] });
+        var start = (double[])point.Clone();
+        for (int k = 0; k < 3; k++) start[k] -= x[k] * t[0] + y[k] * t[1] + z[k] * t[2];
+        return start;
     }
 
     /// <summary>
@@ -289,14 +337,27 @@ static class Program
                 {
                     if (!s_Playing) break;
                     s_OperationStatus = p.Status;
-                    lock (st.Sync) { st.ArcOn = p.Status == 1; st.Step = p.Step; }
+                    // The arm turns to the step's pose over its time (a search step: it stands at its start while the host
+                    // searches); without the arm only J1 swings.
+                    double[] from, to = null;
+                    lock (st.Sync)
+                    {
+                        st.ArcOn = p.Status == 1; st.Step = p.Step;
+                        from = (double[])st.Joints.Clone();
+                        if (st.Model != null && p.Target != null) to = st.Model.Inverse(p.Target, from, st.Tool);
+                        if (to != null && p.Search != null) st.Joints = to;
+                    }
                     if (p.Search != null) { RunSearch(p); continue; }
                     ulong start = s_Ticks;
                     while (s_Playing && s_Ticks - start < p.Ms)
                     {
                         Thread.Sleep(20);
-                        lock (st.Sync) st.Joints[0] = 20 * Math.Sin(s_Ticks / 1000.0);
+                        double f = Math.Min(1, (s_Ticks - start) / (double)p.Ms);
+                        lock (st.Sync)
+                            if (st.Model == null) st.Joints[0] = 20 * Math.Sin(s_Ticks / 1000.0);
+                            else if (to != null) st.Joints = from.Select((q, k) => q + (to[k] - q) * f).ToArray();
                     }
+                    if (to != null) lock (st.Sync) st.Joints = to;
                     s_Times[p.Slot] += p.Ms;
                 }
             }

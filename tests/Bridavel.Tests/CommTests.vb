@@ -286,6 +286,78 @@ Public Class CommTests
     End Sub
 
     ''' <summary>
+    ''' Robot 1's job: a move to P1 (1100, 0, 700, torch down), then a touch search straight down taught from there (SRCHSFT
+    ''' 1DIR, found 2 mm above the plate, 200 mm on); its folder's machine data names the arm and tool 1 as a controller
+    ''' backup holds them. The folder checked in the launcher, the cell (that arm with that torch, a plate with its top at
+    ''' Z 500) built from it, Tools > Emulator, Start, the pendant's start key: the view's loop runs the search where the
+    ''' arm stands and finds the plate; the search time (198 mm at 10 mm/s) comes back for the instant calculation.
+    ''' </summary>
+    <Fact>
+    Public Sub EmulatorPlaysASearchStepThatTheViewRunsFromItsStart()
+        Init()
+        Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
+        MakeEmulatorJobs(jobs, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "EXSMOVE,POINT,V,F2,P,1",
+            "SRCHSFT,1DIR,SFT,1,COORD,ROBOT,TOOL,1,V,10,BACK,2,RANGE,300,X,0.00,Y,0.00,Z,-1.00,SX,200.00,SY,0.00,SZ,0.00,,,SP,000,X,1100.00,Y,0.00,Z,502.00,A,0.00,B,-90.00,C,0.00",
+            "ENDJOB,", "POINT,,P,1,,,SP,000,X,1100.00,Y,0.00,Z,700.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+        ' machine constants 101-108: the axis lengths of SAMPLE-6G (master+robot.csv); 401-406: tool 1, the torch of
+        ' Data\robot.txt (300 mm along Z); 1/100 mm and deg
+        Dim md As String = IO.Path.Combine(jobs, "BDC30", "J-50.RBT")
+        Dim b() As Byte = IO.File.ReadAllBytes(md)
+        Dim values() As Integer = {40000, 15000, 60000, 10000, 65000, 10000, 0, 0, 0, 0, 30000, 0, 0, 0}
+        For i As Integer = 0 To 13
+            BitConverter.GetBytes(values(i)).CopyTo(b, 256 + If(i < 8, 100 + i, 392 + i) * 4)
+        Next
+        IO.File.WriteAllBytes(md, b)
+        Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
+        Dim launcher As frmControl = frmControl.Instance
+        Dim emu As frmEmulator = frmEmulator.Instance
+        Try
+            launcher.Show()
+            launcher.txtJob1.Text = jobs
+            launcher.chkJob1.Checked = True
+            Answer(Of frmRbtWorkCnv)(Sub(f)
+                                         f._txt_Robot.Text = DataFile("robot.txt")
+                                         f._txt_Work.Text = DataFile("work.txt")
+                                         f._txt_Tch.Text = jobs & ".TCH"
+                                         f._btn_OK.PerformClick()
+                                     End Sub)
+            launcher.btnRbtWork.PerformClick()
+            Dim v As frmView = frmView.Instance
+            v.m_bRender = False
+            v.ToolStripMenuItem_EmulatorExe.PerformClick()
+            emu._chk_R1.Checked = True
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the robot's soft limits: keep the settings
+            emu.ButtonStart.PerformClick()
+            Assert.True(g_CommRemote(0).SendMode(6))
+            ' passes of the view's loop (the link read, the model posed, the route search) until the search time is back
+            Dim routeSearch As Reflection.MethodInfo = GetType(frmView).GetMethod("RegularRouteSearch", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim t As DateTime = Now
+            Do While g_CycleTimeInstantCalcData.List(0).Search = 0 AndAlso (Now - t).TotalSeconds < 30
+                g_CommPosition(0).RecieveComm()
+                v.animationExe(False, True, False)
+                routeSearch.Invoke(v, Nothing)
+                Thread.Sleep(20)
+            Loop
+            Assert.InRange(g_CycleTimeInstantCalcData.List(0).Search, 19790UI, 19810UI)
+            Answer(Of frmMsgBox)(Sub(m) m.BtnYes.PerformClick())
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the machine data's soft limits: keep the settings
+            emu.ButtonStop.PerformClick()
+        Finally
+            For Each p As Process In EmulatorProcesses()
+                p.Kill()
+            Next
+            emu.Close()
+            frmView.Instance.Close()
+            launcher.chkJob1.Checked = False
+            launcher.txtJob1.Text = ""
+            launcher.Hide()
+            restore()
+            IO.Directory.Delete(jobs, True)
+            IO.File.Delete(jobs & ".TCH")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The program just started (no job definitions read, no work folders): robot 1's job folder checked in the
     ''' launcher, the cell built from the launcher (Robot/Work) and shown in the view, then Tools > Emulator, Start:
     ''' the emulator runs the folder's jobs. Stop, answered Yes, writes its jobs back into the folder (a job it

@@ -262,6 +262,26 @@ Public Class JobEditTests
     End Sub
 
     <Fact>
+    Public Sub PasteAtStepOneInsertsTheCopiedStepThere()
+        StartEditor()
+        Try
+            Assert.True(m_Frm.OpenJob(0))
+            Dim Dgv As DataGridView = JobGrid()
+            Dim Rows As Integer = Dgv.Rows.Count
+            ' copy the wait step, step 1 the current row, paste
+            SelectRow(Dgv, 3)
+            m_Frm.ToolStripMenuItem_2_2.PerformClick()
+            SelectRow(Dgv, 1)
+            m_Frm.ToolStripMenuItem_2_4.PerformClick()
+            Assert.Equal(Rows + 1, Dgv.Rows.Count)
+            Assert.Equal("20,0", CStr(Dgv.Rows(1).Cells(0).Value))
+            Assert.Equal("1,2", CStr(Dgv.Rows(2).Cells(0).Value))
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FilterListsTheStepsOfTheChosenCommandsOnly()
         StartEditor()
         Try

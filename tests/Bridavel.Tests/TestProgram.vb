@@ -65,15 +65,15 @@ Public Module TestProgram
     ''' 100 mm at 200 cm/min (3 s), a move of 300 mm at 900 cm/min (2 s), a wait of 1 s. And the controller's
     ''' system files: the machine data BDC30\J-50.RBT (header + constants) with soft limits ±170.01 (constants
     ''' 351-380) as the emulator reports them, and the environment BDC70\J-38.RBT (its areas' size in the header), dated;
-    ''' the program's limits of robot 1 are set to match.
+    ''' the program's limits of robot 1 are set to match. Job: the job CSV's lines instead of that job.
     ''' </summary>
-    Public Sub MakeEmulatorJobs(Folder As String)
+    Public Sub MakeEmulatorJobs(Folder As String, Optional Job() As String = Nothing)
         StartProgram()
         Dim Pt As String = "POINT,,P,{0},,,SP,000,X,{1},Y,{2},Z,500.00,A,0.00,B,-90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"
-        ImportJob(Folder, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,7,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "EXSMOVE,POINT,V,F2,P,1",
+        ImportJob(Folder, If(Job, {"Job,1,[JOB1],World,1,Tool,1,Area,0,Step,7,2024-01-01,12:00,Axis,M---------,System,W,G-STD", "EXSMOVE,POINT,V,F2,P,1",
             "WELD,SET,,150,A,,,20.0,V,,Speed,300,,0.0,S,,Supply,1", "EXSMOVE,POINT,V,200,P,2", "WELDEND,,,120,A,,,18.0,V,,,0.5,S,,CorrClear,0,Supply,1",
             "EXSMOVE,POINT,V,900,P,3", "WAITTIME,,,1.0,SEC,", "ENDJOB,",
-            String.Format(Pt, 1, "1000.00", "0.00"), String.Format(Pt, 2, "1100.00", "0.00"), String.Format(Pt, 3, "1100.00", "300.00")})
+            String.Format(Pt, 1, "1000.00", "0.00"), String.Format(Pt, 2, "1100.00", "0.00"), String.Format(Pt, 3, "1100.00", "300.00")}))
         Directory.CreateDirectory(Path.Combine(Folder, "BDC30"))
         Directory.CreateDirectory(Path.Combine(Folder, "BDC70"))
         Dim env(12287) As Byte, md(8447) As Byte

@@ -157,6 +157,53 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub RightDoubleClickDeletesTheMarkAndARightClickOpensThePopup()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Try
+            v.robotBasicPosture()
+            v.MarkCreate(New System.Drawing.Point(0, 0), Nothing, Nothing, True)
+            Dim marks = Function() v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of Joint)()).ToList()
+            ' the view looks at the mark (the tool point) from the front; the pointer over it
+            Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+            vp.Camera.Target = marks().Single().Position
+            vp.Camera.Location = New Point3D(1700, 0, 1100)
+            Dim p As New System.Drawing.Point(vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2)
+            Cursor.Position = v.Model1.PointToScreen(p)
+            Dim RightButton = Function(clicks As Integer) New MouseEventArgs(MouseButtons.Right, clicks, p.X, p.Y, 0)
+            Dim Pump = Sub()
+                           Dim t As New Stopwatch
+                           t.Start()
+                           Do While t.ElapsedMilliseconds < SystemInformation.DoubleClickTime + 300
+                               Application.DoEvents()
+                               Threading.Thread.Sleep(20)
+                           Loop
+                       End Sub
+
+            ' a right double-click: the mark is deleted, no pop-up takes the second click
+            Raise(v.Model1, "OnMouseDown", RightButton(1))
+            Raise(v.Model1, "OnMouseUp", RightButton(1))
+            Assert.False(v._PopupMenu.Visible)
+            Raise(v.Model1, "OnMouseDown", RightButton(2))
+            Raise(v.Model1, "OnMouseDoubleClick", RightButton(2))
+            Raise(v.Model1, "OnMouseUp", RightButton(2))
+            Pump()
+            Assert.Empty(marks())
+            Assert.False(v._PopupMenu.Visible)
+
+            ' a single right click opens the pop-up
+            Raise(v.Model1, "OnMouseDown", RightButton(1))
+            Raise(v.Model1, "OnMouseUp", RightButton(1))
+            Pump()
+            Assert.True(v._PopupMenu.Visible)
+            v._PopupMenu.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MakeSavesANewBoxIntoThePackage()
         Dim tch As String = OpenCell()
         Bridavel.frmView.Instance.Close()

@@ -1055,7 +1055,7 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Looks up a localized string similar to Order.
+        '''  Looks up a localized string similar to Command.
         '''</summary>
         Friend ReadOnly Property JO_Order() As String
             Get
