@@ -141,5 +141,39 @@ namespace Parts.Tests
                 Program.Service.Logout();
             }
         }
+
+        [Fact]
+        public void TheMenuScrollsToItsLastAppAtTheMainWindowsOwnSize()
+        {
+            if (Program.PluginMng == null) Program.Init(new string[0]);
+            if (Program.Service.IsConnected) Program.Service.Logout();
+            Program.Service.Login(ViewerServerFixture.Address, new LoginArgs() { OperationUser = "USER1" }, "user1");
+            var mainForm = typeof(Program).GetProperty(nameof(Program.MainForm));
+            try
+            {
+                var seen = PluginsBUi.Run(() =>
+                {
+                    // The main window at its own size (its sign-in dialog cancelled), the menu opened in it as MainForm_Load opens it.
+                    using (var main = new MainForm())
+                    {
+                        mainForm.SetValue(null, main);
+                        main.Show();
+                        Program.AddChildForm(new MenuForm() { MdiParent = main });
+                        PluginsBUi.Pump(5);
+                        var groups = PluginsBUi.All<FlowLayoutPanel>(main.GetMdiChild<MenuForm>()).First();
+                        var last = groups.Controls.OfType<Button>().Last();
+                        groups.ScrollControlIntoView(last);
+                        var client = main.Controls.OfType<MdiClient>().Single();
+                        return client.RectangleToScreen(client.ClientRectangle).Contains(last.RectangleToScreen(last.ClientRectangle));
+                    }
+                }, PluginsBUi.On<LoginForm>(f => f.Close()));
+                Assert.True(seen);
+            }
+            finally
+            {
+                mainForm.SetValue(null, null);
+                Program.Service.Logout();
+            }
+        }
     }
 }

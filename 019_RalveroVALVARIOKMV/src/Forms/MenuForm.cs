@@ -798,6 +798,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			this.Name = "MenuForm";
 			this.Text = "||メニュー||";
 			this.ToolPanelVisible = false;
+			this.WindowState = System.Windows.Forms.FormWindowState.Maximized;
 			this.FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.MenuForm_FormClosed);
 			this.Load += new System.EventHandler(this.MenuForm_Load);
 			this.pnlMain.ResumeLayout(false);

@@ -43,6 +43,8 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 			// One flow: each group's title row and its last button end their line.
 			groups.Dock = DockStyle.Fill;
 			groups.AutoScroll = true;
+			// Mono turns the wheel to the focused control: the groups take the focus under the mouse, so the wheel scrolls them.
+			groups.MouseEnter += (_, _) => groups.Focus();
 			Controls.Add(groups);
 			Controls.Add(support);
 			Controls.Add(toolBar);
@@ -169,6 +171,7 @@ namespace Ralvero.VALVARIO.KMV.Viewer.PartRelated
 				button.Disposed += (_, _) => icon.Dispose();
 			}
 			toolTip.SetToolTip(button, item.Summary);
+			button.MouseEnter += (_, _) => groups.Focus();
 			button.Click += (_, _) =>
 			{
 				if (canRun() == false) return;
