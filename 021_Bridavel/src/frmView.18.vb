@@ -283,6 +283,7 @@ Partial Public Class frmView
         Next
 
         If m_bEdge = True Then
+            m_bEdge = False
             ClearSelectedEntity()
             Dim strNo As String = ""
             Dim oCur As ICurve = Nothing

@@ -260,7 +260,7 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub ToolPathSearchListsTheWeldLinesAndEDoubleClickMakesAnEdge()
+    Public Sub ToolPathSearchListsTheWeldLinesAndEDoubleClickMakesOneEdge()
         ' the work's T-joint seam as a weld line (kind 15), saved into the cell by the model editor
         Dim tch As String = OpenCell()
         Bridavel.frmView.Instance.Close()
@@ -283,6 +283,9 @@ Public Class ViewTests
             ' one point per millimetre of the seam, a torch vector for each
             Assert.Equal(401, v.m_Edges.Length)
             Assert.Equal(401, v.m_V1s.Count)
+            ' the pick ended the E mode: the next double-click, off the model, marks the robot's tool point
+            Raise(v.Model1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, vp.Location.X + 20, vp.Location.Y + vp.Size.Height \ 2, 0))
+            Assert.NotEmpty(v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of Joint)()))
 
             ' Search Weld Lines, its question answered OK: the weld lines' edges replace the list and
             ' the first one's path is the current one again
