@@ -142,7 +142,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
 				{
 					var thisMonthProcessEndCount = thisMonthProcessEndCountTask.Result;
 					var lastMonthProcessEndCount = lastMonthProcessEndCountTask.Result;
-					foreach (var visibleData in VisibleInfos)
+					// A copy: the first Draw may be sorting VisibleInfos on its own thread meanwhile.
+					foreach (var visibleData in VisibleInfos.ToList())
 					{
 						var mcId = visibleData.InfoKey.McId;
 						// A machine missing from the count result gets null rather than zero, so
