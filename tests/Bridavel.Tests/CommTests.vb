@@ -309,19 +309,9 @@ Public Class CommTests
         Next
         IO.File.WriteAllBytes(md, b)
         Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
-        Dim launcher As frmControl = frmControl.Instance
         Dim emu As frmEmulator = frmEmulator.Instance
         Try
-            launcher.Show()
-            launcher.txtJob1.Text = jobs
-            launcher.chkJob1.Checked = True
-            Answer(Of frmRbtWorkCnv)(Sub(f)
-                                         f._txt_Robot.Text = DataFile("robot.txt")
-                                         f._txt_Work.Text = DataFile("work.txt")
-                                         f._txt_Tch.Text = jobs & ".TCH"
-                                         f._btn_OK.PerformClick()
-                                     End Sub)
-            launcher.btnRbtWork.PerformClick()
+            OpenCell(jobs)
             Dim v As frmView = frmView.Instance
             v.m_bRender = False
             v.ToolStripMenuItem_EmulatorExe.PerformClick()
@@ -343,17 +333,7 @@ Public Class CommTests
             Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the machine data's soft limits: keep the settings
             emu.ButtonStop.PerformClick()
         Finally
-            For Each p As Process In EmulatorProcesses()
-                p.Kill()
-            Next
-            emu.Close()
-            frmView.Instance.Close()
-            launcher.chkJob1.Checked = False
-            launcher.txtJob1.Text = ""
-            launcher.Hide()
-            restore()
-            IO.Directory.Delete(jobs, True)
-            IO.File.Delete(jobs & ".TCH")
+            CloseEmulatorCell(jobs, restore)
         End Try
     End Sub
 
@@ -374,20 +354,10 @@ Public Class CommTests
         If IO.Directory.Exists(JOBWORK_RBT_ROOT) Then IO.Directory.Delete(JOBWORK_RBT_ROOT, True)
         Bridavel.My.MyApplication.InitializeGlobals()
         Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
-        Dim launcher As frmControl = frmControl.Instance
         Dim emu As frmEmulator = frmEmulator.Instance
         Dim stranger As String = IO.Path.Combine(jobs, "BD000", "J-02.RBT")
         Try
-            launcher.Show()
-            launcher.txtJob1.Text = jobs
-            launcher.chkJob1.Checked = True
-            Answer(Of frmRbtWorkCnv)(Sub(f)
-                                         f._txt_Robot.Text = DataFile("robot.txt")
-                                         f._txt_Work.Text = DataFile("work.txt")
-                                         f._txt_Tch.Text = jobs & ".TCH"
-                                         f._btn_OK.PerformClick()
-                                     End Sub)
-            launcher.btnRbtWork.PerformClick()
+            OpenCell(jobs)
             frmView.Instance.m_bRender = False
             frmView.Instance.ToolStripMenuItem_EmulatorExe.PerformClick()
             emu._chk_R1.Checked = True
@@ -405,18 +375,38 @@ Public Class CommTests
             Assert.False(IO.File.Exists(stranger))
             Assert.True(emu.ButtonStart.Enabled)
         Finally
-            For Each p As Process In EmulatorProcesses()
-                p.Kill()
-            Next
-            emu.Close()
-            frmView.Instance.Close()
-            launcher.chkJob1.Checked = False
-            launcher.txtJob1.Text = ""
-            launcher.Hide()
-            restore()
-            IO.Directory.Delete(jobs, True)
-            IO.File.Delete(jobs & ".TCH")
+            CloseEmulatorCell(jobs, restore)
         End Try
+    End Sub
+
+    ''' <summary>The job folder checked in the launcher and the cell built from it (Robot/Work: Data\robot.txt, Data\work.txt) shown in the view.</summary>
+    Private Shared Sub OpenCell(jobs As String)
+        Dim launcher As frmControl = frmControl.Instance
+        launcher.Show()
+        launcher.txtJob1.Text = jobs
+        launcher.chkJob1.Checked = True
+        Answer(Of frmRbtWorkCnv)(Sub(f)
+                                     f._txt_Robot.Text = DataFile("robot.txt")
+                                     f._txt_Work.Text = DataFile("work.txt")
+                                     f._txt_Tch.Text = jobs & ".TCH"
+                                     f._btn_OK.PerformClick()
+                                 End Sub)
+        launcher.btnRbtWork.PerformClick()
+    End Sub
+
+    ''' <summary>Ends the emulator, closes its window, the view and the launcher's check, restores robot 1's links and deletes the folder and its cell.</summary>
+    Private Shared Sub CloseEmulatorCell(jobs As String, restore As Action)
+        For Each p As Process In EmulatorProcesses()
+            p.Kill()
+        Next
+        frmEmulator.Instance.Close()
+        frmView.Instance.Close()
+        frmControl.Instance.chkJob1.Checked = False
+        frmControl.Instance.txtJob1.Text = ""
+        frmControl.Instance.Hide()
+        restore()
+        IO.Directory.Delete(jobs, True)
+        IO.File.Delete(jobs & ".TCH")
     End Sub
 
     Private Shared Function EmulatorProcesses() As Process()

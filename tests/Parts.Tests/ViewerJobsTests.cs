@@ -226,15 +226,7 @@ namespace Parts.Tests
                     Program.AddChildForm(form);
                     PluginsBUi.Find<Button>(form, "btnSearch").PerformClick();
                 },
-                PluginsBUi.On<CutResultSearchForm>(dlg =>
-                {
-                    var mcs = PluginsBUi.All<ComboBox>(dlg).Single();
-                    mcs.SelectedIndex = mcs.Items.Cast<MachineInfo>().ToList().FindIndex(x => x.McId == mc.McId);
-                    PluginsBUi.All<Button>(dlg).Single(x => x.Text == Program.ResStr.Get(nameof(CutResultSearchForm), 2)).PerformClick();
-                    var ends = PluginsBUi.All<ListBox>(dlg).Single();
-                    ends.SelectedIndex = ends.Items.Cast<object>().ToList().FindIndex(x => x.ToString().StartsWith(begin.ToString("yyyy/MM/dd HH:mm:ss")));
-                    ((Button)dlg.AcceptButton).PerformClick();
-                }));
+                PickRun(mc, begin));
             using (form)
             {
                 Assert.False(form.Result.IsNull);
@@ -244,12 +236,26 @@ namespace Parts.Tests
                 Assert.True(PluginsBUi.Find<Button>(form, "btnCalcPg").Enabled);
                 // Its condition tab draws the run's load picked as the target.
                 var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
-                var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                var targets = TargetLoads(condition);
                 targets.SelectedItem = targets.Items.Cast<CutResultTrendInfo>().Single(x => x.TrendType == CutResultTrendType.MSPINDLE);
                 var load = condition.GetGraph().Graph.Series[0];
                 Assert.Equal(new[] { 20.0, 30, 40, 50, 60, 70 }, Enumerable.Range(0, load.Count).Select(i => load.YValues[i]));
             }
         }
+
+        /// <summary>The run search dialog's answer: the machine, its search, the run that began at begin.</summary>
+        static PluginsBUi.Step PickRun(MachineInfo mc, DateTime begin) => PluginsBUi.On<CutResultSearchForm>(dlg =>
+        {
+            var mcs = PluginsBUi.All<ComboBox>(dlg).Single();
+            mcs.SelectedIndex = mcs.Items.Cast<MachineInfo>().ToList().FindIndex(x => x.McId == mc.McId);
+            PluginsBUi.All<Button>(dlg).Single(x => x.Text == Program.ResStr.Get(nameof(CutResultSearchForm), 2)).PerformClick();
+            var ends = PluginsBUi.All<ListBox>(dlg).Single();
+            ends.SelectedIndex = ends.Items.Cast<object>().ToList().FindIndex(x => x.ToString().StartsWith(begin.ToString("yyyy/MM/dd HH:mm:ss")));
+            ((Button)dlg.AcceptButton).PerformClick();
+        });
+
+        /// <summary>The condition tab's target-load choice.</summary>
+        static ComboBox TargetLoads(LoadEqualizeConditionsCtrl condition) => All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
 
         /// <summary>A run of the machine (spindle load and feed F500 in blocks 2 and 3 of O3000) and its process end.</summary>
         DateTime NewRun(MachineInfo mc)
@@ -278,20 +284,12 @@ namespace Parts.Tests
                     Program.AddChildForm(form);
                     PluginsBUi.Find<Button>(form, "btnSearch").PerformClick();
                     var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
-                    var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                    var targets = TargetLoads(condition);
                     targets.SelectedItem = targets.Items.Cast<CutResultTrendInfo>().Single(x => x.TrendType == CutResultTrendType.MSPINDLE);
                     condition.GetPrgCtrl().SelectBlocks("O3000", new[] { 2 });
                     PluginsBUi.Find<Button>(form, "btnCalcPg").PerformClick();
                 },
-                PluginsBUi.On<CutResultSearchForm>(dlg =>
-                {
-                    var mcs = PluginsBUi.All<ComboBox>(dlg).Single();
-                    mcs.SelectedIndex = mcs.Items.Cast<MachineInfo>().ToList().FindIndex(x => x.McId == mc.McId);
-                    PluginsBUi.All<Button>(dlg).Single(x => x.Text == Program.ResStr.Get(nameof(CutResultSearchForm), 2)).PerformClick();
-                    var ends = PluginsBUi.All<ListBox>(dlg).Single();
-                    ends.SelectedIndex = ends.Items.Cast<object>().ToList().FindIndex(x => x.ToString().StartsWith(begin.ToString("yyyy/MM/dd HH:mm:ss")));
-                    ((Button)dlg.AcceptButton).PerformClick();
-                }));
+                PickRun(mc, begin));
             using (form)
             {
                 // Block 2 runs at F1000 (its peak 40 of the target 80, twice the feed at most): its load doubles in half the time.
@@ -320,7 +318,7 @@ namespace Parts.Tests
                 using (var form = PluginsBUi.OpenForms().OfType<LoadEqualizeForm>().Single())
                 {
                     var condition = All(form).OfType<LoadEqualizeConditionsCtrl>().Single();
-                    var targets = All(condition).OfType<ComboBox>().Single(x => x.Items.Count > 0 && x.Items[0] is CutResultTrendInfo);
+                    var targets = TargetLoads(condition);
                     return (((CutResultTrendInfo)targets.SelectedItem).TrendType, condition.GetPrgCtrl().SelectedSpans.Select(x => x.BlockNo).ToList(),
                         PluginsBUi.Find<LoadEqualizeResultCtrl>(form, "ctrlResult").CurrentResult?.Prg.Keys.ToList());
                 }
