@@ -422,14 +422,10 @@ namespace Parts.Tests
         public void TheTimeChartDrawsTheBandSetInItsDialog()
         {
             Program.EditedConfig.TimeChartBand.Clear();
-            var bands = PluginsBUi.Run(() => InMainWindow(_ =>
+            var bands = PluginsBUi.Run(() => InMainWindow(menu =>
                 {
                     // As the menu's time chart opens: its display button, then its band button.
-                    using (var menu = new MenuForm())
-                    {
-                        Program.AddChildForm(menu);
-                        menu.CurrentMenus.Single(x => x.Identifier == GalleVio.LoadViews.LoadGraphType.TimeChart.MenuId()).Action();
-                    }
+                    menu.CurrentMenus.Single(x => x.Identifier == GalleVio.LoadViews.LoadGraphType.TimeChart.MenuId()).Action();
                     using (var form = PluginsBUi.OpenForms().OfType<LoadResultForm>().Single())
                     {
                         All(form).OfType<Button>().Single(x => x.Text == Program.ResStr.Get(nameof(LoadResultConfigEditor), 11)).PerformClick();
