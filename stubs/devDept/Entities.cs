@@ -409,6 +409,12 @@ namespace devDept.Eyeshot.Entities
         public override void Regen(double chordalErr)
         {
             if (chordalErr <= 0) chordalErr = 0.1;
+            // the revolved faces share one slice count, that of the largest radius, so faces meeting at an edge meet at every row
+            double reach = Faces.Where(g => g.Kind == 2).Select(g =>
+            {
+                var c = (CurveEntity)Edges[g.E[0]].Curve; var seg = new Segment3D(g.Axis[0], g.Axis[1]);
+                return Along(c, Count(c, chordalErr)).Max(p => p.DistanceTo(seg.P0 + (seg.P1 - seg.P0) * seg.Project(p)));
+            }).DefaultIfEmpty(0).Max();
             foreach (var f in Faces)
             {
                 if (f.Kind < 0) continue;
@@ -436,8 +442,7 @@ namespace devDept.Eyeshot.Entities
                     else
                     {
                         var row = Along(a, Count(a, chordalErr));
-                        var seg = new Segment3D(f.Axis[0], f.Axis[1]);
-                        int n = Slices(row.Max(p => p.DistanceTo(seg.P0 + (seg.P1 - seg.P0) * seg.Project(p))), Math.Abs(f.Angle), chordalErr);
+                        int n = Slices(reach, Math.Abs(f.Angle), chordalErr);
                         for (int k = 0; k <= n; k++)
                         {
                             var r = new Transformation(); r.Rotation(f.Angle * k / n, new Vector3D(f.Axis[0], f.Axis[1]), f.Axis[0]);
@@ -582,9 +587,20 @@ namespace devDept.Eyeshot.Entities
             }).ToArray();
         }
 
-        /// <summary>Splits the solid by the plane: its faces are cut at it (see Mesh.SplitBy) and the cut gets a cap face on each side.</summary>
+        /// <summary>
+        /// Splits the solid by the plane: its faces are cut at it (see Mesh.SplitBy) and the cut gets a cap face on each side.
+        /// A solid on one side is not cut (false): it comes back whole as that side's one piece.
+        /// </summary>
         public bool SplitBy(Plane plane, out Brep[] front, out Brep[] back)
         {
+            // one that only touches the plane (a flat cap of a split, thin triangles on it included) lies on one side too
+            var d = LocalTriangles().SelectMany(t => new[] { t.A, t.B, t.C }).Select(p => plane.DistanceTo(p)).ToList();
+            if (!d.Any(x => x < -1e-9) || !d.Any(x => x > 1e-9))
+            {
+                front = d.Any(x => x > 1e-9) ? new[] { (Brep)Clone() } : new Brep[0];
+                back = front.Length > 0 ? new Brep[0] : new[] { (Brep)Clone() };
+                return false;
+            }
             var fronts = new List<Face>(); var backs = new List<Face>(); var cuts = new List<Point3D[]>();
             foreach (var fc in Faces)
             {

@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
-''' them: the point grid, the solid difference, the XY split (of a box, and of an extruded profile) and
+''' them: the point grid, the solid difference, the XY split (of a box, of an extruded profile and of a piece on one side) and
 ''' the package kept after a failed open.
 ''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
@@ -124,6 +124,16 @@ Public Class CadTests
             Assert.Equal(New Double() {0, 0, 0, 100, 60, 30}, {pieces(1).BoxMin.X, pieces(1).BoxMin.Y, pieces(1).BoxMin.Z, pieces(1).BoxMax.X, pieces(1).BoxMax.Y, pieces(1).BoxMax.Z})
             Assert.Equal(100 * 60 * 10, Bridavel.CadTools.Volume(pieces(0)), 6)
             Assert.Equal(100 * 60 * 30, Bridavel.CadTools.Volume(pieces(1)), 6)
+
+            ' the upper piece, on one side of z = 0, split again: it stays whole
+            pieces(1).Selected = True
+            box = Answer(Of Form)(Sub(b) b.Close(), "MessageBoxForm")
+            f.splitPlaneBtn.PerformClick()
+            Assert.False(box.Enabled)
+            Dim upper As Brep = m.Entities.OfType(Of Brep)().OrderBy(Function(p) p.BoxMin.Z).Last()
+            Assert.Equal(2, m.Entities.OfType(Of Brep)().Count())
+            Assert.Equal(New Double() {0, 0, 0, 100, 60, 30}, {upper.BoxMin.X, upper.BoxMin.Y, upper.BoxMin.Z, upper.BoxMax.X, upper.BoxMax.Y, upper.BoxMax.Z})
+            Assert.Equal(100 * 60 * 30, Bridavel.CadTools.Volume(upper), 6)
         Finally
             f.Close()
         End Try
