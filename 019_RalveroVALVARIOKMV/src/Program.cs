@@ -204,6 +204,9 @@ namespace Ralvero.VALVARIO.KMV
 				{
 					form.MdiParent = MainForm;
 				}
+				// The window is made before it is shown: Mono raises Load of a window shown without one while making it, before
+				// InvokeRequired knows the window's thread, so the controls a task started in Load shows were made (never drawn) on that task.
+				_ = form.Handle;
 				form.Show();
 				form.Activate();
 			}

@@ -1283,6 +1283,11 @@ Public Class frmEmulator
 
     Private Function InitEmulator(ByVal rbtno As Integer) As Boolean
 
+        ' An emulator still starting is not listening yet: the view's connection timer (TimConn) opens the link meanwhile.
+        Do Until g_CommRemote(rbtno).bOpen
+            Application.DoEvents()
+            Sleep(100)
+        Loop
         g_CommRemote(rbtno).SendMode(1)
 
         Dim st As Short

@@ -950,7 +950,9 @@ namespace Steema.TeeChart
 
         List<(double, string)> LabelValues(Axis a)
         {
-            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Any(x => x.Length > 0) && (s is HorizBar ? s.GetVertAxis : s.GetHorizAxis) == a);
+            // Text set on the axis takes the labels of any series on it; Auto only those of a series' label axis.
+            var textSeries = Series.FirstOrDefault(s => s.Active && s.Labels.Any(x => x.Length > 0)
+                && (a.Labels.Style == AxisLabelStyle.Text ? (a.Horizontal ? s.GetHorizAxis : s.GetVertAxis) : s is HorizBar ? s.GetVertAxis : s.GetHorizAxis) == a);
             if (textSeries != null && a.Labels.Style != AxisLabelStyle.Value)
             {
                 return Enumerable.Range(0, textSeries.Count)

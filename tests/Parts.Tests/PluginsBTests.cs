@@ -175,6 +175,7 @@ namespace Parts.Tests
             T ret = default;
             Exception error = null;
             var pending = new Queue<Step>(steps);
+            var before = OpenForms();
             Form acted = null;
             var t = new Thread(() =>
             {
@@ -204,7 +205,20 @@ namespace Parts.Tests
             t.SetApartmentState(ApartmentState.STA);
             t.IsBackground = true;
             t.Start();
-            Assert.True(t.Join(TimeSpan.FromSeconds(90)), "a window did not close: " + string.Join(", ", OpenForms().Select(f => f.GetType().Name + (f.Modal ? "(modal)" : ""))) + $"; {pending.Count} steps left");
+            if (t.Join(TimeSpan.FromSeconds(90)) == false)
+            {
+                var open = string.Join(", ", OpenForms().Select(f => f.GetType().Name + (f.Modal ? "(modal)" : "")));
+                // Its windows are answered Cancel or closed, so that the thread ends and leaves none to the tests after it.
+                for (var i = 0; i < 5 && t.IsAlive; i++)
+                {
+                    foreach (var f in OpenForms().Except(before).Where(x => x.IsHandleCreated))
+                    {
+                        f.BeginInvoke((System.Action)(() => { if (f.Modal) f.DialogResult = DialogResult.Cancel; else f.Close(); }));
+                    }
+                    t.Join(TimeSpan.FromSeconds(2));
+                }
+                Assert.True(false, "a window did not close: " + open + $"; {pending.Count} steps left");
+            }
             if (error != null) { throw new Exception("UI thread failed", error); }
             Assert.True(pending.Count == 0, $"{pending.Count} of {steps.Length} steps left (no window for them)");
             return ret;
@@ -686,16 +700,16 @@ namespace Parts.Tests
         {
             var now = DateTime.Now;
             var ends = new List<ProcessEnd>();
-            // Two runs of another process the day before.
+            // Two runs of another process the day before, from 8 o'clock (the server sums the stops per day: no run over midnight).
             for (var k = 0; k < 2; k++)
             {
-                var start = now.AddDays(-2).AddMinutes(k * 70);
+                var start = DateTime.Today.AddDays(-2).AddHours(8).AddMinutes(k * 70);
                 ends.Add(new ProcessEnd() { McId = "MC1", StartDate = start, EndDate = start.AddMinutes(60), CycleTime = 60, WorkPartsNo = "P2", ProcessName = "OP20", MainPrgNo = "O200" });
             }
             // Ten 30-minute runs with 10-minute stops.
             for (var k = 0; k < 10; k++)
             {
-                var start = now.AddDays(-1).AddMinutes(k * 40);
+                var start = DateTime.Today.AddDays(-1).AddHours(8).AddMinutes(k * 40);
                 ends.Add(new ProcessEnd() { McId = "MC1", StartDate = start, EndDate = start.AddMinutes(30), CycleTime = 30, WorkPartsNo = "P1", ProcessName = "OP10", MainPrgNo = "O100" });
             }
             _server.Host.Service.UpdateDwhProcessEnds(_service.LoginKey, ends);

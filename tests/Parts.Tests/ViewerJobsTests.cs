@@ -346,7 +346,8 @@ namespace Parts.Tests
                         form.Init(false);
                         Program.AddChildForm(form);
                         var export = PluginsBUi.Find<Button>(form, "btnAllProcessDataExport");
-                        WaitFor(() => export.Visible);
+                        // It searches as it opens, its progress window holding all other windows: the list first, as a user sees it.
+                        WaitFor(() => PluginsBUi.Find<Panel>(form, "pnlGrid").Visible && export.CanSelect);
                         export.PerformClick();
                     }
                 },
@@ -368,29 +369,95 @@ namespace Parts.Tests
             NeckProcessSearchForm form = null;
             PluginsBUi.Run(() =>
                 {
-                    NeckProcessSearchConfigMixIn.Show(Program.MenuNeckProcessConfig, true);
-                    form = PluginsBUi.OpenForms().OfType<NeckProcessSearchForm>().Single();
-                    // The window reads its machines disabled, then shows its settings.
-                    var enabledChanges = 0;
-                    form.EnabledChanged += (_, _) => enabledChanges++;
-                    WaitFor(() => enabledChanges >= 2);
+                    form = ShowBottleneckSearch(() => PluginsBUi.OpenForms().OfType<NeckProcessSearchForm>().Single());
                     PluginsBUi.Find<CheckBox>(form, "chkNcSearch").Checked = false;
                     PluginsBUi.Find<Button>(form, "btnWorkPartsNoList").PerformClick();
                     PluginsBUi.Find<Button>(form, "btnRefleshGraph").PerformClick();
                     WaitFor(() => PluginsBUi.Find<DataGridView>(form, "dgvCuttingCondition").Rows.Count == 3);
                 },
-                PluginsBUi.On<PartsNumAddForm>(dlg =>
-                {
-                    var parts = PluginsBUi.All<CheckedListBox>(dlg).Single();
-                    parts.SetItemChecked(parts.Items.Cast<object>().ToList().FindIndex(x => x.ToString() == "P-100  Bracket"), true);
-                    ((Button)dlg.AcceptButton).PerformClick();
-                }));
+                PickBracket());
             using (form)
             {
                 Assert.Equal("P-100", form.NeckProcessSearchConfig.TargetPartsNo);
                 var bars = PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(form, "graph").Series[0];
                 Assert.Equal(new[] { 70.0, 120.0 }, Enumerable.Range(0, bars.Count).Select(i => bars.YValues[i]));
                 Assert.Equal(3, PluginsBUi.Find<DataGridView>(form, "dgvCuttingCondition").Rows.Count);
+            }
+        }
+
+        /// <summary>Opens the bottleneck search as the menu does; it reads its machines disabled, then shows its settings.</summary>
+        static NeckProcessSearchForm ShowBottleneckSearch(Func<NeckProcessSearchForm> opened)
+        {
+            NeckProcessSearchConfigMixIn.Show(Program.MenuNeckProcessConfig, true);
+            var form = opened();
+            var enabledChanges = 0;
+            form.EnabledChanged += (_, _) => enabledChanges++;
+            WaitFor(() => enabledChanges >= 2);
+            return form;
+        }
+
+        /// <summary>The part-number dialog's answer: the bracket P-100.</summary>
+        static PluginsBUi.Step PickBracket() => PluginsBUi.On<PartsNumAddForm>(dlg =>
+        {
+            var parts = PluginsBUi.All<CheckedListBox>(dlg).Single();
+            parts.SetItemChecked(parts.Items.Cast<object>().ToList().FindIndex(x => x.ToString() == "P-100  Bracket"), true);
+            ((Button)dlg.AcceptButton).PerformClick();
+        });
+
+        [Fact]
+        public void BottleneckSearchKeepsToTheMachinesPickedWithItsMachineButton()
+        {
+            // The loggers of three machines sent the process ends of a part, three weeks ago.
+            var mcs = new[] { "MC111", "MC112", "MC113" }.Select(NewMachine).ToList();
+            var day = DateTime.Today.AddDays(-20).AddHours(8);
+            server.Host.Service.UpdateDwhProcessEnds(Program.Service.LoginKey, mcs.Select((mc, i) => new ProcessEnd() { McId = mc.McId, StartDate = day.AddHours(i), EndDate = day.AddHours(i).AddMinutes(2), WorkPartsNo = "P-100", WorkPartsName = "Bracket", ProcessName = "OP10", CycleTime = 60 + 10 * i }).ToList());
+
+            // In the main window (its sign-in dialog cancelled) as the menu opens it: "Machines" ticked, two machines picked
+            // with its machine button (made on the window's thread, else Mono never draws it), the period, the part, the graph.
+            var mainForm = typeof(Program).GetProperty(nameof(Program.MainForm));
+            var menuConfig = new NeckProcessSearchConfig();
+            menuConfig.CopyFrom(Program.MenuNeckProcessConfig);
+            try
+            {
+                var (ownThread, picked, bars, rows) = PluginsBUi.Run(() =>
+                    {
+                        using (var main = new MainForm())
+                        {
+                            mainForm.SetValue(null, main);
+                            main.Show();
+                            var form = ShowBottleneckSearch(() => main.GetMdiChild<NeckProcessSearchForm>());
+                            PluginsBUi.Find<CheckBox>(form, "chkNcSearch").Checked = true;
+                            var mcButton = PluginsBUi.Find<Button>(form, "btnMcSelect");
+                            var own = mcButton.Visible && mcButton.InvokeRequired == false;
+                            mcButton.PerformClick();
+                            PluginsBUi.Find<DateTimePicker>(form, "dtpStart").Value = day.Date.AddDays(-1);
+                            PluginsBUi.Find<DateTimePicker>(form, "dtpEnd").Value = day.Date.AddDays(1);
+                            PluginsBUi.Find<Button>(form, "btnWorkPartsNoList").PerformClick();
+                            PluginsBUi.Find<Button>(form, "btnRefleshGraph").PerformClick();
+                            var grid = PluginsBUi.Find<DataGridView>(form, "dgvCuttingCondition");
+                            WaitFor(() => grid.Rows.Count == 2);
+                            var series = PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(form, "graph").Series[0];
+                            return (own, form.NeckProcessSearchConfig.TargetMc.Select(x => x.McId).OrderBy(x => x).ToList(),
+                                Enumerable.Range(0, series.Count).Select(i => series.YValues[i]).ToList(), grid.Rows.Count);
+                        }
+                    },
+                    PluginsBUi.On<LoginForm>(f => f.Close()),
+                    PluginsBUi.On<KmListSelectForm<MachineInfo>>(dlg =>
+                    {
+                        var list = PluginsBUi.All<CheckedListBox>(dlg).Single();
+                        for (var i = 0; i < list.Items.Count; i++) list.SetItemChecked(i, new[] { mcs[0].Name, mcs[2].Name }.Contains(list.Items[i].ToString()));
+                        ((Button)dlg.AcceptButton).PerformClick();
+                    }),
+                    PickBracket());
+                Assert.True(ownThread);
+                Assert.Equal(new[] { "MC111", "MC113" }, picked);
+                Assert.Equal(new[] { 70.0 }, bars);
+                Assert.Equal(2, rows);
+            }
+            finally
+            {
+                mainForm.SetValue(null, null);
+                Program.MenuNeckProcessConfig.CopyFrom(menuConfig);
             }
         }
 
@@ -419,19 +486,23 @@ namespace Parts.Tests
         }
 
         [Fact]
-        public void TheTimeChartDrawsTheBandSetInItsDialog()
+        public void TheTimeChartNamesItsRowsAndDrawsTheBandSetInItsDialog()
         {
             Program.EditedConfig.TimeChartBand.Clear();
+            var rowNames = new List<string>();
             var bands = PluginsBUi.Run(() => InMainWindow(menu =>
                 {
-                    // As the menu's time chart opens: its display button, then its band button.
+                    // As the menu's time chart opens: its display button (the rows named on the vertical axis), then its band button.
                     menu.CurrentMenus.Single(x => x.Identifier == GalleVio.LoadViews.LoadGraphType.TimeChart.MenuId()).Action();
                     using (var form = PluginsBUi.OpenForms().OfType<LoadResultForm>().Single())
                     {
                         All(form).OfType<Button>().Single(x => x.Text == Program.ResStr.Get(nameof(LoadResultConfigEditor), 11)).PerformClick();
                         var view = All(form).OfType<TimeChartView>().Single();
+                        var graph = PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(view, "graph");
+                        graph.GetAxisLabel += (axis, e) => { if (axis == graph.YAxis) rowNames.Add(e.LabelText); };
+                        graph.Bitmap().Dispose();
                         PluginsBUi.Find<Button>(view, "btnBandEdit").PerformClick();
-                        return PluginsBUi.Find<Ralvero.Common.UI.TChartEx>(view, "graph").Tools.OfType<ColorBand>().Select(x => (x.Start, x.End)).ToList();
+                        return graph.Tools.OfType<ColorBand>().Select(x => (x.Start, x.End)).ToList();
                     }
                 }),
                 PluginsBUi.On<TimeChartBandForm>(dlg =>
@@ -445,6 +516,7 @@ namespace Parts.Tests
                 }));
             Assert.Equal(new[] { (22.0, 24.0), (0.0, 5.0) }, bands);
             Assert.True(Program.EditedConfig.TimeChartBand.Items[1].Use);
+            Assert.Contains(rowNames, x => x.EndsWith($" P1 {DateTime.Today:MM/dd}"));
         }
 
         [Fact]

@@ -83,7 +83,7 @@ namespace Ralvero.Common.UI
     /// 子を横一列に並べるパネル。
     /// Each child has a horizontal place (Left/Right stack from the panel's edges in the order
     /// of docking, Fill shares what is left, Center sits in the middle of what is left) and a
-    /// vertical place in the row. Margins keep the children apart. A header may sit at the left.
+    /// vertical place in the row, side by side inside the padding. A header may sit at the left.
     /// </summary>
     [TypeConverter(typeof(CommentPropertyConverter))]
     public class LinerPanel : Panel
@@ -151,9 +151,8 @@ namespace Ralvero.Common.UI
         protected override void OnLayout(LayoutEventArgs levent)
         {
             base.OnLayout(levent);
-            var area = DisplayRectangle;
-            area = new Rectangle(area.Left + Padding.Left + Header.LayoutWidth, area.Top + Padding.Top,
-                Math.Max(area.Width - Padding.Horizontal - Header.LayoutWidth, 0), Math.Max(area.Height - Padding.Vertical, 0));
+            var area = DisplayRectangle; // already inside the padding
+            area = new Rectangle(area.Left + Header.LayoutWidth, area.Top, Math.Max(area.Width - Header.LayoutWidth, 0), area.Height);
 
             // One row in docking order: Left and None keep their width, Fill shares what the others leave
             // (the designers place a None or Left item between two fills); Right items are pinned to the right end.
@@ -166,9 +165,8 @@ namespace Ralvero.Common.UI
                 switch (Normalize(GetHorizontalDock(c)))
                 {
                     case LinerPanelHorizontalDock.Right:
-                        right -= c.Margin.Right + c.Width;
+                        right -= c.Width;
                         Place(c, right, c.Width, area);
-                        right -= c.Margin.Left;
                         break;
                     case LinerPanelHorizontalDock.Center: centers.Add(c); break;
                     default: row.Add(c); break;
@@ -177,22 +175,22 @@ namespace Ralvero.Common.UI
 
             bool IsFill(Control c) => Normalize(GetHorizontalDock(c)) == LinerPanelHorizontalDock.Fill;
             var fillCount = row.Count(IsFill);
-            int each = fillCount == 0 ? 0 : Math.Max(right - left - row.Where(x => IsFill(x).Not()).Sum(x => x.Width + x.Margin.Horizontal), 0) / fillCount;
+            int each = fillCount == 0 ? 0 : Math.Max(right - left - row.Where(x => IsFill(x).Not()).Sum(x => x.Width), 0) / fillCount;
             foreach (var c in row)
             {
-                var w = IsFill(c) ? Math.Max(each - c.Margin.Horizontal, 0) : c.Width;
-                Place(c, left + c.Margin.Left, w, area);
-                left += w + c.Margin.Horizontal;
+                var w = IsFill(c) ? each : c.Width;
+                Place(c, left, w, area);
+                left += w;
             }
 
             if (centers.Count > 0)
             {
-                int total = centers.Sum(x => x.Width + x.Margin.Horizontal);
+                int total = centers.Sum(x => x.Width);
                 int x0 = left + Math.Max((right - left - total) / 2, 0);
                 foreach (var c in centers)
                 {
-                    Place(c, x0 + c.Margin.Left, c.Width, area);
-                    x0 += c.Width + c.Margin.Horizontal;
+                    Place(c, x0, c.Width, area);
+                    x0 += c.Width;
                 }
             }
         }
@@ -203,15 +201,15 @@ namespace Ralvero.Common.UI
             int height = c.Height;
             switch (GetVerticalDock(c))
             {
-                case LinerPanelVerticalDock.Top: y = area.Top + c.Margin.Top; break;
-                case LinerPanelVerticalDock.Bottom: y = area.Bottom - c.Margin.Bottom - height; break;
+                case LinerPanelVerticalDock.Top: y = area.Top; break;
+                case LinerPanelVerticalDock.Bottom: y = area.Bottom - height; break;
                 case LinerPanelVerticalDock.Center:
                 case LinerPanelVerticalDock.CenterVertical:
                 case LinerPanelVerticalDock.Middle: y = area.Top + (area.Height - height) / 2; break;
                 case LinerPanelVerticalDock.Fill:
                 case LinerPanelVerticalDock.Stretch:
-                    y = area.Top + c.Margin.Top;
-                    height = Math.Max(area.Height - c.Margin.Vertical, 0);
+                    y = area.Top;
+                    height = area.Height;
                     break;
             }
             c.SetBounds(x, y, width, height);
@@ -220,8 +218,8 @@ namespace Ralvero.Common.UI
         public override Size GetPreferredSize(Size proposedSize)
         {
             var children = LayoutChildren.ToList();
-            int width = Padding.Horizontal + Header.LayoutWidth + children.Sum(x => x.Width + x.Margin.Horizontal);
-            int height = Padding.Vertical + (children.Count == 0 ? 0 : children.Max(x => x.Height + x.Margin.Vertical));
+            int width = Padding.Horizontal + Header.LayoutWidth + children.Sum(x => x.Width);
+            int height = Padding.Vertical + (children.Count == 0 ? 0 : children.Max(x => x.Height));
             return new Size(width, height);
         }
 

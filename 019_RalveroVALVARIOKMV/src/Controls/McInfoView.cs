@@ -101,8 +101,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
 				// 当月加工終了回数
 				var thisMonthProcessEndCountTask = Skin.Async(() => GetProcessEndCount(ids, false));
 
-				// 前月加工終了回数
-				var lastMonthProcessEndCountTask = Skin.Async(() => GetProcessEndCount(ids, true));
+				// 前月加工終了回数: after this month's (Mono's service client fails one of two first calls of an operation at once)
+				var lastMonthProcessEndCountTask = thisMonthProcessEndCountTask.ContinueWith(_ => GetProcessEndCount(ids, true));
 
 				// Only the target rates are awaited before the first Draw. The two process-end
 				// counts are awaited later on a separate async task, so rows appear first and the

@@ -104,7 +104,8 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 
 			void ClearCtrls()
 			{
-				pnlMcStateCtls.Controls.Clear();
+				// The designer's rows are disposed too: a row only removed keeps its panels' 50 ms timers running.
+				pnlMcStateCtls.Controls.Cast<Control>().ToList().ForEach(x => x.Dispose());
 				_mcStateCtls.ForEach(x => x.Dispose());
 				_mcStateCtls.Clear();
 				_mcStateCompactCtrls.ForEach(x => x.Dispose());
