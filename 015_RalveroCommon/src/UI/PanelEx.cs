@@ -92,7 +92,9 @@ namespace Ralvero.Common.UI
 		private void RefreshBackColor()
 		{
 			var color = this.BackColor;
-			if(this.IsUnderCursor)
+			// The pointer is asked for only when a colour follows it: on Mono each ask is a round trip to the X server,
+			// and the polls of the panels of all open tabs kept the UI thread from repainting the menu after a scroll.
+			if((this.MouseOverBackColor.IsEmpty.Not() || this.MouseDownBackColor.IsEmpty.Not()) && this.IsUnderCursor)
 			{
 				// Empty hover or mouse-down colours leave the plain BackColor in place; mouse-down
 				// takes priority over hover.
