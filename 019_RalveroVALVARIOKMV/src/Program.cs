@@ -131,7 +131,11 @@ namespace Ralvero.VALVARIO.KMV
 				catch (ObjectDisposedException) when (form.IsDisposed)
 				{
 					// Closed while it was being shown (MainForm_Load ends or restarts the viewer): Mono's loop then
-					// touches the disposed window.
+					// touches the disposed window, and lists it again in Application.OpenForms; disposing it once more
+					// takes it off, so that the next start's windows are the viewer's (plug-ins post their boxes through them).
+					// The end's quit message is taken here, else the next start's sign-in dialog takes it and closes at once.
+					form.Dispose();
+					Application.DoEvents();
 					return;
 				}
 			}

@@ -47,6 +47,7 @@ namespace Parts.Tests
         {
             var settings = new KmsSettings() { Address = Address, MasterId = "ADMIN", Company = "Ralvero", Country = "JP" };
             settings.Accounts["ADMIN"] = "admin";
+            settings.ApprovedPcs["ADMIN"] = WebService.CreatePcKey();
             Host = new KmsHost(settings);
         }
 
@@ -131,11 +132,15 @@ namespace Parts.Tests
 
         public static Step On<TForm>(Action<TForm> act) where TForm : Form => new Step() { IsFor = f => f is TForm, Act = f => act((TForm)f) };
 
-        /// <summary>Clicks a button of the message box (its buttons carry their MsgBoxButtons in Tag).</summary>
-        public static Step OnMsgBox(MsgBoxButtons button) => new Step()
+        /// <summary>Clicks a button of the message box (its buttons carry their MsgBoxButtons in Tag), adding its text to told.</summary>
+        public static Step OnMsgBox(MsgBoxButtons button, List<string> told = null) => new Step()
         {
             IsFor = f => f.GetType().Name == "MsgBoxForm",
-            Act = f => All<Button>(f).First(b => b.Tag is MsgBoxButtons t && t == button).PerformClick(),
+            Act = f =>
+            {
+                if (told != null) lock (told) told.Add(string.Join(" ", All<Control>(f).Where(c => !(c is Button)).Select(c => c.Text)));
+                All<Button>(f).First(b => b.Tag is MsgBoxButtons t && t == button).PerformClick();
+            },
         };
 
         public static IEnumerable<T> All<T>(Control parent) where T : Control
@@ -921,15 +926,6 @@ namespace Parts.Tests
             Assert.Equal(4, _service.SearchDwhProcessEnd(condition, process).Count);
 
             var messages = new List<string>();
-            var msgBox = new PluginsBUi.Step()
-            {
-                IsFor = f => f.GetType().Name == "MsgBoxForm",
-                Act = f =>
-                {
-                    lock (messages) messages.Add(string.Join(" ", PluginsBUi.All<Control>(f).Where(c => !(c is Button)).Select(c => c.Text)));
-                    PluginsBUi.All<Button>(f).First(b => b.Tag is MsgBoxButtons t && t == MsgBoxButtons.OK).PerformClick();
-                },
-            };
             var logs = new List<string>();
             Action<DateTime, string> onLog = (d, m) => { lock (logs) logs.Add(m); };
             Ralvero.Common.Data.Log.Added += onLog;
@@ -990,7 +986,7 @@ namespace Parts.Tests
                         Assert.True(written, Ralvero.Common.Data.Err.Common.LastErr?.ToString());
                         form.Close();
                     },
-                    msgBox);
+                    PluginsBUi.OnMsgBox(MsgBoxButtons.OK, messages));
                 // The run left out is told.
                 Assert.Contains("2023/05/10 07:00:00", Assert.Single(messages));
                 // The sheet: program, block and operation columns, each run's tools, then each trend of each run.
@@ -1045,6 +1041,74 @@ namespace Parts.Tests
                 },
                 PluginsBUi.OnMsgBox(MsgBoxButtons.OK));
             Assert.Equal(new[] { day.AddHours(8), day.AddHours(9) }, drawn);
+        }
+
+        [Fact]
+        public void CutResultOverlay_DrawsAfterTheViewerStartedAgainForANewUser()
+        {
+            var day = new DateTime(2023, 5, 13);
+            // Runs of P8 OP80 O800 at 8 o'clock (other blocks) and 9.
+            WriteRun(day.AddHours(8), "O800", 3, 10);
+            WriteRun(day.AddHours(9), "O800", 2, 20);
+            _server.Host.Service.UpdateDwhProcessEnds(_service.LoginKey, new List<ProcessEnd>() { OverlayRun(day.AddHours(8), "P8", "OP80", "O800"), OverlayRun(day.AddHours(9), "P8", "OP80", "O800") });
+            Ralvero.VALVARIO.KMLib.Configs.WebApiConfig.Default.Targets[Ralvero.VALVARIO.KMLib.Configs.WebApiConfig.OutTarget] = PluginsBServerFixture.Address;
+            var ini = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Ralvero.VALVARIO.KMV.ViewerConfig.FileName);
+            var keptIni = System.IO.File.Exists(ini) ? System.IO.File.ReadAllText(ini) : null;
+            var mainForm = typeof(Kmv).GetProperty(nameof(Kmv.MainForm));
+            var messages = new List<string>();
+            var drawn = new List<DateTime>();
+            try
+            {
+                PluginsBUi.Run(() =>
+                    {
+                        // A new user's first start as Program.Main runs it: the user information entered after the sign-in ends it,
+                        // to start again. Then a process end's row menu opens the overlay (without a main window, as above).
+                        Kmv.EditedConfig.App.PersonalName = "";
+                        mainForm.SetValue(null, new Ralvero.VALVARIO.KMV.Forms.MainForm());
+                        typeof(Kmv).GetMethod("Run", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Static).Invoke(null, new object[] { Kmv.MainForm });
+                        mainForm.SetValue(null, null);
+                        var config = new Ralvero.VALVARIO.KMV.CutResultOverlayConfig()
+                        {
+                            TargetMc = Program.Viewer.GetMachineInfo("MC2"),
+                            TargetProcess = new PipeProcessInfo() { PartsNum = "P8", ProcessName = "OP80", PrgName = "O800" },
+                            BeginDate = day,
+                            EndDate = day,
+                            SelectedBeginDate = day.AddHours(9),
+                        };
+                        Kmv.PluginMng.ShowCutResultOverlayForm(config, true);
+                        var form = PluginsBViewer.Window<Ralvero.VALVARIO.CutResultOverlayPlugin.Forms.CutResultOverlayForm>();
+                        var results = (List<CutResult>)form.GetType().GetProperty("GraphResults", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(form);
+                        PluginsBUi.PumpUntil(() => results.Count > 0 && messages.Count > 0);
+                        drawn.AddRange(results.Select(x => x.BeginDate));
+                        form.Close();
+                    },
+                    PluginsBUi.On<Ralvero.VALVARIO.KMV.Forms.LoginForm>(f =>
+                    {
+                        f.Init("ADMIN", Ralvero.VALVARIO.KMLib.Configs.WebApiConfig.OutTarget, "admin");
+                        ((Button)f.AcceptButton).PerformClick();
+                    }),
+                    PluginsBUi.On<Ralvero.VALVARIO.KMV.Forms.AppConfigForm>(f =>
+                    {
+                        // Leaving a box hands its text to the settings (the administrator enters the part before the domain).
+                        foreach (var (box, text) in new[] { ("txtName", "Taro"), ("txtMailAddressMaster", "taro"), ("btnOK", "") })
+                        {
+                            PluginsBUi.Find<Control>(f, box).Focus();
+                            if (text != "") PluginsBUi.Find<Control>(f, box).Text = text;
+                        }
+                        PluginsBUi.Find<Button>(f, "btnOK").PerformClick();
+                    }),
+                    PluginsBUi.OnMsgBox(MsgBoxButtons.OK),
+                    PluginsBUi.OnMsgBox(MsgBoxButtons.OK, messages));
+            }
+            finally
+            {
+                mainForm.SetValue(null, null);
+                Kmv.RestartEnabled = false;
+                if (keptIni == null) System.IO.File.Delete(ini); else System.IO.File.WriteAllText(ini, keptIni);
+            }
+            // The run of other blocks is told and left out, the other one drawn.
+            Assert.Contains("2023/05/13 08:00:00", Assert.Single(messages));
+            Assert.Equal(new[] { day.AddHours(9) }, drawn);
         }
 
         [Fact]

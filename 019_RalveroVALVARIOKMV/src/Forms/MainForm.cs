@@ -290,6 +290,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			Program.Config.Validate();
 			Program.DevMng.ChangeState += DevMng_ChangeState;
 			Program.DevMng.InitEnd += DevMng_InitEnd;
+			// The window of a start that restarts the viewer lets them go: they reach the next start's window alone.
+			Disposed += (_, _) => { Program.DevMng.ChangeState -= DevMng_ChangeState; Program.DevMng.InitEnd -= DevMng_InitEnd; };
 			pnlInfo.Parent = tab.CustomContainer;
 			Text = FormatStr("{0}  Ver.{1}", Text, Application.ProductVersion);
 			if (Program.Config.IsDebug)
@@ -357,6 +359,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			if (Program.EditedConfig.App.UserInfoHasEmpty())
 			{
 				AppConfigForm();
+				// On Mono the viewer's end has disposed this window already: the rest of the start would touch it.
+				if (IsDisposed) return;
 			}
 
 			// 利用規約の再同意が必要か判定
