@@ -204,6 +204,8 @@ namespace Parts.Tests
                 Application.ThreadException += boxed;
                 try { ret = body(); }
                 catch (Exception ex) { error = error ?? ex; }
+                // The progress windows that work on a worker showed through this thread close themselves once it has ended.
+                PumpUntil(() => OpenForms().All(f => f.GetType().Name != "SkinProgressForm" || f.InvokeRequired));
                 Application.ThreadException -= boxed;
                 timer.Stop();
             });

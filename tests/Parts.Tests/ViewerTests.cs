@@ -32,6 +32,10 @@ namespace Parts.Tests
     [Collection("Viewer")]
     public class ViewerTests : IClassFixture<ViewerServerFixture>
     {
+        readonly ViewerServerFixture _server;
+
+        public ViewerTests(ViewerServerFixture server) => _server = server;
+
         [Fact]
         public void StartsAndSignsInThroughTheLoginDialog()
         {
@@ -109,35 +113,61 @@ namespace Parts.Tests
         }
 
         [Fact]
-        public void TheMenuWindowOpensAnAppFromItsButton()
+        public void TheMenuOpensUserStatisticsFromItsBottomInTheMainWindow()
         {
             if (Program.PluginMng == null) Program.Init(new string[0]);
             if (Program.Service.IsConnected) Program.Service.Logout();
             Program.Service.Login(ViewerServerFixture.Address, new LoginArgs() { OperationUser = "USER1" }, "user1");
+            var mainForm = typeof(Program).GetProperty(nameof(Program.MainForm));
             try
             {
                 var opened = PluginsBUi.Run(() =>
                 {
-                    // As MainForm_Load opens it after the sign-in; the user statistics app's button is clicked.
-                    using (var menu = new MenuForm())
+                    // The main window (its sign-in dialog cancelled), the menu opened in it as MainForm_Load opens it and
+                    // scrolled to its bottom; the user statistics app's button is clicked.
+                    using (var main = new MainForm())
                     {
+                        mainForm.SetValue(null, main);
+                        main.Show();
+                        var menu = new MenuForm() { MdiParent = main };
                         Program.AddChildForm(menu);
+                        PluginsBUi.Pump(5);
+                        var groups = PluginsBUi.All<FlowLayoutPanel>(menu).First();
+                        var buttons = groups.Controls.OfType<Button>().ToList();
+                        groups.ScrollControlIntoView(buttons.Last());
+                        PluginsBUi.Pump(5);
                         var item = menu.CurrentMenus.Single(x => x.Identifier == LoginAggregateForm.GetMenuId());
-                        PluginsBUi.All<Button>(menu).First(x => x.Text.StartsWith(item.Text)).PerformClick();
-                        using (var app = PluginsBUi.OpenForms().OfType<LoginAggregateForm>().Single())
+                        // The server answers once the menu has been scrolled up and down while the window tells of the reading
+                        // (the viewer hung in a scroll while a progress window was shown).
+                        var busy = typeof(KmsService).GetField("_lock", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(_server.Host.Service);
+                        System.Threading.Monitor.Enter(busy);
+                        try
                         {
-                            // It reads the sign-ins as it opens; it is closed once they are shown and its progress window is gone.
-                            var summary = typeof(LoginAggregateForm).GetField("_summary", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
-                            var empty = summary.GetValue(app);
-                            PluginsBUi.PumpUntil(() => summary.GetValue(app) != empty && PluginsBUi.OpenForms().All(x => x.GetType().Name != "SkinProgressForm"));
-                            return app.Visible && summary.GetValue(app) != empty;
+                            buttons.Last(x => x.Text.StartsWith(item.Text)).PerformClick();
+                            PluginsBUi.PumpUntil(() => PluginsBUi.OpenForms().Any(x => x.GetType().Name == "SkinProgressForm"));
+                            for (var i = 0; i < 100; i++)
+                            {
+                                groups.ScrollControlIntoView(groups.Controls[i % 2 == 0 ? 0 : groups.Controls.Count - 1]);
+                                Application.DoEvents();
+                            }
                         }
+                        finally
+                        {
+                            System.Threading.Monitor.Exit(busy);
+                        }
+                        // The sign-ins are shown and the progress window is gone.
+                        var app = main.GetMdiChildren<LoginAggregateForm>().Single();
+                        var summary = typeof(LoginAggregateForm).GetField("_summary", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+                        var empty = summary.GetValue(app);
+                        PluginsBUi.PumpUntil(() => summary.GetValue(app) != empty && PluginsBUi.OpenForms().All(x => x.GetType().Name != "SkinProgressForm"));
+                        return app.Visible && summary.GetValue(app) != empty;
                     }
-                });
+                }, PluginsBUi.On<LoginForm>(f => f.Close()));
                 Assert.True(opened);
             }
             finally
             {
+                mainForm.SetValue(null, null);
                 Program.Service.Logout();
             }
         }

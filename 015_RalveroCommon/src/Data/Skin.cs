@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using System.Drawing;
+using System.Linq;
 using System.Runtime.ExceptionServices;
 using System.Threading;
 using System.Threading.Tasks;
@@ -61,8 +62,8 @@ namespace Ralvero.Common.Data
         internal static bool ProgressDisabled => Volatile.Read(ref _ProgressDisableCount) > 0;
 
         /// <summary>
-        /// A progress window is shown when the program has a window open. It runs on a thread of its own,
-        /// so it paints and takes the Cancel click while the work keeps the calling thread busy.
+        /// A progress window is shown when the program has a window open. For work on the UI thread it runs on a thread of
+        /// its own, so it paints and takes the Cancel click while the work keeps the calling thread busy.
         /// </summary>
         static bool CanShowWindow => Application.OpenForms.Count > 0 && ProgressDisabled.Not();
 
@@ -371,8 +372,9 @@ namespace Ralvero.Common.Data
     }
 
     /// <summary>
-    /// Shows the progress window on a thread of its own, from showDelayMsec on, until disposed;
-    /// Dispose closes it and waits for its thread.
+    /// Shows the progress window from showDelayMsec on, until disposed: on a thread of its own while the work keeps the
+    /// UI thread busy, else on the UI thread (a message loop on another thread shares Mono's one X connection and takes the
+    /// events the UI thread waits for as it scrolls: the viewer hung). Dispose closes it and waits for its thread.
     /// </summary>
     internal sealed class SkinProgressWindow : IDisposable
     {
@@ -381,9 +383,19 @@ namespace Ralvero.Common.Data
 
         public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
         {
+            var ui = Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.IsHandleCreated && x is not SkinProgressForm);
+            var byUi = ui != null && ui.InvokeRequired;
             _Thread = new Thread(() =>
             {
                 if (_Done.Wait(Math.Max(0, showDelayMsec))) { return; }
+                if (byUi)
+                {
+                    Skin.ExceptionIgnore(() => ui.BeginInvoke((System.Action)(() =>
+                    {
+                        if (_Done.IsSet.Not()) { new SkinProgressForm(msg, args, () => _Done.IsSet).Show(); }
+                    })));
+                    return;
+                }
                 using (var form = new SkinProgressForm(msg, args, () => _Done.IsSet))
                 {
                     Application.Run(form);
