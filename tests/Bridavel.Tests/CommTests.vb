@@ -222,7 +222,7 @@ Public Class CommTests
             emu.StartEmulator(0, New List(Of Integer), False)
             Assert.True(EmulatorProcesses().Length > 0)
             Dim t As DateTime = Now
-            Do Until PortOpen(3010) OrElse (Now - t).TotalSeconds > 10
+            Do Until Listening(3010) OrElse (Now - t).TotalSeconds > 10
                 Thread.Sleep(200)
             Loop
             comm.bDisconnect = False
@@ -413,11 +413,6 @@ Public Class CommTests
         Return Process.GetProcessesByName("C4RobotEmulator_2022_MFC").Concat(Process.GetProcessesByName("C4RobotEmulator_2022_E_MFC")).ToArray()
     End Function
 
-    ''' <summary>True once something listens on the port (looked up, not connected to).</summary>
-    Private Shared Function PortOpen(port As Integer) As Boolean
-        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners().Any(Function(ep) ep.Port = port AndAlso ep.Address.Equals(IPAddress.Loopback))
-    End Function
-
     Private Shared Function WaitFor(pos As CCommPosition, ms As Integer) As CCommBase.ReceiveStatusEnum
         Dim t As DateTime = Now
         Dim status As CCommBase.ReceiveStatusEnum
@@ -521,6 +516,7 @@ Public Class CommTests
         Dim Mgr As ClsEditorMgr = ClsEditorMgr.Instance
         Assert.Equal(0, Mgr.EditorStart(0, user))
         Dim Frm As FrmMain = Mgr.EditMain(0)
+        Dim done As Boolean = False
         Try
             Application.DoEvents()
             tm.Start()
@@ -546,7 +542,13 @@ Public Class CommTests
             Assert.True(asked)
             Assert.Equal(File.ReadAllBytes(userJob2), File.ReadAllBytes(robotJob2))
             Assert.Contains("job 2 deleted", log)
+            done = True
         Finally
+            ' After a failure the transfer may still run: its boxes are answered a while longer and its window is closed, none is left to the next test.
+            If Not done Then UnansweredBoxes.LetTimersRun(3000)
+            For Each f As FrmJobComm In Application.OpenForms.OfType(Of FrmJobComm).ToArray()
+                f.Close()
+            Next
             tm.Stop()
             tm.Dispose()
             Frm.Close()

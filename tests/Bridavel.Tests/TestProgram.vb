@@ -108,6 +108,15 @@ Public Module TestProgram
         Return p
     End Function
 
+    ''' <summary>
+    ''' True once 127.0.0.1:port listens (Linux's socket table; Mono's GetActiveTcpListeners also lists the
+    ''' port while an earlier run's connection is in TIME_WAIT).
+    ''' </summary>
+    Public Function Listening(port As Integer) As Boolean
+        Dim local As String = "0100007F:" & port.ToString("X4") & " 00000000:0000 0A"
+        Return File.ReadAllLines("/proc/net/tcp").Any(Function(l) l.Contains(local))
+    End Function
+
     ''' <summary>Points robot 1's links at ip (remote port, monitor stream over UDP); returns what restores the settings.</summary>
     Public Function UseRobot1(ip As String, port As Integer, udp As Integer) As Action
         Dim r As RegData = g_RegData

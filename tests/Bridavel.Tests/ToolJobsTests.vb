@@ -222,15 +222,6 @@ Public Class ToolJobsTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' True once 127.0.0.1:port listens (Linux's socket table; Mono's GetActiveTcpListeners also lists the
-    ''' port while an earlier run's connection is in TIME_WAIT).
-    ''' </summary>
-    Private Shared Function Listening(port As Integer) As Boolean
-        Dim local As String = "0100007F:" & port.ToString("X4") & " 00000000:0000 0A"
-        Return File.ReadAllLines("/proc/net/tcp").Any(Function(l) l.Contains(local))
-    End Function
-
     ''' <summary>What the view's live loop does each tick: read the stream, then refresh what listens to it.</summary>
     Private Shared Sub Tick(pos As CCommPosition, refresh As Action)
         pos.RecieveComm()

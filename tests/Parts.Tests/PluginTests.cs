@@ -21,12 +21,14 @@ namespace Parts.Tests
     public sealed class PluginServerFixture : IDisposable
     {
         public const string Address = "http://127.0.0.1:18733/KMS";
+        /// <summary>The server's files, a folder of this run's own (runs at the same time on one machine keep apart).</summary>
+        public static readonly string FileRoot = Path.Combine(Path.GetTempPath(), "PluginTestsFiles_" + Guid.NewGuid().ToString("N"));
 
         public KmsHost Host { get; }
 
         public PluginServerFixture()
         {
-            var settings = new KmsSettings() { Address = Address, Company = "Ralvero", FileRoot = Path.Combine(Path.GetTempPath(), "PluginTestsFiles") };
+            var settings = new KmsSettings() { Address = Address, Company = "Ralvero", FileRoot = FileRoot };
             settings.Accounts["USER1"] = "user1";
             settings.Accounts["MAKER1"] = "maker1";
             settings.ToolMakers.Add("MAKER1");
@@ -131,7 +133,7 @@ namespace Parts.Tests
             result.PrgCodes.Add(new Dictionary<string, McPrgCode> { ["O1000"] = new McPrgCode(new[] { "T1 M6", "G01 X10. F500 S1000", "T2 M6 G01 X20. F800" }) });
             result.BeginDate = begin;
             result.EndDate = begin.AddSeconds(3);
-            var dir = Path.Combine(Path.GetTempPath(), "CutResultExcelTest");
+            var dir = Path.Combine(Path.GetTempPath(), "CutResultExcelTest_" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
 
             Assert.True(CutResultExcel.Write(dir, "run", result, TimeSpan.FromSeconds(1), null, false, 0, result.Mc, null,

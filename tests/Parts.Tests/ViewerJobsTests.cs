@@ -50,7 +50,7 @@ namespace Parts.Tests
         {
             // A run of the machine left its alarms on the server (its cut-result folder).
             var begin = new DateTime(2026, 2, 3, 8, 0, 0);
-            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            var run = Path.Combine(PluginServerFixture.FileRoot, "MC001", "CutResult", begin.ToString("yyyyMMddHHmmss"));
             Directory.CreateDirectory(run);
             File.WriteAllLines(Path.Combine(run, "alarm.csv"), new[] { "Begin,End,No,Message", "2026-02-03 08:00:12,2026-02-03 08:00:20,1001,Spindle overload", "2026-02-03 08:05:00,2026-02-03 08:06:00,2002,Door open" });
 
@@ -138,7 +138,7 @@ namespace Parts.Tests
         {
             // The run of a process end left its trends and program on the server (its cut-result folder).
             var begin = new DateTime(2026, 2, 4, 8, 0, 0);
-            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            var run = Path.Combine(PluginServerFixture.FileRoot, "MC001", "CutResult", begin.ToString("yyyyMMddHHmmss"));
             Directory.CreateDirectory(run);
             File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,ModalS" }
                 .Concat(Enumerable.Range(0, 4).Select(i => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss.fff},0,O1000,{1 + i / 2},{500 + 300 * (i / 2)},1000")));
@@ -211,7 +211,7 @@ namespace Parts.Tests
             // A run of a machine left its spindle load, feed and program on the server, and its logger sent the process end.
             var mc = NewMachine("MC101");
             var begin = DateTime.Today.AddDays(-1).AddHours(9);
-            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            var run = Path.Combine(PluginServerFixture.FileRoot, mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
             Directory.CreateDirectory(run);
             File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,MSPINDLE" }
                 .Concat(Enumerable.Range(0, 6).Select(i => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss},0,O2000,{2 + i / 3},500,{20 + 10 * i}")));
@@ -261,7 +261,7 @@ namespace Parts.Tests
         DateTime NewRun(MachineInfo mc)
         {
             var begin = DateTime.Today.AddDays(-1).AddHours(10);
-            var run = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
+            var run = Path.Combine(PluginServerFixture.FileRoot, mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
             Directory.CreateDirectory(run);
             File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,MSPINDLE" }
                 .Concat(new[] { 30, 40, 30, 40, 80, 80 }.Select((x, i) => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss},0,O3000,{(i < 4 ? 2 : 3)},500,{x}")));
@@ -305,7 +305,7 @@ namespace Parts.Tests
         {
             var mc = NewMachine("MC104");
             var begin = NewRun(mc);
-            var path = Path.Combine(Path.GetTempPath(), "equalize.komv");
+            var path = Path.Combine(Path.GetTempPath(), "equalize_" + Guid.NewGuid().ToString("N") + ".komv");
             var saved = new LoadEqualizeShareConfig() { McId = mc.McId, BeginDate = begin, Calculated = true };
             saved.LoadEqConfitionConfigs.Add(new LoadEqualizeConditionsConfig() { TargetLoad = new CutResultTrendInfo(CutResultTrendType.MSPINDLE) });
             saved.TabPrgSpans.Add(new List<PrgSpan> { new PrgSpan() { PrgName = "O3000", BlockNo = 2, BeginDate = begin, EndDate = begin.AddSeconds(3) } });
@@ -466,7 +466,7 @@ namespace Parts.Tests
         {
             // MC001's logger left the operations of a day: 6 hours of cutting, then a stop.
             var day = DateTime.Today.AddDays(-3);
-            var dir = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "Operation");
+            var dir = Path.Combine(PluginServerFixture.FileRoot, "MC001", "Operation");
             Directory.CreateDirectory(dir);
             File.WriteAllLines(Path.Combine(dir, day.ToString("yyyyMMdd") + ".csv"), new[]
             {
@@ -524,7 +524,7 @@ namespace Parts.Tests
         {
             // MC001's logger left the operations of the alarm's day: cutting from 8 to 10 o'clock.
             var day = DateTime.Today.AddDays(-5);
-            var dir = Path.Combine(Path.GetTempPath(), "PluginTestsFiles", "MC001", "Operation");
+            var dir = Path.Combine(PluginServerFixture.FileRoot, "MC001", "Operation");
             Directory.CreateDirectory(dir);
             File.WriteAllLines(Path.Combine(dir, day.ToString("yyyyMMdd") + ".csv"), new[] { $"{day.AddHours(8):yyyy-MM-dd HH:mm:ss},{day.AddHours(10):yyyy-MM-dd HH:mm:ss},0,Cut,O1000,OP10,1,50,3" });
 

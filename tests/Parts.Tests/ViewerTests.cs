@@ -74,7 +74,7 @@ namespace Parts.Tests
             if (Program.PluginMng == null) Program.Init(new string[0]);
             if (Program.Service.IsConnected) Program.Service.Logout();
             WebApiConfig.Default.Targets[WebApiConfig.OutTarget] = ViewerServerFixture.Address;
-            var path = Path.Combine(Path.GetTempPath(), "KeptPasswordViewer.ini");
+            var path = Path.Combine(Path.GetTempPath(), "KeptPasswordViewer_" + Guid.NewGuid().ToString("N") + ".ini");
             var kept = Program.EditedConfig.App.LastPasswd;
             try
             {

@@ -58,7 +58,7 @@ namespace Parts.Tests
         [Fact]
         public void AnOverlayShortcutOpensWithItsMachineAndProcess()
         {
-            var path = Path.Combine(Path.GetTempPath(), "overlay.komv");
+            var path = Path.Combine(Path.GetTempPath(), "overlay_" + Guid.NewGuid().ToString("N") + ".komv");
             var saved = new CutResultOverlayShareConfig();
             saved.Config.TargetMc = Program.DbManager.GetMcList(true).Single(x => x.McId == "MC001");
             saved.Config.TargetProcess = new PipeProcessInfo() { PartsNum = "P1", ProcessName = "OP10", PrgName = "O100" };
@@ -80,7 +80,7 @@ namespace Parts.Tests
         [Fact]
         public void AMachineInformationShortcutOpensWithItsMachines()
         {
-            var path = Path.Combine(Path.GetTempPath(), "machines.komv");
+            var path = Path.Combine(Path.GetTempPath(), "machines_" + Guid.NewGuid().ToString("N") + ".komv");
             new MachineInfoShareConfig() { McIds = { "MC001" } }.WriteShareFile(path);
 
             var listed = PluginsBUi.Run(() =>
