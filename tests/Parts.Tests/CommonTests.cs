@@ -6,6 +6,7 @@ using System.Reflection;
 using System.Resources;
 using System.Text;
 using System.Threading;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 using PlcPeers;
 using Ralvero.Common;
@@ -319,10 +320,18 @@ namespace Parts.Tests
                         return 1;
                     });
                     release.Set();
-                    return new[] { onCaller, windowOwnThread, cancelled, closed, worker != ui, value == 0 };
+
+                    // Forced from a worker (as the history search's page change): the UI thread shows the window.
+                    var paged = new ManualResetEventSlim();
+                    var paging = Task.Run(() => Skin.ForcedCancelableProgress("Paging", args => paged.Wait()));
+                    PluginsBUi.PumpUntil(() => ProgressWindow()?.IsHandleCreated == true);
+                    var onUi = ProgressWindow()?.InvokeRequired == false;
+                    paged.Set();
+                    PluginsBUi.PumpUntil(() => paging.IsCompleted && ProgressWindow() == null);
+                    return new[] { onCaller, windowOwnThread, cancelled, closed, worker != ui, value == 0, onUi };
                 }
             });
-            Assert.Equal(new[] { true, true, true, true, true, true }, seen);
+            Assert.Equal(new[] { true, true, true, true, true, true, true }, seen);
         }
 
         [Fact]

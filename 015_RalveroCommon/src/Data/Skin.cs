@@ -107,8 +107,8 @@ namespace Ralvero.Common.Data
 
         /// <summary>
         /// As CancelableProgress, but the work runs on a worker thread while this thread waits in the
-        /// window (which handles its messages); Cancel returns at once (with the type's default) and
-        /// leaves the work running.
+        /// window (which handles its messages; the UI thread's window when this is another thread); Cancel returns at once
+        /// (with the type's default) and leaves the work running.
         /// </summary>
         public static void ForcedCancelableProgress(string msg, Action<SkinCancelableProgressArgs> action)
             => ForcedCancelableProgress(msg, x => { action(x); return true; });
@@ -119,9 +119,17 @@ namespace Ralvero.Common.Data
             if (CanShowWindow.Not()) { return func(args); }
 
             var task = Task.Run(() => func(args));
-            using (var form = new SkinProgressForm(msg, args, () => task.IsCompleted || args.CancellationPending))
+            if (SkinProgressWindow.UiOfOtherThread() != null)
             {
-                form.ShowDialog();
+                // A window of a worker would draw beside the UI thread's (Mono's X11 and GDI+ take one thread at a time).
+                using (new SkinProgressWindow(msg, args, 0)) { SpinWait.SpinUntil(() => task.IsCompleted || args.CancellationPending); }
+            }
+            else
+            {
+                using (var form = new SkinProgressForm(msg, args, () => task.IsCompleted || args.CancellationPending))
+                {
+                    form.ShowDialog();
+                }
             }
 
             if (task.IsCompleted.Not())
@@ -383,8 +391,8 @@ namespace Ralvero.Common.Data
 
         public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
         {
-            var ui = Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.IsHandleCreated && x is not SkinProgressForm);
-            var byUi = ui != null && ui.InvokeRequired;
+            var ui = UiOfOtherThread();
+            var byUi = ui != null;
             _Thread = new Thread(() =>
             {
                 if (_Done.Wait(Math.Max(0, showDelayMsec))) { return; }
@@ -404,6 +412,13 @@ namespace Ralvero.Common.Data
             { IsBackground = true, Name = "Skin progress" };
             _Thread.SetApartmentState(ApartmentState.STA);
             _Thread.Start();
+        }
+
+        /// <summary>A window of the UI thread when this is another thread, else null.</summary>
+        internal static Form UiOfOtherThread()
+        {
+            var ui = Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.IsHandleCreated && x is not SkinProgressForm);
+            return ui != null && ui.InvokeRequired ? ui : null;
         }
 
         public void Dispose()
@@ -461,6 +476,8 @@ namespace Ralvero.Common.Data
             {
                 _Timer.Stop();
                 Close();
+                // Mono leaves a window shown beside a modal box (a box of the work on the UI thread) open on Close.
+                if (IsDisposed.Not() && Modal.Not()) { Dispose(); }
                 return;
             }
             if (_Args != null)
