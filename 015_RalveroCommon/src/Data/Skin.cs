@@ -392,11 +392,10 @@ namespace Ralvero.Common.Data
         public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
         {
             var ui = UiOfOtherThread();
-            var byUi = ui != null;
             _Thread = new Thread(() =>
             {
                 if (_Done.Wait(Math.Max(0, showDelayMsec))) { return; }
-                if (byUi)
+                if (ui != null)
                 {
                     Skin.ExceptionIgnore(() => ui.BeginInvoke((System.Action)(() =>
                     {
@@ -476,7 +475,7 @@ namespace Ralvero.Common.Data
             {
                 _Timer.Stop();
                 Close();
-                // Mono leaves a window shown beside a modal box (a box of the work on the UI thread) open on Close.
+                // Mono's Close can leave a window shown by Show open (seen with 001's run search from its worker).
                 if (IsDisposed.Not() && Modal.Not()) { Dispose(); }
                 return;
             }
