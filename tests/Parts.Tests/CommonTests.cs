@@ -290,17 +290,21 @@ namespace Parts.Tests
                 {
                     main.Show();
                     var ui = Thread.CurrentThread;
-                    bool onCaller = false, windowOwnThread = false, cancelled = false;
+                    bool onCaller = false, windowOwnThread = false, cancelled = false, drawnFirst = false, textShown = false;
                     // As the viewer's "show the process data": the result window is made inside the work.
                     Skin.CancelableProgress("Reading", 0, args =>
                     {
                         onCaller = Thread.CurrentThread == ui;
+                        // Its window is made and drawn before the work draws (GDI+ under Mono draws on one thread at a time),
+                        // and a new text is drawn before the work goes on.
+                        var progress = ProgressWindow();
+                        drawnFirst = progress?.InvokeRequired == true && (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible));
+                        args.Message = "Reading 2 of 3";
+                        if (progress == null) { return; }
+                        textShown = (string)progress.Invoke((System.Func<string>)(() => progress.Controls.OfType<Label>().Single().Text)) == args.Message;
                         var result = new Form();
                         result.Show();
-                        Form progress = null;
-                        WaitUntil(() => (progress = ProgressWindow()) != null);
-                        // listed before its handle is made (Mono tells InvokeRequired only once it is made) and shown
-                        windowOwnThread = WaitUntil(() => progress.InvokeRequired) && WaitUntil(() => (bool)progress.Invoke((System.Func<bool>)(() => progress.Visible)));
+                        windowOwnThread = progress.InvokeRequired;
                         progress.Invoke((System.Action)(() => progress.Controls.OfType<Button>().Single().PerformClick()));
                         cancelled = WaitUntil(() => args.CancellationPending);
                         result.Close();
@@ -328,10 +332,10 @@ namespace Parts.Tests
                     var onUi = ProgressWindow()?.InvokeRequired == false;
                     paged.Set();
                     PluginsBUi.PumpUntil(() => paging.IsCompleted && ProgressWindow() == null);
-                    return new[] { onCaller, windowOwnThread, cancelled, closed, worker != ui, value == 0, onUi };
+                    return new[] { onCaller, windowOwnThread, drawnFirst, textShown, cancelled, closed, worker != ui, value == 0, onUi };
                 }
             });
-            Assert.Equal(new[] { true, true, true, true, true, true, true }, seen);
+            Assert.Equal(new[] { true, true, true, true, true, true, true, true, true }, seen);
         }
 
         [Fact]

@@ -34,8 +34,13 @@ namespace Ralvero.Common.Data
     {
         internal SkinCancelableProgressArgs(string message) { Message = message; }
 
+        string _Message;
+
         /// <summary>The text the progress window shows; the body may change it while it runs.</summary>
-        public string Message { get; set; }
+        public string Message { get => _Message; set { _Message = value; Changed?.Invoke(); } }
+
+        /// <summary>Set by the progress window of another thread: redraws the text before the setter goes on.</summary>
+        internal System.Action Changed;
 
         public bool CancellationPending { get; internal set; }
 
@@ -46,7 +51,7 @@ namespace Ralvero.Common.Data
         /// <summary>How far the work is (0 to 100, shown after the message).</summary>
         public double Percentage { get; private set; } = -1;
 
-        public void SetPercentage(double percent) => Percentage = percent;
+        public void SetPercentage(double percent) { Percentage = percent; Changed?.Invoke(); }
     }
 
     /// <summary>
@@ -392,6 +397,7 @@ namespace Ralvero.Common.Data
         public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
         {
             var ui = UiOfOtherThread();
+            var drawn = new ManualResetEventSlim();
             _Thread = new Thread(() =>
             {
                 if (_Done.Wait(Math.Max(0, showDelayMsec))) { return; }
@@ -405,12 +411,16 @@ namespace Ralvero.Common.Data
                 }
                 using (var form = new SkinProgressForm(msg, args, () => _Done.IsSet))
                 {
+                    form.Drawn = drawn;
                     Application.Run(form);
                 }
             })
             { IsBackground = true, Name = "Skin progress" };
             _Thread.SetApartmentState(ApartmentState.STA);
             _Thread.Start();
+            // GDI+ under Mono draws text on one thread at a time (two at once corrupt its heap): the work starts once
+            // the window has been made and drawn, and later texts are drawn while the thread that sets them waits.
+            if (ui == null && showDelayMsec <= 0) { drawn.Wait(TimeSpan.FromSeconds(5)); }
         }
 
         /// <summary>A window of the UI thread when this is another thread, else null.</summary>
@@ -434,6 +444,9 @@ namespace Ralvero.Common.Data
         readonly SkinCancelableProgressArgs _Args;
         readonly System.Func<bool> _IsDone;
         readonly System.Windows.Forms.Timer _Timer;
+
+        /// <summary>Set on the first tick after the window is shown and drawn.</summary>
+        internal ManualResetEventSlim Drawn;
 
         public SkinProgressForm(string msg, SkinCancelableProgressArgs args, System.Func<bool> isDone)
         {
@@ -460,6 +473,14 @@ namespace Ralvero.Common.Data
 
             _Timer = new System.Windows.Forms.Timer { Interval = 50 };
             _Timer.Tick += Timer_Tick;
+            Shown += (s, e) => Refresh();
+        }
+
+        /// <summary>Draws the work's new text on this window's thread while the work waits for it.</summary>
+        void Args_Changed()
+        {
+            if (InvokeRequired.Not()) { return; }
+            Skin.ExceptionIgnore(() => BeginInvoke((System.Action)(() => { if (IsDisposed.Not()) { Timer_Tick(null, EventArgs.Empty); } })).AsyncWaitHandle.WaitOne(1000));
         }
 
         /// <summary>The timer starts with the window: a thread without windows has no message queue to time on (Mono).</summary>
@@ -467,6 +488,7 @@ namespace Ralvero.Common.Data
         {
             base.OnLoad(e);
             _Timer.Start();
+            if (_Args != null && Drawn != null) { _Args.Changed = Args_Changed; }
         }
 
         void Timer_Tick(object sender, EventArgs e)
@@ -482,8 +504,9 @@ namespace Ralvero.Common.Data
             if (_Args != null)
             {
                 var text = _Args.Percentage >= 0 ? $"{_Args.Message} ({_Args.Percentage:0}%)" : _Args.Message;
-                if (_Label.Text != text) { _Label.Text = text; }
+                if (_Label.Text != text) { _Label.Text = text; _Label.Update(); }
             }
+            if (sender != null && Drawn?.IsSet == false) { Drawn.Set(); }
             // Hidden while a message box asks for it (a box shown by the work comes first);
             // a dialog only turns transparent, as hiding it would end it.
             var show = Skin.ProgressDisabled.Not();
@@ -493,7 +516,7 @@ namespace Ralvero.Common.Data
 
         protected override void Dispose(bool disposing)
         {
-            if (disposing) { _Timer.Dispose(); }
+            if (disposing) { _Timer.Dispose(); if (_Args != null) { _Args.Changed = null; } }
             base.Dispose(disposing);
         }
     }
