@@ -313,7 +313,6 @@ Public Class CommTests
         Try
             OpenCell(jobs)
             Dim v As frmView = frmView.Instance
-            v.m_bRender = False
             v.ToolStripMenuItem_EmulatorExe.PerformClick()
             emu._chk_R1.Checked = True
             Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the robot's soft limits: keep the settings
@@ -358,7 +357,6 @@ Public Class CommTests
         Dim stranger As String = IO.Path.Combine(jobs, "BD000", "J-02.RBT")
         Try
             OpenCell(jobs)
-            frmView.Instance.m_bRender = False
             frmView.Instance.ToolStripMenuItem_EmulatorExe.PerformClick()
             emu._chk_R1.Checked = True
             Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the robot's soft limits: keep the settings
@@ -379,7 +377,11 @@ Public Class CommTests
         End Try
     End Sub
 
-    ''' <summary>The job folder checked in the launcher and the cell built from it (Robot/Work: Data\robot.txt, Data\work.txt) shown in the view.</summary>
+    ''' <summary>
+    ''' The job folder checked in the launcher and the cell built from it (Robot/Work: Data\robot.txt, Data\work.txt) shown
+    ''' in the view, its live loop off as soon as OK returns: the view's timer can start that loop (it runs until turned
+    ''' off) inside the dialog's own message loop, before the launcher's ShowDialog returns.
+    ''' </summary>
     Private Shared Sub OpenCell(jobs As String)
         Dim launcher As frmControl = frmControl.Instance
         launcher.Show()
@@ -390,6 +392,7 @@ Public Class CommTests
                                      f._txt_Work.Text = DataFile("work.txt")
                                      f._txt_Tch.Text = jobs & ".TCH"
                                      f._btn_OK.PerformClick()
+                                     frmView.Instance.m_bRender = False
                                  End Sub)
         launcher.btnRbtWork.PerformClick()
     End Sub
