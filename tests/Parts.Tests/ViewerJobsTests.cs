@@ -134,6 +134,33 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void ACancelledProcessEndSearchEndsWithoutABoxAndTheNextOneListsTheRows()
+        {
+            server.Host.Service.UpdateDwhProcessEnds(Program.Service.LoginKey, new List<ProcessEnd> { new ProcessEnd() { McId = "MC001", StartDate = DateTime.Today, EndDate = DateTime.Today.AddMinutes(5) } });
+            var busy = typeof(KmsServer.KmsService).GetField("_lock", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(server.Host.Service);
+            var (boxed, rows) = PluginsBUi.Run(() => InMainWindow(menu =>
+            {
+                menu.CurrentMenus.Single(x => x.Identifier == MessageType.ProcessEnd.MenuId()).Action();
+                using (var form = PluginsBUi.OpenForms().OfType<HistoryDataSearchForm>().Last())
+                {
+                    // Update while the server is held back, then Cancel in the progress window.
+                    System.Threading.Monitor.Enter(busy);
+                    PluginsBUi.Find<Button>(form, "btnUpdate").PerformClick();
+                    PluginsBUi.PumpUntil(() => PluginsBUi.OpenForms().Any(x => x.GetType().Name == "SkinProgressForm"));
+                    PluginsBUi.All<Button>(PluginsBUi.OpenForms().Single(x => x.GetType().Name == "SkinProgressForm")).Single().PerformClick();
+                    System.Threading.Monitor.Exit(busy);
+                    PluginsBUi.Pump(50);
+                    var box = PluginsBUi.OpenForms().Any(x => x.GetType().Name == "MsgBoxForm");
+                    PluginsBUi.Find<Button>(form, "btnUpdate").PerformClick();
+                    PluginsBUi.PumpUntil(() => PluginsBUi.Find<DataGridView>(form, "dgv").Rows.Count > 0);
+                    return (box, PluginsBUi.Find<DataGridView>(form, "dgv").Rows.Count);
+                }
+            }));
+            Assert.False(boxed);
+            Assert.NotEqual(0, rows);
+        }
+
+        [Fact]
         public void TheRowMenuShowsTheProcessDataOfTheRun()
         {
             // The run of a process end left its trends and program on the server (its cut-result folder).

@@ -747,6 +747,11 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			try
 			{
 				ValueTuple<IList, int, string> valueTuple = Skin.ForcedCancelableProgress<ValueTuple<IList, int, string>>(msgType.Name(null) + this.ResStr(88, null), (SkinCancelableProgressArgs _) => this.GetData(pageNo));
+				// Cancelled: no rows come back and the grid stays as it was.
+				if (valueTuple.Item1 == null)
+				{
+					return;
+				}
 				IList items = valueTuple.Item1;
 				int count = valueTuple.Item2;
 				string message = valueTuple.Item3;
