@@ -382,6 +382,7 @@ Partial Public Class FrmMain
         For Each t As JOBNO_TAB In m_JobTabList
             If t.TabNo <> 0 Then OpenJobs.Add(t.JobNo)
         Next
+        TabControl1.SelectedIndex = 0   ' Mono fails removing the selected page while its grid has the focus
         While TabControl1.TabPages.Count > 1
             TabControl1.TabPages.RemoveAt(TabControl1.TabPages.Count - 1)
         End While

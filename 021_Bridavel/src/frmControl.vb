@@ -79,6 +79,11 @@ Public Class frmControl
     End Sub
 
     Private Sub btnJobEdit_Click(sender As Object, e As EventArgs) Handles btnJobEdit1.Click, btnJobEdit2.Click, btnJobEdit3.Click, btnJobEdit4.Click
+        ' The job editor cannot be started in Emulate mode, as the view's menu says.
+        If frmView.Instance.JobModeSw.Mode = JobModeSwitch.ModeEnum.Emulate Then
+            frmMsgBox.Instance.Disp(My.Resources.ResourceManager.GetString("FF_View_43"), MsgBoxStyle.Exclamation, "")
+            Return
+        End If
         StartJobEditor(Array.IndexOf(New Button() {btnJobEdit1, btnJobEdit2, btnJobEdit3, btnJobEdit4}, sender))
     End Sub
 

@@ -282,6 +282,44 @@ Public Class ViewJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Emulating, the launcher's Job Editor button answers as the view's menu does; the editor opened by the switch,
+    ''' its job in a tab, its text list open while the switch goes back to the emulator: the list closed (the editor
+    ''' enabled again) and the job's grid clicked, closing the Emulator window returns to the editor with the job open.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosingTheEmulatorWindowReopensTheEditorsJobs()
+        Dim launcher As Bridavel.frmControl = Bridavel.frmControl.Instance
+        launcher.Show()
+        launcher.txtJob1.Text = JobFolder()
+        launcher.chkJob1.Checked = True
+        Dim v As Bridavel.frmView = OpenCell()
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        Try
+            v.ToolStripMenuItem_EmulatorExe.PerformClick()
+            Answer(Of Bridavel.frmMsgBox)(Sub(m) m.BtnOK.PerformClick())
+            launcher.btnJobEdit1.PerformClick()
+            Assert.False(mgr(0))
+            Toggle(v)
+            Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
+            Assert.True(frm.OpenJob(0))
+            frm.ToolStripMenuItem_1_7.PerformClick()
+            Toggle(v)
+            Application.OpenForms.OfType(Of Bridavel.FrmJobTextList).Single().Close()
+            frm.TabControl1.TabPages(1).Controls(0).Focus()
+            v.ToolStripMenuItem_EmulatorExe.PerformClick()
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.JobEdit, v.JobModeSw.Mode)
+            Assert.Equal(2, frm.TabControl1.TabPages.Count)
+        Finally
+            CloseEditor()
+            Bridavel.frmEmulator.Instance.Close()
+            v.Close()
+            launcher.chkJob1.Checked = False
+            launcher.txtJob1.Text = ""
+            launcher.Hide()
+        End Try
+    End Sub
+
     ''' <summary>A click on the switch's toggle picture.</summary>
     Private Shared Sub Toggle(v As Bridavel.frmView)
         Dim pic As System.Windows.Forms.Control = v.JobModeSw.ToggleSw.PictureBox1
