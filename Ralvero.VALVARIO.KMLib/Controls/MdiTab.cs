@@ -26,6 +26,7 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			tabs.Dock = DockStyle.Fill;
 			tabs.WrapContents = false;
 			tabs.AutoScroll = false;
+			tabs.SizeChanged += (_, _) => RefreshTabs();
 			Controls.Add(tabs);
 			Controls.Add(CustomContainer);
 		}
@@ -134,7 +135,8 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 				{
 					Text = text,
 					AutoEllipsis = true,
-					Width = Math.Min(MaxTabWidth, TextRenderer.MeasureText(text, Font).Width + 24),
+					// The tabs share the bar's width, each at most MaxTabWidth, so that every tab shows.
+					Width = Math.Min(Math.Min(MaxTabWidth, tabs.ClientSize.Width / order.Count - 2), TextRenderer.MeasureText(text, Font).Width + 24),
 					Height = Height - 6,
 					FlatStyle = FlatStyle.Flat,
 					BackColor = f == active ? Gui.AccentColor : Gui.BackColor,

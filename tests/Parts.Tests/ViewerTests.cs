@@ -5,6 +5,7 @@ using System.Windows.Forms;
 using GalleVio;
 using KmsServer;
 using Ralvero.VALVARIO.KMLib.Configs;
+using Ralvero.VALVARIO.KMLib.Controls;
 using Ralvero.VALVARIO.KMV;
 using Ralvero.VALVARIO.KMV.Forms;
 using Xunit;
@@ -203,6 +204,42 @@ namespace Parts.Tests
             {
                 mainForm.SetValue(null, null);
                 Program.Service.Logout();
+            }
+        }
+
+        [Fact]
+        public void EveryOpenWindowKeepsATabInTheBarThatBringsItForward()
+        {
+            if (Program.PluginMng == null) Program.Init(new string[0]);
+            var mainForm = typeof(Program).GetProperty(nameof(Program.MainForm));
+            try
+            {
+                var reached = PluginsBUi.Run(() =>
+                {
+                    // The main window at 1600x1000 (its sign-in dialog cancelled) with eleven app windows open.
+                    using (var main = new MainForm())
+                    {
+                        mainForm.SetValue(null, main);
+                        main.Show();
+                        main.WindowState = FormWindowState.Normal;
+                        main.Size = new System.Drawing.Size(1600, 1000);
+                        for (var i = 0; i < 11; i++) Program.AddChildForm(new Form() { MdiParent = main, Text = "Process end history " + i });
+                        PluginsBUi.Pump(5);
+                        var bar = main.Controls.OfType<MdiTab>().Single();
+                        var tabs = bar.Controls.OfType<FlowLayoutPanel>().Single(x => x != bar.CustomContainer);
+                        return Enumerable.Range(0, 11).All(i =>
+                        {
+                            var btn = tabs.Controls.OfType<Button>().ElementAt(i);
+                            btn.PerformClick();
+                            return tabs.ClientRectangle.Contains(btn.Bounds) && main.ActiveMdiChild == bar.MdiChildren[i];
+                        });
+                    }
+                }, PluginsBUi.On<LoginForm>(f => f.Close()));
+                Assert.True(reached);
+            }
+            finally
+            {
+                mainForm.SetValue(null, null);
             }
         }
     }
