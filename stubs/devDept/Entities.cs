@@ -317,7 +317,7 @@ namespace devDept.Eyeshot.Entities
         /// <summary>
         /// Cuts the mesh by the plane: a triangle that crosses it is cut at it and each part goes to its
         /// side (pieces: behind the plane, in front of it); with closeOpenings each closed outline of the
-        /// cut gets a flat cap on both pieces (an outline inside another is capped as well, not left open).
+        /// cut gets a flat cap on both pieces (an outline inside another is a hole of that cap).
         /// </summary>
         public bool SplitBy(Plane plane, bool closeOpenings, out Mesh[] pieces)
         {
@@ -1133,9 +1133,9 @@ namespace devDept.Eyeshot.Entities
         static bool Less(Point3D u, Point3D v) => u.X < v.X || (u.X == v.X && (u.Y < v.Y || (u.Y == v.Y && u.Z < v.Z)));
 
         /// <summary>
-        /// Joins the cut segments into closed outlines and fills each with flat triangles (ear
-        /// clipping in the plane): facing the plane's normal for the piece behind it, against it for
-        /// the one in front.
+        /// Joins the cut segments into closed outlines and fills them with flat triangles (ear
+        /// clipping in the plane; an outline inside another is a hole of its fill, one inside a hole a
+        /// fill again): facing the plane's normal for the piece behind it, against it for the one in front.
         /// </summary>
         public static void Caps(List<Point3D[]> cuts, Plane plane, List<Point3D[]> front, List<Point3D[]> back)
         {
@@ -1144,6 +1144,7 @@ namespace devDept.Eyeshot.Entities
             for (int i = 0; i < cuts.Count; i++)
                 foreach (var q in cuts[i]) { var key = Key(q); if (!at.TryGetValue(key, out var l)) at[key] = l = new List<int>(); l.Add(i); }
             var used = new bool[cuts.Count];
+            var loops = new List<List<Point3D>>(); var uvs = new List<List<Point3D>>();
             for (int i = 0; i < cuts.Count; i++)
             {
                 if (used[i]) continue;
@@ -1163,6 +1164,27 @@ namespace devDept.Eyeshot.Entities
                 double area = 0;
                 for (int n = 0; n < uv.Count; n++) { var q = uv[n]; var r = uv[(n + 1) % uv.Count]; area += q.X * r.Y - r.X * q.Y; }
                 if (area < 0) { loop.Reverse(); uv.Reverse(); }
+                loops.Add(loop); uvs.Add(uv);
+            }
+            double Turn(Point3D o, Point3D a, Point3D b) => (a.X - o.X) * (b.Y - o.Y) - (a.Y - o.Y) * (b.X - o.X);
+            bool Inside(List<Point3D> l, Point3D q) => Enumerable.Range(0, l.Count).Count(n => { var a = l[n]; var b = l[(n + 1) % l.Count]; return (a.Y > q.Y) != (b.Y > q.Y) && q.X < a.X + (b.X - a.X) * (q.Y - a.Y) / (b.Y - a.Y); }) % 2 == 1;
+            bool Crosses(Point3D a, Point3D b, List<Point3D> l) => Enumerable.Range(0, l.Count).Any(n => { var c = l[n]; var d = l[(n + 1) % l.Count]; return Turn(a, b, c) * Turn(a, b, d) < 0 && Turn(c, d, a) * Turn(c, d, b) < 0; });
+            // even-odd nesting: an outline inside an odd number of others is a hole of the one just around it,
+            // joined to it by a bridge from its rightmost corner to the nearest corner it sees
+            var depth = uvs.Select(u => uvs.Count(o => o != u && Inside(o, u[0]))).ToList();
+            for (int i = 0; i < loops.Count; i++)
+            {
+                if (depth[i] % 2 == 1) continue;
+                var loop = loops[i]; var uv = uvs[i];
+                var holes = Enumerable.Range(0, loops.Count).Where(j => depth[j] == depth[i] + 1 && Inside(uv, uvs[j][0])).OrderByDescending(j => uvs[j].Max(q => q.X)).ToList();
+                foreach (int j in holes)
+                {
+                    var h = uvs[j]; var m = h.IndexOf(h.OrderByDescending(q => q.X).First());
+                    int p = Enumerable.Range(0, uv.Count).OrderBy(n => Point3D.Distance(uv[n], h[m])).First(n => !Crosses(uv[n], h[m], uv) && holes.All(k => !Crosses(uv[n], h[m], uvs[k])));
+                    var way = Enumerable.Range(0, h.Count + 1).Select(n => (m - n + h.Count) % h.Count).ToList();
+                    uv.InsertRange(p + 1, way.Select(n => h[n]).Concat(new[] { uv[p] }).ToList());
+                    loop.InsertRange(p + 1, way.Select(n => loops[j][n]).Concat(new[] { loop[p] }).ToList());
+                }
                 foreach (var t in Ears(uv))
                 {
                     back.Add(new[] { loop[t[0]], loop[t[1]], loop[t[2]] });

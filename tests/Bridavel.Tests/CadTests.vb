@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
-''' them: the point grid, the solid difference, the XY split (of a box, of an extruded profile and of a piece on one side) and
+''' them: the point grid, the solid difference, the XY split (of a box, of an extruded profile, of a piece on one side and of an upright ring) and
 ''' the package kept after a failed open.
 ''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
@@ -134,6 +134,37 @@ Public Class CadTests
             Assert.Equal(2, m.Entities.OfType(Of Brep)().Count())
             Assert.Equal(New Double() {0, 0, 0, 100, 60, 30}, {upper.BoxMin.X, upper.BoxMin.Y, upper.BoxMin.Z, upper.BoxMax.X, upper.BoxMax.Y, upper.BoxMax.Z})
             Assert.Equal(100 * 60 * 30, Bridavel.CadTools.Volume(upper), 6)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadToolSplitsAnUprightRingIntoTwoClosedHalves()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' a rectangle x -20..20, y 90..120 "X軸:回転押し出し" into a ring, "回転" Y 90 stands its axis on Z
+            For Each l In {New Line(-20, 90, 0, 20, 90, 0), New Line(20, 90, 0, 20, 120, 0), New Line(20, 120, 0, -20, 120, 0), New Line(-20, 120, 0, -20, 90, 0)}
+                m.Entities.Add(l) : l.Selected = True
+            Next
+            f.RevolveButton.PerformClick()
+            Dim ring As Brep = Assert.Single(m.Entities.OfType(Of Brep)())
+            m.Entities.ClearSelection() : ring.Selected = True
+            f.DRY.Text = "90"
+            f.Rotbutton.PerformClick()
+            Dim whole As Double = Bridavel.CadTools.Volume(ring)
+
+            ' "XY面分割": two halves whose caps are rings (each closed: half the ring's volume)
+            Dim box As Timer = Answer(Of Form)(Sub(b) b.Close(), "MessageBoxForm")
+            f.splitPlaneBtn.PerformClick()
+            Assert.False(box.Enabled)
+            Dim pieces = m.Entities.OfType(Of Brep)().ToList()
+            Assert.Equal(2, pieces.Count)
+            For Each p In pieces
+                Assert.InRange(Bridavel.CadTools.Volume(p), whole / 2 * 0.999, whole / 2 * 1.001)
+            Next
         Finally
             f.Close()
         End Try
