@@ -114,8 +114,10 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 
 		private void Activate(Form form)
 		{
-			if (form.WindowState == FormWindowState.Minimized) form.WindowState = FormWindowState.Normal;
 			form.Activate();
+			// Mono restores a minimised window to no size (one maximized before it was made: the Apps window) or to its icon's
+			// (one minimised from its normal size): it comes back filling the area, as a double-click on its title bar brings it.
+			if (form.WindowState == FormWindowState.Minimized) form.WindowState = FormWindowState.Maximized;
 			form.BringToFront();
 			RefreshTabs();
 		}

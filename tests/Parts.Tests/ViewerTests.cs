@@ -223,7 +223,8 @@ namespace Parts.Tests
                         main.Show();
                         main.WindowState = FormWindowState.Normal;
                         main.Size = new System.Drawing.Size(1600, 1000);
-                        for (var i = 0; i < 11; i++) Program.AddChildForm(new Form() { MdiParent = main, Text = "Process end history " + i });
+                        // The first maximized before it is made, as the Apps window is.
+                        for (var i = 0; i < 11; i++) Program.AddChildForm(new Form() { WindowState = i == 0 ? FormWindowState.Maximized : FormWindowState.Normal, MdiParent = main, Text = "Process end history " + i });
                         PluginsBUi.Pump(5);
                         var bar = main.Controls.OfType<MdiTab>().Single();
                         var tabs = bar.Controls.OfType<FlowLayoutPanel>().Single(x => x != bar.CustomContainer);
@@ -231,7 +232,9 @@ namespace Parts.Tests
                         {
                             var btn = tabs.Controls.OfType<Button>().ElementAt(i);
                             btn.PerformClick();
-                            return tabs.ClientRectangle.Contains(btn.Bounds) && main.ActiveMdiChild == bar.MdiChildren[i];
+                            // Minimised in front, its tab brings it back whole (not as its bare title bar).
+                            if (i == 0) { main.ActiveMdiChild.WindowState = FormWindowState.Minimized; tabs.Controls.OfType<Button>().First().PerformClick(); }
+                            return tabs.ClientRectangle.Contains(btn.Bounds) && main.ActiveMdiChild == bar.MdiChildren[i] && main.ActiveMdiChild.Height > 100;
                         });
                     }
                 }, PluginsBUi.On<LoginForm>(f => f.Close()));
