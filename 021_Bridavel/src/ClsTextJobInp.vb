@@ -230,7 +230,7 @@ Public Class ClsTextJobInp
 			' reloads those of the current UI culture, also when the conversion threw.
 			If (Me.m_Culture <> Temp_Name) Then
 				' メモリ上のカルチャ情報を読み込んだ言語に戻す
-				CnvOK = ClsEditorMgr.Instance.ReadJobDef(Temp_Name)
+				ClsEditorMgr.Instance.ReadJobDef(Temp_Name)
 				m_Culture = Temp_Name
 			End If
 		End Try

@@ -154,8 +154,9 @@ Public Class frmControl
     End Sub
 
     ''' <summary>
-    ''' Before the view opens: each checked robot's jobs go to its work folder (TMP3\R{n}), which the
-    ''' emulator runs and gives back, as a job editor's start fills it; an open editor keeps its own.
+    ''' Before the view opens and after the command server: each checked robot's jobs go to its work
+    ''' folder (TMP3\R{n}), which the emulator runs and gives back, as a job editor's start fills it; an
+    ''' open editor keeps its own.
     ''' </summary>
     Private Sub PrepareJobFolders()
         For i As Integer = 0 To 3
@@ -177,9 +178,15 @@ Public Class frmControl
         frmC5BinConverter.Instance.Show()
     End Sub
 
-    ''' <summary>Opens the remote command server; it listens while its window is open.</summary>
+    ''' <summary>
+    ''' Opens the remote command server; it listens while its window is open, the other windows wait. Its
+    ''' conversions work in robot 1's work folder (TMP3\R1): it does not start beside a job editor, and when it
+    ''' closes the work folders get the checked robots' jobs again.
+    ''' </summary>
     Private Sub btnCmdSrv_Click(sender As Object, e As EventArgs) Handles btnCmdSrv.Click
-        frmRemoteCmdSrv.Instance.Show()
+        If Not m_CEditorMgr.ChkStart() Then Return
+        frmRemoteCmdSrv.Instance.ShowDialog(Me)
+        PrepareJobFolders()
     End Sub
 
     ''' <summary>Opens the history of the job backups that each job editor start makes.</summary>

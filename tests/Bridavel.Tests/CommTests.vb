@@ -720,38 +720,111 @@ Public Class CommTests
 
     ' Runs after the emulator test (xunit's order follows the names): when the command server had
     ' run before it, the emulator's link was sometimes cut under Mono (cause not found).
+    ''' <summary>
+    ''' The launcher's Command Server (its window waits while the requests are answered): a job CSV is converted
+    ''' into the request's folder and its path answered; one with a step the definitions don't know and a speed
+    ''' that is no number answers a syntax error and writes no job; other errors come back as NG too.
+    ''' </summary>
     <Fact>
     Public Sub CommandServerAnswersJobFile2BinaryWithOkAndAnRbt()
         Init()
         StartProgram(False)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "bcomm_cmd_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
-        Dim csv As String = Path.Combine(folder, "job5.csv")
-        File.WriteAllLines(csv, {
-            "Job,5,[JOB5],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
-            "MOVE,POINT,V,F2,P,1",
-            "WAITTIME,,,1.5,SEC,",
-            "ENDJOB,",
-            "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
-        ' Opened as the user does: the launcher's button.
+        Dim csv As String = Path.Combine(folder, "job5.csv"), bad As String = Path.Combine(folder, "job30.csv")
+        Dim point As String = "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"
+        File.WriteAllLines(csv, {"Job,5,[JOB5],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+                                 "MOVE,POINT,V,F2,P,1", "WAITTIME,,,1.5,SEC,", "ENDJOB,", point})
+        File.WriteAllLines(bad, {"Job,30,[JOB30],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+                                 "MOOVE,POINT,V,abc,P,1", "ENDJOB,", point})
+        Dim replies As New List(Of String)
+        Answer(Of frmRemoteCmdSrv)(Sub(srv)
+                                       Try
+                                           replies.Add(Ask("JobFile2Binary," & csv & "," & folder))
+                                           replies.Add(Ask("JobFile2Binary," & bad & "," & folder))
+                                           replies.Add(Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder))
+                                           replies.Add(Ask("Hello"))
+                                       Finally
+                                           srv.Close()
+                                       End Try
+                                   End Sub)
         frmControl.Instance.Show()
-        frmControl.Instance.btnCmdSrv.PerformClick()
-        Dim srv As frmRemoteCmdSrv = frmRemoteCmdSrv.Instance
-        Application.DoEvents()
         Try
-            Dim reply As String = Ask("JobFile2Binary," & csv & "," & folder)
-            Assert.StartsWith("OK,", reply)
-            Dim rbt As String = reply.Substring(3).Replace("\"c, "/"c)
+            frmControl.Instance.btnCmdSrv.PerformClick()
+            Assert.StartsWith("OK,", replies(0))
+            Dim rbt As String = replies(0).Substring(3).Replace("\"c, "/"c)
             Assert.True(File.Exists(rbt), rbt)
             Assert.EndsWith(".RBT", rbt, StringComparison.OrdinalIgnoreCase)
-
-            ' The server listens again after each answer; errors come back as NG.
-            Assert.Equal("NG,File not found", Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder))
-            Assert.Equal("NG,Invalid command", Ask("Hello"))
+            Assert.Equal("NG,Syntax error", replies(1))
+            Assert.False(File.Exists(Path.Combine(folder, "BD000", "J-1E.RBT")))
+            ' The server listens again after each answer.
+            Assert.Equal("NG,File not found", replies(2))
+            Assert.Equal("NG,Invalid command", replies(3))
         Finally
-            srv.Close()
             frmControl.Instance.Close()
             Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The command server converts in robot 1's work folder, where the job editor works and the emulator starts.
+    ''' Robot 1's job folder checked in the launcher, the cell built from it (Robot/Work) and shown in the view, robot
+    ''' 1's job editor open: the launcher's Command Server is refused with the editor's message. The editor closed, the
+    ''' server answers a request into a folder of its own; then the view's Tools > Emulator, Start, Stop: the user's
+    ''' job folder keeps its job and has not the request's.
+    ''' </summary>
+    <Fact>
+    Public Sub CommandServerIsRefusedBesideAJobEditorAndLeavesTheViewsEmulatorTheUsersJobs()
+        Init()
+        Dim jobs As String = IO.Path.Combine(IO.Path.GetTempPath(), "bridavel-emu-" & Guid.NewGuid().ToString("N"))
+        MakeEmulatorJobs(jobs)
+        Dim out As String = jobs & "-out"
+        Directory.CreateDirectory(out)
+        Dim csv As String = Path.Combine(out, "job47.csv")
+        File.WriteAllLines(csv, {"Job,47,[JOB47],World,1,Tool,1,Area,0,Step,2,2024-01-01,12:00,Axis,----------,System,W,G-STD", "WAITTIME,,,1.0,SEC,", "ENDJOB,"})
+        Dim restore As Action = UseRobot1("127.0.0.1", 3010, 3012)
+        Dim emu As frmEmulator = frmEmulator.Instance
+        Try
+            OpenCell(jobs)
+            Dim launcher As frmControl = frmControl.Instance
+            launcher.btnJobEdit1.PerformClick()
+            Assert.True(ClsEditorMgr.Instance(0))
+            Dim said As String = Nothing
+            Answer(Of Form)(Sub(m)
+                                said = CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m))
+                                m.Close()
+                            End Sub, "MessageBoxForm")
+            launcher.btnCmdSrv.PerformClick()
+            Assert.Equal("Close the job editors first.", said)
+            Assert.False(frmRemoteCmdSrv.Instance.Visible)
+
+            CloseEditor()
+            Dim reply As String = Nothing
+            Answer(Of frmRemoteCmdSrv)(Sub(srv)
+                                           Try
+                                               reply = Ask("JobFile2Binary," & csv & "," & out)
+                                           Finally
+                                               srv.Close()
+                                           End Try
+                                       End Sub)
+            launcher.btnCmdSrv.PerformClick()
+            Assert.StartsWith("OK,", reply)
+
+            frmView.Instance.ToolStripMenuItem_EmulatorExe.PerformClick()
+            emu._chk_R1.Checked = True
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the robot's soft limits: keep the settings
+            emu.ButtonStart.PerformClick()
+            Assert.Equal({0}, emu.RunningRobotNoList.ToArray())
+            Answer(Of frmMsgBox)(Sub(b) b.BtnYes.PerformClick())
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the machine data's soft limits: keep the settings
+            emu.ButtonStop.PerformClick()
+            Dim jf As New ClsJobFile
+            Assert.True(File.Exists(Path.Combine(jobs, jf.JobDirName(1), jf.JobFileName(1))))
+            Assert.False(File.Exists(Path.Combine(jobs, jf.JobDirName(47), jf.JobFileName(47))))
+        Finally
+            CloseEditor()
+            CloseEmulatorCell(jobs, restore)
+            Directory.Delete(out, True)
         End Try
     End Sub
 
