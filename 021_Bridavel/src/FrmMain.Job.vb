@@ -400,11 +400,12 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' 子画面表示中などの操作可否。ChildWindow=True は子画面の開閉による切替。
+    ''' 子画面表示中などの操作可否。ChildWindow=True は子画面の開閉による切替で、ビューのモード切替も合わせて切り替える。
     ''' </summary>
     Public Sub SetEnable(ByVal Enable As Boolean, ByVal ChildWindow As Boolean)
         TabControl1.Enabled = Enable
         If ChildWindow Then ShowChildWindow = Not Enable
+        If ChildWindow Then frmView.Instance.EnableJobModeSwitch(Enable)
     End Sub
 #End Region
 

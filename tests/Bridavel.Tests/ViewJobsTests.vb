@@ -284,8 +284,8 @@ Public Class ViewJobsTests
 
     ''' <summary>
     ''' Emulating, the launcher's Job Editor button answers as the view's menu does; the editor opened by the switch,
-    ''' its job in a tab, its text list open while the switch goes back to the emulator: the list closed (the editor
-    ''' enabled again) and the job's grid clicked, closing the Emulator window returns to the editor with the job open.
+    ''' its job in a tab and the job's grid clicked, the switch back to the emulator: closing the Emulator window
+    ''' returns to the editor with the job open.
     ''' </summary>
     <Fact>
     Public Sub ClosingTheEmulatorWindowReopensTheEditorsJobs()
@@ -303,13 +303,44 @@ Public Class ViewJobsTests
             Toggle(v)
             Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
             Assert.True(frm.OpenJob(0))
-            frm.ToolStripMenuItem_1_7.PerformClick()
-            Toggle(v)
-            Application.OpenForms.OfType(Of Bridavel.FrmJobTextList).Single().Close()
             frm.TabControl1.TabPages(1).Controls(0).Focus()
+            Toggle(v)
             v.ToolStripMenuItem_EmulatorExe.PerformClick()
             Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.JobEdit, v.JobModeSw.Mode)
             Assert.Equal(2, frm.TabControl1.TabPages.Count)
+        Finally
+            CloseEditor()
+            Bridavel.frmEmulator.Instance.Close()
+            v.Close()
+            launcher.chkJob1.Checked = False
+            launcher.txtJob1.Text = ""
+            launcher.Hide()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The editor opened by the switch, its text list opened from the job list menu: the switch is off (a click leaves
+    ''' the editor in job editing); the list closed, the switch answers and the editor is disabled while emulating.
+    ''' </summary>
+    <Fact>
+    Public Sub JobModeSwitchIsOffWhileTheEditorsTextListIsOpen()
+        Dim launcher As Bridavel.frmControl = Bridavel.frmControl.Instance
+        launcher.Show()
+        launcher.txtJob1.Text = JobFolder()
+        launcher.chkJob1.Checked = True
+        Dim v As Bridavel.frmView = OpenCell()
+        Dim mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
+        Try
+            v.ToolStripMenuItem_EmulatorExe.PerformClick()
+            Toggle(v)
+            Dim frm As Bridavel.FrmMain = mgr.EditMain(0)
+            frm.ToolStripMenuItem_1_7.PerformClick()
+            Toggle(v)
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.JobEdit, v.JobModeSw.Mode)
+            Application.OpenForms.OfType(Of Bridavel.FrmJobTextList).Single().Close()
+            Toggle(v)
+            Assert.Equal(Bridavel.JobModeSwitch.ModeEnum.Emulate, v.JobModeSw.Mode)
+            Assert.False(frm.TabControl1.Enabled)
         Finally
             CloseEditor()
             Bridavel.frmEmulator.Instance.Close()
