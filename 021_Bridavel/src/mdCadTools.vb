@@ -448,8 +448,9 @@ Friend Module CadTools
 
     ''' <summary>
     ''' Sorts a triangle into the parts of each side of a closed mesh (parts, by Side): a triangle whose
-    ''' corners and centre lie on different sides is split in four and its quarters sorted again (depth
-    ''' times at most, while budget lasts), so the parts follow the other surface closely.
+    ''' corners and centre lie on different sides is halved at its longest edge (so thin ones do not stay
+    ''' thin) and its halves sorted again (depth times at most, while budget lasts), so the parts follow
+    ''' the other surface closely; halves that both come back whole on one side go back as the triangle.
     ''' </summary>
     Private Sub Classify(t As Point3D(), other As Solid, depth As Integer, ByRef budget As Integer, parts As List(Of Point3D())())
         Dim n = Normal(t)
@@ -468,12 +469,14 @@ Friend Module CadTools
             parts(cc).Add(t)
             Return
         End If
-        budget -= 4
-        Dim a = Point3D.MidPoint(t(0), t(1)), b = Point3D.MidPoint(t(1), t(2)), c = Point3D.MidPoint(t(2), t(0))
-        Classify(New Point3D() {t(0), a, c}, other, depth - 1, budget, parts)
-        Classify(New Point3D() {a, t(1), b}, other, depth - 1, budget, parts)
-        Classify(New Point3D() {c, b, t(2)}, other, depth - 1, budget, parts)
-        Classify(New Point3D() {a, b, c}, other, depth - 1, budget, parts)
+        budget -= 2
+        Dim before = parts.Select(Function(q) q.Count).ToArray()
+        Dim e = Enumerable.Range(0, 3).OrderByDescending(Function(i) t(i).DistanceTo(t((i + 1) Mod 3))).First()
+        Dim a = t(e), b = t((e + 1) Mod 3), c = t((e + 2) Mod 3), mid = Point3D.MidPoint(a, b)
+        Classify(New Point3D() {a, mid, c}, other, depth - 1, budget, parts)
+        Classify(New Point3D() {mid, b, c}, other, depth - 1, budget, parts)
+        Dim grown = Enumerable.Range(0, 4).Where(Function(k) parts(k).Count > before(k)).ToList()
+        If grown.Count = 1 AndAlso parts(grown(0)).Count = before(grown(0)) + 2 Then parts(grown(0)).RemoveRange(before(grown(0)), 2) : parts(grown(0)).Add(t)
     End Sub
 
     ''' <summary>
@@ -524,17 +527,19 @@ Friend Module CadTools
                t.Min(Function(p) p.Z) <= mx.Z AndAlso t.Max(Function(p) p.Z) >= mn.Z
     End Function
 
-    ''' <summary>The triangles of a closed solid with their normals and box.</summary>
+    ''' <summary>The triangles of a closed solid (or those of it a point can meet, with the whole one's box) with their normals and box.</summary>
     Private Class Solid
         Public ReadOnly Tris As List(Of Point3D())
         Public ReadOnly Normals As List(Of Vector3D)
         Public ReadOnly Min As Point3D
         Public ReadOnly Max As Point3D
-        Public Sub New(t As List(Of Point3D()))
+        Public Sub New(t As List(Of Point3D()), Optional whole As Solid = Nothing)
             Tris = t
             Normals = t.Select(AddressOf Normal).ToList()
             Dim all = t.SelectMany(Function(x) x).ToList()
-            If all.Count = 0 Then
+            If whole IsNot Nothing Then
+                Min = whole.Min : Max = whole.Max
+            ElseIf all.Count = 0 Then
                 Min = New Point3D(0, 0, 0) : Max = New Point3D(0, 0, 0)
             Else
                 Min = New Point3D(all.Min(Function(p) p.X), all.Min(Function(p) p.Y), all.Min(Function(p) p.Z))
@@ -545,6 +550,34 @@ Friend Module CadTools
 
     ''' <summary>Three skew ray directions; a point is inside when most rays cross the surface an odd number of times.</summary>
     Private ReadOnly Rays As Double()() = {New Double() {0.5773, 0.5783, 0.5763}, New Double() {-0.4127, 0.7031, 0.5789}, New Double() {0.6213, -0.3379, 0.7071}}
+
+    ''' <summary>
+    ''' The triangles of s that a point of the triangle t can lie on or see along a ray (see SideOf):
+    ''' those whose box meets the box of t or the box of t moved along a ray.
+    ''' </summary>
+    Private Function Near(s As Solid, t As Point3D()) As Solid
+        Dim bt = Box(t)
+        Return New Solid(s.Tris.Where(Function(u)
+                                          Dim bu = Box(u)
+                                          Return Rays.Any(Function(d) Reaches(bt, d, bu))
+                                      End Function).ToList(), s)
+    End Function
+
+    ''' <summary>Lowest and highest coordinates (x, y, z) of a triangle, widened by Tol.</summary>
+    Private Function Box(t As Point3D()) As Double()()
+        Return {New Double() {t.Min(Function(p) p.X) - Tol, t.Min(Function(p) p.Y) - Tol, t.Min(Function(p) p.Z) - Tol},
+                New Double() {t.Max(Function(p) p.X) + Tol, t.Max(Function(p) p.Y) + Tol, t.Max(Function(p) p.Z) + Tol}}
+    End Function
+
+    ''' <summary>Whether the box a, moved along d by s >= 0, meets the box b for some s.</summary>
+    Private Function Reaches(a As Double()(), d As Double(), b As Double()()) As Boolean
+        Dim s0 = 0.0, s1 = Double.MaxValue
+        For i As Integer = 0 To 2
+            Dim x = (b(0)(i) - a(1)(i)) / d(i), y = (b(1)(i) - a(0)(i)) / d(i)
+            s0 = Math.Max(s0, Math.Min(x, y)) : s1 = Math.Min(s1, Math.Max(x, y))
+        Next
+        Return s0 <= s1
+    End Function
 
     Private Function Inside(s As Solid, p As Point3D) As Boolean
         If p.X < s.Min.X OrElse p.Y < s.Min.Y OrElse p.Z < s.Min.Z OrElse p.X > s.Max.X OrElse p.Y > s.Max.Y OrElse p.Z > s.Max.Z Then Return False
@@ -598,14 +631,15 @@ Friend Module CadTools
             Dim ma As New Solid(result)
             Dim tb = Triangles(b.Ent)
             Dim mb As New Solid(tb)
-            Dim budget As Integer = 200000
+            ' a budget for each solid's triangles, and each looked at against the part of the other it can meet
+            Dim budget = {200000, 200000}
             Dim pa = {New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D())}
             Dim pb = {New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D()), New List(Of Point3D())}
             For Each t In result
-                Classify(t, mb, 8, budget, pa)
+                Classify(t, Near(mb, t), 16, budget(0), pa)
             Next
             For Each t In tb
-                Classify(t, ma, 8, budget, pb)
+                Classify(t, Near(ma, t), 16, budget(1), pb)
             Next
             ' where the two surfaces lie in one plane, the first solid's part stays where it bounds the
             ' result and the other's goes

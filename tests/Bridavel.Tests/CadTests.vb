@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
-''' them: the point grid, the solid difference, the XY split (of a box, of an extruded profile, of a piece on one side and of an upright ring) and
+''' them: the point grid, the solid difference (of two boxes, with a united mesh, of three solids at once), the XY split (of a box, of an extruded profile, of a piece on one side and of an upright ring) and
 ''' the package kept after a failed open.
 ''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
@@ -76,18 +76,96 @@ Public Class CadTests
             Assert.Equal(New Double() {50, 0, 5, 150, 100, 15}, {a.BoxMin.X, a.BoxMin.Y, a.BoxMin.Z, a.BoxMax.X, a.BoxMax.Y, a.BoxMax.Z})
             Assert.Equal(New Double() {0, 0, 0, 100, 100, 10}, {b.BoxMin.X, b.BoxMin.Y, b.BoxMin.Z, b.BoxMax.X, b.BoxMax.Y, b.BoxMax.Z})
 
-            ' "差": A - B keeps 50 x 100 x 10 + 50 x 100 x 5, and its surface closes (the oriented areas
-            ' add up to nothing, so the volume does not depend on where it is measured from)
+            ' "差": A - B keeps 50 x 100 x 10 + 50 x 100 x 5, and its surface closes
             a.Selected = True : b.Selected = True
             f.DifButton.PerformClick()
             Dim cut As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
             Assert.InRange(Bridavel.CadTools.Volume(cut), 75000 * 0.995, 75000 * 1.005)
-            Dim sum As New Vector3D(0, 0, 0), area As Double = 0
-            For Each t In Bridavel.CadTools.Triangles(cut)
-                Dim n As Vector3D = Vector3D.Cross(t(1) - t(0), t(2) - t(0))
-                sum = sum + n : area += n.Length
+            AssertClosed(cut)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The plate 136 x 70 x 20 and two cylinders r 15 and r 14, 40 high, reaching through it at x = -30
+    ''' and 30, made as the user draws them: outlines "Z押し出し", the cylinders moved 10 down.
+    ''' </summary>
+    Private Shared Function PlateAndPins(f As Bridavel.frmCAD) As Brep()
+        Dim m As devDept.Eyeshot.Control.Design = f.Model1
+        Dim outlines As Entity()() = {
+            New Entity() {New Line(-69, -37, 0, 67, -37, 0), New Line(67, -37, 0, 67, 33, 0), New Line(67, 33, 0, -69, 33, 0), New Line(-69, 33, 0, -69, -37, 0)},
+            New Entity() {New Circle(New Point3D(-30, 0, 0), 15)}, New Entity() {New Circle(New Point3D(30, 0, 0), 14)}}
+        Dim made As New List(Of Brep)
+        For Each o In outlines
+            m.Entities.ClearSelection()
+            For Each e In o
+                m.Entities.Add(e) : e.Selected = True
             Next
-            Assert.InRange(sum.Length / area, 0, 0.001)
+            f.Z_value.Text = If(made.Count = 0, "20", "40")
+            f.Make3D.PerformClick()
+            made.Add(m.Entities.OfType(Of Brep)().Last())
+        Next
+        m.Entities.ClearSelection()
+        made(1).Selected = True : made(2).Selected = True
+        f.DX_TXT.Text = "0" : f.DY_TXT.Text = "0" : f.DZ_TXT.Text = "-10"
+        f.movebutton.PerformClick()
+        m.Entities.ClearSelection()
+        Return made.ToArray()
+    End Function
+
+    ''' <summary>Asserts the mesh is the plate with both holes, closed.</summary>
+    Private Shared Sub AssertPlateWithHoles(cut As Mesh)
+        Dim plate = 136 * 70 * 20 - Math.PI * (15 * 15 + 14 * 14) * 20
+        Assert.InRange(Bridavel.CadTools.Volume(cut), plate * 0.995, plate * 1.005)
+        AssertClosed(cut)
+    End Sub
+
+    ''' <summary>Asserts the surface closes: the oriented areas add up to nothing, so the volume does not depend on where it is measured from.</summary>
+    Private Shared Sub AssertClosed(cut As Mesh)
+        Dim sum As New Vector3D(0, 0, 0), area As Double = 0
+        For Each t In Bridavel.CadTools.Triangles(cut)
+            Dim n As Vector3D = Vector3D.Cross(t(1) - t(0), t(2) - t(0))
+            sum = sum + n : area += n.Length
+        Next
+        Assert.InRange(sum.Length / area, 0, 0.001)
+    End Sub
+
+    <Fact>
+    Public Sub CadToolDifferenceWithAUnitedMeshIsClosed()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            Dim s = PlateAndPins(f)
+            ' the two cylinders "和" into one mesh, then the plate "差" that mesh
+            s(1).Selected = True : s(2).Selected = True
+            f.UnionButton.PerformClick()
+            Dim pins As Mesh = Assert.Single(m.Entities.OfType(Of Mesh)())
+            m.Entities.ClearSelection()
+            s(0).Selected = True : pins.Selected = True
+            f.DifButton.PerformClick()
+            AssertPlateWithHoles(Assert.Single(m.Entities.OfType(Of Mesh)()))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadToolDifferenceOfThreeSolidsIsClosed()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' plate and both cylinders selected at once, "差": done in seconds, as two differences of two are
+            ' (it took minutes when the second cylinder was looked at against each triangle of the first difference)
+            For Each b In PlateAndPins(f)
+                b.Selected = True
+            Next
+            Dim watch = Diagnostics.Stopwatch.StartNew()
+            f.DifButton.PerformClick()
+            Assert.InRange(watch.Elapsed.TotalSeconds, 0, 60)
+            AssertPlateWithHoles(Assert.Single(m.Entities.OfType(Of Mesh)()))
         Finally
             f.Close()
         End Try
