@@ -1168,9 +1168,11 @@ namespace devDept.Eyeshot.Entities
             }
             double Turn(Point3D o, Point3D a, Point3D b) => (a.X - o.X) * (b.Y - o.Y) - (a.Y - o.Y) * (b.X - o.X);
             bool Inside(List<Point3D> l, Point3D q) => Enumerable.Range(0, l.Count).Count(n => { var a = l[n]; var b = l[(n + 1) % l.Count]; return (a.Y > q.Y) != (b.Y > q.Y) && q.X < a.X + (b.X - a.X) * (q.Y - a.Y) / (b.Y - a.Y); }) % 2 == 1;
-            bool Crosses(Point3D a, Point3D b, List<Point3D> l) => Enumerable.Range(0, l.Count).Any(n => { var c = l[n]; var d = l[(n + 1) % l.Count]; return Turn(a, b, c) * Turn(a, b, d) < 0 && Turn(c, d, a) * Turn(c, d, b) < 0; });
+            bool Crosses(Point3D a, Point3D b, List<Point3D> l) => Enumerable.Range(0, l.Count).Any(n => { var c = l[n]; var d = l[(n + 1) % l.Count]; return Turn(a, b, c) * Turn(a, b, d) < 0 && Turn(c, d, a) * Turn(c, d, b) < 0 || Turn(a, b, c) == 0 && Vector3D.Dot(c - a, c - b) < 0; });
+            bool Into(List<Point3D> l, int n, Point3D t) { var a = l[(n + l.Count - 1) % l.Count]; var o = l[n]; var b = l[(n + 1) % l.Count]; return Turn(a, o, b) > 0 ? Turn(a, o, t) >= 0 && Turn(o, b, t) >= 0 : Turn(a, o, t) >= 0 || Turn(o, b, t) >= 0; }
             // even-odd nesting: an outline inside an odd number of others is a hole of the one just around it,
-            // joined to it by a bridge from its rightmost corner to the nearest corner it sees
+            // joined to it by a bridge from its rightmost corner to the nearest corner it sees (passing no corner on the
+            // way, and going into the outline's angle at that corner: of two copies of it, where a bridge ends already, the right one)
             var depth = uvs.Select(u => uvs.Count(o => o != u && Inside(o, u[0]))).ToList();
             for (int i = 0; i < loops.Count; i++)
             {
@@ -1180,7 +1182,7 @@ namespace devDept.Eyeshot.Entities
                 foreach (int j in holes)
                 {
                     var h = uvs[j]; var m = h.IndexOf(h.OrderByDescending(q => q.X).First());
-                    int p = Enumerable.Range(0, uv.Count).OrderBy(n => Point3D.Distance(uv[n], h[m])).First(n => !Crosses(uv[n], h[m], uv) && holes.All(k => !Crosses(uv[n], h[m], uvs[k])));
+                    int p = Enumerable.Range(0, uv.Count).OrderBy(n => Point3D.Distance(uv[n], h[m])).First(n => Into(uv, n, h[m]) && !Crosses(uv[n], h[m], uv) && holes.All(k => !Crosses(uv[n], h[m], uvs[k])));
                     var way = Enumerable.Range(0, h.Count + 1).Select(n => (m - n + h.Count) % h.Count).ToList();
                     uv.InsertRange(p + 1, way.Select(n => h[n]).Concat(new[] { uv[p] }).ToList());
                     loop.InsertRange(p + 1, way.Select(n => loops[j][n]).Concat(new[] { loop[p] }).ToList());
@@ -1205,7 +1207,7 @@ namespace devDept.Eyeshot.Entities
                 {
                     int a = idx[(n + idx.Count - 1) % idx.Count], b = idx[n], c = idx[(n + 1) % idx.Count];
                     if (Cross(a, b, c) <= 1e-12) continue;
-                    if (idx.Any(o => o != a && o != b && o != c && Cross(a, b, o) > 0 && Cross(b, c, o) > 0 && Cross(c, a, o) > 0)) continue;
+                    if (idx.Any(o => o != a && o != b && o != c && Cross(a, b, o) > 0 && Cross(b, c, o) > 0 && Cross(c, a, o) >= 0)) continue;
                     yield return new[] { a, b, c };
                     idx.RemoveAt(n);
                     break;

@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The CAD tool (frmCAD) and the CAD editor (frmEditCAD) as the model editor's Display menu opens
-''' them: the point grid, the solid difference (of two boxes, with a united mesh, of three solids at once), the XY split (of a box, of an extruded profile, of a piece on one side and of an upright ring) and
+''' them: the point grid, the solid difference (of two boxes, with a united mesh, of three solids at once), the XY split (of a box, of an extruded profile, of a piece on one side, of an upright ring and of plates with holes) and
 ''' the package kept after a failed open.
 ''' Needs a display (xvfb-run) and MONO_IOMAP=all.
 ''' </summary>
@@ -271,6 +271,72 @@ Public Class CadTests
         Finally
             f.Close()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A plate 120 x 60 x 20 about z = 0 with a hole of the corners given (48: round, 4: square) in each half, each
+    ''' hole {x, y, radius}, laid out as an STL of it is (to the micrometre): quads from each hole out to its half's
+    ''' border at the same angles about the half's middle. The CAD editor's "XY面分割" (in the group "デバック用"
+    ''' shows) cuts it into two pieces, each closed: every edge (the cap's too) met by one the other way round.
+    ''' </summary>
+    Private Shared Sub SplitPlateInTheCadEditor(corners As Integer, ParamArray holes As Double()())
+        Dim f As Bridavel.frmEditCAD = Bridavel.frmEditCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            Dim pts As New List(Of Point3D)
+            Dim at = Function(p As Point3D, z As Double) New Point3D(p.X, p.Y, z)
+            Dim q = Sub(p() As Point3D) pts.AddRange({p(0), p(1), p(2), p(0), p(2), p(3)})
+            For Each h In holes
+                Dim cx As Double = If(h(0) < 0, -30, 30)
+                For i As Integer = 0 To corners - 1
+                    Dim c(1) As Point3D, s(1) As Point3D
+                    For k As Integer = 0 To 1
+                        Dim a As Double = Math.PI / 4 + (i + k) * 2 * Math.PI / corners, u As Double = Math.Cos(a), v As Double = Math.Sin(a)
+                        Dim r As Double = 30 / Math.Max(Math.Abs(u), Math.Abs(v))
+                        c(k) = New Point3D(Math.Round(h(0) + h(2) * u, 6), Math.Round(h(1) + h(2) * v, 6), 0)
+                        s(k) = New Point3D(Math.Round(cx + r * u, 6), Math.Round(r * v, 6), 0)
+                    Next
+                    q({at(c(0), 10), at(s(0), 10), at(s(1), 10), at(c(1), 10)})
+                    q({at(c(0), -10), at(c(1), -10), at(s(1), -10), at(s(0), -10)})
+                    q({at(c(0), -10), at(c(0), 10), at(c(1), 10), at(c(1), -10)})
+                    If s(0).X <> 0 OrElse s(1).X <> 0 Then q({at(s(0), -10), at(s(1), -10), at(s(1), 10), at(s(0), 10)})
+                Next
+            Next
+            m.Entities.Add(New Mesh(pts, Enumerable.Range(0, pts.Count \ 3).Select(Function(n) New IndexTriangle(3 * n, 3 * n + 1, 3 * n + 2))))
+
+            f.CheckBox2.Checked = True
+            Assert.Single(m.Entities.OfType(Of Mesh)()).Selected = True
+            f.splitPlaneBtn.PerformClick()
+            Dim pieces = m.Entities.OfType(Of Mesh)().ToList()
+            Assert.Equal(2, pieces.Count)
+            Dim key = Function(a As Point3D, b As Point3D) String.Join(",", {a.X, a.Y, a.Z, b.X, b.Y, b.Z}.Select(Function(x) Math.Round(x, 6) + 0.0))
+            For Each p In pieces
+                Dim tris = Bridavel.CadTools.Triangles(p)
+                Dim edges = tris.SelectMany(Function(t) {key(t(0), t(1)), key(t(1), t(2)), key(t(2), t(0))}).ToList()
+                Assert.Empty(tris.SelectMany(Function(t) {key(t(1), t(0)), key(t(2), t(1)), key(t(0), t(2))}).Except(edges))
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorSplitsAPlateWithTwoHolesIntoClosedPieces()
+        ' (the cap was cut along the border's row of corners on y = 30, its edges there meeting no wall edge)
+        SplitPlateInTheCadEditor(48, {-30, 0, 12}, {30, 0, 12})
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorSplitsAPlateWithAHoleNearItsEdgeIntoClosedPieces()
+        ' the hole at x = 30 4 from the edge y = 30: the cap's way in to it does not run through its corner (30, 26)
+        SplitPlateInTheCadEditor(48, {-30, 0, 12}, {30, 14, 12})
+    End Sub
+
+    <Fact>
+    Public Sub CadEditorSplitsAPlateWithTwoSquareHolesIntoClosedPieces()
+        ' square holes near the edge y = 30 either side of the middle: the cap's ways in to both start at the corner (0, 30)
+        SplitPlateInTheCadEditor(4, {-14, 12, 8}, {14, 12, 12})
     End Sub
 
     <Fact>
