@@ -527,24 +527,32 @@ Friend Module CadTools
                t.Min(Function(p) p.Z) <= mx.Z AndAlso t.Max(Function(p) p.Z) >= mn.Z
     End Function
 
-    ''' <summary>The triangles of a closed solid (or those of it a point can meet, with the whole one's box) with their normals and box.</summary>
+    ''' <summary>The triangles of a closed solid with their normals, their boxes and the solid's box.</summary>
     Private Class Solid
         Public ReadOnly Tris As List(Of Point3D())
         Public ReadOnly Normals As List(Of Vector3D)
+        Public ReadOnly Boxes As List(Of Double()())
         Public ReadOnly Min As Point3D
         Public ReadOnly Max As Point3D
-        Public Sub New(t As List(Of Point3D()), Optional whole As Solid = Nothing)
+        Public Sub New(t As List(Of Point3D()))
             Tris = t
             Normals = t.Select(AddressOf Normal).ToList()
+            Boxes = t.Select(AddressOf Box).ToList()
             Dim all = t.SelectMany(Function(x) x).ToList()
-            If whole IsNot Nothing Then
-                Min = whole.Min : Max = whole.Max
-            ElseIf all.Count = 0 Then
+            If all.Count = 0 Then
                 Min = New Point3D(0, 0, 0) : Max = New Point3D(0, 0, 0)
             Else
                 Min = New Point3D(all.Min(Function(p) p.X), all.Min(Function(p) p.Y), all.Min(Function(p) p.Z))
                 Max = New Point3D(all.Max(Function(p) p.X), all.Max(Function(p) p.Y), all.Max(Function(p) p.Z))
             End If
+        End Sub
+
+        ''' <summary>The picked triangles of whole, with the whole one's box.</summary>
+        Public Sub New(whole As Solid, picked As List(Of Integer))
+            Tris = picked.Select(Function(i) whole.Tris(i)).ToList()
+            Normals = picked.Select(Function(i) whole.Normals(i)).ToList()
+            Boxes = picked.Select(Function(i) whole.Boxes(i)).ToList()
+            Min = whole.Min : Max = whole.Max
         End Sub
     End Class
 
@@ -557,10 +565,7 @@ Friend Module CadTools
     ''' </summary>
     Private Function Near(s As Solid, t As Point3D()) As Solid
         Dim bt = Box(t)
-        Return New Solid(s.Tris.Where(Function(u)
-                                          Dim bu = Box(u)
-                                          Return Rays.Any(Function(d) Reaches(bt, d, bu))
-                                      End Function).ToList(), s)
+        Return New Solid(s, Enumerable.Range(0, s.Tris.Count).Where(Function(i) Rays.Any(Function(d) Reaches(bt, d, s.Boxes(i)))).ToList())
     End Function
 
     ''' <summary>Lowest and highest coordinates (x, y, z) of a triangle, widened by Tol.</summary>
