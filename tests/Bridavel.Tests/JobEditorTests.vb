@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
@@ -300,15 +300,13 @@ Public Class JobEditorTests
             Info._optSpeed2_2.Checked = True
             UnansweredBoxes.LetTimersRun(200)
             Dim X As Single = CSng(Info.txtCrdnt(0).Text)
-            ' one click on X's "+": pressed until the step shows, then released
+            ' one click on X's "+": pressed and released at once (held past the 100 ms timer, it repeats)
             Dim P As Drawing.Point = Info._txtCrdntBtnR_0.PointToScreen(New Drawing.Point(5, 5))
             XTestFakeMotionEvent(Display, -1, P.X, P.Y, 0)
             XTestFakeButtonEvent(Display, 1, 1, 0)
-            XFlush(Display)
-            UnansweredBoxes.LetTimersRun(5000, Function() CSng(Info.txtCrdnt(0).Text) <> X)
             XTestFakeButtonEvent(Display, 1, 0, 0)
             XFlush(Display)
-            UnansweredBoxes.LetTimersRun(500)
+            UnansweredBoxes.LetTimersRun(1000)
             Assert.Equal(X + 10, CSng(Info.txtCrdnt(0).Text))
         Finally
             XCloseDisplay(Display)
