@@ -332,10 +332,13 @@ namespace Parts.Tests
                     var onUi = ProgressWindow()?.InvokeRequired == false;
                     paged.Set();
                     PluginsBUi.PumpUntil(() => paging.IsCompleted && ProgressWindow() == null);
-                    return new[] { onCaller, windowOwnThread, drawnFirst, textShown, cancelled, closed, worker != ui, value == 0, onUi };
+
+                    // Without Cancel: the calling thread shows the window itself, so no other thread draws beside the work.
+                    var plain = Skin.Progress("Saving", () => ProgressWindow() is Form p && p.Visible && !p.InvokeRequired) && ProgressWindow() == null;
+                    return new[] { onCaller, windowOwnThread, drawnFirst, textShown, cancelled, closed, worker != ui, value == 0, onUi, plain };
                 }
             });
-            Assert.Equal(new[] { true, true, true, true, true, true, true, true, true }, seen);
+            Assert.Equal(new[] { true, true, true, true, true, true, true, true, true, true }, seen);
         }
 
         [Fact]

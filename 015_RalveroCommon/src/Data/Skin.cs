@@ -67,8 +67,8 @@ namespace Ralvero.Common.Data
         internal static bool ProgressDisabled => Volatile.Read(ref _ProgressDisableCount) > 0;
 
         /// <summary>
-        /// A progress window is shown when the program has a window open. For work on the UI thread it runs on a thread of
-        /// its own, so it paints and takes the Cancel click while the work keeps the calling thread busy.
+        /// A progress window is shown when the program has a window open. For cancelable work on the UI thread it runs on a
+        /// thread of its own, so it takes the Cancel click while the work keeps the calling thread busy.
         /// </summary>
         static bool CanShowWindow => Application.OpenForms.Count > 0 && ProgressDisabled.Not();
 
@@ -385,18 +385,28 @@ namespace Ralvero.Common.Data
     }
 
     /// <summary>
-    /// Shows the progress window from showDelayMsec on, until disposed: on a thread of its own while the work keeps the
-    /// UI thread busy, else on the UI thread (a message loop on another thread shares Mono's one X connection and takes the
+    /// Shows the progress window from showDelayMsec on, until disposed: on a thread of its own while cancelable work keeps
+    /// the UI thread busy, else on the UI thread (a message loop on another thread shares Mono's one X connection and takes the
     /// events the UI thread waits for as it scrolls: the viewer hung). Dispose closes it and waits for its thread.
     /// </summary>
     internal sealed class SkinProgressWindow : IDisposable
     {
         readonly ManualResetEventSlim _Done = new ManualResetEventSlim();
         readonly Thread _Thread;
+        readonly SkinProgressForm _Form;
 
         public SkinProgressWindow(string msg, SkinCancelableProgressArgs args, int showDelayMsec)
         {
             var ui = UiOfOtherThread();
+            if (ui == null && args == null)
+            {
+                // Without a Cancel button this thread shows the window before the work (Mono paints it after): GDI+ under Mono draws
+                // on one thread at a time, and a window of its own thread drawing beside the work crashed the program now and then.
+                _Form = new SkinProgressForm(msg, null, () => _Done.IsSet);
+                _Form.Show();
+                _Form.Refresh();
+                return;
+            }
             var drawn = new ManualResetEventSlim();
             _Thread = new Thread(() =>
             {
@@ -433,6 +443,7 @@ namespace Ralvero.Common.Data
         public void Dispose()
         {
             _Done.Set();
+            if (_Form != null) { _Form.Close(); _Form.Dispose(); return; }
             _Thread.Join(TimeSpan.FromSeconds(5));
         }
     }
