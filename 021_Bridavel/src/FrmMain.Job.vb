@@ -404,8 +404,10 @@ Partial Public Class FrmMain
     ''' </summary>
     Public Sub SetEnable(ByVal Enable As Boolean, ByVal ChildWindow As Boolean)
         TabControl1.Enabled = Enable
-        If ChildWindow Then ShowChildWindow = Not Enable
-        If ChildWindow Then frmView.Instance.EnableJobModeSwitch(Enable)
+        If ChildWindow Then
+            ShowChildWindow = Not Enable
+            frmView.Instance.EnableJobModeSwitch(Enable)
+        End If
     End Sub
 #End Region
 
