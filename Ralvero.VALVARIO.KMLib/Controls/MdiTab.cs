@@ -127,26 +127,32 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			if (IsDisposed) return;
 			Sync();
 			tabs.SuspendLayout();
-			tabs.Controls.Clear();
-			var active = parentForm?.ActiveMdiChild;
-			foreach (var form in order)
+			// The bar keeps one button per open window: they are used again, and one left over is disposed (taken out of the bar only, it kept its window).
+			while (tabs.Controls.Count > order.Count)
 			{
-				var f = form;
-				var text = (pinned.Contains(f) ? "* " : "") + f.Text;
-				var btn = new Button
-				{
-					Text = text,
-					AutoEllipsis = true,
-					// The tabs share the bar's width, each at most MaxTabWidth, so that every tab shows.
-					Width = Math.Min(Math.Min(MaxTabWidth, tabs.ClientSize.Width / order.Count - 2), TextRenderer.MeasureText(text, Font).Width + 24),
-					Height = Height - 6,
-					FlatStyle = FlatStyle.Flat,
-					BackColor = f == active ? Gui.AccentColor : Gui.BackColor,
-					ForeColor = f == active ? Color.White : Gui.TextColor,
-					Margin = new Padding(1, 3, 1, 0),
-				};
-				btn.Click += (_, _) => Activate(f);
+				var left = tabs.Controls[order.Count];
+				tabs.Controls.Remove(left);
+				left.Dispose();
+			}
+			while (tabs.Controls.Count < order.Count)
+			{
+				var btn = new Button { AutoEllipsis = true, FlatStyle = FlatStyle.Flat, Margin = new Padding(1, 3, 1, 0) };
+				btn.Click += (_, _) => Activate((Form)btn.Tag);
 				tabs.Controls.Add(btn);
+			}
+			var active = parentForm?.ActiveMdiChild;
+			for (var i = 0; i < order.Count; i++)
+			{
+				var f = order[i];
+				var btn = tabs.Controls[i];
+				var text = (pinned.Contains(f) ? "* " : "") + f.Text;
+				btn.Tag = f;
+				btn.Text = text;
+				// The tabs share the bar's width, each at most MaxTabWidth, so that every tab shows.
+				btn.Width = Math.Min(Math.Min(MaxTabWidth, tabs.ClientSize.Width / order.Count - 2), TextRenderer.MeasureText(text, Font).Width + 24);
+				btn.Height = Height - 6;
+				btn.BackColor = f == active ? Gui.AccentColor : Gui.BackColor;
+				btn.ForeColor = f == active ? Color.White : Gui.TextColor;
 			}
 			tabs.ResumeLayout();
 		}

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -228,14 +229,22 @@ namespace Parts.Tests
                         PluginsBUi.Pump(5);
                         var bar = main.Controls.OfType<MdiTab>().Single();
                         var tabs = bar.Controls.OfType<FlowLayoutPanel>().Single(x => x != bar.CustomContainer);
-                        return Enumerable.Range(0, 11).All(i =>
+                        var seen = new HashSet<Button>();
+                        var brought = Enumerable.Range(0, 22).All(n =>
                         {
+                            var i = n % 11;
                             var btn = tabs.Controls.OfType<Button>().ElementAt(i);
+                            seen.UnionWith(tabs.Controls.OfType<Button>());
                             btn.PerformClick();
                             // Minimised in front, its tab brings it back whole (not as its bare title bar).
                             if (i == 0) { main.ActiveMdiChild.WindowState = FormWindowState.Minimized; tabs.Controls.OfType<Button>().First().PerformClick(); }
                             return tabs.ClientRectangle.Contains(btn.Bounds) && main.ActiveMdiChild == bar.MdiChildren[i] && main.ActiveMdiChild.Height > 100;
                         });
+                        // A closed window takes its tab; no tab button is left outside the bar undisposed.
+                        bar.MdiChildren[3].Close();
+                        PluginsBUi.Pump(5);
+                        seen.UnionWith(tabs.Controls.OfType<Button>());
+                        return brought && tabs.Controls.Count == 10 && seen.All(b => b.IsDisposed || tabs.Controls.Contains(b));
                     }
                 }, PluginsBUi.On<LoginForm>(f => f.Close()));
                 Assert.True(reached);
