@@ -127,7 +127,7 @@ namespace Ralvero.VALVARIO.KMLib.Controls
 			if (IsDisposed) return;
 			Sync();
 			tabs.SuspendLayout();
-			// The bar keeps one button per open window: they are used again, and one left over is disposed (taken out of the bar only, it kept its window).
+			// The bar keeps one button per open window and uses them again; one left over is disposed, as a button only taken out of the bar keeps its window.
 			while (tabs.Controls.Count > order.Count)
 			{
 				var left = tabs.Controls[order.Count];

@@ -400,7 +400,7 @@ namespace Ralvero.Common.Data
             var ui = UiOfOtherThread();
             if (ui == null && args == null)
             {
-                // Without a Cancel button this thread shows the window before the work (Mono paints it after): GDI+ under Mono draws
+                // Without a Cancel button this thread shows the window before the work, at once (no caller gives a delay; Mono paints it after): GDI+ under Mono draws
                 // on one thread at a time, and a window of its own thread drawing beside the work crashed the program now and then.
                 _Form = new SkinProgressForm(msg, null, () => _Done.IsSet);
                 _Form.Show();
