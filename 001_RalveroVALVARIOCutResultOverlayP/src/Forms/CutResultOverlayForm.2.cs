@@ -188,7 +188,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 						minXs.Add(dateTimes.MinOrDefault());
 						maxXs.Add(dateTimes.MaxOrDefault());
 						
-						minY = Math.Min(trends.MinOrDefault(), 0);
+						minY = Math.Min(minY, Math.Min(trends.MinOrDefault(), 0));
 
 						if (newSeries.Visible)
 						{
