@@ -126,9 +126,9 @@ namespace Ralvero.VALVARIO.KML.Machine.Focas
 				public DateTime Date { get; private set; }
 				public TimeSpan Time { get; private set; }
 				/// <summary>
-				/// Despite its name, this is true when either a date or a time has been set.
+				/// True when neither a date nor a time has been set.
 				/// </summary>
-				public bool IsEmpty { get { return (this.HasDate || this.HasTime); } }
+				public bool IsEmpty { get { return !(this.HasDate || this.HasTime); } }
 				/// <summary>
 				/// Adds Time to Date. With only a time set, Date is DateTime.MinValue, so the
 				/// result falls on that day.
