@@ -111,6 +111,7 @@ namespace Ralvero.VALVARIO.TransferRobotArmLinkPlugin.Ctrls
         public void SetSeq(TransferRobotArmLinkSeq seq)
         {
             Seq = seq;
+            foreach (McConfigDetCtrl ctrl in McInfoCtrl) ctrl.Seq = seq;
         }
 
         private void lblTransferState_Click(object sender, EventArgs e)
