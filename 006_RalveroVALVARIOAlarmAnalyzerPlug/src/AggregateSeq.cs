@@ -71,7 +71,7 @@ namespace Ralvero.VALVARIO.AlarmAnalyzerPlugin
 
                         // Clamping to from keeps the daily key present in the dictionary; an
                         // earlier day would have no matching period and would throw.
-                        day = day.IsBetween(from, to) ? day : from;
+                        day = day.IsBetween(from, to) ? day : from.Date;
 
                         aggData.TotalCount++;
                         aggData.TotalTimeSpan += alarm.AlarmEndDate - alarm.AlarmStartDate;
