@@ -145,6 +145,8 @@ namespace Ralvero.VALVARIO.ToolLifeMonitor
         {
             var minDate = DateTime.Now.AddHours(-ChartConfig.ChartMinHour);
             var maxDate = DateTime.Now.AddHours(ChartConfig.ChartMaxHour);
+            // 1周期の長さが0以下なら予定を作れない
+            if (info.ProcessTime + info.StopTime <= 0) { return new List<ScheduleInfo>(); }
 
             DateTime current;
             // A default StartDate means the machine state gives no current run start, so the start
