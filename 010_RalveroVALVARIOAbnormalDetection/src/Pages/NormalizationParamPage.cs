@@ -194,10 +194,11 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             {
                 foreach (var max in maxList.Indexes())
                 {
-                    // The parameter is changed in place, so only columns that already have an
-                    // entry in NormalizationParams keep the loaded value.
+                    // The parameter is changed and stored back, so columns without an entry in
+                    // NormalizationParams also keep the loaded value.
                     var param = Seq.CommonConfig.NormalizationParams.ValueOrDefault(max) ?? new NormalizationParam();
                     param.Max = maxList[max].ToDbl();
+                    Seq.CommonConfig.NormalizationParams.TrySet(max, param);
                 }
             }
             var minList = reader.ValueOrDefault(1);
@@ -207,6 +208,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
                 {
                     var param = Seq.CommonConfig.NormalizationParams.ValueOrDefault(min) ?? new NormalizationParam();
                     param.Min = minList[min].ToDbl();
+                    Seq.CommonConfig.NormalizationParams.TrySet(min, param);
                 }
             }
             // This handler passes false, while the other change handlers pass true.
