@@ -274,6 +274,31 @@ namespace Parts.Tests
             Assert.False(ad.Item1);
             Assert.NotEqual(di.Item2.Single(), ad.Item2.Single());
         }
+
+        [Fact]
+        public void HighSpeedSamplingSetting_WhoseRunIsGoneOpensOnlyItsThresholdsAndSavesWithItsMachine()
+        {
+            foreach (var old in SettingsOfHs1()) _service.DeleteHighSpeedSamplingSettings(new GalleVio.ServiceArgses.DeleteHighSpeedSamplingSettingArgs() { SettingIds = { old.Id } });
+            // The run the setting was made from is not kept: no cut result of HS1 is stored for it.
+            CreateSetting("spindle load").EndEdit();
+            var saved = SettingsOfHs1().Single();
+            var edit = new EditSeq();
+            var started = new List<EditType>();
+            edit.EditStart += (_, type) => started.Add(type);
+
+            // The program spans are picked from the run, so they cannot be edited.
+            edit.Edit(saved);
+            Assert.Empty(started);
+            Assert.False(edit.IsEditing);
+
+            // The thresholds need no run.
+            edit.EditThreshold(saved);
+            Assert.Equal(EditType.ThresholdSetting, Assert.Single(started));
+            edit.EditItem.AxisDetails[0].Threshold = 90;
+            edit.EndEdit();
+            var after = SettingsOfHs1().Single();
+            Assert.Equal((90d, "HS1", "Machining center 1"), (after.Detail.AxisDetails[0].Threshold, after.McId, after.EquipmentName));
+        }
         #endregion
 
         #region 010 abnormal-detection AI

@@ -170,9 +170,18 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit
                     {
                         var mcInfo = Program.Viewer.GetMachineInfo(item.McId);
                         // This also sets CurrentMcInfo, Operations, DbSettings and the graph
-                        // items. Its false result is ignored here, so a failed read leaves the
-                        // earlier values in place.
-                        SetCutResult(item.Detail.ProcessStartTime, mcInfo);
+                        // items. If the read fails, only the threshold page, which needs no run,
+                        // is opened, and it saves with this machine; the path pages are not.
+                        if (!SetCutResult(item.Detail.ProcessStartTime, mcInfo))
+                        {
+                            if (type != EditType.ThresholdSetting)
+                            {
+                                EditItem = null!;
+                                return;
+                            }
+                            CurrentMcInfo = mcInfo;
+                            ReadLoggerConfig(mcInfo);
+                        }
                     }
                     else
                         EditItem.Id = Guid.NewGuid().ToString();
@@ -303,7 +312,10 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit
         {
             var (result, config) = Program.Viewer.DbManager.ReadLoggerConfig(mcInfo.McId);
             if (result == false)
-                return true;
+            {
+                LoggerConfig = new();
+                return false;
+            }
 
             LoggerConfig = config;
             return true;
