@@ -138,7 +138,7 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin
                 errDatas.Add(errMsgForThisPage);
             }
             // Warnings alone also open the dialog. The user can cancel, and then nothing is saved.
-            // Any other result saves even when errors were found.
+            // Continue, offered only when no path has an error, saves.
             bool hasErr = errDatas.Any(x=>x.HasErr || x.HasWarning);
             if (hasErr)
             {

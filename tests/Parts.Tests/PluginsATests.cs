@@ -236,6 +236,26 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void PathCheck_OffersToContinueOnlyWhenNoPathHasAnError()
+        {
+            // The dialog the path check opens: one path with an error and one with a warning only, then a warning only.
+            var offered = PluginsBUi.Run(() => new[]
+            {
+                new[] { new Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage.HighSamplingPathErrs() { ErrList = { "stop in span" } }, new Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage.HighSamplingPathErrs() { WarningList = { "other program" } } },
+                new[] { new Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage.HighSamplingPathErrs() { WarningList = { "other program" } } },
+            }.Select(errs =>
+            {
+                using (var form = new Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage.ErrInfoFrm() { Errs = errs.ToList() })
+                {
+                    form.Show();
+                    PluginsBUi.Pump(2);
+                    return PluginsBUi.Find<Button>(form, "btnNext").Visible;
+                }
+            }).ToList());
+            Assert.Equal(new[] { false, true }, offered);
+        }
+
+        [Fact]
         public void HighSpeedSamplingSetting_ConflictsOnlyWithTheMachinesOtherEnabledSettingsOfTheSameProgram()
         {
             HighSpeedSamplingSetting Setting(string id, string mcId, string prg, bool enabled)

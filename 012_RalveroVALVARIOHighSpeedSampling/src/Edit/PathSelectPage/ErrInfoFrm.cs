@@ -63,8 +63,8 @@ namespace Ralvero.VALVARIO.HighSpeedSamplingPlugin.Edit.PathSelectPage
 
 
             bool isErr = Errs.Any(x => x.HasErr);
-            // A path counts as warning-only just when it has no errors.
-            bool isWaring = Errs.Any(x => x.HasWarning && x.HasErr.Not());
+            // The warning panel and its Continue button show only when no path has an error.
+            bool isWaring = !isErr && Errs.Any(x => x.HasWarning && x.HasErr.Not());
             lblErrorTitle.Visible = isErr;
             lblWarning.Visible = isWaring;
             lpErrorButtons.Visible = isErr;
