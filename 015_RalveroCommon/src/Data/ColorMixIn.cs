@@ -28,7 +28,7 @@ namespace Ralvero.Common.Data
 			var list = new System.Collections.Generic.List<Color>();
 			for (var i = 0; i < count; i++)
 			{
-				list.Add(color.Blend(blendColor, i.ToDbl() / (count - 1).ToDbl()));
+				list.Add(color.Blend(blendColor, count > 1 ? i.ToDbl() / (count - 1).ToDbl() : 0));
 			}
 			return list;
 		}
