@@ -88,6 +88,21 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void Csv_ACopyWritesInItsSourcesEncoding_AndKeepsAQuoteAfterACommaInAField()
+        {
+            // A UTF-8 table copied before it is saved; one field holds a comma followed by a quote.
+            var src = new Csv { BracketMode = CsvBracketMode.Mix, Encoding = Encoding.UTF8 };
+            src.Add("本社", "Tokyo,\"Head office\"");
+            var path = Path.Combine(_Dir, "copy.csv");
+            Assert.True(new Csv(src).Write(path));
+            Assert.Equal("本社,\"Tokyo,\"\"Head office\"\"\"", File.ReadAllText(path, Encoding.UTF8));
+
+            var back = new Csv { BracketMode = CsvBracketMode.Mix, Encoding = Encoding.UTF8 };
+            Assert.True(back.Read(path));
+            Assert.Equal(new[] { "本社", "Tokyo,\"Head office\"" }, back[0]);
+        }
+
+        [Fact]
         public void IniOnMemory_WritesOnDisposeAndReadsBack()
         {
             var path = Path.Combine(_Dir, "a.ini");

@@ -184,7 +184,7 @@ namespace Ralvero.Common.Data
 
 				if (line[i] == this.Bracket)
 				{
-					if (i == 0 || line[i - 1] == this.Separator[0])
+					if (!b1 && (i == 0 || line[i - 1] == this.Separator[0]))
 					{
 						b1 = true;
 						continue;
@@ -272,6 +272,7 @@ namespace Ralvero.Common.Data
 			this.Separator = src.Separator;
 			this.NewLine = src.NewLine;
 			this.BracketMode = src.BracketMode;
+			this.Encoding = src.Encoding;
 		}
 		#endregion
 
