@@ -10,7 +10,7 @@ namespace Ralvero.Common.Data
 		public static bool IsJapan(this CultureInfo info)
 		{
 			var engName = info.EnglishName.ToUpper();
-			return engName.Contains("JAPAN") || engName.StartsWith("JP") || engName.StartsWith("JA");
+			return engName.Contains("JAPAN") || engName.StartsWith("JP") || info.TwoLetterISOLanguageName == "ja";
 		}
 	}
 }
