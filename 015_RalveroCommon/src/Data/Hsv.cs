@@ -132,7 +132,7 @@ namespace Ralvero.Common.Data
             var items = new List<Hsv>();
             for (int i = 0; i < count; i++)
             {
-                items.Add(Blend(blendHsv, i.ToDbl() / (count - 1).ToDbl()));
+                items.Add(Blend(blendHsv, count == 1 ? 0 : i.ToDbl() / (count - 1).ToDbl()));
             }
             return items;
         }
