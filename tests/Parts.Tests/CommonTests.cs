@@ -144,6 +144,24 @@ namespace Parts.Tests
             }
         }
 
+        [Fact]
+        public void IniOnMemory_AKeyRemovedIsGoneFromTheFileWrittenOnDispose()
+        {
+            var path = Path.Combine(_Dir, "r.ini");
+            File.WriteAllText(path, "[Main]\r\nName=a\r\nOld=b\r\n", SJis.Encoding);
+            using (var ini = new IniOnMemory(path))
+            {
+                ini.Section = "Main";
+                ini.RemoveKey("Old");
+            }
+            using (var ini = new IniOnMemory(path))
+            {
+                ini.Section = "Main";
+                Assert.Equal("none", ini.GetValue("Old", "none"));
+                Assert.Equal("a", ini.GetValue("Name", ""));
+            }
+        }
+
         public enum Mode { Off, Auto, Manual }
 
         class ChildConfig : ConfigBase

@@ -470,7 +470,10 @@ namespace Ralvero.Common.Data
         public void RemoveKey(string key)
         {
             // No-op when the current section does not exist.
-            this._Sections.ValueOrDefault(this.FullSection)?.Remove(key);
+            if(this._Sections.ValueOrDefault(this.FullSection)?.Remove(key) == true)
+            {
+                ValueChanged = true;
+            }
         }
     }
 
