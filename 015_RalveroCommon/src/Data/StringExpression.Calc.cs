@@ -3,6 +3,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
+using System.Globalization;
 using System.Linq;
 using System.Text.RegularExpressions;
 using JetBrains.Annotations;
@@ -188,9 +189,9 @@ namespace Ralvero.Common.Data {
                         _args[i] = "'" + ((string) _args[i]).Replace("'", "''") + "'";
                     }
                 }
-                // Non-string arguments are formatted with their own ToString, so doubles follow
-                // the current culture's decimal separator.
-                expression = expression.FormatStr(_args);
+                // Non-string arguments are formatted with the invariant culture, so doubles reach
+                // Compute with a '.' decimal separator.
+                expression = string.Format(CultureInfo.InvariantCulture, expression, _args);
             }
             object value2;
             lock (DataTable) {
@@ -245,18 +246,18 @@ namespace Ralvero.Common.Data {
             if (funcArgs.Count != 1) {
                 throw Exceptions.ArgumentInvalid();
             }
-            return (Calc<double>(funcArgs[0], expressionArgs).Abs()).ToString();
+            return (Calc<double>(funcArgs[0], expressionArgs).Abs()).ToString(CultureInfo.InvariantCulture);
         }
 
 
         private static string DoMaxFunc(List<string> funcArgs, List<object> expressionArgs) {
             // Returned as text and spliced back into the formula, so the number is re-parsed by
             // Compute.
-            return (double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMax() + string.Empty;
+            return ((double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMax()).ToString(CultureInfo.InvariantCulture);
         }
 
         private static string DoMinFunc(List<string> funcArgs, List<object> expressionArgs) {
-            return (double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMin() + string.Empty;
+            return ((double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMin()).ToString(CultureInfo.InvariantCulture);
         }
 
         private static string DoAvgFunc(List<string> funcArgs, List<object> expressionArgs) {
@@ -266,7 +267,7 @@ namespace Ralvero.Common.Data {
                 num += list[i];
             }
             // An empty list gives 0/0, which is NaN rather than an exception.
-            return (num/list.Count) + string.Empty;
+            return (num/list.Count).ToString(CultureInfo.InvariantCulture);
         }
 
 
@@ -289,7 +290,7 @@ namespace Ralvero.Common.Data {
             for (var i = 0; i < list.Count; i++) {
                 num += list[i];
             }
-            return num + string.Empty;
+            return num.ToString(CultureInfo.InvariantCulture);
         }
 
 
@@ -476,7 +477,7 @@ namespace Ralvero.Common.Data {
         /// </summary>
         private static string DoToBetweenFunc(List<string> funcArgs, List<object> expressionArgs) {
             var list = FuncArgsToList<double>(funcArgs, expressionArgs);
-            return list[0].ToBetween(list[1], list[2]) + string.Empty;
+            return list[0].ToBetween(list[1], list[2]).ToString(CultureInfo.InvariantCulture);
         }
 
 
@@ -484,7 +485,7 @@ namespace Ralvero.Common.Data {
             if (funcArgs.Count != 1) {
                 throw Exceptions.ArgumentInvalid();
             }
-            return Math.Exp(Calc<double>(funcArgs[0], expressionArgs)) + string.Empty;
+            return Math.Exp(Calc<double>(funcArgs[0], expressionArgs)).ToString(CultureInfo.InvariantCulture);
         }
 
 
@@ -497,7 +498,7 @@ namespace Ralvero.Common.Data {
             if ((d <= 0.0) || d.IsValue().Not()) {
                 return 0 + string.Empty;
             }
-            return Math.Log(d) + string.Empty;
+            return Math.Log(d).ToString(CultureInfo.InvariantCulture);
         }
 
 
@@ -509,7 +510,7 @@ namespace Ralvero.Common.Data {
             var y = Calc<double>(funcArgs[1], expressionArgs);
 
 
-            return Math.Pow(x, y) + string.Empty;
+            return Math.Pow(x, y).ToString(CultureInfo.InvariantCulture);
         }
     }
 }
