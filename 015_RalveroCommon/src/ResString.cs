@@ -37,6 +37,9 @@ namespace Ralvero.Common
 		/// </summary>
 		private static Regex RefRegex { get; } = new System.Text.RegularExpressions.Regex(@"({)([^_:\{\}]*)(_)([^_:\{\}]*)(})", RegexOptions.Compiled);
 
+		/// <summary>Keys whose references are being expanded at the moment.</summary>
+		private HashSet<string> Resolving { get; } = new HashSet<string>();
+
 		/// <summary>置き換える文字列</summary>
 		private Dictionary<string, string> ReplaceStrings
 		{
@@ -142,6 +145,10 @@ namespace Ralvero.Common
             var key = section + "_" + subSection + "_" + lang;
             lock (this)
             {
+                if (Resolving.Contains(key))
+                {
+                    return null;
+                }
                 // A non-empty cached entry is returned at once unless references must be resolved
                 // again.
                 string str = Strs.ValueOrDefault(key);
@@ -158,7 +165,15 @@ namespace Ralvero.Common
                     // cached under the same key.
                     str = _Res.GetString(key);
                 }
-                str = ReplaceRef(str, lang, alwaysReplaceRef);
+                Resolving.Add(key);
+                try
+                {
+                    str = ReplaceRef(str, lang, alwaysReplaceRef);
+                }
+                finally
+                {
+                    Resolving.Remove(key);
+                }
                 Strs[key] = str;
                 return str;
             }
@@ -171,7 +186,7 @@ namespace Ralvero.Common
 				return src;
 			}
 			// Replaces one reference per pass and searches again, so nested references expand. A
-			// reference that expands to itself never ends.
+			// reference back to an entry still being expanded gets its fallback text.
 			while (true)
 			{
 				var match = RefRegex.Match(src);
@@ -182,7 +197,7 @@ namespace Ralvero.Common
 				var section = match.Groups[2].Value;
 				var subSection = match.Groups[4].Value;
                 var newStr = GetStr(section, subSection, lang, alwaysReplaceRef);
-                src = RefRegex.Replace(src, newStr, 1);
+                src = RefRegex.Replace(src, m => newStr, 1);
 			}
 		}
 
@@ -270,7 +285,7 @@ namespace Ralvero.Common
 					{
 						// The first line is read as Shift-JIS to check whether it names that
 						// encoding; otherwise the file is read as UTF-8.
-						var reader = disposableManager.Add(new StreamReader(new FileStream(path, FileMode.Open), SJis.Encoding));
+						var reader = disposableManager.Add(new StreamReader(new FileStream(path, FileMode.Open, FileAccess.Read), SJis.Encoding));
 						if (reader.ReadLine().ToUpper().Contains("SHIFT-JIS"))
 						{
 							encoding = SJis.Encoding;

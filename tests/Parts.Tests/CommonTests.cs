@@ -410,6 +410,25 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void ResString_AReferenceInsertsTheOtherStringAsItIs()
+        {
+            // A price in the string file beside the program, referred to by another string.
+            var entry = Assembly.GetEntryAssembly()?.Location;
+            var dir = string.IsNullOrEmpty(entry) ? AppDomain.CurrentDomain.BaseDirectory : Path.GetDirectoryName(entry);
+            var file = "CommonTests" + Guid.NewGuid().ToString("N") + ".string.txt";
+            File.WriteAllLines(Path.Combine(dir, file), new[] { "Test_1_EN,Price: {Test_2}", "Test_2_EN,$5 each" }, Encoding.UTF8);
+            try
+            {
+                var res = new ResString(new ResourceManager("Ralvero.Common.Properties.CommonResString", typeof(MsgBox).Assembly), file);
+                Assert.Equal("Price: $5 each", res.Get("Test", 1, ResString.English));
+            }
+            finally
+            {
+                File.Delete(Path.Combine(dir, file));
+            }
+        }
+
+        [Fact]
         public void HostLink_WritesAndReadsWordsAndBits_AndReportsErrorAnswers()
         {
             using (var peer = new HostLinkPeer(0))
