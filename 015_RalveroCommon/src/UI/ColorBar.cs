@@ -101,12 +101,15 @@ namespace Ralvero.Common.UI
 			set { Ralvero.Common.Data.Property.Set(_GridColor, value, x => _GridColor = x, Draw); }
 		}
 
+		private Bitmap gradientBitmap;
+
 		private void Draw()
 		{
 			#region Prepering and order
 			// Each Draw adds a new shape and line series, so old ones are removed first or they
 			// would pile up.
 			chart.Series.Clear();
+			if (gradientBitmap != null) gradientBitmap.Dispose();
 			chart.Walls.Back.Pen.Color = FrameColor;
 			#endregion
 			#region Adjust layout
@@ -129,9 +132,9 @@ namespace Ralvero.Common.UI
 			{
 				if (item != mainAxis)
 				{
-					mainAxis.Minimum = 0;
-					mainAxis.Maximum = 100;
-					mainAxis.Automatic = false;
+					item.Minimum = 0;
+					item.Maximum = 100;
+					item.Automatic = false;
 					item.Visible = false;
 				}
 			}
@@ -197,6 +200,7 @@ namespace Ralvero.Common.UI
 			shape.VertAxis = Align == Edge.Left ? Steema.TeeChart.Styles.VerticalAxis.Right : Steema.TeeChart.Styles.VerticalAxis.Left;
 			shape.HorizAxis = Align == Edge.Bottom ? Steema.TeeChart.Styles.HorizontalAxis.Top : Steema.TeeChart.Styles.HorizontalAxis.Bottom;
 			var bitmap = new Bitmap(200, 200);
+			gradientBitmap = bitmap;
 			var angle = Align.IsV() ? 0 : 270;
 			using (var gbrush = new LinearGradientBrush(bitmap.GetRect(), Color.Black, Color.Black, angle))
 			{
