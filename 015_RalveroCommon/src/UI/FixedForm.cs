@@ -133,7 +133,9 @@ namespace Ralvero.Common.UI {
 				int v = Padding.Top.ToOver(Padding.Left).ToOver(Padding.Bottom).ToOver(Padding.Right);
 				v = (v - 1) * 2 + 1;
 				v = v.ToOver(1);
-				e.Graphics.DrawRectangle(new Pen(BoarderColor, v), 0, 0, Width - 1, Height - 1);
+				using(Pen pen = new Pen(BoarderColor, v)) {
+					e.Graphics.DrawRectangle(pen, 0, 0, Width - 1, Height - 1);
+				}
 			}
 		}
 
