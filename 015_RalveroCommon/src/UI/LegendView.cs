@@ -264,6 +264,12 @@ namespace Ralvero.Common.UI
                 this.dgvLegend.GridColor = bColor;
                 this.dgvLegend.DefaultCellStyle.Font = this.Font;
 
+                // The single-row layouts need plain text columns, so columns left by the Top layout
+                // (such as its check-box column) are removed first.
+                if (ItemAlignment != LegendItemAlignment.Top && this.dgvLegend.Columns.ToList().Any(x => x.GetType() != typeof(DataGridViewTextBoxColumn))) {
+                    this.dgvLegend.Columns.Clear();
+                }
+
                 ItemAlignment.Switch()
                     .Case(LegendItemAlignment.HorizonFill, () => {
                         this.dgvLegend.ReadOnly = true;
