@@ -113,6 +113,7 @@ namespace Ralvero.Common.UI
 				this.Text = _Text;
 				e.Cancel = true;
 			}
+			base.OnValidating(e);
 		}
 
 		static string ResStr(int no) { return ResString.GetStr("UI_NumericBox", no); }
@@ -160,7 +161,8 @@ namespace Ralvero.Common.UI
 				&& AcceptsReturn.Not()
 				&& this.GetImeOn().Not())
 			{
-				var dec = this.Value;
+				decimal dec;
+				if(!K.TryToDecimal(Text, out dec)) return;
 				if(e.KeyCode == Keys.Down) dec -= Increment;
 				if(e.KeyCode == Keys.Up) dec += Increment;
 				// The stepped value is passed through Range.ValidateValue, so pressing past Min or
