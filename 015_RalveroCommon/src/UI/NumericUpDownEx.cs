@@ -58,6 +58,7 @@ namespace Ralvero.Common.UI
 				this.Text = this.Value.ToString();
 				e.Cancel = true;
 			}
+			base.OnValidating(e);
 		}
 	}
 
