@@ -239,6 +239,7 @@ namespace Ralvero.Common.UI
 						pe.Graphics.DrawPath(pen, path);
 					pe.Graphics.SmoothingMode = old_mode;
 				}
+				path.Dispose();
 			}
 		}
 
@@ -609,8 +610,8 @@ namespace Ralvero.Common.UI
 		// ScrollControlIntoView では元実装の ScrollToControl が止められないんだもの。
 		public void ScrollControlIntoView(Control activeControl)
 		{
-			// Enables auto-scroll just for this call, then always turns it off, even if it was on
-			// before.
+			// Enables auto-scroll just for this call, then restores the previous setting.
+			var previous = AutoScrollControlIntoView;
 			try
 			{
 				AutoScrollControlIntoView = true;
@@ -618,7 +619,7 @@ namespace Ralvero.Common.UI
 			}
 			finally
 			{
-				AutoScrollControlIntoView = false;
+				AutoScrollControlIntoView = previous;
 			}
 		}
 
