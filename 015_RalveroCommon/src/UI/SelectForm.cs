@@ -50,6 +50,7 @@ namespace Ralvero.Common.UI
             // reads back on OK.
             if (dgvItems.Rows.ToList().ContainsIndex(SelectedIndex))
             {
+                dgvItems.CurrentCell = dgvItems[0, SelectedIndex];
                 dgvItems[0, SelectedIndex].Selected = true;
             }
             btnOk.Enabled = Items.Any();
@@ -444,7 +445,9 @@ namespace Ralvero.Common.UI
             }
             if (dgvItems.Rows.ToList().ContainsIndex(SelectedIndex))
             {
-                dgvItems[0, SelectedIndex].Selected = true;
+                var index = SelectedIndex;
+                dgvItems.CurrentCell = dgvItems[0, index];
+                dgvItems[0, index].Selected = true;
             }
             Draw();
         }
