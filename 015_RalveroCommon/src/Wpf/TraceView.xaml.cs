@@ -28,18 +28,10 @@ namespace Ralvero.Common.Wpf
 
 			Common.UI.ControlMixIn.ChangeFont(Control);
 			TraceViewHost.Child = Control;
-            // Unloading disposes the host and control, so a control that is unloaded and then
-            // loaded again is already disposed.
-            Unloaded += TraceView_Unloaded;
+            // The host and control are disposed when the dispatcher shuts down, so a control that
+            // is unloaded and then loaded again stays usable.
+            Dispatcher.ShutdownStarted += (s, e) => Dispose();
         }
-
-        private void TraceView_Unloaded(object sender, RoutedEventArgs e)
-        {
-            // Detaches first so the handler runs only once.
-            Unloaded -= TraceView_Unloaded;
-            Dispose();
-        }
-
 
         public void Dispose()
         {
