@@ -71,9 +71,9 @@ namespace Ralvero.VALVARIO.KMLL.Controls
             get
             {
                 // Spacing between the first and last groove so that GrooveNum lines span start to
-                // end exactly. Defaults: (4900 - 100) / 19 ≈ 252.6 mm. GrooveNum of 1 divides by
-                // zero; as a double this gives infinity or NaN rather than an exception.
-                return (GrvEndPos - GrvStartPos) / (GrooveNum - 1);
+                // end exactly. Defaults: (4900 - 100) / 19 ≈ 252.6 mm. With a single groove the
+                // pitch is zero so that groove sits at the start position.
+                return GrooveNum > 1 ? (GrvEndPos - GrvStartPos) / (GrooveNum - 1) : 0d;
             }
         }
 
@@ -111,6 +111,8 @@ namespace Ralvero.VALVARIO.KMLL.Controls
 
         TChartEx Chart { get; }
 
+        readonly List<Steema.TeeChart.Styles.Shape> grooveShapes = new List<Steema.TeeChart.Styles.Shape>();
+
         /// <summary>
         /// テーブル幅（X mm）
         /// </summary>
@@ -146,8 +148,8 @@ namespace Ralvero.VALVARIO.KMLL.Controls
 
         /// <summary>
         /// Sets up axes and margins, adds one shape series per groove and hooks the overlay
-        /// painting. Each call adds new groove shapes and another AfterDraw handler; earlier ones
-        /// are not removed here.
+        /// painting. Each call replaces the groove shapes and the AfterDraw handler added by an
+        /// earlier call.
         /// </summary>
         public void Draw()
         {
@@ -199,13 +201,16 @@ namespace Ralvero.VALVARIO.KMLL.Controls
 
             // Overlays are painted after every redraw because they work in pixel positions taken
             // from the current axes.
-            Chart.AfterDraw += (_, g) =>
-            {
-                AfterDrawAxisArrow(g);
-                AfterDrawGrooveArrow(g);
-                AfterDrawGrooveText(g);
-            };
+            Chart.AfterDraw -= OnChartAfterDraw;
+            Chart.AfterDraw += OnChartAfterDraw;
             Chart.Refresh();
+        }
+
+        private void OnChartAfterDraw(object sender, Graphics3D g)
+        {
+            AfterDrawAxisArrow(g);
+            AfterDrawGrooveArrow(g);
+            AfterDrawGrooveText(g);
         }
 
         /// <summary>
@@ -260,6 +265,12 @@ namespace Ralvero.VALVARIO.KMLL.Controls
             // 色
             Color grooveColor = ColorMixIn.Blend(Color.Black, Color.White, 0.8);
 
+            foreach (var oldGroove in grooveShapes)
+            {
+                Chart.Series.Remove(oldGroove);
+            }
+            grooveShapes.Clear();
+
             // Creates GrooveNum shapes, one per call to this method.
             foreach (int i in GrooveNum.Times())
             {
@@ -280,6 +291,7 @@ namespace Ralvero.VALVARIO.KMLL.Controls
                 groove.Pen.Color = grooveColor;
                 groove.Pen.Width = 2;
                 groove.Pen.Style = System.Drawing.Drawing2D.DashStyle.Dash;
+                grooveShapes.Add(groove);
             }
         }
 
