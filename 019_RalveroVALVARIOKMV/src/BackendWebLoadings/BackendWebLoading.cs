@@ -52,9 +52,10 @@ internal class BackendWebLoading {
         foreach(var url in Config.Urls.Lock(()=>Config.Urls.ToList(x=>x.Value))) {
             Program.AddLog(nameof(BackendWebLoading), $"Navigate {url}");
             WebBrowser.Invoke(new Action(()=> WebBrowser.Navigate(url)));
-            // Polls once a second until the page is Complete. There is no timeout, so a page that
-            // never finishes stops the pass here.
-            do { 1.Sec().Sleep(); } while(WebBrowser.InvokeAndCast(()=> WebBrowser.ReadyState) != WebBrowserReadyState.Complete);
+            // Polls once a second until the page is Complete, giving up after one timer interval so
+            // a page that never finishes does not stop the pass here.
+            var start = DateTime.Now;
+            do { 1.Sec().Sleep(); } while(WebBrowser.InvokeAndCast(()=> WebBrowser.ReadyState) != WebBrowserReadyState.Complete && DateTime.Now - start < 1.Hour());
         }
     }
     
