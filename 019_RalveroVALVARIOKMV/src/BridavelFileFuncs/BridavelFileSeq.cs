@@ -136,6 +136,12 @@ internal static class BridavelFileSeq
     /// </summary>
     static void ExtractExeZipFiles()
     {
+        //未接続なら処理しない
+        if (!Program.Service.IsConnected)
+        {
+            return;
+        }
+
         //有効ならExtractのみ、無効なら削除
         var serverInfo = Program.Service.ServerInfo;
 
