@@ -46,7 +46,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
 
         public Dictionary<int, LoadEqualizeResult> Results
         {
-            get { return _results.ToDictionary(); }
+            get { return _results == null ? new Dictionary<int, LoadEqualizeResult>() : _results.ToDictionary(); }
         }
 
         /// <summary>
