@@ -293,6 +293,9 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			
 			// 画像に書き込む
 			bitmap.Save(path, ImageFormatMixIn.FromPath(path));
+			mcInfoFont.Dispose();
+			gra.Dispose();
+			bitmap.Dispose();
 			Toast.Show(ResStrForm(60));
 		}
 
@@ -354,13 +357,13 @@ namespace Ralvero.VALVARIO.KMV.Controls
 			Skin.Async(() =>
 			{
 				// The sort runs on a background thread, and only the grid update is marshalled to
-				// the UI thread. VisibleInfos must not be replaced while the sort runs. The sort
-				// is in place, so the row order follows the machine-key ordering, not the
-				// selection order.
-				VisibleInfos.Sort((x, y) => MachineInfoKey.GetSortComparison(false).Invoke(x.InfoKey, y.InfoKey));
+				// the UI thread. A copy of VisibleInfos is sorted, so the row order follows the
+				// machine-key ordering, not the selection order.
+				var infos = VisibleInfos.ToList();
+				infos.Sort((x, y) => MachineInfoKey.GetSortComparison(false).Invoke(x.InfoKey, y.InfoKey));
 				this.Invoke(new Action(() =>
 				{
-					infoCtrl.DrawDataGrid(VisibleInfos);
+					infoCtrl.DrawDataGrid(infos);
 					btnOutpuExcel.Enabled = true;
 					// Initialized and the Excel button become true only after the first draw has
 					// finished. The constructor leaves both false.
