@@ -92,6 +92,11 @@ namespace Ralvero.VALVARIO.KMV.Controls
                 dgvTorqueChara.ReadOnly = false;
                 dgvTorqueChara.EditMode = DataGridViewEditMode.EditOnEnter;
             }
+            else
+            {
+                dgvTorqueChara.ReadOnly = true;
+                dgvTorqueChara.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2;
+            }
 
             //キャプション
             caption1.Text = CaptionText;
@@ -173,6 +178,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
             // The row count is set to the point count first, so every data row exists before its
             // cells are written.
             view.RowCount = charas.Count;
+            dgvTorqueChara.CellValueChanged -= dgvTorqueChara_CellValueChanged;
             for (int rowIndex = 0; rowIndex < charas.Count; rowIndex++)
             {
                 var chara = charas[rowIndex];
@@ -181,6 +187,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
                 // model itself is left unchanged.
                 view[1, rowIndex].Value = chara.Torque * (_unitIsKgf ? 1 / TorqueChara.G : 1);
             }
+            dgvTorqueChara.CellValueChanged += dgvTorqueChara_CellValueChanged;
 
             // In edit mode the grid always has 20 rows, so the rows after the data stay blank and
             // the user can type new points into them.
