@@ -400,7 +400,7 @@ namespace Ralvero.VALVARIO.KMV.Controls.VolumeViews
 
 		public void RedrawNonReset()
 		{
-			Skin.CancelableProgress(ResStr(3), args => Draw(true, args));
+			Skin.CancelableProgress(ResStr(3), args => Draw(false, args));
 		}
 
 		// 表示系統ごとのグラフの値を含めたデータを更新
