@@ -524,6 +524,7 @@ namespace Ralvero.VALVARIO.KMV.Controls.VolumeViews
                 + $"   Current.Thread = {Current.Thread.ManagedThreadId} {Current.Thread.Name}"
                 , false
             );
+            proc.Dispose();
         }
 
         static string ResStr(int no)
