@@ -210,7 +210,8 @@ namespace Ralvero.VALVARIO.KMV
 			// (indexes 0,2,...,118); under 50 rows gives step 1 and every row is kept.
 			int fftStep = Math.Max(1, fft.Count / GraphTimePtMax);
 			var dispTimeIndexes = Ralvero.Common.Data.IListMixIn.Indexes(fft).Where(i => i % fftStep == 0).ToList();
-			var dispFreqIndexes = Ralvero.Common.Data.IListMixIn.Indexes(freqs).ToList();
+			var dispFreqIndexes = Ralvero.Common.Data.IListMixIn.Indexes(freqs)
+				.Where(i => config[0].IsAutoScale || ((float)freqs[i]).IsBetween(config[0].Minimum.ToFloat(), config[0].Maximum.ToFloat())).ToList();
 			float wFreq;
 			List<double> use1DFreqs = new List<double>();
 			List<double> use3DFreqs = new List<double>();
@@ -222,8 +223,8 @@ namespace Ralvero.VALVARIO.KMV
 				for (int iInTime = 0; iInTime < dispTimeIndexes.Count; iInTime++)
 				{
 					wFreq = freqs[dispFreqIndexes[iInFreq]];
-					// Frequencies outside a fixed frequency range are dropped, so the point count
-					// can fall below NumXValues times NumZValues.
+					// Frequencies outside a fixed frequency range are already excluded from
+					// dispFreqIndexes, so the point count matches NumXValues times NumZValues.
 					if (!config[0].IsAutoScale && !wFreq.IsBetween(config[0].Minimum.ToFloat(), config[0].Maximum.ToFloat())) continue;
 					float wLevel = fft[dispTimeIndexes[iInTime]][dispFreqIndexes[iInFreq]];
 					// Power is clamped rather than dropped, so every kept frequency keeps a full
