@@ -88,6 +88,7 @@ namespace Ralvero.VALVARIO.KMV
     )
     {
       this.Seq = seq;
+      this._Config = config;
 
       foreach (var g in this.Graphs)
       {
