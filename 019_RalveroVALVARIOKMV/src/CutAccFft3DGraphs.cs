@@ -142,7 +142,7 @@ namespace Ralvero.VALVARIO.KMV
 				_PrgSpan = value;
 
 				// Trend values depend on the span, so they are rebuilt on every selection; this
-				// relies on _Config, which nothing shown assigns, so it may still be null here.
+				// relies on _Config, which Init assigns.
 				_AccValues = new CutAccValues(Seq.Result, _Config, _PrgSpan);
 
 				Draw();
@@ -198,6 +198,7 @@ namespace Ralvero.VALVARIO.KMV
 		public void Init(CutResultSeq seq, CutPathGraphConfig config)
 		{
 			Seq = seq;
+			_Config = config;
 			foreach (var x in Graphs)
 			{
 				CutResultTrendType type = x.AccAxisType.BaseType();
@@ -215,6 +216,7 @@ namespace Ralvero.VALVARIO.KMV
 			get
 			{
 				var names = new List<string>();
+				names.Add(AllItemName);
 				// Only axes whose trend file exists are offered, checked on the currently shown
 				// path.
 				names.AddRange(Graphs.Where(x => CurrentPathResult.TrendFileExists[x.AccAxisType]).Select(x => x.GraphName).ToList());
