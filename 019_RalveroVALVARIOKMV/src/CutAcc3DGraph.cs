@@ -271,6 +271,8 @@ namespace Ralvero.VALVARIO.KMV
 			if (!config[1].IsAutoScale)
 			{
 				var axisConfig = config[1];
+				graph.YAxis.AutomaticMinimum = false;
+				graph.YAxis.AutomaticMaximum = false;
 				graph.YAxis.Minimum = axisConfig.Minimum;
 				graph.YAxis.Maximum = axisConfig.Maximum;
 			}

@@ -167,6 +167,8 @@ namespace Ralvero.VALVARIO.KMV
             {
                 var cfg = items[1];
 
+                graph.YAxis.AutomaticMinimum = false;
+                graph.YAxis.AutomaticMaximum = false;
                 graph.YAxis.Minimum = cfg.Minimum;
                 graph.YAxis.Maximum = cfg.Maximum;
             }
