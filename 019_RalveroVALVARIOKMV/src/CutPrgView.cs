@@ -90,7 +90,7 @@ namespace Ralvero.VALVARIO.KMV
             double ratio =
                 split.SplitterDistance.ToDbl() / this.ClientSize.Width.ToDbl();
             if (ratio.IsValue() && ratio > 0 &&
-                (ratio - Program.EditedConfig.AppValues.Get(this, "SplitterRatio", 0.5d)).Abs() >= 0.01d)
+                (ratio - Program.EditedConfig.AppValues.Get(this, "SplitterRatio", 0.7d)).Abs() >= 0.01d)
             {
                 Program.EditedConfig.AppValues.Set(this, "SplitterRatio", ratio);
             }
