@@ -45,9 +45,9 @@ namespace Ralvero.VALVARIO.KMV
 						}
 						f = new CutResultForm(result, pathIndex, toolNo, cancelObj);
 					}
-					catch (Exception ex) { Program.SetErr(ex); }
-					// If the form constructor threw, f is still null when it reaches AddChildForm
-					// and Select.
+					catch (Exception ex) { Program.SetErr(ex); return; }
+					// If the form constructor threw, the error is recorded and no window is
+					// opened.
 					Program.AddChildForm(f);
 					if (blockNo != -1)
 						f.Select(toolNo, blockNo);
@@ -83,7 +83,7 @@ namespace Ralvero.VALVARIO.KMV
 					{
 						f = new CutResultForm(result, config.PathIndex, config.ToolNo, cancelObj);
 					}
-					catch (Exception ex) { Program.SetErr(ex); }
+					catch (Exception ex) { Program.SetErr(ex); return; }
 					f.SetShareConfig(config);
 					Program.AddChildForm(f);
 				});
