@@ -205,7 +205,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			using (var gra1 = Graphics.FromImage(bmp1))
 			{
 				//余白なしで画像を２個合わせて１枚に見せるため、予めここで背景の白を描いておく
-				gra1.FillRectangle(new SolidBrush(Color.White), 0, 0, bmp1.Width, bmp1.Height);
+				using (var whiteBrush = new SolidBrush(Color.White))
+					gra1.FillRectangle(whiteBrush, 0, 0, bmp1.Width, bmp1.Height);
 
 				int curY = 0;//指定位置から何ピクセル下に描かれるか
 
