@@ -189,6 +189,35 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void TheRowMenuOfAChipChangeShowsTheRunItHappenedIn()
+        {
+            // A machine's runs began at 8 and at 10 o'clock (their cut-result folders); its chips were changed at 11, in the later run.
+            var mc = NewMachine("MC121");
+            var day = new DateTime(2026, 3, 10);
+            foreach (var begin in new[] { day.AddHours(8), day.AddHours(10) })
+            {
+                var run = Path.Combine(PluginServerFixture.FileRoot, mc.McId, "CutResult", begin.ToString("yyyyMMddHHmmss"));
+                Directory.CreateDirectory(run);
+                File.WriteAllLines(Path.Combine(run, "trend.csv"), new[] { "Date,Path,PrgName,BlockNo,ModalF,ModalS" }
+                    .Concat(Enumerable.Range(0, 4).Select(i => $"{begin.AddSeconds(i):yyyy-MM-dd HH:mm:ss.fff},0,O1000,1,500,1000")));
+            }
+
+            var shown = PluginsBUi.Run(() =>
+            {
+                // The chip-change history's row menu on the change: its "show the process data" item.
+                var menu = new HistoryDataMenu { TargetMessage = MessageType.CuttingChipsChange, TargetValue = new Ralvero.VALVARIO.KMVL.DataColumns.CuttingChipsChangeColumns { McId = mc.McId, Date = day.AddHours(11), ProgramName = "O1000" } };
+                var flags = System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance;
+                var items = (IEnumerable<KmSelectFormItem<Action>>)typeof(HistoryDataMenu).GetMethod("MessageActions", flags).Invoke(menu, new object[] { MessageType.CuttingChipsChange });
+                items.Single().Value();
+                using (var form = PluginsBUi.OpenForms().OfType<CutResultForm>().SingleOrDefault())
+                {
+                    return form?.Text ?? "";
+                }
+            });
+            Assert.Contains(mc.Name + " 2026/03/10 10:00", shown);
+        }
+
+        [Fact]
         public void TheMachineInformationListsTheProcessEndsOfThisMonth()
         {
             var now = DateTime.Now;

@@ -336,8 +336,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     MsgBox.Show(string.Format(ResStr(30), condition.Date.ToYYYYMMDD_HHMMSS()), ResStr(31));
                     return;
                 }
-                ProcessStart target = null;
                 var values = processStarts.ResultList;
+                ProcessStart target = values.ValueOrDefault(processStarts.Count - 1);
                 // Walks the ascending start list to the first start at or after the tool change.
                 // The entry just before it is the process that was running when the tool changed.
                 // For example, with starts at 08:00, 10:00 and 12:00 and a change at 11:00, 10:00
@@ -347,8 +347,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     if(values[i].StartDate >= condition.Date)
                     {
                         // If the very first start is already at or after the change, this asks for
-                        // index -1. If no start reaches the change time, the loop ends and target
-                        // stays null. In both cases the message below is shown.
+                        // index -1 and the message below is shown. If no start reaches the change
+                        // time, the loop ends and target stays the last start.
                         target = values.ValueOrDefault(i - 1);
                         break;
                     }
@@ -389,8 +389,13 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     Program.ShowErrMsgBox(ResStr(10));
                     return;
                 }
-                // Looks in AllMcs only. If the machine is not there, mc is null when passed on.
-                var mc = AllMcs.FirstOrDefault(x => x.McId == processEnd.McId);
+                // Looks in AllMcs first. If the machine is not there, the service is queried.
+                var mc = AllMcs.FirstOrDefault(x => x.McId == processEnd.McId) ?? Program.Service.GetMcInfo(processEnd.McId)?.ToMachineInfo();
+                if (mc == null)
+                {
+                    Program.ShowErrMsgBox(ResStr(10));
+                    return;
+                }
                 DisplayCutResult(mc, processEnd.StartDate);
             }
         }
@@ -601,7 +606,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
                 {
                     // Outside debug mode, only entries whose key is marked true in
                     // IsExistQualityDatas are passed to the form.
-                    frm.Values = TargetValues.Cast<ProcessEndColumns>().ToList().Where(x => IsExistQualityDatas[new QualityDataKey(x.McId, x.StartDate)]).ToList();
+                    frm.Values = TargetValues.Cast<ProcessEndColumns>().ToList().Where(x => IsExistQualityDatas.TryGetValue(new QualityDataKey(x.McId, x.StartDate), out var exist) && exist).ToList();
                 }
             }
             else if (firstData is ProcessStartColumns)
@@ -614,7 +619,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
                 }
                 else
                 {
-                    frm.Values = TargetValues.Cast<ProcessStartColumns>().Select(x => x.ToEndColmuns()).ToList().Where(x => IsExistQualityDatas[new QualityDataKey(x.McId, x.StartDate)]).ToList();
+                    frm.Values = TargetValues.Cast<ProcessStartColumns>().Select(x => x.ToEndColmuns()).ToList().Where(x => IsExistQualityDatas.TryGetValue(new QualityDataKey(x.McId, x.StartDate), out var exist) && exist).ToList();
                 }
             }
             frm.ShowDialogAndDispose();
