@@ -182,6 +182,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			{
 				Program.ShowErrMsgBox(ex, MsgBoxButtons.OK);
 				frm.Close();
+				return;
 			}
 			frm.BeginSearch();
 		}
@@ -619,7 +620,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 				// so the grid never opens with every column hidden.
 				if (clmConfig.DisplayInfo[msgType].Count <= 0)
 				{
-					(from x in GridDisplayInfo.GetDisplayColumns(this.LastDisplayMsgType.ColumnsType(), Program.Service?.AccountLengthUnit)
+					(from x in GridDisplayInfo.GetDisplayColumns(msgType.ColumnsType(), Program.Service?.AccountLengthUnit)
 					where x.IsObsolate.Not()
 					select x).ToList<GridDisplayInfo>().ForEach(delegate(GridDisplayInfo x)
 					{
@@ -892,7 +893,17 @@ namespace Ralvero.VALVARIO.KMV.Forms
 				List<ColumnsBase> data = null;
 				// The full data load starts before the save dialog opens, so the query overlaps
 				// with the time the user spends choosing a path.
-				Task<List<ColumnsBase>> getAllDataTask = Skin.Async<List<ColumnsBase>>(() => data = this.GetAllData());
+				Task<List<ColumnsBase>> getAllDataTask = Skin.Async<List<ColumnsBase>>(delegate()
+				{
+					try
+					{
+						return data = this.GetAllData();
+					}
+					finally
+					{
+						this.LastSearchCondition = lastCondition;
+					}
+				});
 				string extension = (this.LastDisplayMsgType == MessageType.ToolTabletConnectRecord) ? "xlsm" : "xlsx";
 				string defaultPath = StringMixIn.FormatStr("{0}\\{1}", new object[]
 				{
@@ -1025,9 +1036,9 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			{
 				progressArgs.Message = string.Format(this.ResStr(191, null), msg, i, cutRowCount);
 				// The first file keeps the chosen path and later ones get a numbered suffix before
-				// ".xlsx", for example "a.xlsx", "a_2.xlsx", "a_3.xlsx". The replace only matches
-				// the ".xlsx" extension.
-				string path = (i < 1) ? pathBase : pathBase.Replace(".xlsx", string.Format("_{0}.xlsx", i + 1));
+				// ".xlsx", for example "a.xlsx", "a_2.xlsx", "a_3.xlsx". The suffix is placed
+				// before the file name's own extension.
+				string path = (i < 1) ? pathBase : System.IO.Path.Combine(System.IO.Path.GetDirectoryName(pathBase), System.IO.Path.GetFileNameWithoutExtension(pathBase) + string.Format("_{0}", i + 1) + System.IO.Path.GetExtension(pathBase));
 				HistoryDataSearchForm.WriteExcel(path, data, progressArgs, 50000 * i, 50000, this.LastDisplayMsgType, this._displayInfo[this.LastDisplayMsgType]);
 				if (progressArgs.CancellationPending)
 				{
