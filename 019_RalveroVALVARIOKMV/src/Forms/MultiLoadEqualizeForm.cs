@@ -161,7 +161,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
     {
         get
         {
-            if ( NewResult == null )
+            if ( NewResult.IsNull )
             {
                 return new();
             }
@@ -262,7 +262,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
     /// </summary>
     private void btnCalcPg_Click( object sender, EventArgs e )
     {
-        if ( NewResult is null )
+        if ( NewResult.IsNull )
         {
             return;
         }
@@ -311,7 +311,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
 
     private void btnPrgOut_Click( object sender, EventArgs e )
     {
-        if ( NewResult is null )
+        if ( NewResult.IsNull )
         {
             return;
         }
@@ -636,7 +636,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
                 target.Resize( 5 );
             }
 
-            SelectProcessDgv( target );
+            Invoke( () => { SelectProcessDgv( target ); } );
             // Reuses the graph button handler so the first view is built exactly as a manual
             // refresh would build it.
             Invoke( btnRefleshGraph.PerformClick );
