@@ -237,9 +237,10 @@ namespace Ralvero.VALVARIO.KMV.Forms
         /// </summary>
         protected int CalcXLabelWidth(TChartEx graph, List<string> labels, int offset = 50)
         {
+            var font = new Font(graph.XAxis.Labels.Font.Name, graph.XAxis.Labels.Font.Size);
             var label = new Label
             {
-                Font = new Font(graph.XAxis.Labels.Font.Name, graph.XAxis.Labels.Font.Size),
+                Font = font,
                 Text = ""
             };
             var result = new Size(0, 0);
@@ -253,6 +254,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
                 }
             }
 
+            label.Dispose();
+            font.Dispose();
             return result.Width;
         }
 
@@ -675,7 +678,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
             try
             {
                 // ここは必ず取得
-                _displayInfo = Program.Config.ColumnVisibilityConfig.DisplayInfo?[MessageType.ProcessEnd];
+                _displayInfo = Program.Config.ColumnVisibilityConfig.DisplayInfo?[MessageType.ProcessEnd] ?? new HashSet<string>();
                 // The form stays disabled while loading. The finally block re-enables it on every
                 // path, including the early return when FromMenu is set.
                 FormInvoke(() => {Enabled = false;});
