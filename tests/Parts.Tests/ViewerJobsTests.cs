@@ -218,6 +218,36 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void TheSpectrumScaleDialogKeepsATimeThatIsOnlyClickedInto()
+        {
+            // The 3D spectrum's time axis is set to 00:01:00 to 01:30:45.5 (stored as the digits, HHMMSS.fff).
+            var fft = Program.EditedConfig.CutResultGraphFftConfig;
+            var saved = fft.Get3dConfigItems();
+            var items = fft.Get3dConfigItems();
+            items[2].IsAutoScale = false;
+            items[2].Minimum = 100;
+            items[2].Maximum = 13045.5;
+            fft.ApplyConfigItems(items);
+            try
+            {
+                // As the cut-result window's edit button on the 3D spectrum: the time's upper end clicked into and left, then OK.
+                PluginsBUi.Run(() => new CutAccFft3DGraphs().EditSetting(), PluginsBUi.On<SelectFftGraphScaleForm>(dlg =>
+                {
+                    var grid = PluginsBUi.Find<DataGridView>(dlg, "dgv");
+                    grid.CurrentCell = grid["clmScaleMax", 2];
+                    grid.BeginEdit(true);
+                    grid.EndEdit();
+                    PluginsBUi.Find<Button>(dlg, "btnOk").PerformClick();
+                }));
+                Assert.Equal(new[] { 100.0, 13045.5 }, new[] { fft.Get3dConfigItems()[2].Minimum, fft.Get3dConfigItems()[2].Maximum });
+            }
+            finally
+            {
+                fft.ApplyConfigItems(saved);
+            }
+        }
+
+        [Fact]
         public void TheMachineInformationListsTheProcessEndsOfThisMonth()
         {
             var now = DateTime.Now;

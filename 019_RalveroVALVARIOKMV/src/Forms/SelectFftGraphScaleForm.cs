@@ -240,8 +240,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			// back.
 			if (e.ColumnIndex >= 2 && e.RowIndex == 2)
 			{
-				double value = dgv[e.ColumnIndex, e.RowIndex].GetValue(0.0);
-				decimal.TryParse((value.ToString("0.###") ?? "").Replace(":", ""), out var result);
+				string value = dgv[e.ColumnIndex, e.RowIndex].GetValue("");
+				decimal.TryParse((value ?? "").Replace(":", ""), out var result);
 				dgv[e.ColumnIndex, e.RowIndex].Value = result.ToString("0.###");
 			}
 		}
