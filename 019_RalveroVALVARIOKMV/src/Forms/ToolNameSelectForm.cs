@@ -57,14 +57,16 @@ namespace Ralvero.VALVARIO.KMV.Forms
 
         public static List<string> Show(IWin32Window owner, List<string> selected)
         {
-            var frm = new ToolNameSelectForm(selected);
-            frm.ShowDialog(owner);
-            // Cancel yields null, which differs from OK with no names (an empty list).
-            if (frm.DialogResult != DialogResult.OK)
+            using (var frm = new ToolNameSelectForm(selected))
             {
-                return null;
+                frm.ShowDialog(owner);
+                // Cancel yields null, which differs from OK with no names (an empty list).
+                if (frm.DialogResult != DialogResult.OK)
+                {
+                    return null;
+                }
+                return frm.ToolNames;
             }
-            return frm.ToolNames;
         }
     }
 }
