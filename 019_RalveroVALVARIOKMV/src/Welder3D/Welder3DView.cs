@@ -185,6 +185,7 @@ namespace Ralvero.VALVARIO.KMV.Welder3D
         private void tmrRefresh_Tick(object sender, EventArgs e)
         {
             this._cutGraph.Select(this.Seq.Time);
+            this.editor.Update(false);
 
             // Once playback has stopped by itself, the panel is refreshed one last time and the
             // timer is turned off, so polling ends together with the run.
