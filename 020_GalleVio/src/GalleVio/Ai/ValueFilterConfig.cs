@@ -117,7 +117,7 @@ namespace GalleVio.Ai
                CutResultTrendType.MainAxisRev,
                CutResultTrendType.ModalS,
                CutResultTrendType.ModalSMPerMin,
-               CutResultTrendType.ModalFRaw,
+               CutResultTrendType.ModalSRaw,
             };
 
         /// <summary>加工分析情報種別リスト</summary>

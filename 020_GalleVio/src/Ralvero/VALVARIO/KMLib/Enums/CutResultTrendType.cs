@@ -21,6 +21,8 @@ namespace Ralvero.VALVARIO.KMLib.Enums
         ModalS,
         /// <summary>モーダルS(周速)</summary>
         ModalSMPerMin,
+        /// <summary>モーダルS(指令値)</summary>
+        ModalSRaw,
         /// <summary>主軸速度</summary>
         SpindleSpeed,
         /// <summary>送り軸F</summary>
