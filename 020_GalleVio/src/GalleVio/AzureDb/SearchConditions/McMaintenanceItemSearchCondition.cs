@@ -126,11 +126,11 @@ namespace GalleVio.AzureDb.SearchConditions
         }
         public override void Validate()
         {
-            // Scheduled dates are snapped to whole months on every validation. For example
+            // Set scheduled dates are snapped to whole months on every validation. For example
             // 2024-03-17 to 2024-05-02 becomes 2024-03-01 to 2024-05-31, so a range set by hand
             // never cuts a month in half.
             InspectionScheguledFromDate = InspectionScheguledFromDate.ToFirstDayOfMonth();
-            InspectionScheguledToDate = InspectionScheguledToDate.ToLastDayOfMonth();
+            InspectionScheguledToDate = InspectionScheguledToDate.IsDefault() ? InspectionScheguledToDate : InspectionScheguledToDate.ToLastDayOfMonth();
             // A null list read from the settings file becomes empty so later filtering can
             // enumerate it without a null check.
             if (SelectedMcIdList == null)
