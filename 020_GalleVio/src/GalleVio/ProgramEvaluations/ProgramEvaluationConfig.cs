@@ -522,7 +522,7 @@ namespace GalleVio.ProgramEvaluations
                 {
                     Id = new Guid("2A8A9941-F130-4DF0-9D4B-860A9F1C1775"),
                     Category = ProgramEvaluationCategory.Prg,
-                    Summary = new("||直線F速度指令数||", "F Speed Count for each axis"),
+                    Summary = new("||直線F速度指令数||", "F Speed Count for linear"),
                     ScoreExpression = "If[{Time}<=0, 100, 100 - {Time0}/{Time}*300 - {Time1}/{Time}*200 - {Time2}/{Time}*100]",
                     Weight = 0.2,
                 };
