@@ -363,7 +363,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
 
                 // Bars sit at indexes 0 to Count-1, so with the minimum of -0.5 the axis runs half
                 // a bar past each end and no bar is clipped.
-                histogram.XAxis.Maximum = label.Count + 0.5;
+                histogram.XAxis.Maximum = label.Count - 0.5;
                 // Rounds the peak frequency up to the next multiple of ten for the axis top, e.g.
                 // a peak of 23 gives 23 + (10 - 3) = 30. A peak already on a multiple of ten is
                 // raised a full step, so 20 gives 30 rather than 20.
