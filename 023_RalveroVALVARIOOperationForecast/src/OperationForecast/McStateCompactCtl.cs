@@ -117,7 +117,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
       // copies the fill so no separate outline shows.
       this.pnlMcStateColor.FillColor = (this.pnlMcStateColor.FillColor2 = this._mcState?.McStateColor ?? Color.Gray);
       this.pnlMcStateColor.BorderColor = this.pnlMcStateColor.FillColor;
-      this.lblMcName.Text = this._mcState?.MachineInfo.Name ?? "";
+      this.lblMcName.Text = this._mcState?.MachineInfo?.Name ?? "";
       this.lm1.Visible = (this.IsMcRunning() && this.ManualEnabled());
       // Only the time-to-stop row passes the pause flag. The other two rows pass their own
       // end-of-process flag instead.
