@@ -112,7 +112,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 
             picImg.Image = _mcState?.McImage;
 
-            lblMcName.Text = _mcState?.MachineInfo.Name ?? "";
+            lblMcName.Text = _mcState?.MachineInfo?.Name ?? "";
 
             lm1.Visible = IMcStateCtrlMixIn.IsMcRunning(this) && IMcStateCtrlMixIn.ManualEnabled(this);
 
