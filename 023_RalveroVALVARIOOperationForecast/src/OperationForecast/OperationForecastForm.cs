@@ -207,6 +207,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 			_mcStateCtls.ForEach(x => x.Self.Visible = !IsCompactView);
 			_mcStateCompactCtrls.ForEach(x => x.Self.Visible = IsCompactView);
 
+			pnlHeader.Visible = IsCompactView;
 			ctrlHeader.Visible = !IsCompactView;
 			Draw();
 		}
