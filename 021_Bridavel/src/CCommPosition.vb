@@ -935,7 +935,7 @@ Friend Class CCommPosition
             If (m_Comm.RecvDataLength < m_RecievSize) Then
                 If (m_CommType = RobotRecvCommTypeEnum.UDP) Then
                     If m_Comm.IsRecvTimeout() Then
-                        CheckRecvStatus(recvStatus, MethodBase.GetCurrentMethod.Name, GetLineNumber)
+                        CheckRecvStatus(CCommBase.ReceiveStatusEnum.Timeout, MethodBase.GetCurrentMethod.Name, GetLineNumber)
                         Return (CCommBase.ReceiveStatusEnum.Timeout)
                     End If
                 End If
@@ -1011,7 +1011,7 @@ Friend Class CCommPosition
         End If
 
         If (m_Comm.IsOpen = False) Then Exit Sub
-        If (m_Comm.IsSendDataExists > 0) Then Exit Sub
+        If (m_Comm.IsSendDataExists) Then Exit Sub
 
         For i As Integer = 0 To 14
             hinBit(i) = 0
@@ -1172,7 +1172,7 @@ Friend Class CCommPosition
     End Sub
     Private Sub SetIOBitR3_4(ByRef HinBit() As Byte, ByRef MaskBit() As Byte)
         Dim c As Integer = 1
-        If (m_ControllerNo = 1) Then c = 0
+        If (m_ControllerNo = 3) Then c = 0
 
         For i As Integer = 0 To 14
             If ((g_RegData.IOConnectR3_4 = "True") And (g_DispRobotEnable(c + 2) = True) And (IsNumeric(g_RegData.IOPortR3_4((c * 15) + i)) = True)) Then
@@ -1259,7 +1259,7 @@ Friend Class CCommPosition
             If (m_Comm.RecvDataLength < m_RecievSize) Then
                 If (m_CommType = RobotRecvCommTypeEnum.UDP) Then
                     If m_Comm.IsRecvTimeout() Then
-                        CheckRecvStatus(recvStatus, MethodBase.GetCurrentMethod.Name, GetLineNumber)
+                        CheckRecvStatus(CCommBase.ReceiveStatusEnum.Timeout, MethodBase.GetCurrentMethod.Name, GetLineNumber)
                         Return (CCommBase.ReceiveStatusEnum.Timeout)
                     End If
                 End If
@@ -1271,6 +1271,10 @@ Friend Class CCommPosition
             recvStatus = ReceiveData(RecvDataBuffer)
             CheckRecvStatus(recvStatus, MethodBase.GetCurrentMethod.Name, GetLineNumber)
             If (recvStatus <> CCommBase.ReceiveStatusEnum.Complete) Then Return recvStatus
+
+            If (m_RecievSize = mc_ACommandDataSize) Then
+                If (RecvDataBuffer(0) = mc_A) Then RecvDataBuffer = ConvertACommandToPositioData(RecvDataBuffer)
+            End If
 
             Select Case m_RecvDataMode
                 Case RecvDataModeEnum.Position

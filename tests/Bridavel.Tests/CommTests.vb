@@ -138,6 +138,44 @@ Public Class CommTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The emulator's monitor stream (127.0.0.1, 378-byte "A" frames) as the view reads it in remote mode while
+    ''' emulating (RecieveOnlyComm): the frames are taken, and the received pose is the emulator's joints.
+    ''' </summary>
+    <Fact>
+    Public Sub EmulatorStreamReadForPositionsOnlyFollowsTheEmulatorsPose()
+        Init()
+        Dim udp As Integer = FreePort()
+        Dim state As New RobotState With {.Log = Sub(s) Return}
+        state.Joints = {5, 6, 7, 8, 9, 10}
+        Dim stream As New MonitorStream(state)
+        Dim monitor As New UdpMonitor(state, stream, IPAddress.Loopback, udp)
+        monitor.MakeFrame = Function() stream.ACommandFrame(Nothing)
+        monitor.Start()
+        Dim restore As Action = UseRobot1("127.0.0.1", FreePort(), udp)
+        Dim pos As CCommPosition = g_CommPosition(0)
+        Try
+            pos.OpenComm(0S)
+            Assert.True(pos.StartComm(CCommPosition.RecvDataModeEnum.Position))
+            Dim status As CCommBase.ReceiveStatusEnum
+            Dim t As DateTime = Now
+            Do
+                status = pos.RecieveOnlyComm()
+                If status = CCommBase.ReceiveStatusEnum.Execute Then Exit Do
+                Thread.Sleep(20)
+            Loop While (Now - t).TotalMilliseconds < 3000
+            Assert.Equal(CCommBase.ReceiveStatusEnum.Execute, status)
+            Assert.True(pos.bOpen)
+            Assert.Equal(5.0F, g_ReceiveRobotPosition(0, 0))
+            Assert.Equal(10.0F, g_ReceiveRobotPosition(0, 5))
+        Finally
+            pos.ExitComm()
+            pos.CloseComm()
+            monitor.Stop()
+            restore()
+        End Try
+    End Sub
+
     ''' <summary>Points robot 1's job transfer (JobEditor.ini [COMM_1]) at port on 127.0.0.1; returns what puts the old values back.</summary>
     Private Shared Function UseJobPort(port As Integer) As Action
         Dim ini As New ClsJobEditCmm
