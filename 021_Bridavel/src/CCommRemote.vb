@@ -253,10 +253,10 @@ Friend Class CCommRemote
                 ' The probe socket is only for the test; the real connection is opened separately
                 ' afterwards.
                 sock.Shutdown(SocketShutdown.Both)
-                sock.Close()
             End If
 
         End If
+        If sock IsNot Nothing Then sock.Close()
 
         Chk_Connect = sts
 
@@ -581,7 +581,7 @@ QIT:
                                 m_ToolData.tb <> .toolb Or _
                                 m_ToolData.tc <> .toolc Then
 
-                                If g_bCheckTool(m_ControllerNo) Then
+                                If Not g_bCheckTool(m_ControllerNo) Then
                                     frmMsgBox.Instance.Disp("R" & (m_ControllerNo + 1).ToString & ":" & My.Resources.str9105, MsgBoxStyle.Exclamation, "", False)
                                 End If
 
@@ -747,13 +747,13 @@ QIT:
                 Next
 
             Case 12
-                vact = tmpV2
+                vact = New Vector3D(tmpV2.X, tmpV2.Y, tmpV2.Z)
 
             Case 13
                 vact = tmpV2 * -1
 
             Case 15
-                vact = tmpV2
+                vact = New Vector3D(tmpV2.X, tmpV2.Y, tmpV2.Z)
 
             Case 21
                 m_dstPositi.sp = m_dstPositi.sp Xor 2
@@ -1031,7 +1031,7 @@ QIT:
             SetTime()
 
         Catch e As Exception
-
+            MsgBox("C" & CStr(m_ControllerNo + 1) & " " & e.Message, MsgBoxStyle.Exclamation)
         End Try
 
         If Err.Number Then
@@ -1182,6 +1182,7 @@ QIT:
         hsum = Strings.Right("0000" & Hex(sum), 4)
         ' The sum over bytes 1 to l-3 (through ETX) must match the last two bytes, low byte first.
         If CByte("&H" & Strings.Right(hsum, 2)) <> sdata(l - 2) Or CByte("&H" & Strings.Left(hsum, 2)) <> sdata(l - 1) Then bFail = True
+        If bFail Then Exit Function
 
         hsum = ""
 
@@ -1270,6 +1271,7 @@ QIT:
         Next
         hsum = Strings.Right("0000" & Hex(sum), 4)
         If CByte("&H" & Strings.Right(hsum, 2)) <> sdata(l - 2) Or CByte("&H" & Strings.Left(hsum, 2)) <> sdata(l - 1) Then bFail = True
+        If bFail Then Exit Function
 
         hsum = ""
 
@@ -1819,6 +1821,7 @@ QIT:
 
         s = ""
 
+        Try
         ' The file is sent in blocks. Each block is STX, up to 256 data bytes, ETB (23) if more
         ' follows or ETX (3) on the last block, then two checksum bytes. Example: a full 256-byte
         ' block is 260 bytes long. An empty file sends nothing and still returns True.
@@ -1869,6 +1872,10 @@ QIT:
             If Not recieveSts(iSts) Then GoTo QIT
 
         End While
+        Catch ex As Exception
+            Call FileClose(cfil)
+            Throw
+        End Try
 
         sendFile = True
 QIT:
@@ -1889,6 +1896,7 @@ QIT:
         cfil = FreeFile()
         FileOpen(cfil, sPath, OpenMode.Binary, OpenAccess.Write)
 
+        Try
         Do
             dataCnt = 0
 
@@ -1932,6 +1940,10 @@ QIT:
             bAck = Not bAck
 
         Loop Until sdata(dataCnt - 2) = &H3
+        Catch ex As Exception
+            Call FileClose(cfil)
+            Throw
+        End Try
 
         recieveFile = True
 
@@ -1987,22 +1999,22 @@ QIT:
         iSts = 5
         If Not sendCmd(iSts) Then GoTo QIT
         iSts = mc_ACK0
-        If Not recievSts(iSts) Then GoTo QIT
+        If Not recieveSts(iSts) Then GoTo QIT
         If Not sendRJDIR() Then GoTo QIT
         iSts = mc_ACK1
-        If Not recievSts(iSts) Then GoTo QIT
+        If Not recieveSts(iSts) Then GoTo QIT
 
         iSts = 4
         If Not sendCmd(iSts) Then GoTo QIT
         iSts = 5
-        If Not recievSts(iSts) Then GoTo QIT
+        If Not recieveSts(iSts) Then GoTo QIT
         iSts = mc_ACK0
         If Not sendCmd(iSts) Then GoTo QIT
 
         If Not recieveRJDIR(vJobs) Then GoTo QIT
 
         iSts = 4
-        If Not recievSts(iSts) Then GoTo QIT
+        If Not recieveSts(iSts) Then GoTo QIT
         ListJob = True
 
 ' Success and failure both fall through QIT to L1; the message box appears only when an error was
