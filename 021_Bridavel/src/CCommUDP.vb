@@ -16,7 +16,7 @@ Public Class CCommUDP
 
 	Private m_RecvStartTime As DateTime
 	Public Overrides Function IsRecvTimeout() As Boolean
-		' Elapsed time is counted from the last text send or the last datagram.
+		' Elapsed time is counted from the last text send or the last datagram from the opened peer.
 		If (Now - m_RecvStartTime).TotalMilliseconds >= m_RecvTimeout Then
 			Return True
 		End If
@@ -124,11 +124,12 @@ Public Class CCommUDP
 			If (recvIP.Address.Equals(m_IpEndPointRecv.Address)) Then
 				RecvData = tmpData
 				RecvCount = tmpData.Length
-			Else
+				' Each datagram from the opened peer restarts the timeout window.
+				m_RecvStartTime = Now
+				Receive = ReceiveStatusEnum.Complete
+			ElseIf IsRecvTimeout() Then
+				Receive = ReceiveStatusEnum.Timeout
 			End If
-			' Each datagram restarts the timeout window.
-			m_RecvStartTime = Now
-			Receive = ReceiveStatusEnum.Complete
 		Else
 			If IsRecvTimeout() Then
 				Receive = ReceiveStatusEnum.Timeout
