@@ -149,6 +149,7 @@ Public Class CCone
         End Get
         Set(value As Integer)
             m_RNo = value
+            m_rbtBlockName = "0_" & m_RNo.ToString & "_0_0_0"
         End Set
     End Property
     ''' <summary>
@@ -593,6 +594,7 @@ Public Class CCone
                             ' Field 3 of the block name selects the axis. Values 16 to 30 read
                             ' g_DevicePosition(0) to g_DevicePosition(14).
                             Dim s As String() = block.BlockName.Split("_")
+                            vV = 0.0
                             '7:R_RF 8:S_RF 9:T_RF 10:U_RF 11:V_RF 12:W_RF 13:J_RF 14:K_RF 15:L_RF
                             If CDbl(s(3)) = 7 Then
                                 vV = p.R_RF(C_RF)
