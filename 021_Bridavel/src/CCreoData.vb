@@ -207,6 +207,7 @@ Friend Class CCreoData
             frmMsgBox.Instance.Disp(My.Resources.str9008 & vbCrLf & "Line# " & readerLine,
                                     MsgBoxStyle.Critical, "", False)
             Err.Clear()
+            Return False
         Finally
             Cursor.Current = Cursors.Default
 
