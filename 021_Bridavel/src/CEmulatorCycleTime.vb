@@ -92,6 +92,7 @@ Public Class CEmulatorCycleTime
     ''' closes that job into history.
     ''' </summary>
     Private m_ChangeSheetFlag As Boolean = False
+    Private m_SearchPending As Boolean = False
 
     Public Sub New(rbtNo As Integer)
         m_RobotIndex = rbtNo
@@ -281,7 +282,7 @@ Public Class CEmulatorCycleTime
     ''' from now on.
     ''' </summary>
     Public Sub SetCurrentDataSearch(ms As UInt64)
-        m_Current.Status = enCycleTimeStatus.Search
+        m_SearchPending = True
         m_AdjustTick += ms
         Call Update()
     End Sub
@@ -291,6 +292,10 @@ Public Class CEmulatorCycleTime
     ''' </summary>
     Public Sub Update()
         SetCurrentData()
+        If m_SearchPending Then
+            m_SearchPending = False
+            m_Current.Status = enCycleTimeStatus.Search
+        End If
         Dim ms As UInt64 = CalcCycleTime()
         ' Intervals under one second are not recorded and m_Previous is kept, so they add up. With
         ' previous 5000 and current 5800, nothing is stored; a later reading of 6200 stores 1200.
@@ -491,12 +496,14 @@ Public Class CEmulatorCycleTime
         If m_ChangeSheetFlag Then
             Dim temp As TimeLineItem
             If 0 < m_TimeLine.Count Then
-                m_Summary(m_Previous.Status) += ms
-                temp.ms = ms
-                temp.Status = m_Previous.Status
-                m_TimeLine.Add(temp)
-                m_Previous = m_Current
-                TotalTime += ms
+                If ms < 1000 Then
+                    m_Summary(m_Previous.Status) += ms
+                    temp.ms = ms
+                    temp.Status = m_Previous.Status
+                    m_TimeLine.Add(temp)
+                    m_Previous = m_Current
+                    TotalTime += ms
+                End If
 
                 ' History holds copies, so resetting m_Summary and clearing m_TimeLine below does
                 ' not touch them.
@@ -510,8 +517,7 @@ Public Class CEmulatorCycleTime
             Next
             m_TimeLine.Clear()
             ' Rebases so the next interval is measured from the current reading.
-            m_AdjustTick = CLng(m_Current.Ticks)
-            m_Previous.Ticks = CULng(m_AdjustTick)
+            m_Previous.Ticks = m_Current.Ticks
             m_ChangeSheetFlag = False
             Return ret
         End If
