@@ -125,18 +125,17 @@ Friend Class CKOMMICSPosition
                 .b = data4(1)
                 .c = data4(2)
 
-                'If cbtop is False, it is not allowed to work so end
-                If .cbtop(True) = False AndAlso .cbtop(False) = False Then
-                    Return
+                'If cbtop is False, it is not allowed to work so skip the angles
+                If Not (.cbtop(True) = False AndAlso .cbtop(False) = False) Then
+
+                    'If cbtop is True, it is allowed to work so get the value
+                    For i = 0 To 5
+
+                        'For data5(Axis count rotate angle) assign value setup
+                        g_RobotPosition(0, i) = .angle(i)
+
+                    Next i
                 End If
-
-                'If cbtop is True, it is allowed to work so get the value
-                For i = 0 To 5
-
-                    'For data5(Axis count rotate angle) assign value setup
-                    g_RobotPosition(0, i) = .angle(i)
-
-                Next i
             End With
 
             For i = 0 To 2
@@ -264,33 +263,32 @@ Friend Class CKOMMICSPosition
                             .b = data4(1)
                             .c = data4(2)
 
-                            'If cbtop is False, it is not allowed to work so end
-                            If .cbtop(True) = False AndAlso .cbtop(False) = False Then
-                                Return
+                            'If cbtop is False, it is not allowed to work so skip the angles
+                            If Not (.cbtop(True) = False AndAlso .cbtop(False) = False) Then
+
+                                'If cbtop is True, it is allowed to work so get the value
+                                For j = 0 To 5
+
+                                    'For data5(Axis count rotate angle) assign value setup
+                                    g_RobotPosition(motSTY(k) - 1, j) = .angle(j)
+                                Next j
                             End If
-
-                            'If cbtop is True, it is allowed to work so get the value
-                            For j = 0 To 5
-
-                                'For data5(Axis count rotate angle) assign value setup
-                                g_RobotPosition(motSTY(k) - 1, j) = .angle(j)
-                            Next j
                         End With
 
                     End If
+
+                    For j = 0 To 2
+
+                        data5(j) = CInt(GetLong(recieveData, l) / 100.0F)
+
+                        'Robot tool point unit is "um" assign value setup
+                        g_RobotPosition(motSTY(k) - 1, j + 6) = data5(j)
+
+                        '32bit byte add +
+                        l = l + 4
+
+                    Next j
                 End If
-
-                For j = 0 To 2
-
-                    data5(j) = CInt(GetLong(recieveData, l) / 100.0F)
-
-                    'Robot tool point unit is "um" assign value setup
-                    g_RobotPosition(motSTY(k) - 1, j + 6) = data5(j)
-
-                    '32bit byte add +
-                    l = l + 4
-
-                Next j
                 'Positioner Data (a,b,c,d,e,f) start
                 l = 56
 
