@@ -53,6 +53,7 @@ Friend Class CKOMMICSrecieve
 
         Try
             While acceptThraedFlag
+                Try
 
                 'If there is no accept, the Accept
                 If connectionFlag = False Then
@@ -71,6 +72,9 @@ Friend Class CKOMMICSrecieve
 
                 End If
 
+                Catch ex As Exception
+                    KOMMICSclose()
+                End Try
             End While
 
             If connectionFlag = True Then
@@ -208,7 +212,7 @@ Friend Class CKOMMICSrecieve
 
         Dim stream As NetworkStream
         Dim n As Integer = 0
-        Dim bytes(CInt(dataSize)) As Byte
+        Dim bytes(CInt(dataSize) - 1) As Byte
 
         Try
             stream = client.GetStream()

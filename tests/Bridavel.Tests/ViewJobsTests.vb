@@ -458,6 +458,35 @@ Public Class ViewJobsTests
             Assert.Equal(x, k.X, 3)
             Assert.Equal(y, k.Y, 3)
             Assert.Equal(z, k.Z, 3)
+
+            ' two poses pushed back to back (one write, a new connection): the second one is taken
+            Dim x2 As Double = x + 0.02
+            Dim payload2() As Byte = CType(payload.Clone(), Byte())
+            BitConverter.GetBytes(CInt(x2 * 100000)).CopyTo(payload2, 26)
+            Dim both() As Byte = head.Concat(payload).Concat(head).Concat(payload2).ToArray()
+            ' the listener is stopped and started again after each connection, so a connection made
+            ' before the last one was seen closed is dropped with the old listener: send again then
+            Dim t2 As DateTime = Now
+            Do
+                Try
+                    Using client As New Net.Sockets.TcpClient()
+                        client.Connect("127.0.0.1", 50000)
+                        client.GetStream().Write(both, 0, both.Length)
+                        Dim t3 As DateTime = Now
+                        Do
+                            Threading.Thread.Sleep(50)
+                            For i As Integer = 0 To 5
+                                k.angle(i) = Bridavel.g_RobotPosition(0, i)
+                            Next
+                            k.Cptob()
+                        Loop While Math.Abs(k.X - x2) > 0.0005 AndAlso (Now - t3).TotalSeconds < 2
+                    End Using
+                Catch ex As Net.Sockets.SocketException When (Now - t2).TotalSeconds < 10
+                    Threading.Thread.Sleep(100)
+                End Try
+            Loop While Math.Abs(k.X - x2) > 0.0005 AndAlso (Now - t2).TotalSeconds < 10
+            Assert.Equal(x2, k.X, 3)
+            Assert.Equal(y, k.Y, 3)
         Finally
             v.Close()
         End Try
