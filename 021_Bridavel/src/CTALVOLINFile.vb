@@ -80,6 +80,7 @@ Public Class CTALVOLINFile
             worksheet = Nothing
         End Try
         If worksheet Is Nothing Then
+            workbook.Close()
             Throw New Exception("ErrCutResultNotFound")
         End If
 
@@ -115,6 +116,7 @@ Public Class CTALVOLINFile
 
                     Case WeldStatusEnum.WeldStart
                         ' 溶接開始
+                        pointList.Clear()
                         prePTN = AddPointToList(worksheet, nowRowIndex, pointList)
                         ' Counts weld starts from 1 and is passed as SeqNo.
                         preLogNo += 1
@@ -146,7 +148,7 @@ Public Class CTALVOLINFile
             Catch ex As Exception
                 ' The shown row number is one-based, hence +1.
                 Dim msg As String = String.Format(errStr, nowRowIndex + 1)
-                Dim ans As System.Windows.Forms.DialogResult = System.Windows.Forms.MessageBox.Show(frm, msg, errTitle, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question)
+                Dim ans As System.Windows.Forms.DialogResult = System.Windows.Forms.MessageBox.Show(frm, msg, errTtl, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question)
                 ' Yes skips only this row. A row skipped mid-stretch just leaves that point out of
                 ' the curve, and points already collected are kept.
                 If ans = System.Windows.Forms.DialogResult.Yes Then
@@ -183,7 +185,7 @@ Public Class CTALVOLINFile
     ''' <param name="pointList">カーブ作成するための座標リスト</param>
     ''' <returns>作成したカーブ</returns>
     Private Function CreateCurve(pointList As List(Of Geom.Point3D), logNo As Integer, SeqNo As Integer) As Curve
-        Dim crv As New Curve(2, pointList)
+        Dim crv As New Curve(Math.Min(2, pointList.Count - 1), pointList)
         crv.ColorMethod = colorMethodType.byLayer
         crv.Color = System.Drawing.Color.FromArgb(255, System.Drawing.ColorTranslator.FromHtml("#008400"))
         crv.LineWeight = 7
