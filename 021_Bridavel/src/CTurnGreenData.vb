@@ -120,6 +120,7 @@ Class CTurnGreenData
                             End If
                             turnGreenDisp.FilePath = fname
                             turnGreenDisp.StartLineNo = lineCount
+                            turnGreenDisp.EndLineNo = -1
                             beforeStart = True
                         ElseIf beforeStart = True AndAlso checkEnd(current(TurnGreenInportLine.WorkCode),
                                                                       last(TurnGreenInportLine.WorkCode),
@@ -147,9 +148,9 @@ Class CTurnGreenData
                             turnGreenDisp.EndDate = String.Empty
                             turnGreenDisp.EndLineNo = -1
                         End If
-                        ' beforeLine and beforeStart are not reset between files. The first data
-                        ' row of a file is compared with the last row of the previous file, and a
-                        ' session opened in one file can be closed in the next.
+                        ' beforeLine is not reset between files, so the first data row of a file
+                        ' is compared with the last row of the previous file. A session still open
+                        ' at the end of a file is closed there, below.
                         beforeLine = currnetLine
                     End If
                 End While
@@ -158,7 +159,11 @@ Class CTurnGreenData
             ' ファイル内の最終行
             If turnGreenDisp.EndLineNo = -1 And turnGreenDisp.StartLineNo <> -1 Then
                 last = Split(beforeLine, ",")
-                turnGreenDisp.EndDate = Date.Parse(last(TurnGreenInportLine.ClockTime)).ToString("yyyy/MM/dd HH:mm")
+                If DateTime.TryParse(last(TurnGreenInportLine.ClockTime), dt) Then
+                    turnGreenDisp.EndDate = Date.Parse(last(TurnGreenInportLine.ClockTime)).ToString("yyyy/MM/dd HH:mm")
+                Else
+                    turnGreenDisp.EndDate = "0001/01/01"
+                End If
                 turnGreenDisp.EndLineNo = lineCount - 1
                 beforeStart = False
                 turnGreeList.Add(turnGreenDisp)
@@ -284,7 +289,7 @@ Class CTurnGreenData
                             ' as the closing 82 row; the last row is dropped.
                             If weldLineList.Count > 2 Then
                                 weldLineList(weldLineList.Count - 2) =
-                                   weldLineList(weldLineList.Count - 2).Replace("81", "82")
+                                   RelabelLastControl(weldLineList(weldLineList.Count - 2))
                             End If
                             If weldLineList.Count > 1 Then
                                 weldLineList.RemoveAt(weldLineList.Count - 1)
@@ -305,12 +310,14 @@ Class CTurnGreenData
                                                          weldLineList, beforeSpherePos) Then
                                     Return False
                                 End If
+                                ' Placeholder removed below, so the emitted row stays as the last row.
+                                weldLineList.Add("")
                             End If
                             startU = False
                             firstControl = False
                             If weldLineList.Count > 2 Then
                                 weldLineList(weldLineList.Count - 2) =
-                                   weldLineList(weldLineList.Count - 2).Replace("81", "82")
+                                   RelabelLastControl(weldLineList(weldLineList.Count - 2))
                             End If
                             If weldLineList.Count > 1 Then
                                 weldLineList.RemoveAt(weldLineList.Count - 1)
@@ -399,6 +406,10 @@ Class CTurnGreenData
                             Return False
                         End If
                     End If
+                    For Each s1 As String In weldLineList
+                        sw.WriteLine(s1)
+                    Next
+                    weldLineList.Clear()
                 End Using
             End Using
 
@@ -455,6 +466,13 @@ Class CTurnGreenData
 
         Return True
 
+    End Function
+
+    Private Function RelabelLastControl(ByVal line As String) As String
+        If line.StartsWith("81,") Then
+            Return "82," + line.Substring(3)
+        End If
+        Return line
     End Function
 
     ''' <summary>
