@@ -80,6 +80,7 @@ Public Class ClsCldXml
         If m_DataSheet IsNot Nothing Then Exit Sub
 
         m_Book.Dispose()
+        m_Open = False
     End Sub
 
     '=========================================================================================
@@ -381,10 +382,12 @@ Public Class ClsCldXml
         Dim i As Integer
 
         For i = 0 To m_DataSheet.Length - 1
-            m_DataSheet(i).Dispose()
+            If m_DataSheet(i) IsNot Nothing Then
+                m_DataSheet(i).Dispose()
+            End If
         Next
         m_DataSheet = Nothing
-        m_SheetName = Nothing
+        m_SheetName.Clear()
     End Sub
 
     ''' <summary>
@@ -472,7 +475,7 @@ Public Class ClsCldXml
         Try
             rng = m_DataSheet(iPos).Range(Row, StartColum, Row, EndColum)
             For i = StartColum To EndColum - 1
-                value(x) = rng.Cell(Row, i).Value.ToString
+                value(x) = rng.Cell(1, i - StartColum + 1).Value.ToString
                 x += 1
             Next
         Catch ex As Exception
