@@ -275,13 +275,17 @@ Public Class ClsColor
             For i As Integer = 0 To 15
                 Key = KEY_COLOR & i.ToString
                 ' User colors are stored as plain integers, in the same form SetUserColor reads
-                ' them. Write failures here are ignored without a message.
+                ' them. The first failed write stops the loop and shows the error.
                 ret = m_CjobComm.WriteIniStr(SEC_USER_COLOR, Key, m_UserCol(i).ToString, ".\JobEditor.ini")
                 If (ret = False) Then
                     Throw New Exception
                 End If
             Next
         Catch ex As Exception
+            'エラーメッセージ
+            Dim sMsg As String = ClsResource.Instance.GetString("CJ_Color_02")   '"色設定のセーブに失敗"
+            MessageBox.Show(sMsg, "Error",
+            MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
