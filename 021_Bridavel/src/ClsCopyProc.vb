@@ -259,6 +259,7 @@ Public Class ClsCopyProc
         w_Sidx = Dgv.CurrentCell.RowIndex
         w_JobSp = w_Sidx
         Call SetAxisInfo(Dgv.Rows(0).Cells(1).Value.ToString(), m_DesAxis)
+        m_AxisFlg = False
         ' Any axis that differs between source and target makes every pasted step and point go
         ' through AxisProc.
         For w_Cnt As Integer = 0 To m_OrgAxis.Length - 1
@@ -328,8 +329,8 @@ Public Class ClsCopyProc
                 w_Val = ""
                 w_TPos = FindIndex("UB_SP", w_TPos + 1)
                 If (w_TPos >= 0) Then
-                    w_TPos = m_CDataInfo.GetItemPos(w_TPos, m_DataInfo)
-                    If (w_TPos >= 0) Then w_Val = Param(w_TPos)
+                    w_ItemPos = m_CDataInfo.GetItemPos(w_TPos, m_DataInfo)
+                    If (w_ItemPos >= 0) Then w_Val = Param(w_ItemPos)
                 End If
                 '
                 w_Pos = FindIndex(w_AxMsg, w_Pos + 1)
@@ -419,6 +420,8 @@ Public Class ClsCopyProc
             m_ProcNo.Add(w_ProcNo)
             If (w_Result = DialogResult.No) Then Continue For
             If (m_AxisFlg = True) Then
+                w_Pos = m_PointSave.FindIndex(Function(n) Integer.Parse(Split(n.Param, " ")(w_Index)) = w_ProcNo)
+                If (w_Pos < 0) Then Continue For
                 w_Csep = Split(m_PointSave(w_Pos).Param, " ")
                 Call AxisProc(w_Csep)
                 w_Param = String.Join(" ", w_Csep)

@@ -262,6 +262,40 @@ Public Class JobEditTests
     End Sub
 
     <Fact>
+    Public Sub PasteIntoAJobOfOtherAxesRewritesEachPointFromTheCopiedPointOfItsNumber()
+        ' job 2 (robot axes only) moves to P 2, then P 1; both steps are pasted into job 1 (axes R and S
+        ' too), which has P 1 only, and the question whether to rewrite it is answered Yes
+        m_Folder = Path.Combine(Path.GetTempPath(), "bjob2_" & Guid.NewGuid().ToString("N"))
+        ImportJob(m_Folder, {HEADER.Replace("Step,4", "Step,3"), STEPS(0), STEPS(2), STEPS(3), STEPS(4)})
+        ImportJob(m_Folder, {"Job,2,[JOB2],World,1,Tool,1,Area,0,Step,3,2024-01-01,12:00,Axis,M---------,System,W,G-STD",
+            "MOVE,POINT,V,F2,P,2", "MOVE,POINT,V,F2,P,1", "ENDJOB,",
+            "POINT,,P,1,,,SP,000,X,111.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---",
+            "POINT,,P,2,,,SP,000,X,222.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,---,T,---,U,---,V,---,W,---,J,---,K,---,L,---"})
+        Assert.Equal(0, ClsEditorMgr.Instance.EditorStart(0, m_Folder))
+        m_Frm = ClsEditorMgr.Instance.EditMain(0)
+        Application.DoEvents()
+        Try
+            Assert.True(m_Frm.OpenJob(1))
+            Dim Dgv As DataGridView = JobGrid()
+            SelectRow(Dgv, 1)
+            Dgv.Rows(2).Selected = True
+            m_Frm.ToolStripMenuItem_2_2.PerformClick()
+            Assert.True(m_Frm.OpenJob(0))
+            m_Frm.TabControl1.SelectedIndex = 2
+            Dgv = CType(m_Frm.TabControl1.TabPages(2).Controls(0), DataGridView)
+            SelectRow(Dgv, 1)
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.Yes, "MessageBoxForm")
+            m_Frm.ToolStripMenuItem_2_4.PerformClick()
+            Dim Point = Function(No As String) CStr(Dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "127,0" AndAlso CStr(r.Cells(4).Value).StartsWith("P " & No & " ")).Cells(4).Value)
+            Assert.Contains(" X 111.00 ", Point("1"))
+            Assert.Contains(" X 222.00 ", Point("2"))
+            Assert.Equal(2, Dgv.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(0).Value) = "127,0"))
+        Finally
+            CloseEditor()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PasteAtStepOneInsertsTheCopiedStepThere()
         StartEditor()
         Try
