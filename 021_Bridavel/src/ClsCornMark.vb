@@ -476,7 +476,10 @@ Public Class ClsCornMark
             m_PointNo = 0
             If PointFlg = True Then
                 ChkFlg = GetPointParam(Dgv, DataStr, PointParam)
-                If ChkFlg = False Then Exit Sub
+                If ChkFlg = False Then
+                    ShiftRowKeysForInsert(Row)
+                    Exit Sub
+                End If
                 DataStr = PointParam
             End If
             Call SetData(DataStr, Data)
@@ -562,8 +565,8 @@ Public Class ClsCornMark
 
         Try
             Dim ConeIndex As Integer = GetConeIndex(Row)
-            If ConeIndex < 0 Then Exit Sub
-            Call frmView.Instance.m_Cone(RbtNo).RemoveAt(ConeIndex)
+            If ConeIndex >= 0 Then Call frmView.Instance.m_Cone(RbtNo).RemoveAt(ConeIndex)
+            ShiftConeIndexForDelete(Row, ConeIndex)
         Catch ex As Exception
             Dim Str As String
 
@@ -830,6 +833,27 @@ Public Class ClsCornMark
             NewMap(k) = v
         Next
         NewMap(Row) = ConeIndex
+        m_RowToConeIndex = NewMap
+    End Sub
+    Private Sub ShiftRowKeysForInsert(ByVal Row As Integer)
+        Dim NewMap As New Dictionary(Of Integer, Integer)
+        For Each kvp In m_RowToConeIndex
+            Dim k As Integer = kvp.Key
+            If k >= Row Then k += 1
+            NewMap(k) = kvp.Value
+        Next
+        m_RowToConeIndex = NewMap
+    End Sub
+    Private Sub ShiftConeIndexForDelete(ByVal Row As Integer, ByVal ConeIndex As Integer)
+        Dim NewMap As New Dictionary(Of Integer, Integer)
+        For Each kvp In m_RowToConeIndex
+            If kvp.Key = Row Then Continue For
+            Dim k As Integer = kvp.Key
+            Dim v As Integer = kvp.Value
+            If k > Row Then k -= 1
+            If ConeIndex >= 0 AndAlso v > ConeIndex Then v -= 1
+            NewMap(k) = v
+        Next
         m_RowToConeIndex = NewMap
     End Sub
 
