@@ -99,7 +99,7 @@ Public Class ClsEditParts
             ' is out of range and falls back to set 1, giving max 10, min 0.
             Lmt = Strings.Split(Wrk, ".")
             Pos = Integer.Parse(Lmt(0))
-            If Pos > Str.Length Then
+            If Pos > Str.Length OrElse Pos < 1 Then
                 Pos = 1
             End If
             SetMaxMin(Str(Pos - 1), DataIndex)
@@ -119,7 +119,7 @@ Public Class ClsEditParts
 
     Private Function PullDownValue(Val As String, Pule As String) As Integer
         Dim Buf(,) As String = Nothing
-        Dim Rtn As String = ""
+        Dim Rtn As String = "0"
         m_CJobDef.GetPullDownSem(Pule, Buf)
         Dim Max As Integer = Buf.GetLength(1)
         For i = 0 To Max - 1
