@@ -248,7 +248,7 @@ Public Class ClsJobDefine
             ' the loop, so data rows 1 to Row - 1 are read.
             For Row = 1 To Row - 1
                 'CMD番号の欄が空白ならば
-                If String.IsNullOrEmpty(CmdValue(Row, 1)) Then
+                If String.IsNullOrEmpty(CmdValue(Row, 0)) Then
                     Continue For
                 End If
                 Dim NewRow As DataRow
@@ -1054,7 +1054,7 @@ Public Class ClsJobDefine
                 If BoolVal = False Then
                     Throw New Exception(m_Xml.ResMsg)
                 End If
-                Arry(i, j - ColumNo(0)) = Value
+                Arry(i, j - ColumNo(i)) = Value
             Next
         Next
     End Sub
@@ -1185,7 +1185,7 @@ Public Class ClsJobDefine
         End If
         Name(0) = Rtns(0).Item(1)
         '表示型タイプ名称が設定されている場合
-        If String.IsNullOrEmpty(Rtns(0).Item(14)) = False Then
+        If String.IsNullOrEmpty(Rtns(0).Item(13)) = False Then
             Name(1) = Rtns(0).Item(3)
         End If
         Return True
