@@ -327,7 +327,11 @@ Public Class ClsJobEditCmm
 
         StrData = Split(Format, ".")
         If StrData.Length <= 1 Then
-            Ret = Integer.Parse(Val).ToString
+            If TypeOf (Val) Is Double Then
+                Ret = CDbl(Val).ToString("0")
+            Else
+                Ret = Integer.Parse(Val).ToString
+            End If
             Return Ret
         End If
 
