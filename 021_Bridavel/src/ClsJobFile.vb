@@ -173,7 +173,10 @@ Public Class ClsJobFile
         End If
         ' Chars 2-3 of the folder name are two hex digits, as JobDirName writes them: "BD271"
         ' gives &H27 and is kept, "BD280" gives &H28 and is skipped, as are the special data
-        ' folders such as "BDC30". A name shorter than 4 characters makes Substring throw.
+        ' folders such as "BDC30". A name shorter than 4 characters is skipped.
+        If tkrn(tlast - 1).Length < 4 Then
+            Return False
+        End If
         Dim tVal As String = tkrn(tlast - 1).Substring(2, 2)
 
         Dim ti As Integer
