@@ -52,8 +52,8 @@ Public Class ClsMachineData
 
         Try
             Using Sr As New IO.FileStream(File, IO.FileMode.Open, IO.FileAccess.Read)
-                Sr.Read(Dat, 0, 0 + 256)
-                Sr.Read(m_Mdata, 0, 2000 * 4)
+                If Sr.Read(Dat, 0, 0 + 256) < 256 Then Return False
+                If Sr.Read(m_Mdata, 0, 2000 * 4) < 2000 * 4 Then Return False
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & File, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
