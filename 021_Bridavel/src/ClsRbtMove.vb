@@ -268,6 +268,7 @@ Public Class ClsRbtMove
         PP = CDataInfo.GetItemPos(PP, m_DataInfo)
         If PP < 0 Then sPos = "0" Else sPos = sParam(PP)
         If sPos.IndexOf("*") >= 0 Then sPos = "0"        '同一座標は0
+        If sPos.IndexOf("---") >= 0 Then sPos = "0"      '未指定は0
         ' The flag string is read as binary, for example "101" gives 5. Any other digit makes
         ' Convert throw.
         Dim bSp As Integer = Convert.ToInt32(sPos, 2)           '反転を2進数に変換
