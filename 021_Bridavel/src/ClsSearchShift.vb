@@ -556,7 +556,7 @@ Public Class ClsSearchShift
                 .b = CType(pCurSP.Y, Double)
                 .c = CType(pCurSP.Z, Double)
                 ' 99 in slot 0 marks a Cbtop failure.
-                If .Cbtop(True) = False Then m_LimitRes(0) = CType(99, Byte)
+                If .Cbtop(True) = False Then m_LimitRes(0) = CType(99, Byte) : Return 1
                 For i As Integer = 0 To 5
                     Dim CurVal As Double = CType(.angle(i), Double)
                     ' Limit(i, 0) is the minimum and Limit(i, 1) the maximum for axis i. Limit
