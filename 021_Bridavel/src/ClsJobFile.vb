@@ -281,7 +281,9 @@ Public Class ClsJobFile
             CCmm.ArrayClear(0, CmdBffer)
             For n = 0 To 4
                 If CmdLenAddr >= 256 Then
-                    fs.Read(Buffer, 0, 256)
+                    If fs.Read(Buffer, 0, 256) <= 0 Then
+                        Return False
+                    End If
                     CmdLenAddr = 0
                 End If
                 CmdBffer(n) = Buffer(CmdLenAddr)
@@ -294,7 +296,9 @@ Public Class ClsJobFile
             m_CmdInfo.Add(CmdInfo)
             For n = 5 To CmdSize - 1
                 If CmdLenAddr >= 256 Then
-                    fs.Read(Buffer, 0, 256)
+                    If fs.Read(Buffer, 0, 256) <= 0 Then
+                        Return False
+                    End If
                     CmdLenAddr = 0
                 End If
                 CmdBffer(n) = Buffer(CmdLenAddr)

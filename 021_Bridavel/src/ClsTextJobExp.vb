@@ -303,7 +303,9 @@ Public Class ClsTextJobExp
             ' span two blocks.
             For CmdSize = 0 To 4
                 If ByteCnt >= 256 Then
-                    fs.Read(Data, 0, 256)
+                    If fs.Read(Data, 0, 256) <= 0 Then
+                        Return False
+                    End If
                     ByteCnt = 0
                 End If
                 CmdBd(CmdSize) = Data(ByteCnt)
@@ -314,7 +316,9 @@ Public Class ClsTextJobExp
             Length = CmdBd(1)
             For CmdSize = 5 To Length - 1
                 If ByteCnt >= 256 Then
-                    fs.Read(Data, 0, 256)
+                    If fs.Read(Data, 0, 256) <= 0 Then
+                        Return False
+                    End If
                     ByteCnt = 0
                 End If
                 CmdBd(CmdSize) = Data(ByteCnt)
@@ -377,7 +381,7 @@ Public Class ClsTextJobExp
             Return Ret
         End If
 
-        If Cmd(2) = &H39 Then
+        If Point = False AndAlso Cmd(2) = &H39 Then
             ' The end command row holds only name and type, with no parameters.
             m_TextList.Add(m_CmdInfo.CmdName + "," + m_CmdInfo.TypeName)
             Return True

@@ -88,7 +88,7 @@ Public Class ClsToText
             Return Ret
         Else
             ' Command &H39 is written as command and type name only, with no data fields.
-            If Cmd(2) = &H39 Then
+            If Point = False AndAlso Cmd(2) = &H39 Then
                 m_TextList.Add(m_CmdInfo.CmdName & " " & m_CmdInfo.TypeName)
                 Return True
             End If

@@ -112,6 +112,21 @@ Public Class JobEditorTests
     End Sub
 
     <Fact>
+    Public Sub PointWithAxesSTJKLeftOutStaysAPointRowWhenReadAndExported()
+        ' (---) leaves an axis out of the point's control word: &H83FF less S, T, J and K is &H8339,
+        ' so the record's byte 2 is &H39, the end command's number.
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "bjob_" & Guid.NewGuid().ToString("N"))
+        Dim PointLine As String = "POINT,,P,1,,,SP,000,X,500.00,Y,0.00,Z,800.00,A,0.00,B,90.00,C,0.00,R,---,S,(---),T,(---),U,---,V,---,W,---,J,(---),K,(---),L,---"
+        Dim Lines() As String = STEPS.Take(4).Select(Function(s) String.Format(s, "61.00")).Concat({PointLine}).ToArray()
+        Assert.Equal(1, ImportJob(Folder, {String.Format(HEADER, 1)}.Concat(Lines)))
+        Dim Dgv As DataGridView = ReadGrid(Folder, 1)
+        Assert.Equal({"1,2", "6,1", "20,0", "57,0", "127,0"}, Dgv.Rows.Cast(Of DataGridViewRow).Skip(1).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+        Assert.StartsWith("P 1 ", CStr(Dgv.Rows(5).Cells(4).Value))
+        Assert.True(New Bridavel.ClsTextJobExp().CnvAndExpJob(JobFile(Folder, 1), Folder))
+        Assert.Equal(Lines, File.ReadAllLines(Directory.GetFiles(Folder, "*.csv").Single()).Skip(1).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub JobEditorListsOpensCopiesPastesAndSavesAJob()
         Dim Folder As String = MakeRobotFolder(2)
         Dim Mgr As Bridavel.ClsEditorMgr = Bridavel.ClsEditorMgr.Instance
