@@ -518,7 +518,7 @@ Public Class ClsToText
 
         BeforePnt = Integer.Parse(Col(0))
 
-        If BeforePnt < 2 Then
+        If BeforePnt < 3 Then
             Ret = New String(Fix, 3)
         Else
             Ret = New String(Fix, BeforePnt)
@@ -588,8 +588,8 @@ Public Class ClsToText
     End Function
 
     ''' <summary>
-    ''' Size must be 2 or 4. The first half holds the mask and the second half the data, each one
-    ''' byte or one 16-bit word in machine byte order (little-endian on Windows).
+    ''' Size must be 2 or 4. The first half holds the data and the second half the mask, each one
+    ''' byte or one 16-bit word in machine byte order (little-endian on Windows), as ClsToBin writes them.
     ''' </summary>
     Public Function PatternMask(ByVal Cmd As Byte(), ByVal DataInfo As ClsJobDefine.DATA_INFO) As String
 
@@ -631,7 +631,8 @@ Public Class ClsToText
         End If
 
 
-        ' The data word goes into CrtPatarn's first parameter and the mask word into its second.
+        ' Mask holds the first half (the data) and DataBit the second (the mask), so they go into
+        ' CrtPatarn crosswise.
         Return CrtPatarn(DataBit, Mask, CInt(DataInfo.Len))
 
     End Function
