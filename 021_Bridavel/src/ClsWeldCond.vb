@@ -248,6 +248,8 @@ Public Class ClsWeldCond
 
         Data = Split(m_Param, " ")
 
+        m_NewParam = m_Param
+
         ' Only items with SetFlg are changed. With AbsType 1 the value replaces the token;
         ' otherwise it is added. For example, current 120 with Val 5 becomes 5 or 125.
         For i As Integer = 0 To m_WeldData.Name.Length - 1
