@@ -81,9 +81,8 @@ Public Class EdgeHigeAutoVaSolver
             v1.Normalize()
             v2.Normalize()
 
-            Dim n = Vector3D.Cross(v1, v2)
-            ' If start, center and end are collinear, the cross product vanishes and the arc is
-            ' rejected.
+            Dim n = DirectCast(arc.Plane.AxisZ.Clone, Vector3D)
+            ' The arc's plane normal is used, so any sweep angle gives the correct orientation.
             If n.Length < 1e-9 Then Return False
             n.Normalize()
 
