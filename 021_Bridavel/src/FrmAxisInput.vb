@@ -200,7 +200,7 @@ Public Class FrmAxisInput
             TextBox = CType(Me.Controls(NumUpDownNo), Control)
             NumUpDown = CType(TextBox, NumericUpDown)
 
-            If Not TextBox Is Nothing Then
+            If Not TextBox Is Nothing AndAlso Not NumUpDown.ReadOnly Then
                 NumUpDown.Increment = Inc
             End If
         Next
