@@ -320,7 +320,7 @@ Public Class FrmAxisInput2
 
             '' cast control class
             cr = CType(cbaNumUpDown, NumericUpDown)
-            If cbaNumUpDown IsNot Nothing Then
+            If cbaNumUpDown IsNot Nothing AndAlso Not cr.ReadOnly Then
                 cr.Increment = increment
             End If
         Next
