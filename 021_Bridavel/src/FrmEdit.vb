@@ -694,6 +694,7 @@ Public Class FrmEdit
         If ok = False Then
             DialogResult = DialogResult.Cancel
             Me.Close()
+            Return
         End If
         SetRegPoint()                                                 '位置パラメータの入れ替え処理
 
@@ -1360,6 +1361,7 @@ Public Class FrmEdit
             Dim MessageError As String = ex.Message + vbCrLf
             MessageError += "(" + m_CjobComm.GetExceptStr(ex.StackTrace) + ")"
             MessageBox.Show(MessageError, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Enabled = True
         End Try
 
 
@@ -1523,7 +1525,7 @@ Public Class FrmEdit
     ''' handling is used only when no control there takes focus.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
-        If keyData = Keys.Tab Then
+        If keyData = Keys.Tab OrElse keyData = (Keys.Tab Or Keys.Shift) Then
             Dim bForward As Boolean = True
             If (keyData And Keys.Shift) = Keys.Shift Then
                 bForward = False
