@@ -181,6 +181,7 @@ Partial Public Class FrmJobComm
         Catch ex As Exception
             'Set connect error
             m_ErrCode = ERRCODE.Connect
+            m_Tcp.Close()
         End Try
 
         'Check connect
@@ -297,6 +298,9 @@ Partial Public Class FrmJobComm
         ' The result stays Cancel unless the code is NoErr and at least one job was transferred.
         ' ShowCompleteMessage hides only the message, not the OK result.
         Me.DialogResult = DialogResult.Cancel
+        If e.Error IsNot Nothing Then
+            m_ErrCode = ERRCODE.CommErr
+        End If
 
         'Select error
         Select Case m_ErrCode
@@ -749,6 +753,8 @@ Partial Public Class FrmJobComm
                 Directory.CreateDirectory(dir_name)
             Catch ex As Exception
                 m_ErrCode = ERRCODE.FileOpe
+                MessageBox.Show(ex.Message & vbCrLf & dir_name, "Error",
+                                MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' The robot sequence has already ended with END, so returning True avoids sending
                 ' QIT. SaveJob still records the job, but the FileOpe code suppresses the success
                 ' message.
@@ -765,6 +771,9 @@ Partial Public Class FrmJobComm
             File.Copy(f_Work, f_Rbt, True)
         Catch ex As Exception
             m_ErrCode = ERRCODE.FileOpe
+            MessageBox.Show(ex.Message & vbCrLf & f_Rbt, "Error",
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return True
         End Try
         '戻り値追加　Ver1.05_2022/09/12
         ReceiveJobFile = f_Rbt
@@ -963,7 +972,7 @@ CmdErr:
         'Process by number of acquisitions
         For i = 0 To m_SendJob.Count - 1
             'Process if JOB file exists
-            If cntExist > 0 Then
+            If cntExist > 0 AndAlso m_JobList.IndexOf(CInt(m_SendJob.Item(i))) >= 0 Then
                 ' When only one selected job exists on the robot, AllBut is passed as False.
                 If cntExist = 1 Then
                     ComAllBut = False
