@@ -166,10 +166,10 @@ Public Class FrmLabelSrch
     ''' <param name="Type">上下指定 0:UP 1:DOWN</param>
     Private Sub SetStartRow(Type As Integer)
         Dim SelCnt As Integer = m_Dgv.SelectedRows.Count
-        ' With one row selected the current row is the start; with several, up search starts from
+        ' With one or no row selected the current row is the start; with several, up search starts from
         ' SelectedRows(0) and down search from the last entry.
-        If SelCnt = 1 Then
-            m_CurrRow = m_Dgv.CurrentRow.Index      '1行選択時はカレント行がそのまま開始行
+        If SelCnt <= 1 Then
+            If m_Dgv.CurrentRow IsNot Nothing Then m_CurrRow = m_Dgv.CurrentRow.Index '1行選択時はカレント行がそのまま開始行
         Else
             If Type = UP Then                       '複数行選択
                 m_CurrRow = m_Dgv.SelectedRows(0).Index                     '上検索の場合は最初に選択された行
@@ -324,7 +324,7 @@ Public Class FrmLabelSrch
         Dim sKey As String = ""
         Dim write_str As String = ""
         Dim CmmCls As New ClsJobEditCmm
-        Dim iItems As Integer = ComboBox1.Items.Count
+        Dim iItems As Integer = Math.Min(ComboBox1.Items.Count, MAX_HIST)
         Dim i As Integer
         ' Items are written in list order, so the most recently used name becomes NAME_1.
         For i = 1 To iItems
