@@ -347,6 +347,8 @@ Partial Public Class frmMake
         ' background, leaving no highlight on a selected header.
         dg.ColumnHeadersDefaultCellStyle.SelectionBackColor = dg.ColumnHeadersDefaultCellStyle.BackColor  '20250313
 
+        MyBase.OnLoad(e)
+
     End Sub
     Private Sub TreeView_Click(sender As Object, e As MouseEventArgs)
         ClearGridRowsOnRootBlock()
