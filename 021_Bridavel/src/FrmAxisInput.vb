@@ -8,6 +8,7 @@ Public Class FrmAxisInput
     ''' </summary>
     Private m_Axis(14) As Double
     Private m_CjobComm As New ClsJobEditCmm()
+    Private m_PosApplied As Boolean
 
     Public WriteOnly Property SetTitleNo() As Integer
         Set(ByVal value As Integer)
@@ -62,6 +63,7 @@ Public Class FrmAxisInput
             '----モニターポジションの設定
             Dim MoniPosMgr = ClsMoniPosMgr.Instance()
             Call MoniPosMgr.SetMoniPos(Me, m_RbtNo, m_TitleNo)
+            m_PosApplied = True
         End If
     End Sub
 
@@ -210,7 +212,7 @@ Public Class FrmAxisInput
         Dim MoniPosMgr = ClsMoniPosMgr.Instance()
         ' This uses the same robot and title pair as SetMoniPos, so each dialog kind reopens where
         ' it was closed.
-        Call MoniPosMgr.SavePosition(Me, m_RbtNo, m_TitleNo)
+        If m_PosApplied Then Call MoniPosMgr.SavePosition(Me, m_RbtNo, m_TitleNo)
 
     End Sub
 

@@ -10,6 +10,7 @@ Public Class FrmAxisInput2
     Private m_Axis(14) As Double                    ''// 入力座標データ
     Private m_SetFlg(14) As Boolean                 ''// 入力座標設定有効／無効フラグ(true:有効,false:無効)
     Private m_ErrFlg As Boolean                     ''//<HACK># 2003.09.15
+    Private m_PosApplied As Boolean                 ''// 表示位置適用済み
 
     ''---------------------------------------------------------------
     ''   プロパティ定義
@@ -90,6 +91,7 @@ Public Class FrmAxisInput2
             ' The position is restored with the same key (robot number, 0) that FormClosing saves
             ' under.
             clsPos.SetMoniPos(Me, m_RbtNo, 0)
+            m_PosApplied = True
             ''//----------------------------------------------------
 
         End If
@@ -383,6 +385,6 @@ Public Class FrmAxisInput2
         ''//  位置の保存
         Dim clsPos As ClsMoniPosMgr
         clsPos = ClsMoniPosMgr.Instance
-        clsPos.SavePosition(Me, m_RbtNo, 0)
+        If m_PosApplied Then clsPos.SavePosition(Me, m_RbtNo, 0)
     End Sub
 End Class

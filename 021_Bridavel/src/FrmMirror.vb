@@ -11,6 +11,7 @@ Public Class FrmMirror
     Private m_Axis(14) As Double
     Private m_AxisFlg(14) As Boolean
     Private m_Inc As Double
+    Private m_PosApplied As Boolean
 
     ''' <summary>
     ''' SetHeader and SetRbtNo must be assigned before the form loads, because Load reads both.
@@ -62,6 +63,7 @@ Public Class FrmMirror
 
         Dim cls As ClsMoniPosMgr = ClsMoniPosMgr.Instance()
         cls.SetMoniPos(Me, m_RbtNo, 0)
+        m_PosApplied = True
 
     End Sub
 
@@ -414,8 +416,11 @@ Public Class FrmMirror
 
     Private Sub FrmMirror_FormClose(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim cls As ClsMoniPosMgr = ClsMoniPosMgr.Instance()
-        ' This runs on every close, including the Cancel set in Load.
-        cls.SavePosition(Me, m_RbtNo, 0)
+        ' The position is saved only when Load applied the stored one, so the Cancel set in Load
+        ' leaves it untouched.
+        If m_PosApplied Then
+            cls.SavePosition(Me, m_RbtNo, 0)
+        End If
 
     End Sub
 End Class

@@ -19,6 +19,8 @@ Public Class FrmParallel
     Private m_RbtNo As Integer
     '座標系の切替の場合にキャンセルが押下された時の為
     Private m_CoordinateChangeErrReturn As Boolean = False
+    '画面位置を復元済みか
+    Private m_PosApplied As Boolean = False
 
     '=====================================================================
     ' 機能：タイトルコードプロパティ変更
@@ -104,6 +106,7 @@ Public Class FrmParallel
             ' saves under.
             .SetMoniPos(Me, m_RbtNo, m_TitleNo)
         End With
+        m_PosApplied = True
     End Sub
 
     '=====================================================================
@@ -517,6 +520,7 @@ Public Class FrmParallel
     '=====================================================================
     Private Sub FrmParallel_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '画面位置保存
+        If Not m_PosApplied Then Exit Sub
         Dim ClsPos As ClsMoniPosMgr = ClsMoniPosMgr.Instance
         With ClsPos
             .SavePosition(Me, m_RbtNo, m_TitleNo)
