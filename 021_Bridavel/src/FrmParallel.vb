@@ -285,9 +285,11 @@ Public Class FrmParallel
             CcontrolCmm = Me.Controls.Item(StrName)
             Cupcmm = CType(CcontrolCmm, NumericUpDown)
             If Not CcontrolCmm Is Nothing Then
-                ' This sets the step on all fifteen fields, including those that SetNumeric made
-                ' read-only.
-                Cupcmm.Increment = SelectedValue
+                ' This sets the step on the editable fields only; those that SetNumeric made
+                ' read-only keep an increment of 0.
+                If Not Cupcmm.ReadOnly Then
+                    Cupcmm.Increment = SelectedValue
+                End If
             End If
         Next i
 
