@@ -15,6 +15,7 @@ Public Class FrmToolDir
   ''' Slots 0 to 2 take NumUpDown1 to NumUpDown3. They stay zero if the dialog is cancelled.
   ''' </summary>
   Private m_Tool As Double() = New Double(2) {}      ' 投影座標
+  Private m_PosApplied As Boolean = False            ' 表示位置適用済み
   ' コンストラクタ
   Public Sub New()
     InitializeComponent()
@@ -66,6 +67,7 @@ Public Class FrmToolDir
     Else
       SetChar()
       ClsMoniPosMgr.Instance.SetMoniPos(Me, m_RbtNo, 0)
+      m_PosApplied = True
     End If
   End Sub
   ''' <summary>
@@ -169,7 +171,7 @@ Public Class FrmToolDir
   Private Sub FrmToolDir_FormClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
     ' This uses the same robot number and 0 as SetMoniPos in Load, so the saved place is found
     ' again.
-    ClsMoniPosMgr.Instance.SavePosition(Me, m_RbtNo, 0)
+    If m_PosApplied Then ClsMoniPosMgr.Instance.SavePosition(Me, m_RbtNo, 0)
   End Sub
 
 #End Region
