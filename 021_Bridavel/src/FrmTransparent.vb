@@ -45,6 +45,11 @@ Public Class FrmTransparent
     SyncParent()
   End Sub
 
+  Private Sub FrmTransparent_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    ' Clearing the WithEvents field unhooks the parent's Move and Resize.
+    frmParent = Nothing
+  End Sub
+
   ' ************************************************************************************
   '   機能      : 親Formの位置大きさに合わせる
   ' ************************************************************************************
