@@ -12,6 +12,7 @@ Public Class ParallelogramButton
     End Enum
 
     Private _direction As ParallelogramDirection = ParallelogramDirection.Right
+    Private _regionPts As Point()
 
     <Browsable(True), Category("外観"), Description("平行四辺形の向きを指定します。")>
     Public Property Direction As ParallelogramDirection
@@ -85,7 +86,10 @@ Public Class ParallelogramButton
             gp.AddPolygon(pts)
             ' Clip the window to the parallelogram so the cut-off corners neither draw nor receive
             ' mouse input.
-            Region = New Region(gp)
+            If _regionPts Is Nothing OrElse Not _regionPts.SequenceEqual(pts) Then
+                _regionPts = pts
+                Region = New Region(gp)
+            End If
             Using brush As New SolidBrush(BackColor)
                 g.FillPolygon(brush, pts)
             End Using
