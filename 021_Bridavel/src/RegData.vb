@@ -1419,6 +1419,7 @@ Friend Class RegData
         ' Reading continues until Peek reports the end of the stream, and each line is handled
         ' independently.
         objStreamReader = New System.IO.StreamReader(FilePath)
+        Try
         Do While objStreamReader.Peek <> -1
             Values = objStreamReader.ReadLine
             aryString = Split(Values, vbTab, -1, CompareMethod.Text)
@@ -1440,7 +1441,9 @@ Friend Class RegData
             End If
 
         Loop
+        Finally
         objStreamReader.Close()
+        End Try
         objStreamReader = Nothing
     End Sub
     '----------------------------------------------------------
@@ -1511,6 +1514,7 @@ WrongFile:
         End If
 
         objStreamReader = New System.IO.StreamReader(FilePath)
+        Try
         Do While objStreamReader.Peek <> -1
             Values = objStreamReader.ReadLine
             aryString = Split(Values, "=", -1, CompareMethod.Text)
@@ -1524,7 +1528,9 @@ WrongFile:
             End If
 
         Loop
+        Finally
         objStreamReader.Close()
+        End Try
         objStreamReader = Nothing
 
     End Sub
@@ -1538,11 +1544,13 @@ WrongFile:
 
         Using objStreamWriter As New System.IO.StreamWriter(FilePath)
             allSettings = GetAllSettings(My.Application.Info.Title, m_RobotSection)
+            If IsNothing(allSettings) = False Then
             For i = LBound(allSettings) To UBound(allSettings)
                 ' Writes key=value lines in the form ReadRobotReg reads back. The Using block
                 ' closes the file even when a write fails.
                 objStreamWriter.WriteLine(allSettings(i, 0) & "=" & allSettings(i, 1))
             Next
+            End If
         End Using
     End Sub
     '----------------------------------------------------------
@@ -1574,6 +1582,7 @@ WrongFile:
         End If
 
         objStreamReader = New System.IO.StreamReader(FilePath)
+        Try
         Do While objStreamReader.Peek <> -1
             Values = objStreamReader.ReadLine
             aryString = Split(Values, "=", -1, CompareMethod.Text)
@@ -1584,7 +1593,9 @@ WrongFile:
             End If
 
         Loop
+        Finally
         objStreamReader.Close()
+        End Try
         objStreamReader = Nothing
 
     End Sub
