@@ -34,7 +34,7 @@ Friend Class UserUtility
     ''' <returns>Integer</returns>
     Public Shared Function LenB(ByVal str As String) As Integer
         '文字コードを判定してバイト数を求める
-        Return GetCode(UnicodeStringToBytes(str)).GetByteCount(str)
+        Return If(GetCode(UnicodeStringToBytes(str)), Encoding.Default).GetByteCount(str)
 
     End Function
 
@@ -313,7 +313,7 @@ As String
                     Dim BlockRef As Eyeshot.Entities.BlockReference = e
                     If ParentList.Contains(BlockRef.BlockName) Then
 
-                        Dim MvVal As Double
+                        Dim MvVal As Double = 0
                         If BlockRef.BlockName.Contains("_") Then
                             Dim parts As String() = BlockRef.BlockName.Split("_")
                             Select Case parts(3)
@@ -569,9 +569,11 @@ As String
                     Next
                 Next
             End Using
+            Return True
 
         Catch e As Exception
             Console.WriteLine(e.Message)
+            Return False
         End Try
 
     End Function
@@ -940,8 +942,9 @@ As String
     ''' <returns></returns>
     Public Shared Function CanTimeBeginPeriodEachProcess() As Boolean
         Try
-            Dim searcher As New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
-            For Each os As System.Management.ManagementObject In searcher.[Get]()
+            Using searcher As New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
+            Using results As System.Management.ManagementObjectCollection = searcher.[Get]()
+            For Each os As System.Management.ManagementObject In results
                 ' The WMI Version string looks like "10.0.19041". Windows 11 also reports major
                 ' version 10, with build 22000 or later. Any other major version, a parse error or
                 ' a WMI failure returns False. The first entry with three fields decides.
@@ -961,6 +964,8 @@ As String
                     End If
                 End If
             Next
+            End Using
+            End Using
         Catch ex As Exception
             Return False
         End Try
@@ -1088,6 +1093,7 @@ As String
             Console.WriteLine("{0} L{1} {2}", MethodBase.GetCurrentMethod().Name, GetLineNumber(1353), e.Message)
             Return False
         End Try
+        Return True
     End Function
 
 End Class
