@@ -390,11 +390,11 @@ Public Class WeldCondGenSettingData
             Dim Serializer As New XmlSerializer(GetType(WeldCondGenSettingData))
             ' False overwrites the whole file rather than appending. Load decodes with the
             ' same Shift_JIS encoding, so change both together.
-            Dim SW As StreamWriter = New StreamWriter(SettingFileFullPath, False, Encoding.GetEncoding("shift_jis"))
-            ' This writes the shared Instance, not Me, so calling Save on any other object
-            ' still saves the shared settings.
-            Serializer.Serialize(SW, WeldCondGenSettingData.Instance)
-            SW.Close()
+            Using SW As StreamWriter = New StreamWriter(SettingFileFullPath, False, Encoding.GetEncoding("shift_jis"))
+                ' This writes the shared Instance, not Me, so calling Save on any other object
+                ' still saves the shared settings.
+                Serializer.Serialize(SW, WeldCondGenSettingData.Instance)
+            End Using
         Catch ex As Exception
 
         End Try
@@ -411,11 +411,11 @@ Public Class WeldCondGenSettingData
             ' elements missing from the file keep their declared defaults, for example
             ' HeatInputLimit stays 2 and every display flag stays True.
             Dim Serializer As New XmlSerializer(GetType(WeldCondGenSettingData))
-            Dim SR As StreamReader = New StreamReader(SettingFileFullPath, Encoding.GetEncoding("shift_jis"))
-            ' This replaces the shared object rather than filling Me; any reference taken from
-            ' Instance before Load keeps the old values.
-            _Instance = DirectCast(Serializer.Deserialize(SR), WeldCondGenSettingData)
-            SR.Close()
+            Using SR As StreamReader = New StreamReader(SettingFileFullPath, Encoding.GetEncoding("shift_jis"))
+                ' This replaces the shared object rather than filling Me; any reference taken from
+                ' Instance before Load keeps the old values.
+                _Instance = DirectCast(Serializer.Deserialize(SR), WeldCondGenSettingData)
+            End Using
         Catch ex As Exception
 
         End Try
@@ -442,7 +442,7 @@ Public Class WeldCondGenSettingData
         RootRadius = ""
         PowerSupply = 0
         CommandCurrentValue = ""
-        HeatInputLimit = -1
+        HeatInputLimit = 2
         IncreaceLegLength = 1
         WeldingPosition = -1
         ArcSensorXAim = ""
