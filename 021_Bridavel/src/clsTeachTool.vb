@@ -540,7 +540,7 @@ Public Class clsTeachTool
       ' (0,0), middle (4,0), end (0,3) give s_x = (16+9-25)/24 = 0, so p_xy = (0,3).
       s_x = (LenVec(0) ^ 2 + LenVec(2) ^ 2 - LenVec(1) ^ 2) / (2 * LenVec(0) * LenVec(2))
       s_y = 1 - s_x ^ 2
-      s_y = Math.Sqrt(s_y)
+      s_y = Math.Sqrt(Math.Max(s_y, 0))
       p_xy.x = LenVec(2) * s_x
       p_xy.y = LenVec(2) * s_y
       p_xy.z = 0
@@ -670,7 +670,7 @@ Public Class clsTeachTool
 
       ' Points are split between the two arcs in proportion to arc length. In the example with Cnt
       ' = 10: 4.64/(4.64+7.85)*10 rounds to r(0) = 4, so r(1) = 6.
-      r(0) = CInt(arclen1 / (arclen1 + arclen2) * Cnt)
+      r(0) = Math.Min(Math.Max(CInt(arclen1 / (arclen1 + arclen2) * Cnt), 1), Cnt - 1)
       r(1) = Cnt - r(0)
       '移動量の計算
       For i = 0 To 1
