@@ -34,9 +34,9 @@ Friend Class frmAlign
             Next
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
-        ' Regen and Refresh run even after a swallowed exception.
+        ' Regen and Refresh run even after a caught exception.
         frmMake.Instance.Model1.Entities.Regen()
         frmMake.Instance.Refresh()
     End Sub
@@ -93,7 +93,7 @@ Friend Class frmAlign
                 Next
             Next
         Catch ex As Exception
-            Console.WriteLine("err")
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
         frmMake.Instance.Model1.Entities.Regen()
         frmMake.Instance.Refresh()
