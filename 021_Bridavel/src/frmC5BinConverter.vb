@@ -44,7 +44,12 @@ Public Class frmC5BinConverter
     End Sub
 
     Private Sub frmC5BinConverter_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' frmControl.Instance is re-enabled on every close, whatever the result.
+        ' The form stays open while a conversion is running.
+        If Not ButtonConvert.Enabled Then
+            e.Cancel = True
+            Exit Sub
+        End If
+        ' frmControl.Instance is re-enabled on every close that goes ahead, whatever the result.
         frmControl.Instance.Enabled = True
     End Sub
 
