@@ -618,7 +618,7 @@ Friend Class frmCapture
 
         ' The slider value is a percentage of the recording. Example: 25 with m_RecTime 80000
         ' gives 20000 ms.
-        m_Clock = CInt(sldCapture.Value * m_RecTime / 100)
+        m_Clock = CInt(CLng(sldCapture.Value) * m_RecTime / 100)
 
         ' When not playing, the file is opened and closed once only to show the chosen time.
         If Not m_bPlay Then
@@ -827,8 +827,12 @@ cdgError:
 		
 		FileCopy(g_TempFolder & ANIMATIONFILE, fileSelected)
 		m_FilePath = fileSelected
-' Save errors only restore the cursor and show no message.
+' Save errors report and then restore the cursor.
 saveError: 
+		If Err.Number > 0 Then
+            frmMsgBox.Instance.Disp(Err.Description, MsgBoxStyle.Critical, "", False)
+			Err.Clear()
+		End If
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 	
@@ -1221,7 +1225,7 @@ closeError:
 			' The slider shows percent of rtime. When the clock passes rtime, the scale doubles
 			' once per call. Example: rtime 300000 and clock 300001 give rtime 600000 and a value
 			' of 50. The result is capped at 100.
-			i = clock * 100 \ rtime
+			i = CInt(CLng(clock) * 100 \ rtime)
 			If i = sv Then Exit Sub
 			If i > 100 Then i = 100
 			sv = i
