@@ -56,6 +56,8 @@ Public Class frmComboBoxDialog
         'フォーム幅調整＆ボタン位置調整
         Me.Width = cmbSelect.Left + cmbSelect.Width + margin * 2
         pnlButton.Left = Me.Width - pnlButton.Width - margin * 2
+
+        MyBase.OnLoad(e)
     End Sub
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click

@@ -143,6 +143,7 @@ Partial Public Class frmView
             g_bCheckTool(ii) = True
         Next
 
+        MyBase.OnLoad(e)
     End Sub
 
     '-------------------------------------------------------------------------------
