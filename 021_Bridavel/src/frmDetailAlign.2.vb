@@ -220,6 +220,7 @@ Partial Public Class frmDetailAlign
             frmMake.Instance.DisplayXYZGrids()
         Catch ex As Exception
             Console.WriteLine(ex.StackTrace)
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
@@ -277,6 +278,7 @@ Partial Public Class frmDetailAlign
             frmMake.Instance.DisplayXYZGrids()
         Catch ex As Exception
             Console.WriteLine(ex.StackTrace)
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     '
@@ -370,9 +372,9 @@ Partial Public Class frmDetailAlign
         If checkNumeric(_page6_Y3, y) = False Then Return
         If checkNumeric(_page6_Z3, z) = False Then Return
         Dim p3 As New Point3D(x, y, z)
-        ' Only exactly coincident pairs of points are rejected; the test uses a distance of
-        ' exactly zero.
-        If Point3D.Distance(p1, p2) = 0 Or Point3D.Distance(p2, p3) = 0 Or Point3D.Distance(p3, p1) = 0 Then
+        ' Coincident pairs of points and points on one straight line are rejected; the tests use
+        ' a value of exactly zero.
+        If Point3D.Distance(p1, p2) = 0 Or Point3D.Distance(p2, p3) = 0 Or Point3D.Distance(p3, p1) = 0 OrElse Vector3D.Cross(New Vector3D(p1, p2), New Vector3D(p1, p3)).Length = 0 Then
             System.Windows.Forms.MessageBox.Show(My.Resources.ResourceManager.GetString("FF_DetailAlign_025"))
             Exit Sub
         End If
