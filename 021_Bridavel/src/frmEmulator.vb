@@ -1018,6 +1018,7 @@ Public Class frmEmulator
             ' This clears the signal so the named event is not left set for the next emulator run.
             If evstop IsNot Nothing Then
                 evstop.Reset()
+                evstop.Dispose()
             End If
         End If
 
@@ -1326,8 +1327,9 @@ Public Class frmEmulator
         For Each nno In Me.RunningRobotNoList
             Try
                 Dim evname As String = String.Format(ev, nno + 1)
-                Dim eve = EventWaitHandle.OpenExisting(evname)
-                eve.Set()
+                Using eve = EventWaitHandle.OpenExisting(evname)
+                    eve.Set()
+                End Using
             Catch ex As Exception
 
             End Try
@@ -1419,6 +1421,9 @@ Public Class frmEmulator
                         End If
                     End If
                 Next
+                If Not bRet Then
+                    Exit For
+                End If
             Next
 
         End If
