@@ -225,10 +225,15 @@ Public Class frmFacilitiesRegistration
                 If SaveFacilitiesResistrationData(sfd.FileName) Then
                     '条件出力にファイル名を設定
                     WeldCondGenSettingData.Instance.FacilitiesFilePath = sfd.FileName
+                    '処理選択時のみOK
+                    DialogResult = DialogResult.OK
+                    Me.Close()
+                Else
+                    ' The values are already copied into the settings but no file holds them,
+                    ' so no file is linked, the failure is shown and the form stays open.
+                    WeldCondGenSettingData.Instance.FacilitiesFilePath = ""
+                    MessageBox.Show(My.Resources.ResourceManager.GetString("MessageFailedSave"), My.Resources.ResourceManager.GetString("MessageError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
-                '処理選択時のみOK
-                DialogResult = DialogResult.OK
-                Me.Close()
             End If
         ElseIf result = DialogResult.No Then
             '処理がしない場合
@@ -410,7 +415,7 @@ Public Class frmFacilitiesRegistration
         'ルートフォルダの設定
         fbd.RootFolder = Environment.SpecialFolder.MyComputer
         '初期値を指定
-        fbd.SelectedPath = Environment.SpecialFolder.MyComputer
+        fbd.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyComputer)
         '「新しいフォルダーを作成する」ボタンを表示しない
         fbd.ShowNewFolderButton = False
         'フォルダを選択する
@@ -1219,7 +1224,10 @@ Public Class frmFacilitiesRegistration
     ''' </summary>
     ''' <param name="sender">送信元</param>
     ''' <param name="e">イベント</param>
-    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
+    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown,
+                                                                                   DataGridView2.KeyDown,
+                                                                                   DataGridView3.KeyDown,
+                                                                                   DataGridView4.KeyDown
         Dim targetCell As DataGridViewCell = sender.CurrentCell
         ' Delete clears the cell without entering edit mode, so CellEndEdit and the Feed
         ' recalculation do not run.
