@@ -110,9 +110,9 @@ Public Class frmGrooveCorrection
     End Sub
 
     Private Sub DataGridView_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView.CellEndEdit
-        ' Edits in the last row return here, so neither the carry into the next row nor the
-        ' distance cleanup below runs for it. This also keeps the next-row index in range.
-        If e.RowIndex >= sender.Rows.Count - 1 Then
+        ' Width 2 edits in the last row return here, as there is no next row to carry into.
+        ' This also keeps the next-row index in range.
+        If e.ColumnIndex = 6 AndAlso e.RowIndex >= sender.Rows.Count - 1 Then
             Return
         End If
 
