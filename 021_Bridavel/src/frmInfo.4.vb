@@ -355,53 +355,53 @@ Partial Friend Class frmInfo
 		wbtnR = Nothing
 		
 		If Index = 0 Then
-			wbtnL = _txtCrdntBtnL_0
-			wbtnR = _txtCrdntBtnR_0
+			wbtnL = _txtAxisBtnL_0
+			wbtnR = _txtAxisBtnR_0
 		ElseIf Index = 1 Then 
-			wbtnL = _txtCrdntBtnL_1
-			wbtnR = _txtCrdntBtnR_1
+			wbtnL = _txtAxisBtnL_1
+			wbtnR = _txtAxisBtnR_1
 		ElseIf Index = 2 Then 
-			wbtnL = _txtCrdntBtnL_2
-			wbtnR = _txtCrdntBtnR_2
+			wbtnL = _txtAxisBtnL_2
+			wbtnR = _txtAxisBtnR_2
 		ElseIf Index = 3 Then 
-			wbtnL = _txtCrdntBtnL_3
-			wbtnR = _txtCrdntBtnR_3
+			wbtnL = _txtAxisBtnL_3
+			wbtnR = _txtAxisBtnR_3
 		ElseIf Index = 4 Then 
-			wbtnL = _txtCrdntBtnL_4
-			wbtnR = _txtCrdntBtnR_4
+			wbtnL = _txtAxisBtnL_4
+			wbtnR = _txtAxisBtnR_4
 		ElseIf Index = 5 Then 
-			wbtnL = _txtCrdntBtnL_5
-			wbtnR = _txtCrdntBtnR_5
+			wbtnL = _txtAxisBtnL_5
+			wbtnR = _txtAxisBtnR_5
         ElseIf Index = 6 Then
-            wbtnL = _txtCrdntBtnL_6
-            wbtnR = _txtCrdntBtnR_6
+            wbtnL = _txtAxisBtnL_6
+            wbtnR = _txtAxisBtnR_6
         ElseIf Index = 7 Then
-            wbtnL = _txtCrdntBtnL_7
-            wbtnR = _txtCrdntBtnR_7
+            wbtnL = _txtAxisBtnL_7
+            wbtnR = _txtAxisBtnR_7
         ElseIf Index = 8 Then
-            wbtnL = _txtCrdntBtnL_8
-            wbtnR = _txtCrdntBtnR_8
+            wbtnL = _txtAxisBtnL_8
+            wbtnR = _txtAxisBtnR_8
         ElseIf Index = 9 Then
-            wbtnL = _txtCrdntBtnL_9
-            wbtnR = _txtCrdntBtnR_9
+            wbtnL = _txtAxisBtnL_9
+            wbtnR = _txtAxisBtnR_9
         ElseIf Index = 10 Then
-            wbtnL = _txtCrdntBtnL_10
-            wbtnR = _txtCrdntBtnR_10
+            wbtnL = _txtAxisBtnL_10
+            wbtnR = _txtAxisBtnR_10
         ElseIf Index = 11 Then
-            wbtnL = _txtCrdntBtnL_11
-            wbtnR = _txtCrdntBtnR_11
+            wbtnL = _txtAxisBtnL_11
+            wbtnR = _txtAxisBtnR_11
         ElseIf Index = 12 Then
-            wbtnL = _txtCrdntBtnL_12
-            wbtnR = _txtCrdntBtnR_12
+            wbtnL = _txtAxisBtnL_12
+            wbtnR = _txtAxisBtnR_12
         ElseIf Index = 13 Then
-            wbtnL = _txtCrdntBtnL_13
-            wbtnR = _txtCrdntBtnR_13
+            wbtnL = _txtAxisBtnL_13
+            wbtnR = _txtAxisBtnR_13
         ElseIf Index = 14 Then
-            wbtnL = _txtCrdntBtnL_14
-            wbtnR = _txtCrdntBtnR_14
+            wbtnL = _txtAxisBtnL_14
+            wbtnR = _txtAxisBtnR_14
         End If
 		
-		' Enter commits and sends the value. The coordinate step buttons at the same index are
+		' Enter commits and sends the value. The axis step buttons at the same index are
 		' disabled during the send, for the same DoEvents reason as in udAxis_Change.
 		If KeyCode = System.Windows.Forms.Keys.Enter Then
 			refreshAxis(Index)
@@ -498,7 +498,7 @@ Partial Friend Class frmInfo
 	''' <summary>
 	''' Step handler for the device buttons. Unlike udAxis_Change, it never calls sendAxis.
 	''' </summary>
-	Private Sub udDev_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles _txtDevBtnL_1.MouseDown, _txtDevBtnR_1.MouseDown, _txtDevBtnL_2.MouseDown, _txtDevBtnR_2.MouseDown, _txtDevBtnL_3.MouseDown, _txtDevBtnR_3.MouseDown, _txtDevBtnL_4.MouseDown, _txtDevBtnR_4.MouseDown, _txtDevBtnL_5.MouseDown, _txtDevBtnR_5.MouseDown, _txtDevBtnL_6.MouseDown, _txtDevBtnR_6.MouseDown, _txtDevBtnL_7.MouseDown, _txtDevBtnR_7.MouseDown, _txtDevBtnL_8.MouseDown, _txtDevBtnR_8.MouseDown, _txtDevBtnL_9.MouseDown, _txtDevBtnR_9.MouseDown, _txtDevBtnL_10.MouseDown, _txtDevBtnR_10.MouseDown, _txtDevBtnL_11.MouseDown, _txtDevBtnR_11.MouseDown, _txtDevBtnL_12.MouseDown, _txtDevBtnR_12.MouseDown, _txtDevBtnL_13.MouseDown
+	Private Sub udDev_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles _txtDevBtnL_0.MouseDown, _txtDevBtnR_0.MouseDown, _txtDevBtnL_1.MouseDown, _txtDevBtnR_1.MouseDown, _txtDevBtnL_2.MouseDown, _txtDevBtnR_2.MouseDown, _txtDevBtnL_3.MouseDown, _txtDevBtnR_3.MouseDown, _txtDevBtnL_4.MouseDown, _txtDevBtnR_4.MouseDown, _txtDevBtnL_5.MouseDown, _txtDevBtnR_5.MouseDown, _txtDevBtnL_6.MouseDown, _txtDevBtnR_6.MouseDown, _txtDevBtnL_7.MouseDown, _txtDevBtnR_7.MouseDown, _txtDevBtnL_8.MouseDown, _txtDevBtnR_8.MouseDown, _txtDevBtnL_9.MouseDown, _txtDevBtnR_9.MouseDown, _txtDevBtnL_10.MouseDown, _txtDevBtnR_10.MouseDown, _txtDevBtnL_11.MouseDown, _txtDevBtnR_11.MouseDown, _txtDevBtnL_12.MouseDown, _txtDevBtnR_12.MouseDown, _txtDevBtnL_13.MouseDown, _txtDevBtnR_13.MouseDown, _txtDevBtnL_14.MouseDown, _txtDevBtnR_14.MouseDown
         Dim Index As Short
         Dim inc As Single
 
