@@ -250,7 +250,7 @@ Public Class frmInstantCalc
         If (CheckBox1.Checked OrElse CheckBox2.Checked OrElse CheckBox3.Checked OrElse CheckBox4.Checked) = False Then
             ButtonExcute.Enabled = False
         Else
-            ButtonExcute.Enabled = True
+            ButtonExcute.Enabled = Not AddFlag
         End If
     End Sub
 
@@ -299,7 +299,7 @@ Public Class frmInstantCalc
         'データ作成中のみ実行
         For RobotNo As Integer = 0 To 3
 
-            If RobotCheckBoxList(RobotNo).Checked = False Then
+            If RobotCheckBoxList(RobotNo).Checked = False AndAlso WaitFlag(RobotNo) = False Then
                 Continue For
             End If
 
