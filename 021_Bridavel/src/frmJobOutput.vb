@@ -622,6 +622,11 @@ Public Class frmJobOutput
             cmdCnt += 1
         Next
 
+        ' An arc cannot end with its Round2 row.
+        If CmdDatalist(CmdDatalist.Count - 1).Order = Order.Round2 Then
+            Return My.Resources.JO_MessageOrder
+        End If
+
         ' Fコマンドの連続区間を検索
         Dim firstFIndex As Integer = -1
         Dim lastFIndex As Integer = -1
@@ -854,10 +859,14 @@ Public Class frmJobOutput
         ' 編集されているテキストボックス
         Dim tb As TextBox = CType(sender, TextBox)
         ' テキストボックスの文字
-        Dim cellText As String = tb.Text
+        Dim cellText As String = If(m_CellEditFlag, "", tb.Text)
 
         ' キーがコントロールキーの場合
         If Char.IsControl(e.KeyChar) Then
+            ' 貼り付けの場合はキーを反映しないように設定
+            If e.KeyChar = ChrW(22) Then
+                e.Handled = True
+            End If
             ' Control keys leave m_CellEditFlag set, so the first printable key still replaces the
             ' old text.
             Exit Sub
