@@ -84,6 +84,7 @@ Partial Public Class frmMake
             Loop
 
         End Using
+        bRet = True
 
         ' Clears the mark flag once the file has been read.
         g_ModelPath.bMark = False
@@ -205,7 +206,7 @@ Partial Public Class frmMake
         cableEnd = Nothing
         For Each blk As Block In Model1.Blocks
             Dim strings() As String = blk.Name.Split("_")
-            If strings.Length <= 1 Then Continue For
+            If strings.Length <= 3 Then Continue For
             If strings(0) <> "0" Then Continue For
             ' Only blocks named "0_<robotNo>_..._3" are searched.
             If strings(1) <> robotNo Then Continue For

@@ -459,8 +459,7 @@ Partial Public Class frmView
         End Using
 
         g_ModelPath.bMark = False
-        ' Every path returns False, so the result cannot tell whether marks were loaded.
-        Return False
+        Return True
     End Function
 
     Private Function EdgeIsHige(ByVal inEnt As Eyeshot_CurveEntities_NS.Entity, ByRef outEnt As Eyeshot_CurveEntities_NS.Entity) As Boolean
