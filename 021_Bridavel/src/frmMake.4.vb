@@ -184,8 +184,8 @@ Partial Public Class frmMake
     Private Sub dg_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles dg.CellPainting
         ' Any error, such as non-hex text, is swallowed. If it happens before e.Handled is set,
         ' the grid paints the cell normally.
+        Dim selectedBrush As SolidBrush = Nothing
         Try
-            Dim selectedBrush As SolidBrush
 
             If e.RowIndex = -1 Then Exit Sub
             If e.ColumnIndex = -1 Then Exit Sub
@@ -221,6 +221,7 @@ Partial Public Class frmMake
                 Dim myBrush As New SolidBrush(Color.FromArgb(iColor))
                 Dim myRect As New Rectangle(e.CellBounds.Left + 22, e.CellBounds.Top + 4, 20, 10)
                 e.Graphics.FillRectangle(myBrush, myRect)
+                myBrush.Dispose()
 
                 e.Graphics.DrawRectangle(Pens.Black, myRect)
                 e.Graphics.DrawRectangle(Pens.DarkGray, rct2) '외곽라인
@@ -228,6 +229,8 @@ Partial Public Class frmMake
             End If
         Catch ex As Exception
 
+        Finally
+            If selectedBrush IsNot Nothing Then selectedBrush.Dispose()
         End Try
     End Sub
     Private Sub dg_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dg.CellClick
@@ -472,7 +475,7 @@ Partial Public Class frmMake
                         strArr(6) = "1.0"
                     End If
                     ' Example: "0.5" gives 127.5, which converts to 128 for FromArgb. Values above
-                    ' 1 exceed 255, so FromArgb throws and the catch only logs it.
+                    ' 1 exceed 255, so FromArgb throws and the catch logs it.
                     alpha = 255 * Double.Parse(strArr(6))
                     Dim rColor As Color
                     rColor = ColorTranslator.FromHtml("#" & (strArr(5)))
@@ -495,6 +498,8 @@ Partial Public Class frmMake
             End If
         Catch ex As Exception
             Console.WriteLine(ex.StackTrace)
+            RemoveHandler dg.CellValueChanged, AddressOf dgCellChange
+            AddHandler dg.CellValueChanged, AddressOf dgCellChange
         End Try
     End Sub
 
