@@ -215,6 +215,8 @@ Partial Public Class frmMake
             End If
         End If
 
+        Dim RobotSoftlimitCheck As String() = Nothing
+        Dim marksRemoved As Boolean = False
         Try
 
             Dim IsTorchWorkCheck = m_IsTorchWorkCheck
@@ -298,7 +300,7 @@ Partial Public Class frmMake
                     m_IsTorchWorkCheck = IsTorchWorkCheck
                     ' The six soft limit flags are copied here and put back at the end, because
                     ' torch work forces them to "False" while the INI is written.
-                    Dim RobotSoftlimitCheck As String() = New String(5) {}
+                    RobotSoftlimitCheck = New String(5) {}
                     Dim i2 As Integer = 0
                     While i2 <= 5
                         RobotSoftlimitCheck(i2) = g_RegData.SoftlimitCheck(CShort(i2))
@@ -324,6 +326,7 @@ Partial Public Class frmMake
                     ' written, and MarkLoad runs right after it.
                     UserUtility.MarkSave(Model1.Blocks)
                     MarkAllRemove()
+                    marksRemoved = True
                     Dim i3_1 As Integer = 0
                     Do While i3_1 <= Model1.Viewports.Count - 1
                         UserUtility.iniCamPosition(Model1.Viewports(i3_1))
@@ -334,6 +337,7 @@ Partial Public Class frmMake
                     Dim Model1Trans As WriteFile = New WriteFile(New WriteFileParams(Model1.Document, devDept.Serialization.contentType.GeometryAndTessellation),
                                                                 tmpFolder + "\model1.eye", Nothing)
                     Model1.DoWork(Model1Trans)
+                    marksRemoved = False
                     MarkLoad()
                     RefreshProgressBar("Saving....", 10)
                     RefreshProgressBar("Saving....", 50)
@@ -416,10 +420,12 @@ Partial Public Class frmMake
                 Model1.Entities.Regen()
                 UserUtility.MarkSave(Model1.Blocks)
                 MarkAllRemove()
+                marksRemoved = True
 
                 Dim ModelTrans As WriteFile = New WriteFile(New WriteFileParams(Model1.Document, devDept.Serialization.contentType.GeometryAndTessellation),
                                                             tmpFolder + "\model1.eye", Nothing)
                 Model1.DoWork(ModelTrans)
+                marksRemoved = False
                 MarkLoad()
                 TreeViewRefresh()
                 ' Clears the target, because CreateFromDirectory will not overwrite.
@@ -434,6 +440,18 @@ Partial Public Class frmMake
         Catch ex As Exception
             ' Any error ends the save with False, and the stack trace goes only to the console.
             Console.WriteLine(ex.StackTrace)
+            If RobotSoftlimitCheck IsNot Nothing Then
+                Me.Enabled = True
+                frmProgress.Instance.Visible = False
+                Dim ji As Integer = 0
+                Do While ji <= 5
+                    g_RegData.SoftlimitCheck(CShort(ji)) = RobotSoftlimitCheck(ji)
+                    ji += 1
+                Loop
+            End If
+            If marksRemoved Then
+                MarkLoad()
+            End If
             Return False
         End Try
         Return True
