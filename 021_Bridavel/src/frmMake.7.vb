@@ -61,9 +61,9 @@ Partial Public Class frmMake
         End If
         Dim Item As String = _list_History.SelectedItem.ToString.Split(",")(1)
 
-        If File.Exists(Item) Then
-            ' The preview is the backup path with ".eye" replaced by ".jpg". Only the .eye file is
-            ' checked for existence.
+        If File.Exists(Item) AndAlso File.Exists(Item.Replace(".eye", ".jpg")) Then
+            ' The preview is the backup path with ".eye" replaced by ".jpg". Both the .eye file
+            ' and the .jpg file are checked for existence.
             Dim Bmp As Bitmap = Bitmap.FromFile(Item.Replace(".eye", ".jpg"))
             PictureBox1.Image = Bmp
             ' The same Bitmap is shown in both picture boxes.
@@ -83,7 +83,9 @@ Partial Public Class frmMake
 
         ' Loaded again from disk, so the popup gets its own Bitmap.
         Dim Bmp As Bitmap = Bitmap.FromFile(Item.Replace(".eye", ".jpg"))
+        Dim OldPopup As Image = frmPicture.Instance.PictureBox1.Image
         frmPicture.Instance.PictureBox1.Image = Bmp
+        If OldPopup IsNot Nothing AndAlso OldPopup IsNot PictureBox1.Image Then OldPopup.Dispose()
         If frmPicture.Instance.Visible = False Then
             ' Shown as owned by this form.
             frmPicture.Instance.Show(Me)
