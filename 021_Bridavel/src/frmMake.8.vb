@@ -99,7 +99,7 @@ Partial Public Class frmMake
         Dim block As Block = Nothing
         If sel IsNot Nothing Then
             Dim parents = sel.Parents
-            If parents IsNot Nothing Then
+            If parents IsNot Nothing AndAlso parents.Count <> 0 Then
 
                 ' Without Exit For, the last block with a matching name wins.
                 Dim parent As Entities.BlockReference = parents.Peek
