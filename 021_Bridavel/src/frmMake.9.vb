@@ -54,8 +54,8 @@ Partial Public Class frmMake
             End If
             If treeviewParents.Count >= 1 Then '1層目以上
                 Dim tvParent As BlockReference = treeviewParents.Peek
-                Dim scParent As BlockReference = currentParents.Peek
-                If scParent.BlockName <> tvParent.BlockName Then
+                Dim scParent As BlockReference = If(currentParents.Count > 0, currentParents.Peek, Nothing)
+                If scParent Is Nothing OrElse scParent.BlockName <> tvParent.BlockName Then
                     If (Windows.Forms.Control.ModifierKeys And Keys.Control) = Keys.Control Then
                         Model1.AssemblySelectionMode = Eyeshot.Control.Workspace.assemblySelectionType.AssemblyDown
                         AddHandler Model1.SelectionChanged, AddressOf Model1_SelectionChanged
