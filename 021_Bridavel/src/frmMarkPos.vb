@@ -194,7 +194,7 @@ Friend Class frmMarkPos
         End If
 
         'テキストボックス
-        m_Pos = New devDept.Geometry.Point3D(CSng(Me._txtPos_0.Text), CSng(Me._txtPos_1.Text), CSng(Me._txtPos_2.Text))
+        m_Pos = New devDept.Geometry.Point3D(CDbl(Me._txtPos_0.Text), CDbl(Me._txtPos_1.Text), CDbl(Me._txtPos_2.Text))
 
         Me.Close()
     End Sub
