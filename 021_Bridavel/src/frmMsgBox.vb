@@ -132,8 +132,8 @@ Public Class frmMsgBox
 
         If ShowSkip Then
             chkSkip.Text = My.Resources.ResourceManager.GetString("str3054")
-            chkSkip.Visible = True
         End If
+        chkSkip.Visible = ShowSkip
 
         'Set position
         SetPosition(ShowSkip)
