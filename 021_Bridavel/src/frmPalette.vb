@@ -73,6 +73,7 @@ Friend Class frmPalette
 	Private Sub frmPalette_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim i As Integer
 		m_strColor = ""
+		Me.KeyPreview = True
 
         cmdNoSel.Text = My.Resources.FF_Make_197
 
@@ -102,7 +103,7 @@ Friend Class frmPalette
 		dg.DefaultCellStyle.SelectionBackColor = Color.Transparent
 		dg.CurrentCell.Selected = False 
 
-        dg(0, 0).Style.BackColor = RGBtoABGR(1)
+        dg(0, 0).Style.BackColor = RGBtoABGR(16777215)
 		dg(0, 1).Style.BackColor = RGBtoABGR(15198183)
 		dg(0, 2).Style.BackColor = RGBtoABGR(13027014)
 		dg(0, 3).Style.BackColor = RGBtoABGR(8684676)
@@ -215,6 +216,8 @@ Friend Class frmPalette
         ' edge of the borderless form.
         Dim ptStart As New System.Drawing.Point(Line1.Location.X, Line1.Location.Y)
         Dim ptEnd As New System.Drawing.Point(Line1.Location.X + Line1.Width, Line1.Location.Y)
-        e.Graphics.DrawLine(New Pen(System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.WindowText)), ptStart, ptEnd)
+        Using pen As New Pen(System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.WindowText))
+            e.Graphics.DrawLine(pen, ptStart, ptEnd)
+        End Using
     End Sub
 End Class
