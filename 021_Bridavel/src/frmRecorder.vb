@@ -643,13 +643,16 @@ Partial Public Class frmRecorder
                             .rbtpi(i).iy = g_RobotKinematic(i, 0).Y * mc_CapUnit
                             .rbtpi(i).iz = g_RobotKinematic(i, 0).z * mc_CapUnit
 
-                            .rbtpi(i).ia = g_RobotKinematic(i, 0).a * mc_CapUnit
-                            .rbtpi(i).ib = g_RobotKinematic(i, 0).b * mc_CapUnit
-                            .rbtpi(i).ic = g_RobotKinematic(i, 0).c * mc_CapUnit
+                            .rbtpi(i).ia = g_RobotKinematic(i, 0).a
+                            .rbtpi(i).ib = g_RobotKinematic(i, 0).b
+                            .rbtpi(i).ic = g_RobotKinematic(i, 0).c
                         End If
                         For j = 0 To 5
                             .posi(i, j) = posPTEXT.posi(i, j) / mc_CapUnit
                         Next
+                    Next
+                    For j = 0 To 14
+                        .dev(j) = posPTEXT.dev(j) / mc_CapUnit
                     Next
                 End With
 
@@ -906,13 +909,14 @@ LoadExit:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
+        On Error GoTo ErrSave
         File.Copy(ePath, selectedFile, True)
 
         m_FilePath = selectedFile
 
 ErrSave:
         If Err.Number > 0 Then
-            r.Close()
+            If r IsNot Nothing Then r.Close()
             frmMsgBox.Instance.Disp(My.Resources.str9009, MsgBoxStyle.Exclamation, , False)
             Err.Clear()
         End If
@@ -1680,9 +1684,13 @@ SaveExit:
 
                 pos.Add(i)
                 inpos.Add(p)
-                ' Drops "$IN$" plus one more character, so "$IN$ ABC" gives "ABC". cmd is appended
+                ' Drops "$IN$" and one following space, so "$IN$ ABC" gives "ABC". cmd is appended
                 ' to, not cleared here.
-                cmd.Add(m_PosData(i).itmname.Substring(5))
+                If m_PosData(i).itmname.StartsWith("$IN$ ", StringComparison.Ordinal) Then
+                    cmd.Add(m_PosData(i).itmname.Substring(5))
+                Else
+                    cmd.Add(m_PosData(i).itmname.Substring(4))
+                End If
                 ret = True
 
             End If

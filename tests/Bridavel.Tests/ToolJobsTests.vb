@@ -150,6 +150,75 @@ Public Class ToolJobsTests
         End Try
     End Sub
 
+    ''' <summary>One record of the recorder's old binary position file (.PREC): joints, positioners and devices times 1000.</summary>
+    Private Structure PrecRecord
+        <VBFixedString(24), Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=24)> Dim itmname() As Char
+        <VBFixedArray(1, 8)> Dim robot(,) As Integer
+        <VBFixedArray(1, 5)> Dim posi(,) As Integer
+        <VBFixedArray(14)> Dim dev() As Integer
+    End Structure
+
+    <Fact>
+    Public Sub RecorderOpensAnOldPositionFileAndARecalledEntryPosesTheRobotAndTheDevices()
+        StartWithModel()
+        Dim A() As Double = {10, 20, 10, 5, 40, -10}
+        Dim prec As String = Path.Combine(Path.GetTempPath(), "bopen_" & Guid.NewGuid().ToString("N") & ".PREC")
+        Dim r As New PrecRecord With {.itmname = "POINT 1".PadRight(24).ToCharArray()}
+        ReDim r.robot(1, 8)
+        ReDim r.posi(1, 5)
+        ReDim r.dev(14)
+        For k As Integer = 0 To 5
+            r.robot(0, k) = CInt(A(k) * 1000)
+        Next
+        For k As Integer = 0 To 14
+            r.dev(k) = (k + 1) * 1500
+        Next
+        Dim fno As Integer = FreeFile()
+        FileOpen(fno, prec, OpenMode.Binary, OpenAccess.Write)
+        FilePut(fno, r)
+        FileClose(fno)
+        g_RobotKinematic(0, 0) = SampleArm()
+        Dim rec As frmRecorder = frmRecorder.Instance
+        ' a pose the arm cannot take is reported in a message box: closed, so that the test goes on
+        Dim boxes As New Timer With {.Interval = 200}
+        AddHandler boxes.Tick, Sub()
+                                   For Each b As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToArray()
+                                       b.Close()
+                                   Next
+                               End Sub
+        Try
+            rec.Show()
+            Application.DoEvents()
+            ' File > Open of the old file lists its entry; recalled, the robot takes the recorded joints
+            ' and the devices their values
+            Dim tm As Timer = AnswerFileDialog(prec, "Open")
+            rec.mnSubFile_Click(rec._mnSubFile_2, EventArgs.Empty)
+            tm.Dispose()
+            Assert.Equal(1, rec.lstPos.Items.Count)
+            For k As Integer = 0 To 5
+                g_RobotPosition(0, k) = 0
+            Next
+            For k As Integer = 0 To 14
+                g_DevicePosition(k) = 0
+            Next
+            boxes.Start()
+            rec.getPosData(0, False)
+            boxes.Stop()
+            For k As Integer = 0 To 5
+                Assert.Equal(A(k), g_RobotPosition(0, k), 1)
+            Next
+            For k As Integer = 0 To 14
+                Assert.Equal((k + 1) * 1.5, g_DevicePosition(k), 3)
+            Next
+        Finally
+            boxes.Dispose()
+            rec.mnSubFile_Click(rec._mnSubFile_0, EventArgs.Empty)
+            rec.Close()
+            g_RobotKinematic(0, 0) = Nothing
+            File.Delete(prec)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Robot 1's emulator as frmEmulator starts it (stubs/C4RobotEmulator, one job of 3 s weld, 2 s move,
     ''' 1 s wait), with the remote link and the monitor stream open; body runs, then the emulator is stopped.
