@@ -514,15 +514,18 @@ Friend Class frmRecorder2
                             .rbtpi(m).ix = g_RobotKinematic(m, 0).X * mc_CapUnit
                             .rbtpi(m).iy = g_RobotKinematic(m, 0).Y * mc_CapUnit
                             .rbtpi(m).iz = g_RobotKinematic(m, 0).z * mc_CapUnit
-                            .rbtpi(m).ia = g_RobotKinematic(m, 0).a * mc_CapUnit
-                            .rbtpi(m).ib = g_RobotKinematic(m, 0).b * mc_CapUnit
-                            .rbtpi(m).ic = g_RobotKinematic(m, 0).c * mc_CapUnit
+                            .rbtpi(m).ia = g_RobotKinematic(m, 0).a
+                            .rbtpi(m).ib = g_RobotKinematic(m, 0).b
+                            .rbtpi(m).ic = g_RobotKinematic(m, 0).c
 
                         End If
 
                         For k = 0 To 5
                             .posi(m, k) = oldData.posi(m, k) / mc_CapUnit
                         Next
+                    Next
+                    For k = 0 To 14
+                        .dev(k) = oldData.dev(k) / mc_CapUnit
                     Next
                     lstPos.Items.Add(m_PosData(j).itmname)
                 End With
@@ -633,7 +636,7 @@ Friend Class frmRecorder2
                                 Else
                                     .tdm(i) = newdata(k)
                                 End If
-                                If newdata(k) = "" Then
+                                If newdata(k + 1) = "" Then
                                     .trch(i) = 0
                                 Else
                                     .trch(i) = newdata(k + 1)
@@ -831,6 +834,7 @@ ErrHand1:
         System.Windows.Forms.Application.DoEvents()
 
 
+        On Error GoTo ErrHand
         ' Overwriting is allowed here because the dialog has already asked the user via
         ' OverwritePrompt.
         File.Copy(sbFile, filename, True)
@@ -839,7 +843,9 @@ ErrHand1:
 
 ErrHand: 'エラーハンドラ
         If Err.Number > 0 Then 'エラー発生？
-            fs.Close()
+            If fs IsNot Nothing Then
+                fs.Close()
+            End If
             frmMsgBox.Instance.Disp(My.Resources.str9009, MsgBoxStyle.Exclamation, "")
             Err.Clear() 'エラークリア
         End If
