@@ -184,7 +184,7 @@ Public Class frmRemoteCmdSrv
         Try
             ASO.ReceiveSocket = ASO.ReceptionSocket.EndAccept(AR)
         Catch ex As Exception
-            EndCmdProc(ASO)
+            '接続待受ソケットが閉じられた場合は終了（再起動は閉じた側で行う）
             Exit Sub
         End Try
 
@@ -235,8 +235,11 @@ Public Class frmRemoteCmdSrv
         '１．受信データ数
         Try
             m_recv = ASO.ReceiveSocket.EndReceive(AR)
-        Catch ex As Exception
+        Catch ex As SocketException When ex.SocketErrorCode <> SocketError.OperationAborted
             EndCmdProc(ASO)
+            Exit Sub
+        Catch ex As Exception
+            '受信ソケットが閉じられた場合は終了（再起動は閉じた側で行う）
             Exit Sub
         End Try
 
@@ -265,8 +268,12 @@ Public Class frmRemoteCmdSrv
 
             Dim m_end_mark As Integer = m_bytesDara.IndexOf(0)
             If m_end_mark = -1 Then
-                m_ResText = mc_ResNG & "Invalid command"
-                EndCmdProc(ASO, m_encoding.GetBytes(m_ResText))
+                '終端未受信のため続きのデータを待つ
+                Try
+                    StartReceive(ASO)
+                Catch ex As ObjectDisposedException
+                    EndCmdProc(ASO)
+                End Try
                 Exit Sub
             End If
             m_bytesDara.RemoveRange(m_end_mark, m_bytesDara.Count - m_end_mark)
@@ -347,6 +354,8 @@ Public Class frmRemoteCmdSrv
                 '[SendString]→[Response]で遅延レスポンス生成中にタイムアウト発生すると
                 '受信ソケットはDisposeされるのでそちらに送信すると例外
                 '階層の上で：IOExceptionになっていたので必要部分のみをCatch
+            Catch ex As SocketException
+                'クライアントが切断済みの場合は送信しない
             End Try
         End If
         'サーバ停止

@@ -720,8 +720,9 @@ Public Class CommTests
         End Try
     End Sub
 
-    ''' <summary>Sends one request (UTF-8, NUL-terminated) and returns the reply without its NUL, pumping the UI meanwhile.</summary>
-    Private Shared Function Ask(request As String) As String
+    ''' <summary>Sends one request (UTF-8, NUL-terminated) and returns the reply without its NUL, pumping the UI meanwhile.
+    ''' With split, the first split bytes go out, then the rest 300 ms later.</summary>
+    Private Shared Function Ask(request As String, Optional split As Integer = 0) As String
         Dim task As Task(Of String) = Task.Run(
             Function()
                 ' The server closes its listener after each answer and listens anew: a connection
@@ -731,7 +732,9 @@ Public Class CommTests
                         Using c As New TcpClient("127.0.0.1", 65000)
                             Dim s As NetworkStream = c.GetStream()
                             Dim b() As Byte = Encoding.UTF8.GetBytes(request & vbNullChar)
-                            s.Write(b, 0, b.Length)
+                            s.Write(b, 0, split)
+                            If split > 0 Then Threading.Thread.Sleep(300)
+                            s.Write(b, split, b.Length - split)
                             Dim reply As New MemoryStream
                             Dim buf(1023) As Byte
                             Do
@@ -782,6 +785,7 @@ Public Class CommTests
                                            replies.Add(Ask("JobFile2Binary," & bad & "," & folder))
                                            replies.Add(Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder))
                                            replies.Add(Ask("Hello"))
+                                           replies.Add(Ask("JobFile2Binary," & Path.Combine(folder, "none.csv") & "," & folder, 20))
                                        Finally
                                            srv.Close()
                                        End Try
@@ -798,6 +802,8 @@ Public Class CommTests
             ' The server listens again after each answer.
             Assert.Equal("NG,File not found", replies(2))
             Assert.Equal("NG,Invalid command", replies(3))
+            ' A request that arrives in two pieces is answered once whole.
+            Assert.Equal("NG,File not found", replies(4))
         Finally
             frmControl.Instance.Close()
             Directory.Delete(folder, True)
