@@ -46,12 +46,12 @@ Friend Class frmRobotLib
         If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\RobotLibrary") = True Then
             Dim files() As String
             files = System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\RobotLibrary")
-            If files.Length > 0 Then
-                ' Only the first file returned is checked, and the ".TCH" match is case-sensitive.
-                If files(0).Contains(".TCH") Then
+            ' Every file returned is checked, and the ".TCH" match ignores case.
+            For Each f As String In files
+                If String.Equals(System.IO.Path.GetExtension(f), ".TCH", StringComparison.OrdinalIgnoreCase) Then
                     Return True
                 End If
-            End If
+            Next
         End If
         Return False
 
@@ -63,10 +63,12 @@ Friend Class frmRobotLib
         Dim FileNames As List(Of String)
         FileNames = New List(Of String)
 
-        ' Every file in the folder is listed, whatever its extension.
+        ' Only files with the ".TCH" extension, in any case, are listed.
         getfiles = System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\RobotLibrary")
         For Each I As String In getfiles
-            FileNames.Add(System.IO.Path.GetFileNameWithoutExtension(I))
+            If String.Equals(System.IO.Path.GetExtension(I), ".TCH", StringComparison.OrdinalIgnoreCase) Then
+                FileNames.Add(System.IO.Path.GetFileNameWithoutExtension(I))
+            End If
         Next
         Return FileNames
 
