@@ -473,6 +473,7 @@ Friend Class frmSelectJobs
 
     Public Sub mnSubPopup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mnSubPopup_0.Click
 
+        If dg.Rows.Count = 0 Then Exit Sub
         Dim pdoc As PrintDocument = New PrintDocument()
         AddHandler pdoc.PrintPage, New PrintPageEventHandler(AddressOf pd_PrintPage)
         Dim pdialog As PrintDialog = New PrintDialog()
@@ -496,11 +497,11 @@ Friend Class frmSelectJobs
             If rownum > dg.RowCount Then
                 rownum = dg.RowCount
             End If
-            ' For example, 100 rows at 47 per page gives kami = Int(100/47) + 1 = 3 and amari =
-            ' 100 Mod 47 = 6, so the pages hold 47, 47 and 6 rows.
+            ' For example, 100 rows at 47 per page gives kami = Int(99/47) + 1 = 3 and amari =
+            ' 100 - 2 * 47 = 6, so the pages hold 47, 47 and 6 rows; 94 rows give 2 pages of 47.
             If dg.Rows.Count > rownum Then
-                kami = Int(dg.Rows.Count / rownum) + 1
-                amari = dg.Rows.Count Mod rownum
+                kami = Int((dg.Rows.Count - 1) / rownum) + 1
+                amari = dg.Rows.Count - (kami - 1) * rownum
             Else
                 kami = 1
                 amari = dg.Rows.Count
@@ -604,6 +605,7 @@ Friend Class frmSelectJobs
             e.HasMorePages = False
             ' The next print run starts again from the first grid row.
             m_Row = 0
+            kami = 0
         Else
             e.HasMorePages = True
             kami = CShort(kami - 1)
