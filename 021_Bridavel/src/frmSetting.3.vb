@@ -546,6 +546,7 @@ errortrap:
         ' after any swap.
         CheckReversal(txtTemp, Index)
         setLmt(Index)
+        setLmt(Index Xor 1)
 
     End Sub
     Private Sub setLmt(ByRef Index As Integer)
