@@ -449,7 +449,7 @@ cmb_Click_err:
     End Sub
 
     Private Sub Remote_btnRemoteControllerPath_Click(sender As Object, e As EventArgs) Handles Remote_btnRemoteControllerPath.Click
-        Dim fileSelect As OpenFileDialog = New System.Windows.Forms.OpenFileDialog()
+        Using fileSelect As OpenFileDialog = New System.Windows.Forms.OpenFileDialog()
 
         If String.IsNullOrEmpty(Remote_txtRemoteControllerPath.Text) Then
             ' With an empty box, the dialog opens in the folder of the stored path.
@@ -471,6 +471,7 @@ cmb_Click_err:
             g_RegData.RemoteControllerPath = fileSelect.FileName
             cmdOK.Enabled = True
         End If
+        End Using
     End Sub
 
     ''' <summary>
