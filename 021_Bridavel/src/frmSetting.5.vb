@@ -136,6 +136,9 @@ Partial Friend Class frmSetting
 			'すでに小数点がある場合は無効
 			If target.Text.Contains(".") Then
 				e.Handled = True
+			ElseIf target.Text.Length - target.SelectionStart - target.SelectionLength > 2 Then
+				'小数点以下が3桁以上になる場合は無効
+				e.Handled = True
 			End If
 			Return
 		End If
