@@ -558,6 +558,10 @@ ErrHandler:
         Exit Sub
 
 ErrHandler:
+        If Err.Number Then
+            frmMsgBox.Instance.Disp(Err.Description, MsgBoxStyle.Critical, "", False)
+            Err.Clear()
+        End If
     End Sub
 
 End Class
