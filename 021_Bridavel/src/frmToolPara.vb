@@ -164,6 +164,9 @@ Friend Class frmToolPara
             ' The robot index is the suffix of the control name, so the names must keep the form
             ' _optRobot_N.
             CHNo = Short.Parse(DirectCast(sender, Control).Name.Substring("_optRobot_".Length))
+            For cont = 0 To 17
+                Me.Controls("_fraTool_" & (cont \ 6).ToString).Controls("_lblToolPara_" & cont.ToString).Text = "-"
+            Next
 
             j = g_RobotKinematic(CHNo, 0)
             If (g_TorchInfo(CHNo, 0, 0).attach = True) Then

@@ -360,6 +360,24 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub ToolParametersOfARobotWithoutATorchShowNoOffsets()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        ' Display > tool parameters: robot 1 of the cell carries its torch
+        v._mnSubDisp_12.PerformClick()
+        Dim t As Bridavel.frmToolPara = Bridavel.frmToolPara.Instance
+        Assert.True(t.Visible)
+        Assert.NotEqual("-", t._lblToolPara_0.Text)
+        ' robot 2 has no torch: none of robot 1's offsets may stay on the page
+        t._optRobot_1.Checked = True
+        For i As Integer = 0 To 17
+            Assert.Equal("-", t.Controls("_fraTool_" & (i \ 6).ToString).Controls("_lblToolPara_" & i.ToString).Text)
+        Next
+        t.Close()
+        v.Close()
+    End Sub
+
+    <Fact>
     Public Sub CaptureRecordsRobotPositionsAndReplaysThem()
         Dim c As Bridavel.frmCapture = Bridavel.frmCapture.Instance
         c.Show()
