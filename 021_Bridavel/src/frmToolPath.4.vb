@@ -398,6 +398,7 @@ Partial Public Class frmToolPath
         ' Row 0 of the list box is "All", so the edge lists are one index behind the list box
         ' while m_ColResult uses the list box index directly.
         Dim edgeIndex As Integer = _ListBox_Edge.SelectedIndex - 1
+        If edgeIndex < 0 Then Exit Sub
         ' All four arrays and the interference positions are reversed together so that point i
         ' still refers to the same spot in each of them.
         Array.Reverse(frmView.Instance.m_EdgeList(edgeIndex))
@@ -460,7 +461,9 @@ Partial Public Class frmToolPath
                 Next
             End If
         Next
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = tmpbmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub _btn_Basic_Click(sender As Object, e As EventArgs) Handles _btn_Basic.Click
@@ -479,6 +482,7 @@ Partial Public Class frmToolPath
             ' Selected rows keep the system highlight, and the others are coloured by interference
             ' result using the same colours as the strip.
             If ((e.State And DrawItemState.Selected) <> DrawItemState.Selected) Then
+                backBrush.Dispose()
                 ' The list box index is used directly, so m_ColResult(0) colours the "All" row.
                 Select Case (m_ColResult(e.Index).interference)
                     Case InterfereceType.Incomplete
