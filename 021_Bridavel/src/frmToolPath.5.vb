@@ -389,131 +389,140 @@ Partial Public Class frmToolPath
                 Dim TempDatas(79) As String
                 Array.Copy(lDatas, TempDatas, 80)
                 Dim lEntity As devDept.Eyeshot.Entities.Entity = Nothing
-                ' The Tag is a kind followed by coordinates joined with "_". The kind labels
-                ' include their trailing spaces and must match exactly. A Line carries 6 numbers
-                ' (two end points) and a Curve carries 9 (three points for the arc).
-                Dim lShapeData() As String = lDatas(19).Split("_")
-                Select Case lShapeData(0)
-                    Case "Line   "
-                        If lShapeData.Length <> 7 Then
+                Try
+                    ' The Tag is a kind followed by coordinates joined with "_". The kind labels
+                    ' include their trailing spaces and must match exactly. A Line carries 6 numbers
+                    ' (two end points) and a Curve carries 9 (three points for the arc).
+                    Dim lShapeData() As String = lDatas(19).Split("_")
+                    Select Case lShapeData(0)
+                        Case "Line   "
+                            If lShapeData.Length <> 7 Then
+                                MsgBox(My.Resources.FF_ToolPath_74)
+                                UIAbleSwitch(True)
+                                If frmProgress.Instance.Visible = True Then
+                                    frmProgress.Instance.Visible = False
+                                End If
+                                Exit Sub
+                            End If
+                            lEntity = New devDept.Eyeshot.Entities.Line(Double.Parse(lShapeData(1)), Double.Parse(lShapeData(2)), Double.Parse(lShapeData(3)), Double.Parse(lShapeData(4)), Double.Parse(lShapeData(5)), Double.Parse(lShapeData(6)))
+                        Case "Curve "
+                            If lShapeData.Length <> 10 Then
+                                MsgBox(My.Resources.FF_ToolPath_74)
+                                UIAbleSwitch(True)
+                                If frmProgress.Instance.Visible = True Then
+                                    frmProgress.Instance.Visible = False
+                                End If
+                                Exit Sub
+                            End If
+                            Dim lPoints(2) As devDept.Geometry.Point3D
+                            lPoints(0) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(1)), Double.Parse(lShapeData(2)), Double.Parse(lShapeData(3)))
+                            lPoints(1) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(4)), Double.Parse(lShapeData(5)), Double.Parse(lShapeData(6)))
+                            lPoints(2) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(7)), Double.Parse(lShapeData(8)), Double.Parse(lShapeData(9)))
+                            lEntity = New devDept.Eyeshot.Entities.Arc(lPoints(0), lPoints(1), lPoints(2), False)
+                        Case Else
                             MsgBox(My.Resources.FF_ToolPath_74)
                             UIAbleSwitch(True)
                             If frmProgress.Instance.Visible = True Then
                                 frmProgress.Instance.Visible = False
                             End If
                             Exit Sub
+                    End Select
+                    lEntity.EntityData = String.Join(",", TempDatas)
+
+                    Dim InData As devDept.Eyeshot.Block = Nothing
+                    Dim lexists As Boolean = False
+                    For Each lItem As devDept.Eyeshot.Block In frmView.Instance.Model1.Blocks
+                        ' lDatas(80) is the Parent block name written by the save.
+                        If lItem.Name = lDatas(80) Then
+                            InData = lItem
+                            lexists = True
+                            Exit For
                         End If
-                        lEntity = New devDept.Eyeshot.Entities.Line(Double.Parse(lShapeData(1)), Double.Parse(lShapeData(2)), Double.Parse(lShapeData(3)), Double.Parse(lShapeData(4)), Double.Parse(lShapeData(5)), Double.Parse(lShapeData(6)))
-                    Case "Curve "
-                        If lShapeData.Length <> 10 Then
-                            MsgBox(My.Resources.FF_ToolPath_74)
-                            UIAbleSwitch(True)
-                            If frmProgress.Instance.Visible = True Then
-                                frmProgress.Instance.Visible = False
+                    Next
+                    If lexists = False Then
+
+                        ' If the saved block is gone, the search starts at block "1_0_0_0_0" and
+                        ' follows the first BlockReference of each block until it reaches a block that
+                        ' has none. That block receives the edge.
+                        For Each lItem As devDept.Eyeshot.Block In frmView.Instance.Model1.Blocks
+                            If lItem.Name = "1_0_0_0_0" Then
+                                InData = lItem
+                                While True
+                                    For Each lEnt As devDept.Eyeshot.Entities.Entity In InData.Entities
+                                        If TypeOf lEnt Is devDept.Eyeshot.Entities.BlockReference Then
+                                            Dim lBlkRef As devDept.Eyeshot.Entities.BlockReference = CType(lEnt, devDept.Eyeshot.Entities.BlockReference)
+                                            InData = frmView.Instance.Model1.Blocks(lBlkRef.BlockName)
+                                            ' For Each cannot restart over a new collection, so GoTo
+                                            ' re-enters the While with the next InData.
+                                            GoTo CONTINUE_STANDARD_LOOP
+                                        End If
+                                    Next
+                                    Exit While
+CONTINUE_STANDARD_LOOP:
+                                End While
+                                Exit For
                             End If
-                            Exit Sub
-                        End If
-                        Dim lPoints(2) As devDept.Geometry.Point3D
-                        lPoints(0) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(1)), Double.Parse(lShapeData(2)), Double.Parse(lShapeData(3)))
-                        lPoints(1) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(4)), Double.Parse(lShapeData(5)), Double.Parse(lShapeData(6)))
-                        lPoints(2) = New devDept.Geometry.Point3D(Double.Parse(lShapeData(7)), Double.Parse(lShapeData(8)), Double.Parse(lShapeData(9)))
-                        lEntity = New devDept.Eyeshot.Entities.Arc(lPoints(0), lPoints(1), lPoints(2), False)
-                    Case Else
+                        Next
+
+                    End If
+
+                    If InData Is Nothing Then
                         MsgBox(My.Resources.FF_ToolPath_74)
                         UIAbleSwitch(True)
                         If frmProgress.Instance.Visible = True Then
                             frmProgress.Instance.Visible = False
                         End If
                         Exit Sub
-                End Select
-                lEntity.EntityData = String.Join(",", TempDatas)
-
-                Dim InData As devDept.Eyeshot.Block = Nothing
-                Dim lexists As Boolean = False
-                For Each lItem As devDept.Eyeshot.Block In frmView.Instance.Model1.Blocks
-                    ' lDatas(80) is the Parent block name written by the save.
-                    If lItem.Name = lDatas(80) Then
-                        InData = lItem
-                        lexists = True
-                        Exit For
                     End If
-                Next
-                If lexists = False Then
+                    frmView.Instance.EdgeCreate(InData.Name, lEntity, False, 0)
 
-                    ' If the saved block is gone, the search starts at block "1_0_0_0_0" and
-                    ' follows the first BlockReference of each block until it reaches a block that
-                    ' has none. That block receives the edge.
-                    For Each lItem As devDept.Eyeshot.Block In frmView.Instance.Model1.Blocks
-                        If lItem.Name = "1_0_0_0_0" Then
-                            InData = lItem
-                            While True
-                                For Each lEnt As devDept.Eyeshot.Entities.Entity In InData.Entities
-                                    If TypeOf lEnt Is devDept.Eyeshot.Entities.BlockReference Then
-                                        Dim lBlkRef As devDept.Eyeshot.Entities.BlockReference = CType(lEnt, devDept.Eyeshot.Entities.BlockReference)
-                                        InData = frmView.Instance.Model1.Blocks(lBlkRef.BlockName)
-                                        ' For Each cannot restart over a new collection, so GoTo
-                                        ' re-enters the While with the next InData.
-                                        GoTo CONTINUE_STANDARD_LOOP
-                                    End If
-                                Next
-                                Exit While
-CONTINUE_STANDARD_LOOP:
-                            End While
-                            Exit For
+                    Dim lEdgeKey As String = frmView.Instance.EdgeGetKey(lEntity)
+                    CopySelKeyToPrevious()
+                    ClearAndAddSelKey(lEdgeKey)
+
+                    ' m_ColResult(iRow) and m_AngleList(iRow - 1) must already exist here. m_ColResult
+                    ' was reset to one entry, so the calls above have to add one entry to each list
+                    ' per edge.
+                    m_ColResult(iRow).interference = Convert.ToInt32(Decimal.Parse(lDatas(81)))
+                    m_ColResult(iRow).Katamuki = Double.Parse(lDatas(82))
+                    m_AngleList(iRow - 1).TorchKatamuki = m_ColResult(iRow).Katamuki
+                    m_ColResult(iRow).Zenshinkaku = Double.Parse(lDatas(83))
+                    m_AngleList(iRow - 1).TorchZenshinkaku = m_ColResult(iRow).Zenshinkaku
+                    m_ColResult(iRow).Offset.X = Double.Parse(lDatas(84))
+                    m_ColResult(iRow).Offset.Y = Double.Parse(lDatas(85))
+                    m_ColResult(iRow).Offset.Z = Double.Parse(lDatas(86))
+                    m_AngleList(iRow - 1).SftX = m_ColResult(iRow).Offset.X
+                    m_AngleList(iRow - 1).SftY = m_ColResult(iRow).Offset.Y
+                    m_AngleList(iRow - 1).SftZ = m_ColResult(iRow).Offset.Z
+                    m_ColResult(iRow).extension = Double.Parse(lDatas(87))
+                    m_AngleList(iRow - 1).WireLength = m_ColResult(iRow).extension
+                    m_ColResult(iRow).weaving = Double.Parse(lDatas(88))
+                    m_AngleList(iRow - 1).WeaveWidth = m_ColResult(iRow).weaving
+                    m_ColResult(iRow).Positioner = Integer.Parse(lDatas(89))
+                    ' There is one character per point, and characters beyond InterferencePos.Count
+                    ' are ignored.
+                    For i = 0 To lDatas(90).Length - 1
+                        If m_ColResult(iRow).InterferencePos.Count > i Then
+                            m_ColResult(iRow).InterferencePos(i) = Convert.ToInt32(Decimal.Parse(lDatas(90)(i)))
                         End If
                     Next
-
-                End If
-
-                If InData Is Nothing Then
+                    m_ColResult(iRow).R = Integer.Parse(lDatas(91))
+                    m_ColResult(iRow).S = Integer.Parse(lDatas(92))
+                    m_ColResult(iRow).T = Integer.Parse(lDatas(93))
+                    m_ColResult(iRow).ABC = Integer.Parse(lDatas(94))
+                    m_ColResult(iRow).C = Integer.Parse(lDatas(95))
+                    m_ColResult(iRow).PosiKatamuki = Double.Parse(lDatas(96))
+                    m_ColResult(iRow).leg1 = Integer.Parse(lDatas(97))
+                    m_ColResult(iRow).leg2 = Integer.Parse(lDatas(98))
+                    m_ColResult(iRow).PosiJokashin = Double.Parse(lDatas(99))
+                Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
                     MsgBox(My.Resources.FF_ToolPath_74)
                     UIAbleSwitch(True)
                     If frmProgress.Instance.Visible = True Then
                         frmProgress.Instance.Visible = False
                     End If
                     Exit Sub
-                End If
-                frmView.Instance.EdgeCreate(InData.Name, lEntity, False, 0)
-
-                Dim lEdgeKey As String = frmView.Instance.EdgeGetKey(lEntity)
-                CopySelKeyToPrevious()
-                ClearAndAddSelKey(lEdgeKey)
-
-                ' m_ColResult(iRow) and m_AngleList(iRow - 1) must already exist here. m_ColResult
-                ' was reset to one entry, so the calls above have to add one entry to each list
-                ' per edge.
-                m_ColResult(iRow).interference = Convert.ToInt32(Decimal.Parse(lDatas(81)))
-                m_ColResult(iRow).Katamuki = Double.Parse(lDatas(82))
-                m_AngleList(iRow - 1).TorchKatamuki = m_ColResult(iRow).Katamuki
-                m_ColResult(iRow).Zenshinkaku = Double.Parse(lDatas(83))
-                m_AngleList(iRow - 1).TorchZenshinkaku = m_ColResult(iRow).Zenshinkaku
-                m_ColResult(iRow).Offset.X = Double.Parse(lDatas(84))
-                m_ColResult(iRow).Offset.Y = Double.Parse(lDatas(85))
-                m_ColResult(iRow).Offset.Z = Double.Parse(lDatas(86))
-                m_AngleList(iRow - 1).SftX = m_ColResult(iRow).Offset.X
-                m_AngleList(iRow - 1).SftY = m_ColResult(iRow).Offset.Y
-                m_AngleList(iRow - 1).SftZ = m_ColResult(iRow).Offset.Z
-                m_ColResult(iRow).extension = Double.Parse(lDatas(87))
-                m_AngleList(iRow - 1).WireLength = m_ColResult(iRow).extension
-                m_ColResult(iRow).weaving = Double.Parse(lDatas(88))
-                m_AngleList(iRow - 1).WeaveWidth = m_ColResult(iRow).weaving
-                m_ColResult(iRow).Positioner = Integer.Parse(lDatas(89))
-                ' There is one character per point, and characters beyond InterferencePos.Count
-                ' are ignored.
-                For i = 0 To lDatas(90).Length - 1
-                    If m_ColResult(iRow).InterferencePos.Count > i Then
-                        m_ColResult(iRow).InterferencePos(i) = Convert.ToInt32(Decimal.Parse(lDatas(90)(i)))
-                    End If
-                Next
-                m_ColResult(iRow).R = Integer.Parse(lDatas(91))
-                m_ColResult(iRow).S = Integer.Parse(lDatas(92))
-                m_ColResult(iRow).T = Integer.Parse(lDatas(93))
-                m_ColResult(iRow).ABC = Integer.Parse(lDatas(94))
-                m_ColResult(iRow).C = Integer.Parse(lDatas(95))
-                m_ColResult(iRow).PosiKatamuki = Double.Parse(lDatas(96))
-                m_ColResult(iRow).leg1 = Integer.Parse(lDatas(97))
-                m_ColResult(iRow).leg2 = Integer.Parse(lDatas(98))
-                m_ColResult(iRow).PosiJokashin = Double.Parse(lDatas(99))
+                End Try
                 ' PointNum comes from the length of the saved digit string, not from
                 ' InterferencePos.Count.
                 m_ColResult(iRow).PointNum = lDatas(90).Length
