@@ -422,22 +422,31 @@ Partial Public Class frmToolPath
         ElseIf _RadioSuihei.Checked = True Then
             m_ColResult(j).Positioner = 2
         End If
-        ' The axis flags are only set to 1 when checked. An unchecked box leaves the field as it
-        ' was.
+        ' The axis flags are set to 1 when checked. An unchecked box sets the field to 0.
         If _Rfix.Checked = True Then
             m_ColResult(j).R = 1
+        Else
+            m_ColResult(j).R = 0
         End If
         If _Sfix.Checked = True Then
             m_ColResult(j).S = 1
+        Else
+            m_ColResult(j).S = 0
         End If
         If _Tfix.Checked = True Then
             m_ColResult(j).T = 1
+        Else
+            m_ColResult(j).T = 0
         End If
         If _ABCfix.Checked = True Then
             m_ColResult(j).ABC = 1
+        Else
+            m_ColResult(j).ABC = 0
         End If
         If _Cfix.Checked = True Then
             m_ColResult(j).C = 1
+        Else
+            m_ColResult(j).C = 0
         End If
         m_ColResult(j).PosiKatamuki = m_AngleList(j - 1).PosiKatamuki
         m_ColResult(j).leg1 = m_AngleList(j - 1).Leg1
@@ -487,18 +496,28 @@ Partial Public Class frmToolPath
                 End If
                 If _Rfix.Checked = True Then
                     m_ColResult(j).R = 1
+                Else
+                    m_ColResult(j).R = 0
                 End If
                 If _Sfix.Checked = True Then
                     m_ColResult(j).S = 1
+                Else
+                    m_ColResult(j).S = 0
                 End If
                 If _Tfix.Checked = True Then
                     m_ColResult(j).T = 1
+                Else
+                    m_ColResult(j).T = 0
                 End If
                 If _ABCfix.Checked = True Then
                     m_ColResult(j).ABC = 1
+                Else
+                    m_ColResult(j).ABC = 0
                 End If
                 If _Cfix.Checked = True Then
                     m_ColResult(j).C = 1
+                Else
+                    m_ColResult(j).C = 0
                 End If
                 m_ColResult(j).PosiKatamuki = m_AngleList(j - 1).PosiKatamuki
                 m_ColResult(j).leg1 = m_AngleList(j - 1).Leg1
@@ -600,25 +619,25 @@ Partial Public Class frmToolPath
                 Next i2
 
                 '#835 図面への影響は最後に反映させる.
-                If TrackBar1.Maximum <> 1 Then
+                If TrackBar1.Maximum <> 0 Then
 
                     '描画位置を算出する（Pitch前後）
-                    Dim StrLoc As Integer = CInt(PictureBox1.Width * i / (TrackBar1.Maximum - 1))
-                    ' The strip position scales i by the picture width over Maximum - 1. A width
-                    ' of 300 with Maximum 101 at i = 50 gives 150 to 180. The Maximum <> 1 test
+                    Dim StrLoc As Integer = CInt(PictureBox1.Width * i / TrackBar1.Maximum)
+                    ' The strip position scales i by the picture width over Maximum. A width
+                    ' of 300 with Maximum 100 at i = 50 gives 150 to 180. The Maximum <> 0 test
                     ' above keeps this divisor from being zero.
-                    Dim EndLoc As Integer = CInt(PictureBox1.Width * (i + Pitch) / (TrackBar1.Maximum - 1))
+                    Dim EndLoc As Integer = CInt(PictureBox1.Width * (i + Pitch) / TrackBar1.Maximum)
 
                     '最後はPitch分前から
-                    If i = TrackBar1.Maximum - 1 Then
+                    If i = TrackBar1.Maximum Then
                         ' At the last point the strip is drawn from Pitch points before it, so it
                         ' does not run past the right edge.
-                        StrLoc = CInt(PictureBox1.Width * (i - Pitch) / (TrackBar1.Maximum - 1))
-                        EndLoc = CInt(PictureBox1.Width * i / (TrackBar1.Maximum - 1))
+                        StrLoc = CInt(PictureBox1.Width * (i - Pitch) / TrackBar1.Maximum)
+                        EndLoc = CInt(PictureBox1.Width * i / TrackBar1.Maximum)
                     End If
 
-                    ' The clamping is needed because i reaches Maximum and i + Pitch goes beyond
-                    ' it. SetPixel throws for coordinates outside the bitmap.
+                    ' The clamping is needed because i + Pitch goes beyond Maximum and the
+                    ' last point's width lands on it. SetPixel throws for coordinates outside the bitmap.
                     If StrLoc >= Img.Width Then
                         StrLoc = Img.Width - 1
                     End If
@@ -651,8 +670,6 @@ Partial Public Class frmToolPath
 
         Next i
 
-        m_ColResult(j).InterferencePos.Add(m_ColResult(j).InterferencePos(m_ColResult(j).InterferencePos.Count - 1))
-
         ' After a stop on any list entry other than the first, the current edge is marked
         ' Incomplete and padded with Incomplete up to PointNum. The strip image is discarded.
         If m_ForceStop = True Then
@@ -673,7 +690,9 @@ Partial Public Class frmToolPath
         _NumericUpDownCount.Value = CDec(TrackBar1.Maximum)
         _NumericUpDownPercent.Value = 100
 
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Img
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         _ListBox_Edge.Refresh()
         lblUsedWireLengthValue.Text = m_ColResult(j).extension.ToString
         lblUsedWeaveWidthValue.Text = m_ColResult(j).weaving.ToString

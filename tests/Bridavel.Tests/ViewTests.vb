@@ -301,6 +301,41 @@ Public Class ViewTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CollisionCheckOfAnEdgeKeepsOneResultPerPointAndTheFixedAxesAsSet()
+        ' the work's T-joint seam made into one edge of the weld tool path, as above
+        Dim tch As String = OpenCell()
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        Dim seam As New Line(New Point3D(1300, -200, 500), New Point3D(1300, 200, 500))
+        seam.EntityData = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine)
+        mk.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
+        Dim v As Bridavel.frmView = SaveAndView(mk, tch)
+        Try
+            v.ToolStripMenuItem_weldToolPath.PerformClick()
+            Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+            Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+            vp.Camera.Target = New Point3D(1300, 0, 500)
+            vp.Camera.Location = New Point3D(700, -300, 1100)
+            Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.E))
+            Raise(v.Model1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2, 0))
+            Assert.Equal(401, v.m_Edges.Length)
+
+            ' Collision Check with R fixed, then again with R free
+            tp._Rfix.Checked = True
+            tp._btn_Collision.PerformClick()
+            Assert.Equal(1, tp.m_ColResult(1).R)
+            tp._Rfix.Checked = False
+            tp._btn_Collision.PerformClick()
+            Assert.Equal(0, tp.m_ColResult(1).R)
+            Assert.Equal(401, tp.m_ColResult(1).InterferencePos.Count)
+            tp.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
     ''' <summary>Raises an event of the control as its own input does (OnKeyDown, OnMouseDoubleClick).</summary>
     Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
         GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
