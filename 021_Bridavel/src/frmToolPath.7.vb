@@ -45,7 +45,6 @@ Partial Public Class frmToolPath
                 Dim A2 As Point3D = frmView.Instance.m_EdgeList(SelIndices(i))(frmView.Instance.m_EdgeList(SelIndices(i)).length - 1) 'A2 is the end of A
                 Dim B1 As Point3D = frmView.Instance.m_EdgeList(SelIndices(i + 1))(0) ' B1 is the start of B
                 Dim B2 As Point3D = frmView.Instance.m_EdgeList(SelIndices(i + 1))(frmView.Instance.m_EdgeList(SelIndices(i + 1)).length - 1) ' B2 is the end of B
-                bFlag = False
 
                 'Get the distances between the ends of A and the ends of B
                 DistDouble(0) = devDept.Geometry.Point3D.Distance(A1, B1)
@@ -54,11 +53,14 @@ Partial Public Class frmToolPath
                 DistDouble(3) = devDept.Geometry.Point3D.Distance(A2, B2)
 
                 'Get the shortest distance between Edge A and Edge B
-                Dim Index As Integer = 0
+                ' When the previous pair was joined, edge A is already joined at its head, so only
+                ' its end is compared and A is not reversed again.
+                Dim Index As Integer = If(bFlag, 2, 0)
+                bFlag = False
                 ' Uses a strict "<", so on equal distances the lower slot wins. For example, A1-B1
                 ' is preferred over A2-B1.
-                Dim MinimumDistance As Double = DistDouble(0)
-                For j = 1 To DistDouble.Length - 1
+                Dim MinimumDistance As Double = DistDouble(Index)
+                For j = Index + 1 To DistDouble.Length - 1
                     If DistDouble(j) < MinimumDistance Then
                         MinimumDistance = DistDouble(j)
                         Index = j
@@ -652,15 +654,17 @@ Partial Public Class frmToolPath
                         Next
                     Next
                 End If
-                lastWidth = i
+                lastWidth = i + 1
             Next
-            ' The next edge's points start after the columns of this edge, advanced by its last
-            ' point index.
+            ' The next edge's points start after the columns of this edge, advanced by its point
+            ' count.
             colWidth = colWidth + lastWidth
         Next
 
         ' showing the canvas image on to the form
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = b
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Me.Cursor = Cursors.Default
     End Sub
 
