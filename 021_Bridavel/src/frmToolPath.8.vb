@@ -272,6 +272,8 @@ Partial Public Class frmToolPath
 
             ''frame情報を修正
             second.EntityData = FixFrameWhenSplit(second.EntityData, p)
+        Else
+            Return False
         End If
         Return True
     End Function
@@ -607,9 +609,9 @@ Partial Public Class frmToolPath
                 Return True
             End If
 
-            ' An arc also counts as circle-like when its start, mid and end points all lie within
-            ' 0.001 of each other.
-            If IsSameToolPathPoint(arcCurve.StartPoint, arcCurve.MidPoint, 0.001) AndAlso IsSameToolPathPoint(arcCurve.MidPoint, arcCurve.EndPoint, 0.001) Then
+            ' An arc also counts as circle-like when its start and end points lie within 0.001 of
+            ' each other while its mid point does not.
+            If IsSameToolPathPoint(arcCurve.StartPoint, arcCurve.EndPoint, 0.001) AndAlso Not IsSameToolPathPoint(arcCurve.StartPoint, arcCurve.MidPoint, 0.001) Then
                 Return True
             End If
 
