@@ -196,7 +196,7 @@ Partial Public Class frmTraject
             Next
 
 
-            m_TrajectList.Add(dat)
+            If tmp1 < cnt Then m_TrajectList.Add(dat)
         Next
 
         Save_Now()
