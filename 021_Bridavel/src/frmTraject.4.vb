@@ -93,6 +93,7 @@ Partial Public Class frmTraject
 
     '上書きボタンクリック
     Private Sub _tlbPos_Btn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _tlbPos_Btn2.Click
+        If lstPos.SelectedIndex < 0 Then Exit Sub
         Dim i As Integer
 
         'ラーニングタブでの登録点保存処理　ラーニングのデータを更新
@@ -140,6 +141,7 @@ Partial Public Class frmTraject
     '削除ボタンクリック
     Private Sub _tlbPos_Btn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _tlbPos_Btn3.Click
         Dim index As Integer = lstPos.SelectedIndex
+        If index < 0 Then Exit Sub
 
         lstPos_List.RemoveAt(lstPos.SelectedIndex)
         lstPos.Items.RemoveAt(lstPos.SelectedIndex)
@@ -195,6 +197,7 @@ Partial Public Class frmTraject
 
     Private Sub MoveLstPos(ByVal selectIndex As Integer)
         Dim i As Integer
+        If lstPos_List.Count = 0 Then Exit Sub
 
         ' Clamps so Up on the first row and Down on the last row stay in place.
         If selectIndex < 0 Then
@@ -221,10 +224,10 @@ Partial Public Class frmTraject
             For i = 0 To 5
                 g_PositionerPosition(g_CommRobot, i) = CSng(lstPos_List(selectIndex).Posi(i))
             Next
-            .Cptob()
             For i = 0 To 5
                 .angle(i) = lstPos_List(selectIndex).Rbt(i)
             Next
+            .Cptob()
         End With
 
         moved_flg = True
