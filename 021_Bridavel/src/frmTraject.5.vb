@@ -95,9 +95,6 @@ Partial Public Class frmTraject
                     result = teach.GetMoveLPosi(j, rtn)
                     IsTP = False
                 End If
-                If i = 0 Or (i = lstPos_List.Count - 2) Then
-                    SetData(IsTP, rtn)
-                End If
                 SetData(IsTP, rtn)
             Next
             ' Records the index of each segment's last trajectory point, after the leading 0.

@@ -413,6 +413,54 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub TrajectoryOfASingleMovePassesEachStepOnce()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Dim t As Bridavel.frmTraject = Bridavel.frmTraject.Instance
+        t.Show(v)
+        SetJoints(0, 10, 0, 0, 0, 0)
+        v.animationExe(True, True, False)
+        t._tlbPos_Btn1.PerformClick()
+        SetJoints(30, 10, -10, 0, 0, 0)
+        v.animationExe(True, True, False)
+        t._tlbPos_Btn1.PerformClick()
+
+        ' the move's first and last segment alike: no step stands twice on the path or the slider
+        Dim path = t.m_TrajectList
+        For i As Integer = 1 To path.Count - 1
+            Assert.False(path(i - 1).Xyz.SequenceEqual(path(i).Xyz) AndAlso path(i - 1).Rbt.SequenceEqual(path(i).Rbt))
+        Next
+        Assert.Equal(path.Count - 1, t.TrackBar1.Maximum)
+        t.Close()
+        v.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TrajectoryOverwriteAndDeleteWithNoPoseSelectedKeepThePoses()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Dim t As Bridavel.frmTraject = Bridavel.frmTraject.Instance
+        t.Show(v)
+        SetJoints(0, 10, 0, 0, 0, 0)
+        v.animationExe(True, True, False)
+        t._tlbPos_Btn1.PerformClick()
+        Dim first As Double = t.lstPos_List(0).Rbt(0)
+
+        ' Overwrite and Delete pressed while no registered pose is selected
+        t.lstPos.ClearSelected()
+        SetJoints(30, 10, -10, 0, 0, 0)
+        v.animationExe(True, True, False)
+        t._tlbPos_Btn2.PerformClick()
+        t._tlbPos_Btn3.PerformClick()
+        Assert.Equal(1, t.lstPos.Items.Count)
+        Assert.Equal(first, t.lstPos_List(0).Rbt(0))
+        t.Close()
+        v.Close()
+    End Sub
+
+    <Fact>
     Public Sub CaptureRecordsRobotPositionsAndReplaysThem()
         Dim c As Bridavel.frmCapture = Bridavel.frmCapture.Instance
         c.Show()
