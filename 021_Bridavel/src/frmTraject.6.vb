@@ -9,9 +9,9 @@ Partial Public Class frmTraject
     ''' selection, or hides it when RealTimeCheck is off.
     ''' </summary>
     Public Sub RealTimeCalcLine()
-        ' With an empty list this returns before the visibility step, so clearing RealTimeCheck
-        ' then does not hide old lines.
-        If lstPos.Items.Count = 0 Then Exit Sub
+        ' With an empty list this returns only while RealTimeCheck is on, so clearing RealTimeCheck
+        ' still hides old lines.
+        If lstPos.Items.Count = 0 AndAlso RealTimeCheck.Checked = True Then Exit Sub
 
         Dim TT As clsTeachTool
         Dim RefPos() As String
@@ -46,78 +46,80 @@ Partial Public Class frmTraject
             ' pose to the next point.
             If RadioButtonAdd.Checked = True Then
                 MOther_idx = lstPos.SelectedIndex
+                If MOther_idx >= 0 Then
 
-                '最初の位置を求める
-                RefPos(0) = lstPos_List(MOther_idx).SP.ToString
-                ' Slot layout shared by both ends: 0 SP, 1 to 3 position times 1000, 4 to 6 Abc, 7
-                ' to 9 Rst, 10 to 15 positioner.
-                RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * CShort(1000).ToString)
-                RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * CShort(1000).ToString)
-                RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * CShort(1000).ToString)
-                RefPos(4) = lstPos_List(MOther_idx).Abc(0).ToString
-                RefPos(5) = lstPos_List(MOther_idx).Abc(1).ToString
-                RefPos(6) = lstPos_List(MOther_idx).Abc(2).ToString
-                RefPos(7) = lstPos_List(MOther_idx).Rst(0).ToString
-                RefPos(8) = lstPos_List(MOther_idx).Rst(1).ToString
-                RefPos(9) = lstPos_List(MOther_idx).Rst(2).ToString
+                    '最初の位置を求める
+                    RefPos(0) = lstPos_List(MOther_idx).SP.ToString
+                    ' Slot layout shared by both ends: 0 SP, 1 to 3 position times 1000, 4 to 6 Abc, 7
+                    ' to 9 Rst, 10 to 15 positioner.
+                    RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * CShort(1000).ToString)
+                    RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * CShort(1000).ToString)
+                    RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * CShort(1000).ToString)
+                    RefPos(4) = lstPos_List(MOther_idx).Abc(0).ToString
+                    RefPos(5) = lstPos_List(MOther_idx).Abc(1).ToString
+                    RefPos(6) = lstPos_List(MOther_idx).Abc(2).ToString
+                    RefPos(7) = lstPos_List(MOther_idx).Rst(0).ToString
+                    RefPos(8) = lstPos_List(MOther_idx).Rst(1).ToString
+                    RefPos(9) = lstPos_List(MOther_idx).Rst(2).ToString
 
-                ' TR_DIST is used here only as the start index of the six positioner values, slots
-                ' 10 to 15, so changing the constant moves this block.
-                RefPos(TR_DIST) = lstPos_List(MOther_idx).Posi(0).ToString
-                RefPos(11) = lstPos_List(MOther_idx).Posi(1).ToString
-                RefPos(12) = lstPos_List(MOther_idx).Posi(2).ToString
-                RefPos(13) = lstPos_List(MOther_idx).Posi(3).ToString
-                RefPos(14) = lstPos_List(MOther_idx).Posi(4).ToString
-                RefPos(15) = lstPos_List(MOther_idx).Posi(5).ToString
+                    ' TR_DIST is used here only as the start index of the six positioner values, slots
+                    ' 10 to 15, so changing the constant moves this block.
+                    RefPos(TR_DIST) = lstPos_List(MOther_idx).Posi(0).ToString
+                    RefPos(11) = lstPos_List(MOther_idx).Posi(1).ToString
+                    RefPos(12) = lstPos_List(MOther_idx).Posi(2).ToString
+                    RefPos(13) = lstPos_List(MOther_idx).Posi(3).ToString
+                    RefPos(14) = lstPos_List(MOther_idx).Posi(4).ToString
+                    RefPos(15) = lstPos_List(MOther_idx).Posi(5).ToString
 
-                'ロボット１の場合
-                With g_RobotKinematic(g_CommRobot, 1)
-                    '座標系
-                    For i = 0 To 5
-                        ' The six joint angles are loaded before Cptob is called, and SP, X to c
-                        ' are read only afterwards, so this order must be kept.
-                        .angle(i) = g_RobotPosition(g_CommRobot, i)
+                    'ロボット１の場合
+                    With g_RobotKinematic(g_CommRobot, 1)
+                        '座標系
+                        For i = 0 To 5
+                            ' The six joint angles are loaded before Cptob is called, and SP, X to c
+                            ' are read only afterwards, so this order must be kept.
+                            .angle(i) = g_RobotPosition(g_CommRobot, i)
+                        Next
+                        'データ作成
+                        .Cptob()
+                    End With
+                    RefRPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
+                    ' Scaled by 1000 like the taught point's Xyz on the other end, so both ends of the
+                    ' segment use the same scale.
+                    RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
+                    RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
+                    RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
+                    RefRPos(4) = g_RobotKinematic(g_CommRobot, 1).a
+                    RefRPos(5) = g_RobotKinematic(g_CommRobot, 1).b
+                    RefRPos(6) = g_RobotKinematic(g_CommRobot, 1).c
+                    For i = 0 To 2
+                        ' Robot values 6 to 8 fill slots 7 to 9, beside the six joint angles used
+                        ' above.
+                        RefRPos(i + 7) = g_RobotPosition(g_CommRobot, i + 6)
                     Next
-                    'データ作成
-                    .Cptob()
-                End With
-                RefRPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
-                ' Scaled by 1000 like the taught point's Xyz on the other end, so both ends of the
-                ' segment use the same scale.
-                RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
-                RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
-                RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
-                RefRPos(4) = g_RobotKinematic(g_CommRobot, 1).a
-                RefRPos(5) = g_RobotKinematic(g_CommRobot, 1).b
-                RefRPos(6) = g_RobotKinematic(g_CommRobot, 1).c
-                For i = 0 To 2
-                    ' Robot values 6 to 8 fill slots 7 to 9, beside the six joint angles used
-                    ' above.
-                    RefRPos(i + 7) = g_RobotPosition(g_CommRobot, i + 6)
-                Next
-                For i = 0 To 5
-                    RefRPos(i + TR_DIST) = g_PositionerPosition(g_CommRobot, i)
-                Next
+                    For i = 0 To 5
+                        RefRPos(i + TR_DIST) = g_PositionerPosition(g_CommRobot, i)
+                    Next
 
-                ' Any text other than "各軸" gives a linear move.
-                If ComboBox1.Text = "各軸" Then
-                    ExistPos = TT.ExMovej(RefPos, RefRPos, MinHokan)
-                Else
-                    ExistPos = TT.ExMoveL(RefPos, RefRPos, MinHokan)
-                End If
-
-                ' The loop bound is inclusive, so MinHokan = 20 gives 21 points, i = 0 to 20, per
-                ' segment.
-                For i = 0 To MinHokan
+                    ' Any text other than "各軸" gives a linear move.
                     If ComboBox1.Text = "各軸" Then
-                        ExistPos = TT.GetMoveJPosi(i, RealPoint)
-                        PosiCount = True
+                        ExistPos = TT.ExMovej(RefPos, RefRPos, MinHokan)
                     Else
-                        ExistPos = TT.GetMoveLPosi(i, RealPoint)
-                        PosiCount = False
+                        ExistPos = TT.ExMoveL(RefPos, RefRPos, MinHokan)
                     End If
-                    SetRealtimeData(RealPoint)
-                Next
+
+                    ' The loop bound is inclusive, so MinHokan = 20 gives 21 points, i = 0 to 20, per
+                    ' segment.
+                    For i = 0 To MinHokan
+                        If ComboBox1.Text = "各軸" Then
+                            ExistPos = TT.GetMoveJPosi(i, RealPoint)
+                            PosiCount = True
+                        Else
+                            ExistPos = TT.GetMoveLPosi(i, RealPoint)
+                            PosiCount = False
+                        End If
+                        SetRealtimeData(RealPoint)
+                    Next
+                End If
 
                 ' The last item has no next point, so only the first segment is made.
                 If lstPos.SelectedIndex <> lstPos.Items.Count - 1 Then
