@@ -37,7 +37,7 @@ Partial Public Class frmTraject
         End If
 
         data = New Traject_Data(0)
-        data.SP = CInt(CDbl(strPos(1)))
+        data.SP = CInt(CDbl(strPos(0)))
         For i = 0 To 2
             data.Xyz(i) = CDbl(strPos(i + 1)) / 1000
         Next
@@ -191,7 +191,9 @@ Partial Public Class frmTraject
         Next
 
         ' Replaces the strip image. It only has red marks after a collision check.
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     ''' <summary>
@@ -213,7 +215,7 @@ Partial Public Class frmTraject
         End If
 
         Dim data As Traject_Data = New Traject_Data(0)
-        data.SP = CInt(CDbl(strPos(1)))
+        data.SP = CInt(CDbl(strPos(0)))
         For i = 0 To 2
             data.Xyz(i) = CDbl(strPos(i + 1)) / 1000
         Next
