@@ -108,7 +108,7 @@ Partial Public Class frmTraject
             ' (fOa..fOc and fOa2..fOc2), solved from X and Y only. Z of the center then follows
             ' from K1 alone. A zero fOa or a zero denominator gives Infinity or NaN in Double
             ' arithmetic rather than an exception.
-            Dim dLimitPositionK As Double = (-(Joint5PL.StartPoint.Y + fOb * (Joint6PL.StartPoint.X - Joint5PL.StartPoint.X) / fOa) + Joint6PL.StartPoint.Y) / (fOb2 - fOa2 / fOa)
+            Dim dLimitPositionK As Double = (-(Joint5PL.StartPoint.Y + fOb * (Joint6PL.StartPoint.X - Joint5PL.StartPoint.X) / fOa) + Joint6PL.StartPoint.Y) / (fOb2 - fOb * fOa2 / fOa)
             Dim dLimitPositionK1 As Double = (Joint6PL.StartPoint.X - (dLimitPositionK * fOa2) - Joint5PL.StartPoint.X) / fOa
 
             Dim JointCircleCenter As devDept.Eyeshot.Entities.Point = New devDept.Eyeshot.Entities.Point(Point3D.Origin)
