@@ -106,7 +106,7 @@ Public Class frmTreeView
 
                         Dim cnt As Integer = 0
                         For Each ablock In frmView.Instance.Model1.Blocks
-                            If ablock.Name Is frmView.Instance.Model1.Blocks.RootBlockName = True Then
+                            If ablock.Name Is frmView.Instance.Model1.Blocks.RootBlockName = True OrElse ablock.Name.IndexOf("_") = -1 OrElse (ablock.Name.Split("_"c)(0) <> "0" AndAlso ablock.Name.Split("_"c)(0) <> "1") Then
                                 Continue For
                             End If
                             'エンティティデータ
@@ -147,7 +147,7 @@ Public Class frmTreeView
 
                         Dim cnt As Integer = 0
                         For Each ablock In frmView.Instance.Model1.Blocks
-                            If ablock.Name Is frmView.Instance.Model1.Blocks.RootBlockName = True Then
+                            If ablock.Name Is frmView.Instance.Model1.Blocks.RootBlockName = True OrElse ablock.Name.IndexOf("_") = -1 OrElse (ablock.Name.Split("_"c)(0) <> "0" AndAlso ablock.Name.Split("_"c)(0) <> "1") Then
                                 Continue For
                             End If
                             'エンティティデータ
