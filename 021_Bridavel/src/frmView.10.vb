@@ -179,7 +179,8 @@ Partial Public Class frmView
         Rem ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         If w_size > Me.Model1.Size.Width Then                                   'âÊñ ÉTÉCÉYÇ´ÇíÉ¶í¥Ç¶ÇƒÇ¢ÇÈÇ»ÇÁèCê≥
             w_size = Me.Model1.Size.Width
-        ElseIf h_size > Me.Model1.Size.Height Then                              'âÊñ ÉTÉCÉYÇ´ÇíÉ¶í¥Ç¶ÇƒÇ¢ÇÈÇ»ÇÁèCê≥
+        End If
+        If h_size > Me.Model1.Size.Height Then                              'âÊñ ÉTÉCÉYÇ´ÇíÉ¶í¥Ç¶ÇƒÇ¢ÇÈÇ»ÇÁèCê≥
             h_size = Me.Model1.Size.Height
         End If
 
@@ -480,7 +481,7 @@ Partial Public Class frmView
                     dt = ent.EntityData.split(",")
                     ' The second comma field must hold "JOB" and be numeric from its fourth
                     ' character on; for example, "JOB12" gives "12".
-                    If dt(1).IndexOf("JOB") >= 0 And IsNumeric(Mid(dt(1), 4)) Then
+                    If dt.Length > 1 AndAlso dt(1).IndexOf("JOB") >= 0 And IsNumeric(Mid(dt(1), 4)) Then
                         ent.Visible = flg
                     End If
                 End If
@@ -520,7 +521,7 @@ Partial Public Class frmView
                 Continue For
             End If
             For Each ent As Entity In bl.Entities
-                If TypeOf (ent) Is Text Then
+                If TypeOf (ent) Is Text AndAlso ent.EntityData IsNot Nothing Then
                     dt = ent.EntityData.split(",")
                     ' Labels with fewer than two comma fields are skipped, so dt(1) always exists
                     ' below.
