@@ -181,6 +181,7 @@ Partial Public Class frmView
                 g_PositionerPosition(0, jntV(0) - 10) += angup
             End If
             animationExe(True, True, False)
+            Return True
 
 
         ElseIf jntV.Count = 2 Then
@@ -278,6 +279,7 @@ Partial Public Class frmView
             g_PositionerPosition(g_CommRobot, jntV(0) - 10) += robj
             g_PositionerPosition(g_CommRobot, jntV(1) - 10) += po_bef
             animationExe(True, True, False)
+            Return True
 
         End If
 
@@ -366,7 +368,7 @@ Partial Public Class frmView
         Dim lCol(3) As Integer
         Call ColorSplit(LColor, lCol)
         tMsh.Color = Color.FromArgb(lCol(0), lCol(1), lCol(2), lCol(3))
-        tMsh.ColorMethod = colorMethodType.byLayer
+        tMsh.ColorMethod = colorMethodType.byEntity
         tMsh.Selectable = False '選択不可　20170709
         Return tMsh
     End Function
