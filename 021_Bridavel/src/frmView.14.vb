@@ -84,6 +84,8 @@ Partial Public Class frmView
             Model1.ObjectManipulator.Transformation.Matrix(1, 3) = Y
             Model1.ObjectManipulator.Transformation.Matrix(2, 3) = Z
 
+            Model1.ObjectManipulator.TranslateY.Visible = True
+            Model1.ObjectManipulator.TranslateZ.Visible = True
             Model1.ObjectManipulator.RotateZ.Visible = False
 
             ' The Ctrl state is read each time the handle is placed, so pressing or releasing it
