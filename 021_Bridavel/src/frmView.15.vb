@@ -39,6 +39,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.X = pos
                                 Exit Do
                             End If
                             If m > 0 Then
@@ -77,6 +78,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.X = p_In
                                 Exit Do
                             End If
                             If m < 0 Then
@@ -109,6 +111,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.y = pos
                                 Exit Do
                             End If
                             If p_out > 0 Then
@@ -142,6 +145,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.y = p_In
                                 Exit Do
                             End If
                             If p_out < 0 Then
@@ -181,6 +185,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.z = pos
                                 Exit Do
                             End If
                             If m > 0 Then
@@ -215,6 +220,7 @@ Partial Public Class frmView
                         Do
                             sh.Start()
                             If sh.ElapsedMilliseconds > 1000 Then
+                                rb.z = p_In
                                 Exit Do
                             End If
                             If m < 0 Then
@@ -247,6 +253,7 @@ Partial Public Class frmView
                                     Do
                                         sh.Start()
                                         If sh.ElapsedMilliseconds > 1000 Then
+                                            rb.z = pos
                                             Exit Do
                                         End If
                                         If m > 0 Then
@@ -254,9 +261,9 @@ Partial Public Class frmView
                                         Else
                                             m = m + 10
                                         End If
-                                        rb.z = pos - (m / 1000)
+                                        rb.z = pos + (m / 1000)
                                         If rb.cbtop = True Then
-                                            g_PositionerPosition(g_CommRobot, k) -= m
+                                            g_PositionerPosition(g_CommRobot, k) += m
                                             Exit Do
                                         End If
                                     Loop
