@@ -376,6 +376,8 @@ Partial Public Class frmView
                 If rbtNo = 0 Then
                     toolNo = CInt(bk.Name.Split("_")(1))
 
+                Else
+                    Continue For
                 End If
 
                 For Each ent As Entity In bk.Entities
