@@ -334,7 +334,7 @@ Partial Public Class frmView
         ' the robot's kinematics exist.
         If selItem Is Nothing Then
             If Not g_RobotKinematic(CInt(g_CommRobot), 1) Is Nothing Then
-                If (ModifierKeys And Keys.Alt) = Keys.Alt Then
+                If (ModifierKeys And Keys.Alt) = Keys.Alt And e.Button = MouseButtons.Left Then
                     JointMarkCreate(2, e.Location, Nothing, Nothing, True)
                 Else
                     If e.Button = MouseButtons.Left Then
@@ -352,7 +352,7 @@ Partial Public Class frmView
                 bDefine(1) = True
             ElseIf TypeOf selItem.Item Is Brep Then
                 Dim TempData As String
-                TempData = CType(selItem.Item, Entity).EntityData.ToString
+                TempData = If(CType(selItem.Item, Entity).EntityData Is Nothing, Nothing, CType(selItem.Item, Entity).EntityData.ToString)
                 If TempData IsNot Nothing Then
                     Dim index As Integer = CInt(TempData.Split(",")(3))
                     Select Case index
@@ -368,7 +368,7 @@ Partial Public Class frmView
                 End If
             ElseIf TypeOf selItem.Item Is Eyeshot.Entities.Mesh Then
                 Dim TempData As String
-                TempData = CType(selItem.Item, Entity).EntityData.ToString
+                TempData = If(CType(selItem.Item, Entity).EntityData Is Nothing, Nothing, CType(selItem.Item, Entity).EntityData.ToString)
                 If TempData IsNot Nothing Then
                     Dim index As Integer = CInt(TempData.Split(",")(3))
                     Select Case index
@@ -462,7 +462,9 @@ Partial Public Class frmView
                 Else
                     If ModifierKeys = Keys.None Then
                         If bDefine(4) = True Then
-                            JointMarkCreate(2, e.Location, vecVcrrect, curvePt, False)
+                            If FindTriangleAndVertex(e.Location, vecVcrrect, curvePt, Nothing) AndAlso vecVcrrect IsNot Nothing Then
+                                JointMarkCreate(2, e.Location, vecVcrrect, curvePt, False)
+                            End If
                         End If
                     End If
                 End If
