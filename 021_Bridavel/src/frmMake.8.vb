@@ -170,7 +170,7 @@ Partial Public Class frmMake
         For Each ele In m_markList
 
             ele.Color = clsCommFunc.StrColor(g_RegData.MarkColor(0))
-            ele.Radius = g_RegData.MarkDiameter / 2
+            ele.Radius = rad
 
         Next
 

@@ -55,7 +55,7 @@ Partial Public Class frmView
 
             '選択されたエンティティが存在している場合
             Dim iblockDef As Block = Nothing
-            If selItem1.Parents IsNot Nothing Then
+            If selItem1.Parents IsNot Nothing AndAlso selItem1.Parents.Count > 0 Then
                 Dim blockRef As BlockReference = selItem1.Parents.Peek()
                 For Each bl As Block In Me.Model1.Blocks
                     If bl.Name = blockRef.BlockName Then
@@ -69,13 +69,15 @@ Partial Public Class frmView
             ' Each parent's transform is multiplied on the left, in the order the Parents stack
             ' enumerates. Reversing that order gives a different result once rotations are
             ' involved.
-            For Each entity As Entity In selItem1.Parents
-                If TypeOf entity Is BlockReference Then
-                    Dim addBlk As BlockReference = Nothing
-                    addBlk = DirectCast(entity, BlockReference)
-                    matrix = addBlk.Transformation * matrix
-                End If
-            Next
+            If selItem1.Parents IsNot Nothing Then
+                For Each entity As Entity In selItem1.Parents
+                    If TypeOf entity Is BlockReference Then
+                        Dim addBlk As BlockReference = Nothing
+                        addBlk = DirectCast(entity, BlockReference)
+                        matrix = addBlk.Transformation * matrix
+                    End If
+                Next
+            End If
 
             Dim MarkDia As Double
             If Not Double.TryParse(g_RegData.MarkDiameter, MarkDia) Then
@@ -104,7 +106,11 @@ Partial Public Class frmView
             inverseMat.Invert()
             MarkJoint.TransformBy(inverseMat)
             nearPoint.TransformBy(inverseMat)
-            iblockDef.Entities.Add(MarkJoint)
+            If iblockDef IsNot Nothing Then
+                iblockDef.Entities.Add(MarkJoint)
+            Else
+                Me.Model1.Entities.Add(MarkJoint)
+            End If
 
             m_currentMark = MarkJoint
             m_markList.Add(MarkJoint)
@@ -112,11 +118,11 @@ Partial Public Class frmView
         Else
             Dim w As Point3D = New Point3D
             ' Kinematic coordinates are scaled by 1000, so 0.25 becomes 250.
-            w.X = g_RobotKinematic(CInt(g_CommRobot), 1).X * 1000    '20231108
-            w.Y = g_RobotKinematic(CInt(g_CommRobot), 1).Y * 1000    '20231108
-            w.Z = g_RobotKinematic(CInt(g_CommRobot), 1).Z * 1000    '20231108
-
             If g_RobotKinematic(CInt(g_CommRobot), 1) IsNot Nothing Then  '20231108
+                w.X = g_RobotKinematic(CInt(g_CommRobot), 1).X * 1000    '20231108
+                w.Y = g_RobotKinematic(CInt(g_CommRobot), 1).Y * 1000    '20231108
+                w.Z = g_RobotKinematic(CInt(g_CommRobot), 1).Z * 1000    '20231108
+
                 Dim v As Vector3D = New Vector3D
                 v.X = g_RobotKinematic(CInt(g_CommRobot), 1).fax    '20231108
                 v.Y = g_RobotKinematic(CInt(g_CommRobot), 1).fay    '20231108
@@ -267,6 +273,7 @@ Partial Public Class frmView
         End If
 
         If TypeOf (ent) Is ConicalBar Then
+            Model1.AssemblySelectionMode = Workspace.assemblySelectionType.None
             Return False
 
         ElseIf TypeOf (ent) Is Mesh Or TypeOf (ent) Is Brep Or TypeOf (ent) Is Surface Or TypeOf (ent) Is Joint Then
@@ -443,7 +450,7 @@ Partial Public Class frmView
     Private Sub MarkSetColor()
         For Each m As Joint In m_markList
             m.Color = clsCommFunc.StrColor(g_RegData.MarkColor(0))
-            m.Radius = CDbl(g_RegData.MarkDiameter) / 2.0
+            m.Radius = Math.Max(CDbl(g_RegData.MarkDiameter), 1.0) / 2.0
         Next
         If m_currentMark IsNot Nothing Then
             m_currentMark.Color = clsCommFunc.StrColor(g_RegData.MarkColor(1))
