@@ -90,7 +90,7 @@ Partial Public Class frmView
             If llist.Contains(bref.BlockName) Then
               If bref.BlockName.Contains("_") Then
                 Dim l() As String = bref.BlockName.Split("_"c)
-                Dim MnAxis As Double
+                Dim MnAxis As Double = 0
                 ' Codes 7 to 15 take the first element of the R to L axis values of p.
                 If l(3) = 7 Then
                   MnAxis = p.R_RF(0)
