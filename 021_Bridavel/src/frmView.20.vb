@@ -374,7 +374,8 @@ Partial Public Class frmView
                                     If Model1.Blocks(bl).Entities(en).Equals(m_markList.Item(m_markList.Count - 1)) Then
                                         Model1.Blocks(bl).Entities.Remove(m_markList.Item(m_markList.Count - 1))
                                         m_markList.Remove(m_markList.Item(m_markList.Count - 1))
-                                        Exit For
+                                        g_ModelPath.bMark = True
+                                        Exit Select
                                     End If
                                 End If
                             Next
@@ -484,21 +485,21 @@ Partial Public Class frmView
             If headAngle > 0 Then
                 ' Each result is a whole number times π/2, so the camera lands on a right-angle
                 ' orientation.
-                headAngle = ((headAngle + (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                headAngle = Math.Truncate((headAngle + (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             Else
-                headAngle = ((headAngle - (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                headAngle = Math.Truncate((headAngle - (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             End If
 
             If pitchAngle > 0 Then
-                pitchAngle = ((pitchAngle + (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                pitchAngle = Math.Truncate((pitchAngle + (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             Else
-                pitchAngle = ((pitchAngle - (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                pitchAngle = Math.Truncate((pitchAngle - (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             End If
 
             If rollAngle > 0 Then
-                rollAngle = ((rollAngle + (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                rollAngle = Math.Truncate((rollAngle + (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             Else
-                rollAngle = ((rollAngle - (2 * Math.PI) / (2 * 2)) \ (2 * Math.PI / (2 * 2))) * Math.PI / 2
+                rollAngle = Math.Truncate((rollAngle - (2 * Math.PI) / (2 * 2)) / (2 * Math.PI / (2 * 2))) * Math.PI / 2
             End If
 
             rtnQtn = New Quaternion(rollAngle, pitchAngle, headAngle)
@@ -596,7 +597,7 @@ Partial Public Class frmView
             Dim nearPlanes As Double
             nearPlanes = Model1.ActiveViewport.Camera.NearPlaneDistanceFactor - 0.01
 
-            If Model1.ActiveViewport.Camera.NearPlaneDistanceFactor <= 0.001 Then
+            If nearPlanes <= 0.001 Then
                 Model1.ActiveViewport.Camera.NearPlaneDistanceFactor = 0.001
             Else
                 Model1.ActiveViewport.Camera.NearPlaneDistanceFactor = nearPlanes

@@ -204,6 +204,38 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub BackspaceTwiceTakesTheLastTwoMarksAndKeepsTheFirst()
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        v.m_bRender = False
+        Try
+            Dim marks = Function() v.Model1.Blocks.SelectMany(Function(b) b.Entities.OfType(Of Joint)()).ToList()
+            ' a mark at the tool point of the basic posture (in the robot)
+            v.robotBasicPosture()
+            v.MarkCreate(New System.Drawing.Point(0, 0), Nothing, Nothing, True)
+            Dim first As Joint = marks().Single()
+            ' one on the plate (in the work), picked with the pointer
+            Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+            vp.Camera.Target = New Point3D(1100, 0, 500)
+            vp.Camera.Location = New Point3D(1100, -1000, 600)
+            Dim p As New System.Drawing.Point(vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2)
+            v.MarkCreate(p, Nothing, New Point3D(1100, 0, 500), False)
+            ' one at the tool point of another pose
+            SetJoints(30, 0, 0, 0, 0, 0)
+            v.animationExe(True, True, False)
+            v.MarkCreate(New System.Drawing.Point(0, 0), Nothing, Nothing, True)
+            Assert.Equal(3, marks().Count)
+
+            ' Backspace twice: the newest mark, then the one before it
+            Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.Back))
+            Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.Back))
+            Assert.Same(first, marks().Single())
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MakeSavesANewBoxIntoThePackage()
         Dim tch As String = OpenCell()
         Bridavel.frmView.Instance.Close()
