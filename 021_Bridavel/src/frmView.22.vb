@@ -263,10 +263,13 @@ Partial Public Class frmView
                     RotA = 0.0
                 Else
                     RotA = Math.Acos(v * vCur)
+                    If Geometry_NS.Vector3D.Cross(v, vCur) * CType(ArcIntc, Eyeshot_SurfaceEntities_NS.PlanarEntity).Plane.AxisZ < 0 Then
+                        RotA = 2 * Math.PI - RotA
+                    End If
                 End If
 
-                ' RotA comes from Acos, so it lies in 0 to 180 degrees. IsArc gives it the sweep
-                ' direction about vZBuff.
+                ' RotA is the angle from the start about the arc's plane normal, 0 to 360 degrees.
+                ' IsArc gives it the sweep direction about vZBuff.
                 rot.Rotation(RotA * IsArc, vZBuff)
                 sv1.TransformBy(rot)
                 ov.TransformBy(rot)

@@ -415,6 +415,36 @@ Public Class ViewJobsTests
     End Sub
 
     <Fact>
+    Public Sub ApproachOnARoundSeamTurnsWithTheSeamPastHalfWay()
+        Dim v As Bridavel.frmView = OpenCell()
+        Try
+            ' a seam three quarters round on the plate (top at Z 500), from the foot of the web
+            Dim centre As New Point3D(1200, 0, 500)
+            Dim seam As New Arc(Plane.XY, centre, 100, 0, 1.5 * Math.PI)
+            Dim d() As String = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine).Split(","c)
+            d(19) = "W2"
+            seam.EntityData = String.Join(",", d)
+            v.EdgeCreate("1_0_0_0_0", seam, False, 0)
+            Dim pts() As Point3D = seam.GetPointsByLength(1)
+            Assert.Equal(pts.Length, v.m_V1s.Count)
+
+            ' the torch at the start leans away from the web, toward the centre
+            Dim t0 As Vector3D = v.m_V1s(0)
+            Assert.True(t0.X < -0.5)
+            ' and turns with the seam, so it keeps that lean at every point, past half way too
+            For i As Integer = 0 To pts.Length - 1
+                Dim turn As New Transformation(1.0)
+                turn.Rotation(Math.Atan2(pts(i).Y - centre.Y, pts(i).X - centre.X), Vector3D.AxisZ)
+                Dim t As Vector3D = CType(t0.Clone, Vector3D)
+                t.TransformBy(turn)
+                Assert.True(t.DistanceTo(v.m_V1s(i)) < 0.001, "point " & i)
+            Next
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub KommicsPoseMovesRobotOneAfterTheViewIsClosedAndOpenedAgain()
         ' KOM-MICS on (settings): opening the cell starts the pose listener on 50000; File > Close ends it
         Bridavel.g_RegData.KOMMICSConnect(0) = "True"
