@@ -618,7 +618,7 @@ Partial Public Class frmView
         Else
             Me.Enabled = False
             bRet = convert_RbtWorkMain(RobotPath, WorkPath)
-            Me.Enabled = True
+            If Not bRet Then Me.Enabled = True
             ToolExistSet()
         End If
         If Not bRet Then Return bRet
@@ -694,6 +694,7 @@ Partial Public Class frmView
             bRet = CollRead()
         Else
             bRet = CollCreate()
+            Me.Enabled = True
             Return bRet
         End If
 
