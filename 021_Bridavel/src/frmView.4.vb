@@ -279,6 +279,7 @@ Partial Public Class frmView
         ' clones to libro2 to be re-added with field 3 set to 13.
         Dim libro = New List(Of Mesh)
         Dim libro2 = New List(Of Mesh)
+        Dim libroBlockNames = New List(Of String)
 
         Dim bnameMesh As String = ""
         For Each block In Model1.Blocks
@@ -289,6 +290,7 @@ Partial Public Class frmView
                         Dim blockname() As String = block.Name.Split("_")
                         If CInt(blockname(1)) = RNo And datas(2) = TorchName Then
                             libro.Add(blockitem)
+                            libroBlockNames.Add(block.Name)
                             Dim strResizeArray As Mesh = blockitem.Clone
                             libro2.Add(strResizeArray)
                             bnameMesh = block.Name
@@ -299,9 +301,9 @@ Partial Public Class frmView
         Next
 
         ' Removal runs after the scan because changing Entities inside its own For Each would
-        ' throw. All removals use the last block where a match was found.
+        ' throw. Each original is removed from the block where it was found.
         For Each entitydata In libro
-            Model1.Blocks(bnameMesh).Entities.Remove(entitydata)
+            Model1.Blocks(libroBlockNames(libro.IndexOf(entitydata))).Entities.Remove(entitydata)
         Next
 
         For Each entitydata In libro2
