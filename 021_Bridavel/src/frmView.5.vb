@@ -32,7 +32,7 @@ Partial Public Class frmView
             forceCLSN = False
         End If
 
-        Dim torches(1) As weldTorch
+        Dim torches(3) As weldTorch
 
         ' RobotNo and NowMountNo are advanced by convert_checkMount, where NowMountNo serves as
         ' the work number.

@@ -100,6 +100,27 @@ Public Class ViewJobsTests
     End Sub
 
     <Fact>
+    Public Sub RobotFileOfThreeRobotsGivesEachRobotItsTorch()
+        ' the test robot three times over, each with its own torch line
+        Dim one() As String = File.ReadAllLines(DataFile("robot.txt"))
+        Dim robot As String = TempFile(".txt")
+        File.WriteAllLines(robot, one.Concat(one).Concat(one))
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(robot, DataFile("work.txt"), TempFile(".TCH")))
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        Try
+            ' each robot's torch carries the robot of its torch line (field 22) and holds its wire (kind 14)
+            For r As Integer = 0 To 2
+                Dim torch As BlockReference = v.Model1.Blocks("0_" & r & "_6_6_0").Entities.OfType(Of BlockReference)().Single()
+                Assert.Equal("0_" & r & "_7_31_0", torch.BlockName)
+                Assert.Equal("SAMPLE-6G", CStr(torch.EntityData).Split(","c)(22))
+                Assert.Single(v.Model1.Blocks(torch.BlockName).Entities.OfType(Of Mesh)().Where(Function(m) CStr(m.EntityData).Split(","c)(3) = "14"))
+            Next
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LayerMenuShowsAndHidesAPartOnLayerTwo()
         ' a rib on layer 2 (field 7), the layer off when the view opens
         Bridavel.g_RegData.LayerIndex(1) = False
