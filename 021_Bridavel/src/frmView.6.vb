@@ -534,6 +534,9 @@ Partial Public Class frmView
                         .angle(ii) = 0
                     Next
                     .Cptob()
+                    stmp.X = .X
+                    stmp.Y = .Y
+                    stmp.Z = .z
                     .toolx = g_TorchInfo(rbt, 1, 1).toolx   'X(左溶接の先端TCP)
                     .tooly = g_TorchInfo(rbt, 1, 1).tooly   'Y(左溶接の先端TCP)
                     .toolz = g_TorchInfo(rbt, 1, 1).toolz   'Z(左溶接の先端TCP)
