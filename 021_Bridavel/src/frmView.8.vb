@@ -234,13 +234,15 @@ Partial Public Class frmView
             sb.Append(c, 1)
             idx += 1
         Loop
+        m_accessor.Dispose()
+        m_file.Dispose()
 
         Dim dataString As String = sb.ToString()
         Dim dataStrArray As String() = dataString.Split(","c)
         ' The string holds four robots of 9 robot values then 6 positioner values, then 15 device
         ' values: 4 × 15 + 15 = 75 fields, read in that order. Double.Parse uses the current
         ' culture, so the writer must use the same decimal separator.
-        If dataStrArray.Length < 73 Then Return
+        If dataStrArray.Length < 75 Then Return
 
         Dim s As Integer = 0
         Dim r_no As Integer
@@ -309,7 +311,7 @@ Partial Public Class frmView
                 ' reads index 5.
                 If g_RegData.RobotConnect(1 + r_no * 2) = "True" Then
                     Call EnableConnTimer(r_no, True)
-                    sw.Start()
+                    sw.Restart()
                     ' DoEvents keeps the form painting and timers ticking while waiting for the
                     ' link. The wait gives up once more than 5 whole seconds have passed.
                     Do Until g_CommRemote(r_no).bOpen = True
