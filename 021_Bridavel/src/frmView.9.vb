@@ -525,9 +525,9 @@ Partial Public Class frmView
             If (g_SearchOn(i)) Then
                 If g_RegData.DummySearch = "True" Then
                     If m_SearchTouched(i) = False Then
-                        v1.X = g_RobotKinematic(g_CommRobot, 1).X
-                        v1.Y = g_RobotKinematic(g_CommRobot, 1).Y
-                        v1.Z = g_RobotKinematic(g_CommRobot, 1).Z
+                        v1.X = g_RobotKinematic(i, 1).X
+                        v1.Y = g_RobotKinematic(i, 1).Y
+                        v1.Z = g_RobotKinematic(i, 1).Z
 
                         If (iNewCount(i) > 0) Then
                             v2 = v1 - vLastPos(i)
