@@ -113,6 +113,7 @@ Partial Public Class frmView
                 End If
             End If
         End If
+        frmName.Dispose()
         frmName = Nothing
     End Sub
 
@@ -202,7 +203,7 @@ Partial Public Class frmView
                 ' In cut mode the curve is split into lines and arcs, and the one whose start-end
                 ' midpoint is nearest the cursor wins. For an arc this is the chord midpoint, not
                 ' a point on the arc. With no segments, addItem stays as it was.
-                Dim ln As Integer = Integer.MaxValue
+                Dim ln As Double = Double.MaxValue
                 For Each ice As ICurve In rtnedge
                     If TypeOf (ice) Is Line Then
                         Dim MCursor As Point3D = CType(Model1.ActiveViewport.ScreenToWorld(e.Location).Clone(), Point3D)

@@ -368,6 +368,32 @@ Public Class ViewTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CutToolPathTakesThePieceOfACurveNearestTheCursor()
+        ' a straight curve of 24 mm on the plate's top, cut into 16 pieces of 1.5 mm; the cursor
+        ' is 0.6 mm past the middle of piece 8 and 0.9 mm before the middle of piece 9
+        OpenCell()
+        Dim v As Bridavel.frmView = Bridavel.frmView.Instance
+        Try
+            v.ToolStripMenuItem_cutToolPath.PerformClick()
+            Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+            vp.Camera.Target = New Point3D(1100, 0, 500)
+            vp.Camera.Location = New Point3D(1000, -300, 1100)
+            Dim p As New System.Drawing.Point(vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2)
+            Dim w As Point3D = vp.ScreenToWorld(p)
+            Dim seam As New Curve(1, {New Point3D(w.X, w.Y - 11.85, w.Z), New Point3D(w.X, w.Y + 12.15, w.Z)})
+            seam.EntityData = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine)
+            v.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
+            Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.E))
+            Raise(v.Model1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, p.X, p.Y, 0))
+            Assert.Equal(w.Y - 1.35, v.m_Edges.First().Y, 3)
+            Assert.Equal(w.Y + 0.15, v.m_Edges.Last().Y, 3)
+            Bridavel.frmToolPath.Instance.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
     ''' <summary>Raises an event of the control as its own input does (OnKeyDown, OnMouseDoubleClick).</summary>
     Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
         GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {e})
