@@ -5,7 +5,7 @@ Partial Public Class frmWeldCondGen
     Inherits Form
 
     ' データリスト
-    ReadOnly DefaultCurrentAndRecommend As New Dictionary(Of (板厚mm As Decimal, 継手 As JointShape, 姿勢 As WeldingPosition), (CenterCurrent As Integer, RecommendMax As Integer, RecommendMin As Integer)) From
+    ReadOnly DefaultCurrentAndRecommend As New Dictionary(Of (板厚mm As Decimal, 継手 As JointShape, 姿勢 As WeldingPosition), (CenterCurrent As Integer, RecommendMin As Integer, RecommendMax As Integer)) From
     {
         {(1.2D, JointShape.Fillet, WeldingPosition.DownWard), (300, 250, 350)},
         {(1.2D, JointShape.Fillet, WeldingPosition.Horizon), (250, 200, 300)},
@@ -314,7 +314,7 @@ Partial Public Class frmWeldCondGen
     ' テーブルレイアウトの描画は手動で行う　作図情報
     Private Sub TableLayoutPanelDrawingInformation_CellPaint(sender As Object, e As TableLayoutCellPaintEventArgs) Handles TableLayoutPanelDrawingInformation.CellPaint
 
-        Dim backBrush As New SolidBrush(Color.Transparent)
+        Dim backBrush As SolidBrush
         ' Row 0 is the header row, so data row r reads EnableList(r - 1); EnableList has nine
         ' entries, so rows 1 to 9 are the only data rows this lookup covers.
         If e.Column = 1 AndAlso e.Row > 0 AndAlso Not EnableList(e.Row - 1) Then
@@ -325,6 +325,7 @@ Partial Public Class frmWeldCondGen
             backBrush = New SolidBrush(SystemColors.Control)
         End If
         e.Graphics.FillRectangle(backBrush, e.CellBounds)
+        backBrush.Dispose()
 
         ' 枠色
         Dim DrawRect = e.CellBounds
@@ -343,9 +344,9 @@ Partial Public Class frmWeldCondGen
 
         If e.Column = 0 Then
             ' 上下左右
-            e.Graphics.DrawRectangle(New Pen(Color.Black), DrawRect)
+            e.Graphics.DrawRectangle(Pens.Black, DrawRect)
         Else
-            e.Graphics.DrawRectangle(New Pen(Color.Black), DrawRect)
+            e.Graphics.DrawRectangle(Pens.Black, DrawRect)
         End If
 
     End Sub
