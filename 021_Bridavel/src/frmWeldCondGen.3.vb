@@ -541,10 +541,11 @@ Partial Public Class frmWeldCondGen
         Dim recommendedUpperLimit As Integer = value.Item3
 
         ' A saved command current overrides the table default. If it does not parse,
-        ' Integer.TryParse sets defaultCurrent to 0, so the table default is lost.
+        ' the table default is kept.
         If Not String.IsNullOrWhiteSpace(WeldCondGenSettingData.Instance.CommandCurrentValue) Then
 
-            Integer.TryParse(WeldCondGenSettingData.Instance.CommandCurrentValue, defaultCurrent)
+            Dim savedCurrent As Integer
+            If Integer.TryParse(WeldCondGenSettingData.Instance.CommandCurrentValue, savedCurrent) Then defaultCurrent = savedCurrent
 
         End If
 
