@@ -675,11 +675,11 @@ Partial Public Class frmWeldCondGen
                         Else
                             ' The first pass sits at 1 and the last pass sits 1 short of the
                             ' width at the top of the layer below. E.g. width 10 with 3 passes
-                            ' gives 1, 4 and 9.
+                            ' gives 1, 5 and 9.
                             If iPass = 1 Then
                                 TangentOffset = 1
                             ElseIf iPass < PassCount Then
-                                TangentOffset = (dblOpenLengthag * Tan(dblOpenAngle) - 2) * (iPass - 1) / (PassCount - 1)
+                                TangentOffset = 1 + (dblOpenLengthag * Tan(dblOpenAngle) - 2) * (iPass - 1) / (PassCount - 1)
                             Else
                                 TangentOffset = dblOpenLengthag * Tan(dblOpenAngle) - 1
                             End If
@@ -696,7 +696,7 @@ Partial Public Class frmWeldCondGen
                             If iPass = 1 Then
                                 TangentOffset = 1
                             ElseIf iPass < PassCount Then
-                                TangentOffset = ((dblOpenLengthag - dblRootFace) * Tan(dblOpenAngle) + dblOpenGap / 2 - 2) * (iPass - 1) / (PassCount - 1)
+                                TangentOffset = 1 + ((dblOpenLengthag - dblRootFace) * Tan(dblOpenAngle) + dblOpenGap / 2 - 2) * (iPass - 1) / (PassCount - 1)
                             Else
                                 TangentOffset = (dblOpenLengthag - dblRootFace) * Tan(dblOpenAngle) + dblOpenGap / 2 - 1
                             End If

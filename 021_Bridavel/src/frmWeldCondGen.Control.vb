@@ -406,7 +406,7 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
                                 If PassCnt = 1 Then
                                     iv_ToolShiftX = 1
                                 ElseIf PassCnt < Pass Then
-                                    iv_ToolShiftX = (((RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5) - 2) * (PassCnt - 1) / (Pass - 1)
+                                    iv_ToolShiftX = 1 + (((RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5) - 2) * (PassCnt - 1) / (Pass - 1)
                                 Else
                                     iv_ToolShiftX = (RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5 - 1
                                 End If
@@ -414,7 +414,7 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
                                 If PassCnt = 1 Then
                                     iv_ToolShiftX = 1
                                 ElseIf PassCnt < Pass Then
-                                    iv_ToolShiftX = (RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) - 2) * (PassCnt - 1) / (Pass - 1)
+                                    iv_ToolShiftX = 1 + (RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) - 2) * (PassCnt - 1) / (Pass - 1)
                                 Else
                                     iv_ToolShiftX = RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) - 1
                                 End If
@@ -432,7 +432,7 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
                                 If PassCnt = 1 Then
                                     iv_ToolShiftX = 1
                                 ElseIf PassCnt < Pass Then
-                                    iv_ToolShiftX = (((RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5) + RootGap / 2 - 2) * (PassCnt - 1) / (Pass - 1)
+                                    iv_ToolShiftX = 1 + (((RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5) + RootGap / 2 - 2) * (PassCnt - 1) / (Pass - 1)
                                 Else
 
                                     iv_ToolShiftX = (RootRadius ^ 2 - (RootRadius - Buff_Grooveheight) ^ 2) ^ 0.5 + RootGap / 2 - 1
@@ -441,7 +441,7 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
                                 If PassCnt = 1 Then
                                     iv_ToolShiftX = 1
                                 ElseIf PassCnt < Pass Then
-                                    iv_ToolShiftX = (RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) + RootGap / 2 - 2) * (PassCnt - 1) / (Pass - 1)
+                                    iv_ToolShiftX = 1 + (RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) + RootGap / 2 - 2) * (PassCnt - 1) / (Pass - 1)
                                 Else
 
                                     iv_ToolShiftX = RootRadius / Math.Cos(θa) + (Buff_Grooveheight - RootRadius) * Math.Tan(θa) + RootGap / 2 - 1
