@@ -600,10 +600,10 @@ Partial Public Class frmWeldCondGen
 
                                 Dim PassAst As Double = ReferenceAead * AstPath * 100.0 / ReferenceAst * SpatterLoss
 
-                                ' CInt rounds halves to even, so 2.5 gives 2 and 3.5 gives 4.
-                                ' E.g. Ast 120 and PassAst 43.1 give 2.78, which becomes 3
-                                ' passes.
-                                PassCount = CInt(Ast / PassAst)
+                                ' Math.Ceiling rounds up, so 2.2 gives 3 and no pass holds more
+                                ' than PassAst. E.g. Ast 120 and PassAst 43.1 give 2.78, which
+                                ' becomes 3 passes.
+                                PassCount = CInt(Math.Ceiling(Ast / PassAst))
 
                                 ' Fewer than two passes is treated as a failure, not a split.
                                 If PassCount <= 1 Then

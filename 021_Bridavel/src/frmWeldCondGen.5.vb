@@ -230,10 +230,10 @@ Partial Public Class frmWeldCondGen
 								End If
 
 								Dim referencePassArea As Double = referenceFeed * crossSectionalArea * 100 / referenceSpeed * spatterLossVariable
-								' CInt rounds to the nearest whole number. For example, a layer
-								' area of 60 with a reference pass area of 25 gives 2.4, so 2
-								' passes of 30 each.
-								passCount = CInt(currentAreaDif / referencePassArea)
+								' Math.Ceiling rounds up to the next whole number. For example, a
+								' layer area of 60 with a reference pass area of 25 gives 2.4, so 3
+								' passes of 20 each.
+								passCount = CInt(Math.Ceiling(currentAreaDif / referencePassArea))
 								' A single pass is rejected because the torch offset formulas
 								' below divide by passCount - 1. Pass 1 of the first layer with a
 								' root gap would otherwise give 0/0.

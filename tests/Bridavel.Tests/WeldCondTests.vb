@@ -84,4 +84,38 @@ Public Class WeldCondTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HeatInputLimitSplitsGroovesIntoEvenlySpacedPassesUnderTheLimit()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            ' A 45° L bevel without and with a root gap of 4 and a 60° V groove with that gap, 18 deep,
+            ' downward at 250 A and limited to 10000 J/cm: the layers are split into passes.
+            For Each groove As (Shape As Integer, Angle As Integer, Gap As Integer) In {(1, 45, 0), (1, 45, 4), (3, 60, 4)}
+                f.ComboBoxJointShape.SelectedIndex = groove.Shape
+                f.ComboBoxWeldingPotision.SelectedIndex = 0
+                f.NumericUpDownGrooveAngle.Value = groove.Angle
+                f.NumericUpDownGrooveLength.Value = 18
+                f.NumericUpDownRootGap.Value = groove.Gap
+                f.CheckBoxHeatInputLimit.Checked = True
+                f.ComboBoxHeatInputLimit.SelectedIndex = 0
+                f.TextBoxCommandCurrentValue.Text = "250"
+                f.ButtonConditionGeneration.PerformClick()
+
+                Dim list As List(Of WeldingConditionData) = f.WeldingConditionDataList
+                Assert.Contains(list, Function(d) d.Pass >= 3)
+                ' No pass holds more metal than the reference pass, so none exceeds the limit.
+                Assert.All(list, Sub(d) Assert.InRange(d.Intake, 1, 10000))
+                ' The passes of a layer are evenly spaced across it.
+                For Each layer In list.GroupBy(Function(d) d.Layer)
+                    Dim x() As Decimal = layer.Select(Function(d) d.ToolShiftX).ToArray()
+                    For i As Integer = 2 To x.Length - 1
+                        Assert.InRange(x(i) - x(i - 1) - (x(1) - x(0)), -0.02D, 0.02D)
+                    Next
+                Next
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
