@@ -167,7 +167,7 @@ Partial Public Class frmWeldCondGen
                     Previous_Grooveheight = Grooveheight + (Layer - 1) * GrooveToe
 
                     '余盛面積計算
-                    If Layer < PassNumber AndAlso Layer <= LayerbyLayer Then
+                    If Layer < PassNumber AndAlso Layer < LayerbyLayer Then
                         ' Inside the root radius: the circular part plus the gap rectangle.
                         ' Example with R 8 and height 4: cos α = 0.5 and α = 60°. The sector
                         ' 64π·60/360 = 33.51 less the triangle 4²·tan60°/2 = 13.86 gives S3 =
@@ -177,7 +177,7 @@ Partial Public Class frmWeldCondGen
                         Dim S4 As Double = RootGap * Previous_Grooveheight
                         Dim S3 As Double = RootRadius ^ 2 * Math.PI * DD_α / 360 - (RootRadius - Previous_Grooveheight) ^ 2 * Math.Tan(α) / 2
                         B_Area = S3 + S4
-                    ElseIf Layer < PassNumber AndAlso Layer > LayerbyLayer Then
+                    ElseIf Layer < PassNumber AndAlso Layer >= LayerbyLayer Then
                         ' Above the root radius the area adds the root-radius region (S1, S2), the
                         ' flank strip and triangle over it (S4, S3) and the gap rectangle (S5).
                         Dim S4 As Double = (Previous_Grooveheight - RootRadius) * RootRadius / Math.Cos(θa)
@@ -321,15 +321,15 @@ Tuple.Create(Double.Parse(FS.ListPowerSupplySettings(SampleNumber - 1).Current(6
 
                                 Dim SpeedHI As Double = dbIv_FedHI * Ad * 100 / AreaRefer * dbSampleSpatterLossCorrect   'cm/min
 
-                                ' Storing into an Integer rounds to the nearest whole number, with
-                                ' halves going to even. Example: Difference 60 and SpeedHI 25 give
-                                ' 2.4, which becomes 2 passes of 30 each.
-                                Pass = Difference / SpeedHI
+                                ' SpeedHI is the area one pass holds at the reference speed AreaRefer.
+                                ' Math.Ceiling rounds up to the next whole number. Example: Difference
+                                ' 60 and SpeedHI 25 give 2.4, which becomes 3 passes of 20 each.
+                                Pass = Math.Ceiling(Difference / SpeedHI)
 
-                                ' A layer that would still be one pass under the limit is
+                                ' A layer that would still be one pass or fewer under the limit is
                                 ' rejected. This also keeps Pass - 1 from being zero in the
                                 ' tool-shift spreading below.
-                                If Pass = 1 Then
+                                If Pass <= 1 Then
                                     WeldingConditionDataList.Clear()
                                     ButtonJobOutput.Enabled = False
                                     MessageBox.Show(My.Resources.MessageErrorGenerationg, My.Resources.MessageError, MessageBoxButtons.OK, MessageBoxIcon.Error)

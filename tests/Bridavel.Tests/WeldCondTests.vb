@@ -118,4 +118,40 @@ Public Class WeldCondTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub JGrooveLayersAboveTheRootRadiusAndHeatInputSplitsStayUnderTheLimit()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            f.ComboBoxJointShape.SelectedIndex = 2                ' J groove
+            f.ComboBoxWeldingPotision.SelectedIndex = 0           ' downward
+            f.NumericUpDownPlateThickness1.Value = 25
+            f.NumericUpDownPlateThickness2.Value = 25
+            f.NumericUpDownGrooveAngle.Value = 35
+            f.NumericUpDownRootGap.Value = 0
+            ' Radius 6, groove 24: layer tops 6, 13, 20, 24; the second layer is the first one above
+            ' the radius, and its top lies above twice the radius.
+            f.NumericUpDownRootRadius.Value = 6
+            f.NumericUpDownGrooveLength.Value = 24
+            f.TextBoxCommandCurrentValue.Text = "250"
+            f.ButtonConditionGeneration.PerformClick()
+            Dim list As List(Of WeldingConditionData) = f.WeldingConditionDataList
+            Assert.Equal({1, 2, 3, 4}, list.Select(Function(d) d.Layer).ToArray())
+            Assert.True(list.All(Function(d) d.Speed > 0))
+
+            ' With the limit 10000 J/cm each layer is split into passes of at most the reference
+            ' bead area (300 A, 30 V, 60 cm/min: 9000 J/cm), so no pass reaches the limit.
+            f.NumericUpDownRootRadius.Value = 10
+            f.NumericUpDownGrooveLength.Value = 30
+            f.CheckBoxHeatInputLimit.Checked = True
+            f.ComboBoxHeatInputLimit.SelectedIndex = 0
+            f.TextBoxCommandCurrentValue.Text = "300"
+            f.ButtonConditionGeneration.PerformClick()
+            list = f.WeldingConditionDataList
+            Assert.Equal({1, 2, 3}, list.Where(Function(d) d.Layer = 1).Select(Function(d) d.Pass).ToArray())
+            Assert.True(list.All(Function(d) d.Intake < 10000))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
