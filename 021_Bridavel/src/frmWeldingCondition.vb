@@ -577,8 +577,8 @@ Public Class frmWeldingCondition
         drawtextRct.Width = drawtextRct.Width + 1
         drawtextRct.Y = drawtextRct.Y - 1
 
-        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), drawtextRct)
-        e.Graphics.DrawRectangle(New Pen(Color.Black), drawtextRct)
+        e.Graphics.FillRectangle(SystemBrushes.Control, drawtextRct)
+        e.Graphics.DrawRectangle(Pens.Black, drawtextRct)
         ' EndEllipsis cuts off a label that is wider than its group instead of letting it spill
         ' into the next group.
         TextRenderer.DrawText(e.Graphics, drawtext, sender.ColumnHeadersDefaultCellStyle.Font, drawtextRct, Color.Black, TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter Or TextFormatFlags.HorizontalCenter)
@@ -591,8 +591,8 @@ Public Class frmWeldingCondition
             drawtextRct.Height = e.CellBounds.Height / 3
             drawtextRct.X = drawtextRct.X - 1
             drawtextRct.Y = drawtextRct.Y - 1
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), drawtextRct)
-            e.Graphics.DrawRectangle(New Pen(Color.Black), drawtextRct)
+            e.Graphics.FillRectangle(SystemBrushes.Control, drawtextRct)
+            e.Graphics.DrawRectangle(Pens.Black, drawtextRct)
             TextRenderer.DrawText(e.Graphics, drawtext, sender.ColumnHeadersDefaultCellStyle.Font, drawtextRct, Color.Black, TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter Or TextFormatFlags.HorizontalCenter)
 
             '３段目を描画する(下段)
@@ -604,8 +604,8 @@ Public Class frmWeldingCondition
             drawtextRct.Height = e.CellBounds.Height / 3 + 1
             drawtextRct.X = drawtextRct.X - 1
             drawtextRct.Y = drawtextRct.Y - 1
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), drawtextRct)
-            e.Graphics.DrawRectangle(New Pen(Color.Black), drawtextRct)
+            e.Graphics.FillRectangle(SystemBrushes.Control, drawtextRct)
+            e.Graphics.DrawRectangle(Pens.Black, drawtextRct)
             TextRenderer.DrawText(e.Graphics, drawtext, sender.ColumnHeadersDefaultCellStyle.Font, drawtextRct, Color.Black, TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter Or TextFormatFlags.HorizontalCenter)
         End If
     End Sub
@@ -637,10 +637,10 @@ Public Class frmWeldingCondition
             For column As Integer = 0 To DataGridView.ColumnCount - 1
                 With DataGridView.Rows(row).Cells(column)
                     If row = m_ClickedRowNo Then
-                        ' In edit mode, cells outside the first two columns and the current column
+                        ' In edit mode, cells outside the layer and pass columns and the current column
                         ' are greyed to show they are locked. The clicked row turns olive on those
                         ' cells and yellow elsewhere.
-                        If Not DataGridView.ReadOnly AndAlso column >= 2 AndAlso Not m_CurrentColumnNo = column Then
+                        If Not DataGridView.ReadOnly AndAlso column >= headList.Count AndAlso Not m_CurrentColumnNo = column Then
                             .Style.BackColor = Color.FromArgb(160, 160, 0)
                             .Style.ForeColor = SystemColors.GrayText
                         Else
@@ -648,7 +648,7 @@ Public Class frmWeldingCondition
                             .Style.ForeColor = SystemColors.WindowText
                         End If
                     Else
-                        If Not DataGridView.ReadOnly AndAlso column >= 2 AndAlso Not m_CurrentColumnNo = column Then
+                        If Not DataGridView.ReadOnly AndAlso column >= headList.Count AndAlso Not m_CurrentColumnNo = column Then
                             .Style.BackColor = SystemColors.ControlDark
                             .Style.ForeColor = SystemColors.GrayText
                         Else

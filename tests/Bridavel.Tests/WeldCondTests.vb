@@ -154,4 +154,29 @@ Public Class WeldCondTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EditWithTheLayerColumnHiddenGreysTheLockedToolShiftColumn()
+        Dim s As WeldCondGenSettingData = WeldCondGenSettingData.Instance
+        s.LayerCountDisplay = False
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            f.ComboBoxWeldingPotision.SelectedIndex = 1           ' horizontal
+            f.NumericUpDownLegLength1.Value = 10
+            f.NumericUpDownLegLength2.Value = 10
+            f.TextBoxCommandCurrentValue.Text = "250"
+            f.ButtonConditionGeneration.PerformClick()
+            ' A click on a row opens the result window; Edit unlocks only the current column.
+            Dim click As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(f.DataGridViewGenerationConditions, {New DataGridViewCellEventArgs(0, 0)})
+            Dim w As frmWeldingCondition = Application.OpenForms.OfType(Of frmWeldingCondition).Single()
+            w.ButtonEdit.PerformClick()
+            ' Column 0 is the pass, column 1 the tool shift X, which stays locked.
+            Assert.True(w.DataGridView.Columns(1).ReadOnly)
+            Assert.Equal(System.Drawing.SystemColors.ControlDark, w.DataGridView(1, 1).Style.BackColor)
+        Finally
+            f.Close()
+            s.LayerCountDisplay = True
+        End Try
+    End Sub
+
 End Class
