@@ -139,6 +139,7 @@ Module mdlGlobal
             m_AutoJobList = False
             m_AutoJobWindow = False
             m_AutoWeldData = False
+            m_AutoDataBase = False
             m_TeachAlign = False
             m_Control = False
             m_Make = False
@@ -152,6 +153,7 @@ Module mdlGlobal
             m_Fitting = False
             m_SearchCorrect = False
             m_MujinPos = False
+            m_RecorderEdit = False
             m_Traject_M2 = False
         End Sub
     End Structure
