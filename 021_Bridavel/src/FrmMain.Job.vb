@@ -4,7 +4,7 @@ Imports System.IO
 
 ''' <summary>
 ''' ジョブエディタ(ロボット1台分)の本体処理: ジョブ一覧、ジョブタブ、保存、ステップ編集、ジョブ管理、
-''' チェック・改善機能、教示点編集。イベントハンドラは FrmMain.2/.Events から呼ばれる。
+''' チェック・改善機能、教示点編集。イベントハンドラは FrmMain.MenuHandlers/.Events から呼ばれる。
 ''' 作業はロボットの作業フォルダ(TMP3\R{n})で行い、保存時にユーザーフォルダ(m_JobPath)へ写す。
 ''' </summary>
 Partial Public Class FrmMain
