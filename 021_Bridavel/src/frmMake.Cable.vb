@@ -218,10 +218,10 @@ Partial Public Class frmMake
                 If spl.Length <= 3 Then Continue For
                 ' A fourth EntityData field of 45 marks a cable start and 46 a cable end; finding
                 ' either one returns True.
-                If spl(3) = 45 Then
+                If spl(enEnty.kind) = enKind.CableS Then
                     cableStart = ent
                     GetCableStartEnd = True
-                ElseIf spl(3) = 46 Then
+                ElseIf spl(enEnty.kind) = enKind.CableE Then
                     cableEnd = ent
                     GetCableStartEnd = True
                 End If
@@ -241,7 +241,7 @@ Partial Public Class frmMake
         Dim spl() As String
         spl = ent.EntityData.ToString.Split(",")
         If spl.Length <= 3 Then Return False
-        If spl(3) = 45 Or spl(3) = 46 Then
+        If spl(enEnty.kind) = enKind.CableS Or spl(enEnty.kind) = enKind.CableE Then
             Return True
         End If
 

@@ -371,7 +371,7 @@ Partial Public Class frmMake
             Dim arr = Split(ent_list(i).EntityData, ",")
             ' Entities whose field 3 is 14, 15, 27, 38, 45 or 46 keep their collision group. Field
             ' 3 is compared as a number, so it must hold numeric text.
-            If arr(3) = 14 Or arr(3) = 15 Or arr(3) = 27 Or arr(3) = 38 Or arr(3) = 45 Or arr(3) = 46 Then Continue For
+            If arr(enEnty.kind) = enKind.wireExt Or arr(enEnty.kind) = enKind.weldLine Or arr(enEnty.kind) = enKind.cutResult Or arr(enEnty.kind) = enKind.weldBead Or arr(enEnty.kind) = enKind.CableS Or arr(enEnty.kind) = enKind.CableE Then Continue For
             arr(8) = col_index
             ent_list(i).EntityData = String.Join(",", arr)
 

@@ -95,9 +95,9 @@ Partial Public Class frmMake
                 ' Field 3 is the entity type. Types 4, 39, 40 and 41 each take the coupler slot in
                 ' field 20 (0 to 7) under CP, the coupler last read from a robot 0 block name; a
                 ' second claim on the same slot stops the save.
-                Select Case TmpEntdata(3)
+                Select Case TmpEntdata(enEnty.kind)
 
-                    Case 4, 39, 40, 41
+                    Case enKind.weldtorch, enKind.cutTorch, enKind.grinder, enKind.laserDis
                         If coupula(CP, Integer.Parse(TmpEntdata(20))) Then
                             MessageBox.Show(Me, My.Resources.Resources.TC_Error_4, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
@@ -126,7 +126,7 @@ Partial Public Class frmMake
 
                 ' Types 45 and 46 are only allowed in a VP 3 block, and they mark that coupler as
                 ' needing a VP 4 block.
-                If TmpEntdata(3) = 45 Or TmpEntdata(3) = 46 Then
+                If TmpEntdata(enEnty.kind) = enKind.CableS Or TmpEntdata(enEnty.kind) = enKind.CableE Then
                     If VP <> 3 Then
                         MessageBox.Show(Me, My.Resources.Resources.FF_Make_270, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return False
@@ -290,7 +290,7 @@ Partial Public Class frmMake
                         If RobotBlk IsNot Nothing Then
                             Dim tmp As String() = RobotBlk.EntityData.split(",")
                             If tmp.Length > 3 Then
-                                tmp(3) = CInt(28)
+                                tmp(enEnty.kind) = enKind.rootRB
                                 RobotBlk.EntityData = String.Join(",", tmp)
 
                             End If
