@@ -38,7 +38,7 @@ Partial Public Class frmWeldCondGen
                             Integer.TryParse(data(7), layer)
 
                             If layer = 0 OrElse frmView.Instance.m_Layer(layer - 1) Then
-                                If data(3) = 15 Then
+                                If data(enEnty.kind) = enKind.weldLine Then
                                     listAngle.Add(entity.Clone)
                                     listBlock.Add(block)
                                 End If
