@@ -761,7 +761,7 @@ Partial Public Class FrmMain
         GetCmdParam(CmdType, Param, StepNo)
         Dim CmdNo As Integer, TypeNo As Integer
         GetCmdType(CmdType, CmdNo, TypeNo)
-        If CmdNo = &H39 Then Exit Sub
+        If CmdNo = JOB_END Then Exit Sub
         Dim f As New FrmEdit(Me, 0, CmdType, Param, StepNo)
         f.RbtNo = m_RbtNo
         f.SetHeader = CStr(Dgv.Rows(0).Cells(1).Value)
@@ -1217,7 +1217,7 @@ Partial Public Class FrmMain
             If Def.FindIndex(Function(n) n.Dtype = "UN_P") >= 0 Then
                 Target = GetPointRow(Cp, Dgv, CmdNo, TypeNo, Row)
                 If Target < 0 Then Continue For
-                If m_JobDefine.GetDefineSem(&H7F, 0, CInfo, Def) = False Then Continue For
+                If m_JobDefine.GetDefineSem(POINT_NO, 0, CInfo, Def) = False Then Continue For
             End If
             If Done.Contains(Target) Then Continue For
             Done.Add(Target)

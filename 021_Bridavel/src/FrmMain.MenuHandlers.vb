@@ -525,7 +525,7 @@ Partial Public Class FrmMain
         ' For CmdNo 46, double-clicking the same step moves to the start, then to the end, then to
         ' the start again, alternating. Double-clicking a different step, or any other command,
         ' starts again from the start move.
-        If CmdNo = 46 Then
+        If CmdNo = SEARCH_SHIFT Then
             Dim SearchShift As ClsSearchShift = New ClsSearchShift
             SearchShift.SetRbtNo = m_RbtNo
             ' The key identifies the step by tab, row, command, sub number and text. For example,
@@ -714,7 +714,7 @@ Partial Public Class FrmMain
                 Dim fld As String() = grid(0, row).Value.ToString().Split(","c)
                 ' On a row whose first field is 127, the step is reset to 1, unless it is the
                 ' emulator's current job, in which case nothing is changed.
-                If fld.Count >= 2 And Integer.Parse(fld(0)) = 127 Then
+                If fld.Count >= 2 And Integer.Parse(fld(0)) = POINT_NO Then
                     If JobNo = g_RegData.EmulatorJobNo(m_RbtNo) Then Exit Sub
                     StepNo = 1
                 Else

@@ -259,8 +259,8 @@ Partial Public Class FrmMain
 
         'ÝÆÝ¸‚©‚çŠJn(½2,85,13,93)‚Ի߰“ž—Í‚Ìs‚ª‚·‚®‚ÉÝÆÝ¸(57,2)‚ð‚¢‚È‚¢½0,84,12,94‚Å‚ª‚Á‚Ä‚é½
         'Ýî•ñ‚Vê‚O ÝÆÝ¸‚»‚Ì‘O‚Ì‚P‚s“Ç‚Þ
-        Dim prevEdTypno() As Integer = {&H4, &H54, &HC, &H5C}
-        Dim arcedTypno() As Integer = {&H5, &H55, &HD, &H5D}
+        Dim prevEdTypno() As Integer = {CMD_ARC2_1, CMD_ARC2_2, CMD_EX_ARC2_1, CMD_EX_ARC2_2}
+        Dim arcedTypno() As Integer = {CMD_ARC3_1, CMD_ARC3_2, CMD_EX_ARC3_1, CMD_EX_ARC3_2}
         Dim s() As String
         Dim s2() As String
         Dim row As Integer
@@ -269,7 +269,7 @@ Partial Public Class FrmMain
         For row = 1 To Dgv.Rows.Count - 1
             'ÝÆÝ¸À10298
             s = Split(Dgv.Rows.Item(row).Cells(0).Value, ",")
-            If s(0) = &H39 Then
+            If s(0) = JOB_END Then
                 Exit For
             End If
             '‘I‘ð‚³‚ê‚Ä‚¢‚éêŠ
@@ -340,7 +340,7 @@ Partial Public Class FrmMain
         For r As Integer = Dgv.Rows.Count - 1 To 0 Step -1
             ' Column 0 holds "command,type"; only the command part is compared, as a number.
             s = Split(Dgv.Rows.Item(r).Cells(0).Value, ",")
-            If s(0) = &H39 Then
+            If s(0) = JOB_END Then
                 Return r
             End If
         Next
@@ -622,7 +622,7 @@ Partial Public Class FrmMain
 
             i = row
             GetCmdType(Dgv.Rows.Item(i).Cells(0).Value.ToString, CmdNo, TypeNo)
-            If CmdNo = &H39 Then
+            If CmdNo = JOB_END Then
                 Exit For
             End If
             If Dgv.Rows.Item(i).Selected = False Then
@@ -661,7 +661,7 @@ Partial Public Class FrmMain
                     End If
                     ' The referenced point row is read again with command &H7F type 0, and only a
                     ' result of exactly 1 lets it be updated.
-                    DataCnt = PointXyz.SetRbtPosition(&H7F, 0, Dgv.Rows.Item(pntRtn).Cells(4).Value)
+                    DataCnt = PointXyz.SetRbtPosition(POINT_NO, 0, Dgv.Rows.Item(pntRtn).Cells(4).Value)
                     If DataCnt <> 1 Then
                         Continue For
                     End If
@@ -681,7 +681,7 @@ Partial Public Class FrmMain
                     Dgv.Rows.Item(i).Cells(3).Value = PointXyz.GetTypeName
                     ' CmdNo is still the step's command even when a point row is written; only
                     ' command &H2E takes the text built by SrchShiftProc.
-                    If CmdNo <> &H2E Then
+                    If CmdNo <> SEARCH_SHIFT Then
                         Dgv.Rows.Item(i).Cells(4).Value = PointXyz.GetParam
                     Else
                         Dgv.Rows.Item(i).Cells(4).Value = SrchShiftParam
@@ -734,7 +734,7 @@ Partial Public Class FrmMain
         Dim DcsParamPos() As Integer
         Dim TrsBcd As Integer
 
-        rtn = AddInfo.GetDefineSem(&H2E, TypeNo, CInfo, DInfo)
+        rtn = AddInfo.GetDefineSem(SEARCH_SHIFT, TypeNo, CInfo, DInfo)
         If rtn = False Then
             Return -1
         End If
@@ -1018,13 +1018,13 @@ Partial Public Class FrmMain
         GetCmdType(Dgv.Rows.Item(CurRow + Direct).Cells(0).Value.ToString(), CmdNo, TypeNo)
         If Not UpFlg Then
             ' Moving down is refused when the only row left below is the job end marker.
-            If CmdNo = &H39 And Dgv.Rows.Count - 1 = CurRow + 1 Then
+            If CmdNo = JOB_END And Dgv.Rows.Count - 1 = CurRow + 1 Then
                 Return False
             End If
         End If
 
         ' The job end row is jumped over, e.g. from row 5 down past a marker at row 6 to row 7.
-        If CmdNo = &H39 Then
+        If CmdNo = JOB_END Then
             Dgv.CurrentCell = Dgv.Rows.Item(CurRow + Direct * 2).Cells(1)
         Else
             Dgv.CurrentCell = Dgv.Rows.Item(CurRow + Direct).Cells(1)
