@@ -791,7 +791,7 @@ Partial Public Class FrmMain
         Dgv.Rows(Row).Cells(3).Value = FEdit.GetTypeName
         Dgv.Rows(Row).Cells(4).Value = FEdit.GetEditParam
         SetParamSeq(Dgv.Rows(Row))
-        If HistOk Then Hist.SetHistory(Row, Before, 2, GetRowData(Dgv, Row))
+        If HistOk Then Hist.SetHistory(Row, Before, ClsStepHist.KIND.CHANGE, GetRowData(Dgv, Row))
         ApplyPointInfo(Dgv, FEdit.PointCls, FEdit.GetPointInfo, Hist, HistOk)
         MarkEdited(TabControl1.SelectedIndex)
         m_Ccorn.Create(Dgv)
@@ -826,7 +826,7 @@ Partial Public Class FrmMain
             Dgv.Rows(Row).Cells(3).Value = PointCls.GetTypeName
             Dgv.Rows(Row).Cells(4).Value = PointCls.GetParam
             SetParamSeq(Dgv.Rows(Row))
-            If HistOk Then Hist.SetHistory(Row, Nothing, 1, GetRowData(Dgv, Row))
+            If HistOk Then Hist.SetHistory(Row, Nothing, ClsStepHist.KIND.INSERT, GetRowData(Dgv, Row))
         Next
         DgvPointStepNo(Dgv)
     End Sub
@@ -876,7 +876,7 @@ Partial Public Class FrmMain
             Dgv.Rows(Row).Cells(4).Value = If(s.Param Is Nothing, "", String.Join(" ", s.Param))
             ChgColum(s.CmdNo, s.TypeNo, Dgv)
             SetParamSeq(Dgv.Rows(Row))
-            If HistOk Then Hist.SetHistory(Row, Nothing, 1, GetRowData(Dgv, Row))
+            If HistOk Then Hist.SetHistory(Row, Nothing, ClsStepHist.KIND.INSERT, GetRowData(Dgv, Row))
             Row += 1
         Next
         m_SelChgRest = False
@@ -935,7 +935,7 @@ Partial Public Class FrmMain
             Dgv.Rows(Row).Cells(3).Value = FFilter.GetTypeName
             Dgv.Rows(Row).Cells(4).Value = Param
             SetParamSeq(Dgv.Rows(Row))
-            If HistOk Then Hist.SetHistory(Row, Before, 2, GetRowData(Dgv, Row))
+            If HistOk Then Hist.SetHistory(Row, Before, ClsStepHist.KIND.CHANGE, GetRowData(Dgv, Row))
             ApplyPointInfo(Dgv, FFilter.PointCls, FFilter.GetPointInfo, Hist, HistOk)
             MarkEdited(TabControl1.SelectedIndex)
             Exit For
@@ -1063,7 +1063,7 @@ Partial Public Class FrmMain
             Dim Before As DataGridViewRow = GetRowData(Dgv, Row)
             Dgv.Rows(Row).Cells(4).Value = NewParam
             SetParamSeq(Dgv.Rows(Row))
-            If HistOk Then Hist.SetHistory(Row, Before, 2, GetRowData(Dgv, Row))
+            If HistOk Then Hist.SetHistory(Row, Before, ClsStepHist.KIND.CHANGE, GetRowData(Dgv, Row))
             ChgCnt += 1
         Next
         If ChgCnt > 0 Then MarkEdited(TabIndex)
@@ -1227,7 +1227,7 @@ Partial Public Class FrmMain
             Dim Before As DataGridViewRow = GetRowData(Dgv, Target)
             Dgv.Rows(Target).Cells(4).Value = NewParam
             SetParamSeq(Dgv.Rows(Target))
-            If HistOk Then Hist.SetHistory(Target, Before, 2, GetRowData(Dgv, Target))
+            If HistOk Then Hist.SetHistory(Target, Before, ClsStepHist.KIND.CHANGE, GetRowData(Dgv, Target))
             ChgCnt += 1
         Next
         If ChgCnt > 0 Then

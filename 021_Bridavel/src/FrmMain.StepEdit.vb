@@ -189,7 +189,7 @@ Partial Public Class FrmMain
                 Next
                 ' History type 0 records a removed row; UndoProc re-inserts it at the same index
                 ' and RedoProc removes it again.
-                Hist.SetHistory(i, Cloneitem, 0, Nothing)
+                Hist.SetHistory(i, Cloneitem, ClsStepHist.KIND.DELETE, Nothing)
                 Dgv.Rows.RemoveAt(i)
                 b = True
             End If
@@ -439,7 +439,7 @@ Partial Public Class FrmMain
                 ' Undo applies the inverse of each recorded entry: type 0 (deleted) re-inserts the
                 ' saved row, type 1 (inserted) removes it, type 2 (changed) restores the saved
                 ' values.
-                Case 0 'íœ
+                Case ClsStepHist.KIND.DELETE 'íœ
                     Dgv.Rows.Insert(StepRowNo)
                     ' A freshly inserted row has default cell styles, so the step number column is
                     ' right-aligned again.
@@ -448,10 +448,10 @@ Partial Public Class FrmMain
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
 
-                Case 1 'ÝÄÞ
+                Case ClsStepHist.KIND.INSERT 'ÝÄÞ
 
                     Dgv.Rows.RemoveAt(StepRowNo)
-                Case 2 '•ÏX
+                Case ClsStepHist.KIND.CHANGE '•ÏX
                     For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
@@ -521,17 +521,17 @@ Partial Public Class FrmMain
 
                 ' Redo replays the recorded action itself: type 0 removes the row again, type 1
                 ' re-inserts it.
-                Case 0 'íœ
+                Case ClsStepHist.KIND.DELETE 'íœ
 
                     Dgv.Rows.RemoveAt(StepRowNo)
 
-                Case 1 'ÝÄÞ
+                Case ClsStepHist.KIND.INSERT 'ÝÄÞ
                     Dgv.Rows.Insert(StepRowNo)
                     Dgv.Rows.Item(StepRowNo).Cells.Item(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
-                Case 2  '•ÏX
+                Case ClsStepHist.KIND.CHANGE  '•ÏX
                     For i As Integer = 0 To StepData.Cells.Count - 1
                         Dgv.Rows.Item(StepRowNo).Cells.Item(i).Value = StepData.Cells.Item(i).Value
                     Next
@@ -691,7 +691,7 @@ Partial Public Class FrmMain
 
                     ' Without a history object the rows are still changed but cannot be undone.
                     If HistRtn = True Then
-                        Hist.SetHistory(i, PredRow, 2, GetRowData(Dgv, i))
+                        Hist.SetHistory(i, PredRow, ClsStepHist.KIND.CHANGE, GetRowData(Dgv, i))
                     End If
                     ChgCnt += 1
 
@@ -957,7 +957,7 @@ Partial Public Class FrmMain
             For iii As Integer = 0 To Dgv.ColumnCount - 1
                 Cloneitem.Cells.Item(iii).Value = Dgv.Rows.Item(i).Cells.Item(iii).Value
             Next
-            Hist.SetHistory(i, Cloneitem, 0, Nothing)
+            Hist.SetHistory(i, Cloneitem, ClsStepHist.KIND.DELETE, Nothing)
         Next
 
         For r As Integer = Dgv.Rows.Count - 1 To JobEndPos + 1 Step -1
