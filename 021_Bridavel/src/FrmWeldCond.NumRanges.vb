@@ -3,7 +3,7 @@ Partial Public Class FrmWeldCond
     ''' <summary>
     ''' Command and type of each stage (1 to 4), as ClsWeldCond matches them.
     ''' </summary>
-    Private ReadOnly m_StageCmd(,) As Byte = {{&H32, &H1}, {&H32, &H2}, {&H32, &H2}, {&H33, &H0}}
+    Private ReadOnly m_StageCmd(,) As Byte = {{WELD_CMD, &H1}, {WELD_CMD, &H2}, {WELD_CMD, &H2}, {WELD_END, &H0}}
 
     '-----------------------------------------------------------------------------------------------
     'NumUpDnコントロール最大・最小値設定
