@@ -502,8 +502,8 @@ Partial Public Class frmMake
         pos = Model1.PointToScreen(pos)
         rect.X = pos.X
         rect.Y = pos.Y
-        If CType(Windows.Forms.Cursor.Position.X, Integer) > rect.Left And CType(Windows.Forms.Cursor.Position.X, Integer) < rect.Right _
-            And CType(Windows.Forms.Cursor.Position.Y, Integer) > rect.Top And CType(Windows.Forms.Cursor.Position.Y, Integer) < rect.Bottom Then
+        If Windows.Forms.Cursor.Position.X > rect.Left And Windows.Forms.Cursor.Position.X < rect.Right _
+            And Windows.Forms.Cursor.Position.Y > rect.Top And Windows.Forms.Cursor.Position.Y < rect.Bottom Then
             Exit Sub
         End If
 
@@ -513,8 +513,8 @@ Partial Public Class frmMake
             pos = Model1.PointToScreen(pos)
             rect.X = pos.X
             rect.Y = pos.Y
-            If CType(Windows.Forms.Cursor.Position.X, Integer) > rect.Left And CType(Windows.Forms.Cursor.Position.X, Integer) < rect.Right _
-                And CType(Windows.Forms.Cursor.Position.Y, Integer) > rect.Top And CType(Windows.Forms.Cursor.Position.Y, Integer) < rect.Bottom Then
+            If Windows.Forms.Cursor.Position.X > rect.Left And Windows.Forms.Cursor.Position.X < rect.Right _
+                And Windows.Forms.Cursor.Position.Y > rect.Top And Windows.Forms.Cursor.Position.Y < rect.Bottom Then
                 Exit Sub
             End If
         Next
