@@ -531,17 +531,17 @@ Partial Public Class FrmMain
             ' The key identifies the step by tab, row, command, sub number and text. For example,
             ' tab 2, row 15, command 46 and sub 1 give "2:15:46:1:" followed by the cell text.
             ' Editing the text therefore counts as a new step.
-            Dim key As String = Index.ToString() + ":" + Row.ToString() + ":" + CmdNo.ToString() + ":" + SubNo.ToString() + ":" + System.Convert.ToString(txt)
+            Dim key As String = Index.ToString() + ":" + Row.ToString() + ":" + CmdNo.ToString() + ":" + SubNo.ToString() + ":" + txt
             If key <> m_LastSearchShiftMoveKey Then
-                SearchShift.MoveStart(CmdNo, SubNo, CType(txt, String))
+                SearchShift.MoveStart(CmdNo, SubNo, txt)
                 m_LastSearchShiftMoveKey = key
                 m_SearchShiftMoveEndNext = True
             Else
                 If m_SearchShiftMoveEndNext Then
-                    SearchShift.MoveEnd(CmdNo, SubNo, CType(txt, String))
+                    SearchShift.MoveEnd(CmdNo, SubNo, txt)
                     m_SearchShiftMoveEndNext = False
                 Else
-                    SearchShift.MoveStart(CmdNo, SubNo, CType(txt, String))
+                    SearchShift.MoveStart(CmdNo, SubNo, txt)
                     m_SearchShiftMoveEndNext = True
                 End If
             End If
