@@ -172,7 +172,7 @@ Partial Public Class frmWeldCondGen
 
     '==================================================================================================
     ' 画面イベント
-    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmWeldCondGen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' メインメニュー
         Me.Text = My.Resources.ResourceManager.GetString("frmMain")
