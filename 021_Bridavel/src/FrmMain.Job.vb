@@ -147,7 +147,7 @@ Partial Public Class FrmMain
         Dim File As String = CStr(m_Data.Rows(Row)(0))
         Dim JobNo As Integer = CInt(m_Data.Rows(Row)(1))
         ' 特殊データ(機械データ等)はジョブとして開かず、データ表示画面で見る
-        If JobNo > 9999 Then
+        If JobNo > JOBNO_MAX Then
             Dim Etc As New FrmEtcData(File, JobNo.ToString, CStr(m_Data.Rows(Row)(2)))
             Etc.RbtNo = m_RbtNo
             Etc.Show(Me)
@@ -514,7 +514,7 @@ Partial Public Class FrmMain
         Dim Dgv As DataGridView = CurrentJobGrid()
         If Dgv Is Nothing Then Return False
         Dim Add As Integer = If(Arc3, 2, 1)
-        If GetJobEndStepNo(Dgv) + Add > 9999 Then
+        If GetJobEndStepNo(Dgv) + Add > STEPNO_MAX Then
             MessageBox.Show(ClsResource.Instance.GetString("FJ_Main_84"), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End If
@@ -583,7 +583,7 @@ Partial Public Class FrmMain
         Dim Idx As New ClsCreateIdx
         Dim Jobs As DataTable = m_Data.Clone()
         For Each r As DataRow In m_Data.Rows
-            If CInt(r(1)) <= 9999 Then Jobs.ImportRow(r)
+            If CInt(r(1)) <= JOBNO_MAX Then Jobs.ImportRow(r)
         Next
         Idx.SetDataTbl = Jobs
         Return Idx.CrtIdxFile(m_JobWorkPath)
@@ -703,7 +703,7 @@ Partial Public Class FrmMain
         If m_Data.Rows.Count <= 0 Then Exit Sub
         If ChkSelRow(DataGridView1, False, False) = False Then Exit Sub
         Dim Row As Integer = DataGridView1.CurrentCell.RowIndex
-        If CInt(m_Data.Rows(Row)(1)) > 9999 Then Exit Sub
+        If CInt(m_Data.Rows(Row)(1)) > JOBNO_MAX Then Exit Sub
         If Rename AndAlso m_JobTabList(Row).TabNo <> 0 Then
             MessageBox.Show(ClsResource.Instance.GetString("FJ_Main_66"), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -846,7 +846,7 @@ Partial Public Class FrmMain
         If Dgv Is Nothing Then Return False
         Dim EndPos As Integer = GetJobEndPos(Dgv)
         If EndPos < 0 Then Return False
-        If GetJobEndStepNo(Dgv) + Steps.Length > 9999 Then Return False
+        If GetJobEndStepNo(Dgv) + Steps.Length > STEPNO_MAX Then Return False
         Dim Row As Integer
         If StepNo > 0 Then
             Row = StepNo

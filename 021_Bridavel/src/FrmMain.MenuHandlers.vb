@@ -344,7 +344,7 @@ Partial Public Class FrmMain
         ' The pasted result may not pass step 9999. For example, an end step of 9990 plus 12
         ' copied steps gives 10002, so the paste is refused.
         EndStepNo = EndStepNo + m_CopyProc.GetStepCnt
-        If EndStepNo > 9999 Then
+        If EndStepNo > STEPNO_MAX Then
             Dim Msg As String = ClsResource.Instance.GetString("FJ_Main_84")
             MessageBox.Show(Msg, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
