@@ -313,7 +313,7 @@ Partial Friend Class frmInfo
                 refreshAxis(Index)
             End If
             If bl Then
-                m_eventKind = 2
+                m_eventKind = EventKind.Axis
                 m_eventSender = eventSender
                 m_eventArgs = eventArgs
                 TimerForButton.Enabled = True
@@ -621,7 +621,7 @@ Partial Friend Class frmInfo
             End If
             ' Uses the same repeat scheme as udAxis_Change, with kind 3.
             If bl Then
-                m_eventKind = 3
+                m_eventKind = EventKind.Dev
                 m_eventSender = eventSender
                 m_eventArgs = eventArgs
                 TimerForButton.Enabled = True

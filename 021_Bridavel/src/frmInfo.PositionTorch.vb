@@ -600,7 +600,7 @@ Partial Friend Class frmInfo
             ' When GetMouseStatus reports True, the step is handed to TimerForButton for repeating
             ' and the position is not sent. It is sent only on a left click that is not held.
             If bKeyFix Then
-                m_eventKind = 1                  'ボタン連続
+                m_eventKind = EventKind.Torch      'ボタン連続
                 m_eventSender = eventSender
                 m_eventArgs = eventArgs
                 TimerForButton.Enabled = True
