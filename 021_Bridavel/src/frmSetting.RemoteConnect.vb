@@ -274,7 +274,7 @@ cmb_Click_err:
         tmrEvacuationAxisButton.Enabled = False
 
         Select Case m_TimerEventKind
-            Case 1
+            Case EventKind.EvacuationAxis
                 btnEvacuationAxisMouseDown(m_TimerEventSender, m_TimerEventArgs)
         End Select
     End Sub
@@ -338,7 +338,7 @@ cmb_Click_err:
 
         If buttonIsHolding = True Then
             '押しっぱなしなら呼ばれる
-            m_TimerEventKind = 1
+            m_TimerEventKind = EventKind.EvacuationAxis
             m_TimerEventSender = eventSender
             m_TimerEventArgs = eventArgs
             tmrEvacuationAxisButton.Enabled = True
