@@ -40,7 +40,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
         {
             var config = OverlayConfig;
 
-            var condition = new ProcessStartSearchCondition
+            return new ProcessStartSearchCondition
             {
                 McIdFilterEnabled = true,
                 SelectedMcIdList = new List<string> { config.TargetMc.McId },
@@ -49,8 +49,6 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
                 ProcessInfoEnabled = true,
                 ProcessInfo = new PipeProcessInfo(procInfo)
             };
-
-            return condition;
         }
 
 		private void ctrl_Change(object sender, EventArgs e)

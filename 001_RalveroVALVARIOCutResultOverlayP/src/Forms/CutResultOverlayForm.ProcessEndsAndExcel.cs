@@ -153,12 +153,11 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 
         private void outputShortcutFileCtrl1_OutputShortcut(object sender, EventArgs e)
         {
-            CutResultOverlayShareConfig newConfig = new CutResultOverlayShareConfig {
+            CutResultOverlayShareConfig shareConfig = new CutResultOverlayShareConfig {
                 TargetType = TargetFormType.CutResultOverlay,
             };
             // Each selected run is saved as its begin and end dates only. LoadDraw uses that pair
             // to find the run again when the shortcut is opened.
-            CutResultOverlayShareConfig shareConfig = newConfig;
             shareConfig.Config.CopyFrom(OverlayConfig);
             foreach (ProcessEnd ends in SelectedIndexes.Select((x) => ProcessEnds[x]).ToList())
             {
