@@ -19,8 +19,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
     {
         public static Label Caption(Control page, string text)
         {
-            var label = new Label { Dock = DockStyle.Top, Height = 40, TextAlign = ContentAlignment.MiddleLeft, Text = text, Font = new Font(page.Font.FontFamily, 12f) };
-            return label;
+            return new Label { Dock = DockStyle.Top, Height = 40, TextAlign = ContentAlignment.MiddleLeft, Text = text, Font = new Font(page.Font.FontFamily, 12f) };
         }
     }
 
