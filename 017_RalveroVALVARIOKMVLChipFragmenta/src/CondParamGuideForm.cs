@@ -87,7 +87,7 @@ namespace Ralvero.VALVARIO.KMVL.ChipFragmentationPrgs.Forms
         {
             // Row order is display order. Only the first row takes its frequency from resources;
             // the other multipliers are fixed strings shown as written.
-            var values = new List<(string sRpm, string sFreqMag, string sAmpMulti)>
+            return new List<(string sRpm, string sFreqMag, string sAmpMulti)>
             {
                 (ResStr(1),ResStr(2),"0.8"),
                 (ResStr(3), "0.5", "0.8"),
@@ -95,7 +95,6 @@ namespace Ralvero.VALVARIO.KMVL.ChipFragmentationPrgs.Forms
                 (ResStr(5), "0.25", "1.0"),
                 (ResStr(16), "0.125", "1.6")
             };
-            return values;
         }
 
         /// <summary>
