@@ -133,8 +133,8 @@ namespace Ralvero.VALVARIO.MailNotifications
         private void btnDelete_Click(object sender, EventArgs e)
         {
             MailNotificationData data = SelectedData;
-            string tmp = data.MailAddressList.Concat(data.GetGroupNameList(AllGroupInfos, true)).JoinStr(",");
-            if (MsgBox.Show(string.Format(ResStr(34), tmp), ResStr(5),
+            string recipients = data.MailAddressList.Concat(data.GetGroupNameList(AllGroupInfos, true)).JoinStr(",");
+            if (MsgBox.Show(string.Format(ResStr(34), recipients), ResStr(5),
              MsgBoxButtons.OkCancel) .IsNotOk())
                 return;
             Skin.Progress(ResStr(6),
