@@ -118,7 +118,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
 
 		private void DisplayProcessResult(ProcessEnd condition)
 		{
-			ViewerPluginBase.Program.Viewer.ShowCutResultForm(OverlayConfig.TargetMc, condition.StartDate, -1);
+			ViewerPluginBase.Program.Viewer.ShowCutResultForm(OverlayConfig.TargetMc, condition.StartDate, Tool.InvalidNo);
 		}
 
 		private void DrawData()
