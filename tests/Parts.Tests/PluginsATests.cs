@@ -23,7 +23,7 @@ using Ralvero.VALVARIO.KMLib.Work;
 using Ralvero.VALVARIO.MailNotifications;
 using Ralvero.VALVARIO.ViewerPluginBase;
 using Xunit;
-using AiConfig = Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
+using AiPlugin = Ralvero.VALVARIO.AbnormalDetectionAiPlugin.ViewerPlugin;
 
 namespace Parts.Tests
 {
@@ -483,7 +483,7 @@ namespace Parts.Tests
 
             var ticked = PluginsBUi.Run(() =>
             {
-                PluginsBViewer.RunMenuItem(AiConfig.AutoLearningMenuId);
+                PluginsBViewer.RunMenuItem(AiPlugin.AutoLearningMenuId);
                 using (var form = PluginsBViewer.Window<AutoLearningForm>())
                 {
                     // The machine picked, then on page by page to its trends.
