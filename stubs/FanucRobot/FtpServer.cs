@@ -108,9 +108,9 @@ namespace FanucRobot
         {
             if (passive == null) { writer.WriteLine("425 Use PASV first"); return; }
             writer.WriteLine("150 Opening data connection");
-            using (var data_ = passive.AcceptTcpClient())
+            using (var connection = passive.AcceptTcpClient())
             {
-                data_.GetStream().Write(data, 0, data.Length);
+                connection.GetStream().Write(data, 0, data.Length);
             }
             passive.Stop();
             writer.WriteLine("226 Transfer complete");
