@@ -210,7 +210,6 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
 
         private void DrawModelGraph(int newZoomRate)
         {
-            var cn = this;
             // The zoom panel is disabled while the series are rebuilt, so a second zoom click
             // cannot start before this redraw finishes.
             pnlGraphZoom.Enabled = false;
@@ -262,7 +261,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
                 double next = t + x.Duration;
 
                 // 背景（加工・非加工、マスク有）
-                var b = modelGraph.AddShape(t, 0, next, 1, cn.ModeColor(x));
+                var b = modelGraph.AddShape(t, 0, next, 1, ModeColor(x));
                 // The Tag ties each shape back to its step; hit testing in CreatePosStr and in the
                 // click handler reads it back.
                 b.Tag = x;
@@ -273,7 +272,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
                 l.Text = new[] { x.IsPauseData ? $"{x.PrgNo} {ResStr(5).FormatStr(x.BlockNo)}".Trim() : x.ToolNo ?? "" };
                 l.Font.Size = 9;
                 l.Pen.Color = Color.Transparent;
-                cn.PolishTextShape(l);
+                PolishTextShape(l);
 
                 // 下段の中央寄せテキスト（次処理加工時間）
                 var l2 = modelGraph.AddShape(t, 0.1, next, 0.5, Color.Transparent);
@@ -282,7 +281,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.McProcessModelEdit
                 l2.Font.Size = 10;
                 l2.Font.Bold = true;
                 l2.Pen.Color = Color.Transparent;
-                cn.PolishTextShape(l2);
+                PolishTextShape(l2);
                 
                 t = next;
             }
