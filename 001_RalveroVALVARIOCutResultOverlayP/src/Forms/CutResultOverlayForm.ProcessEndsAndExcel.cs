@@ -404,9 +404,9 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
             // Each run's graph colour is blended with white by 0.7, giving a lighter fill for the
             // header cell.
             List<Color> colors = dataList.Indexes().Select(x => Gui.GetGraphColor(x).Blend(Color.White, 0.7)).ToList();
-            sheet.WriteCell(row, ++col, ((MachineInfoKey)OverlayConfig.TargetMc).MajorType.ProgramWord());
+            sheet.WriteCell(row, ++col, OverlayConfig.TargetMc.MajorType.ProgramWord());
             sheet.Column(col).AutoFit();
-            sheet.WriteCell(row, ++col, ((MachineInfoKey)OverlayConfig.TargetMc).MajorType.BlockWord());
+            sheet.WriteCell(row, ++col, OverlayConfig.TargetMc.MajorType.BlockWord());
             sheet.Column(col).AutoFit();
             sheet.WriteCell(row, ++col, ResStr(30));
             sheet.Column(col).AutoFit();

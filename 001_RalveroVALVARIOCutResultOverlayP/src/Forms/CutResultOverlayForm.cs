@@ -306,7 +306,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
         /// <summary>
         /// ツールサポートが対象のマシン情報であるかを取得
         /// </summary>
-        private bool ToolSupport => ((MachineInfoKey)this.OverlayConfig.TargetMc).MajorType.ToolSupport();
+        private bool ToolSupport => this.OverlayConfig.TargetMc.MajorType.ToolSupport();
 
         /// <summary>
         /// この画面でのオペレーション実施時に記録するオペレーション名
@@ -477,7 +477,7 @@ namespace Ralvero.VALVARIO.CutResultOverlayPlugin.Forms
         public Operations ReadOperations(DateTime beginDate, DateTime endDate)
         {
             var res = new Operations();
-            res.Read((MachineInfoKey)this.OverlayConfig.TargetMc, beginDate, endDate);
+            res.Read(this.OverlayConfig.TargetMc, beginDate, endDate);
             return res;
         }
 
