@@ -102,7 +102,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
     public void Init(OperationForecastSeq seq)
     {
       this._seq = seq;
-      ((IMcStateCtrl) this).SetPanelExBorder(false);
+      this.SetPanelExBorder(false);
       this.ctrlChart.Init();
     }
 
