@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Forward and inverse kinematics of a six-axis vertical articulated robot, as g_RobotKinematic
-''' holds it (frmView.6 builds one per robot from the type code of master+robot.csv: 11/31 G,
+''' holds it (frmView.RobotAttribute builds one per robot from the type code of master+robot.csv: 11/31 G,
 ''' 12/32 S, 21 EG, 22 ES, 13 W). Units: X, Y, Z, toolx..toolz, wx..wz and jiku(0..10) in metres;
 ''' angle(0..5), a, b, c and toola..toolc in degrees.
 ''' Joint axes at angle 0 (arm upright, forearm along +X): J1 +Z, J2 +Y, J3 -Y, J4 +X, J5 +Y, J6 +X.
