@@ -558,7 +558,7 @@ Partial Public Class frmView
         Dim folder(3) As String
 
         For i As Integer = 0 To 3
-            Dim jobFolder As String = CStr(frmControl.Instance(i))
+            Dim jobFolder As String = frmControl.Instance(i)
             ' Robots with no job folder are left out without an error. If none has one, an empty
             ' list comes back with errMsg empty.
             If jobFolder = "" Then

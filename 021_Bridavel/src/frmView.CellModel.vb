@@ -183,8 +183,7 @@ Partial Public Class frmView
         ToolExistSet()
         For r As Integer = 0 To g_MAX_ROBOT_NO
             If g_DispRobotEnable(r) <> 0 AndAlso g_RobotAttribute(r, 0).existAxis Then
-                Dim trch As Integer = 0
-                setRobotAttribute(r, trch)
+                setRobotAttribute(r, 0)
             End If
         Next
     End Sub

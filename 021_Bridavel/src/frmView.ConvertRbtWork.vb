@@ -603,7 +603,7 @@ Partial Public Class frmView
                                         targetval = refwrkNo
                                 End Select
                                 If sp1 = targetval Then
-                                    Dim spEnt As String() = CType(blref.EntityData.ToString, String).Split(",")
+                                    Dim spEnt As String() = blref.EntityData.ToString.Split(",")
                                     If CDbl(spEnt(2)) < NowMount Then
                                         If bigNo <= CDbl(spEnt(2)) Then
                                             bigNo = CInt(spEnt(2))
@@ -630,7 +630,7 @@ Partial Public Class frmView
                             ' becomes the parent, so the new block is created beside it rather
                             ' than under it. RootBlock is never chosen, and the last match wins.
                             If blref.BlockName = CurrentParentBlock.Name Then
-                                Dim spEnt As String() = CType(blref.EntityData.ToString, String).Split(",")
+                                Dim spEnt As String() = blref.EntityData.ToString.Split(",")
                                 If CDbl(spEnt(2)) = NowMount Then
                                     If block1.Name <> "RootBlock" Then
                                         CurrentParentBlock = block1

@@ -576,7 +576,7 @@ Partial Public Class frmView
 
                 If currentLen < longitude Then
                     Dim scVect = sauVect * currentLen
-                    scVect = Geometry_NS.Vector3D.Add(scVect.AsPoint, CType(ispstMark, Geometry_NS.Point3D))
+                    scVect = Geometry_NS.Vector3D.Add(scVect.AsPoint, ispstMark)
                     Dim intMarkDia = g_RegData.MarkDiameter / 2.0
                     MarkCreateSub(sau, scVect.AsPoint, intMarkDia, False, "Mark")
                 End If
@@ -587,7 +587,7 @@ Partial Public Class frmView
 
             ' The last entry of m_markList becomes the current mark, so the next fill starts from
             ' there.
-            m_currentMark = CType(m_markList(m_markList.Count - 1), Eyeshot_CurveEntities_NS.Joint)
+            m_currentMark = m_markList(m_markList.Count - 1)
         End If
 
         MarkSetColor()

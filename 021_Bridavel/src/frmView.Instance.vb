@@ -285,7 +285,7 @@ Partial Public Class frmView
   Private MousePlist As New List(Of Double)
 #Region " Menu Item defined "
   Public WithEvents _mnSubDisp_13 As System.Windows.Forms.ToolStripMenuItem
-  Private m_work_root_block As New Block("work_root", CType(devDept.Geometry.linearUnitsType.Millimeters, linearUnitsType))
+  Private m_work_root_block As New Block("work_root", devDept.Geometry.linearUnitsType.Millimeters)
   Private m_work_root As New devDept.Eyeshot.Entities.BlockReference("work_root")
   Private m_cd_blocks As New BlockKeyedCollection
   Public cube_size() As Double

@@ -193,7 +193,7 @@ Partial Public Class frmView
             ' Previous edge lines are replaced, and only while Model2 is shown.
             Model2.TempEntities.Clear()
             For i = 0 To List.Count - 1
-                rtn = CType(List.Item(i), Segment3D)
+                rtn = List.Item(i)
                 Model2.TempEntities.Add(New Entities.Line(rtn))
             Next i
         End If
