@@ -58,9 +58,9 @@ Partial Public Class frmView
 
                 ' Field 3 equal to 45 marks the start sphere and 46 the end. blkAxis3 is set only
                 ' when one of them is found.
-                If CDbl(sArray2(3)) = 45 Then       ' 5側は、同期するため、S1の数値を見る
+                If CDbl(sArray2(3)) = enKind.CableS Then       ' 5側は、同期するため、S1の数値を見る
                     m_CableInfo(index).startPoint = cableinfo_sphere(sArray2, ent)
-                ElseIf CDbl(sArray2(3)) = 46 Then   ' 6側は、同期するため、S1の数値を見る
+                ElseIf CDbl(sArray2(3)) = enKind.CableE Then   ' 6側は、同期するため、S1の数値を見る
                     m_CableInfo(index).endPoint = cableinfo_sphere(sArray2, ent)
                 Else
                     Continue For

@@ -26,7 +26,7 @@ Partial Public Class frmView
             Case 0                          'Root Block
                 b(3) = 0
             Case 6
-                b(3) = 4
+                b(3) = enKind.weldtorch
                 ' A zero direction gives the wire rotation no target, so it becomes (1,0,0) in the
                 ' X, Y, Z order used when the wire is built.
                 If CDbl(b(16)) = 0 And CDbl(b(18)) = 0 And CDbl(b(17)) = 0 Then b(16) = 1
@@ -207,7 +207,7 @@ Partial Public Class frmView
         Dim rota As Double = g_WireDiameter(RNo, g_ToolNo(RNo)) / 2
         Dim outmesh = Mesh.CreateCylinder(rota, ext, 10, Mesh.natureType.Smooth)
         outmesh.Weld()
-        outmesh.EntityData = iniEntitydata(14)
+        outmesh.EntityData = iniEntitydata(enKind.wireExt)
 
         ' Rotation is applied before translation because it turns about the origin; translating
         ' first would swing the wire away from pos.
@@ -234,7 +234,7 @@ Partial Public Class frmView
                     Dim datas As String() = blkref.BlockName.Split("_")
                     ' Name field 3 of 31 marks a torch block, as set in convert_CreateBlock.
                     If CInt(datas(1)) = RNo And CDbl(datas(3)) = 31 Then
-                        Dim strResizeArray() As String = iniEntitydata(4).ToString.Split(",")
+                        Dim strResizeArray() As String = iniEntitydata(enKind.weldtorch).ToString.Split(",")
                         Dim entitydata() As String = blkref.EntityData.ToString.Split(",")
                         For i = 0 To entitydata.Length - 1
                             strResizeArray(i) = entitydata(i)
@@ -242,7 +242,7 @@ Partial Public Class frmView
 
                         strResizeArray(29) = weldTorch.Ext
                         strResizeArray(4) = 31
-                        strResizeArray(3) = 4
+                        strResizeArray(3) = enKind.weldtorch
                         strResizeArray(22) = weldTorch.RobotName
                         strResizeArray(1) = weldTorch.RobotName
                         strResizeArray(23) = weldTorch.Tx
@@ -308,7 +308,7 @@ Partial Public Class frmView
 
         For Each entitydata In libro2
             Dim datas() As String = entitydata.EntityData.ToString.Split(",")
-            datas(3) = 13
+            datas(3) = enKind.torchParts
             entitydata.EntityData = String.Join(",", datas)
             Model1.Blocks(bName).Entities.Add(entitydata)
         Next

@@ -46,7 +46,7 @@ Partial Public Class frmView
                 ' block names to find blocks of the same type and robot or work number.
                 Dim rootname = "0_" & "0" & "_0_0_0"
                 If Model1.Blocks.Contains(rootname) = False Then
-                    convert_CreateRootBlock(rootname, 28)
+                    convert_CreateRootBlock(rootname, enKind.rootRB)
                 End If
                 CurrentParentBlock = Model1.Blocks(rootname)
 
@@ -54,7 +54,7 @@ Partial Public Class frmView
                 'add current wrkNo
                 Dim rootname = "1_" & "0" & "_0_0_0"
                 If Model1.Blocks.Contains(rootname) = False Then
-                    convert_CreateRootBlock(rootname, 29)
+                    convert_CreateRootBlock(rootname, enKind.rootWORK)
                 End If
                 CurrentParentBlock = Model1.Blocks(rootname)
         End Select
@@ -563,7 +563,7 @@ Partial Public Class frmView
                             refrbtNo += 1
                             Dim strNo0 As String = refrbtNo.ToString
                             Dim rootname0 = "0_" & strNo0 & "_0_0_0"
-                            convert_CreateRootBlock(rootname0, 28)
+                            convert_CreateRootBlock(rootname0, enKind.rootRB)
 
                             CurrentParentBlock = Model1.Blocks(rootname0)
                         End If
@@ -572,7 +572,7 @@ Partial Public Class frmView
                         Dim strNo0 As String = refwrkNo.ToString
 
                         Dim rootname0 = "1_" & strNo0 & "_0_0_0"
-                        convert_CreateRootBlock(rootname0, 29)
+                        convert_CreateRootBlock(rootname0, enKind.rootWORK)
                         CurrentParentBlock = Model1.Blocks(rootname0)
                 End Select
 

@@ -310,7 +310,7 @@ Partial Public Class frmView
                 ' The guide line takes a copy of the edge's record with field 3 set to 25.
                 ' EdgeIsHige uses this to map the line back to its edge through field 19.
                 Dim strEntdata1() = Ent.EntityData.ToString.Split(",")
-                strEntdata1(3) = CStr(25)
+                strEntdata1(3) = CStr(enKind.TempEdgeHige)
                 newLn.EntityData = String.Join(",", strEntdata1)
                 newLn.Selectable = True
                 lnList.Add(newLn)
@@ -471,7 +471,7 @@ Partial Public Class frmView
         ' Field 3 = 25 is what EdgeHigeAuto writes on its guide lines. The owning edge is the
         ' entity with field 3 = 16 and the same field 19, which the guide line copied from it. The
         ' first match in any block wins.
-        If Not CDbl(strEdgedata(3)) = 25 Then
+        If Not CDbl(strEdgedata(3)) = enKind.TempEdgeHige Then
             Return False
         End If
 
@@ -482,7 +482,7 @@ Partial Public Class frmView
                 ' Every entity in every block is split here, so each one's EntityData must hold at
                 ' least 4 comma fields, and 20 where field 3 is 16.
                 Dim strEdgedataBuff() = blkRefEnt.EntityData.ToString.Split(",")
-                If CDbl(strEdgedataBuff(3)) = 16 Then
+                If CDbl(strEdgedataBuff(3)) = enKind.TempEdge Then
                     If strEdgedataBuff(19) = strEdgedata(19) Then
                         outEnt = blkRefEnt
                         Return True

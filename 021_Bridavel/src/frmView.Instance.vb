@@ -118,7 +118,7 @@ Partial Public Class frmView
                   ' Field 3 of the entity data selects the motion: 1 rotates, 2 translates. Fields
                   ' 13 to 15 hold the centre and 16 to 18 the direction, stored in X, Z, Y order.
                   Dim ll() As String = DirectCast(bref, devDept.Eyeshot.Entities.Entity).EntityData.ToString.Split(","c)
-                  If ll(3) = 1 Then     'ROTABLE
+                  If ll(3) = enKind.kaiten Then     'ROTABLE
                     Dim destinationBegin As New Point3D
                     destinationBegin.X = ll(13)
                     destinationBegin.Y = ll(15)
@@ -134,7 +134,7 @@ Partial Public Class frmView
                     ' Multiplied in the order blocks are enumerated in Model1.Blocks, not in the
                     ' order of the parent list.
                     vc *= tr
-                  ElseIf ll(3) = 2 Then  'TRANSLATION
+                  ElseIf ll(3) = enKind.slide Then  'TRANSLATION
                     Dim offset As New Vector3D
                     offset.X = ll(16)
                     offset.Y = ll(18)

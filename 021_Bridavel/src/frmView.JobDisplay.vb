@@ -267,8 +267,7 @@ Partial Public Class frmView
             MarkCircle()
         ElseIf sender Is Me._mnSub2Mark_7 Then
             Dim rtn As Integer = MsgBox(My.Resources.ResourceManager.GetString("str8800"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "")
-            ' 6 is the value MsgBox returns for Yes.
-            If rtn = 6 Then     'ÇÕÇ¢(Yes)
+            If rtn = MsgBoxResult.Yes Then     'ÇÕÇ¢(Yes)
                 MarkDelete(99)
             Else                'Ç¢ÇÌÇ»Ç¢(No)
 

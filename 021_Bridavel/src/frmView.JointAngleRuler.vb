@@ -363,7 +363,7 @@ Partial Public Class frmView
                 tvec = New Vector3D(0, 1, 0)
         End Select
         tMsh.Rotate(Utility.DegToRad(tangle), tvec)
-        tMsh.EntityData = iniEntitydata(17)
+        tMsh.EntityData = iniEntitydata(enKind.ruler)
         tMsh.EdgeStyle = Mesh.edgeStyleType.None
         Dim lCol(3) As Integer
         Call ColorSplit(LColor, lCol)
@@ -393,7 +393,7 @@ Partial Public Class frmView
 
             'Rulerブロックリファレンス作成
             Dim tBref As New BlockReference(sBname)
-            tBref.EntityData = iniEntitydata(17)
+            tBref.EntityData = iniEntitydata(enKind.ruler)
 
 
             'ブロック内に2つのメッシュを作成

@@ -61,7 +61,7 @@ Partial Public Class frmView
                             ' The fourth comma field of EntityData must exist and be numeric for
                             ' CDbl. A hit on an entity whose field is 23 toggles the arrow and
                             ' keeps the existing mark. Any other hit replaces it.
-                            If CDbl(GuideData(3)) = 23 Then
+                            If CDbl(GuideData(3)) = enKind.Arrow Then
                                 ToggleArrowMark()
                                 Return True ' 返り値として真を返す
                             Else
@@ -143,22 +143,22 @@ Partial Public Class frmView
                     ' Type to template index: 0→21, 1→22, 2→23, 3→30, 4→31, 5→32.
                     Select Case type
                         Case 0
-                            GuideData = iniEntitydata(21).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.Hiraita).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                         Case 1
-                            GuideData = iniEntitydata(22).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.Tateita).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                         Case 2
-                            GuideData = iniEntitydata(23).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.Arrow).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                         Case 3
-                            GuideData = iniEntitydata(30).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.ArrowX).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                         Case 4
-                            GuideData = iniEntitydata(31).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.ArrowY).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                         Case 5
-                            GuideData = iniEntitydata(32).ToString().Split(",")
+                            GuideData = iniEntitydata(enKind.ArrowZ).ToString().Split(",")
                             hosenEntity.EntityData = String.Join(",", GuideData)
                     End Select
 

@@ -407,7 +407,7 @@ Partial Public Class frmView
                         ElseIf TypeOf en Is BlockReference Then
                             ' Fields are strings compared with numbers, so "4" and "04" both match
                             ' through late-bound numeric comparison.
-                            If stringParameters(3) = 4 OrElse stringParameters(3) = 39 OrElse stringParameters(3) = 40 OrElse stringParameters(3) = 41 Then
+                            If stringParameters(3) = enKind.weldtorch OrElse stringParameters(3) = enKind.cutTorch OrElse stringParameters(3) = enKind.grinder OrElse stringParameters(3) = enKind.laserDis Then
                                 ' Field 20 is read only for tool references; a shorter field list
                                 ' throws here and is skipped by the Catch.
                                 Dim toolIndex As Integer = Integer.Parse(stringParameters(20))
@@ -428,11 +428,11 @@ Partial Public Class frmView
                         Else
 
                             If layerType = 0 Then
-                                If stringParameters(3) = 38 Then
+                                If stringParameters(3) = enKind.weldBead Then
                                     en.Visible = mnTest_DispWeldSolid.Checked
-                                ElseIf stringParameters(3) = 42 AndAlso m_SetsudanDisp = False OrElse stringParameters(3) = 43 AndAlso m_OshiyuDisp = False Then
+                                ElseIf stringParameters(3) = enKind.Setsu AndAlso m_SetsudanDisp = False OrElse stringParameters(3) = enKind.Oshiyu AndAlso m_OshiyuDisp = False Then
                                     en.Visible = False
-                                ElseIf stringParameters(3) <> 36 Then
+                                ElseIf stringParameters(3) <> enKind.ArcSphere Then
                                     ' Kind 36 on layer type 0 is never switched on here; it keeps
                                     ' whatever visibility it has.
                                     en.Visible = True
@@ -441,9 +441,9 @@ Partial Public Class frmView
                             ElseIf layerType = 7 Then
                                 en.Visible = False
                             Else
-                                If stringParameters(3) = 38 Then
+                                If stringParameters(3) = enKind.weldBead Then
                                     en.Visible = mnTest_DispWeldSolid.Checked And m_Layer(layerType - 1)
-                                ElseIf stringParameters(3) = 42 AndAlso m_SetsudanDisp = False OrElse stringParameters(3) = 43 AndAlso m_OshiyuDisp = False Then
+                                ElseIf stringParameters(3) = enKind.Setsu AndAlso m_SetsudanDisp = False OrElse stringParameters(3) = enKind.Oshiyu AndAlso m_OshiyuDisp = False Then
                                     en.Visible = False
                                 Else
                                     ' Layer types 1 to 6 map to m_Layer(0) to m_Layer(5); type 0

@@ -45,7 +45,7 @@ Partial Public Class frmView
                 ' Field 3 is checked only when the comma-separated entity data has one field per
                 ' enEnty member. Entities whose field 3 equals 14 cannot receive a mark.
                 If aryEntData.Length = CntEntVal Then
-                    If CDbl(aryEntData(3)) = 14 Then
+                    If CDbl(aryEntData(3)) = enKind.wireExt Then
 
                         Model1.AssemblySelectionMode = Workspace.assemblySelectionType.None
                         Return
@@ -96,7 +96,7 @@ Partial Public Class frmView
             Dim MarkJoint As New Joint(w, MarkDiaR)
             MarkJoint.ColorMethod = colorMethodType.byEntity
 
-            MarkJoint.EntityData = iniEntitydata(20)
+            MarkJoint.EntityData = iniEntitydata(enKind.sphmark)
             MarkJoint.Color = clsCommFunc.StrColor(g_RegData.MarkColor(1))
 
             ' The joint is built in world coordinates, then moved by the inverse of the parent
@@ -163,7 +163,7 @@ Partial Public Class frmView
             Dim MarkJoint As New Joint(w, MarkDiaR)
             MarkJoint.ColorMethod = colorMethodType.byEntity
 
-            MarkJoint.EntityData = iniEntitydata(20)
+            MarkJoint.EntityData = iniEntitydata(enKind.sphmark)
             MarkJoint.Color = clsCommFunc.StrColor(g_RegData.MarkColor(1))
 
             ' With m_JointMark(3) present, the mark goes into that entity's first parent block, in

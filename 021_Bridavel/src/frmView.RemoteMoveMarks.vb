@@ -254,7 +254,7 @@ Partial Public Class frmView
                               Optional isCurrent As Boolean = False, Optional name As String = "Mark")
         Dim mrk As New Joint(pos, radius, 1)
         mrk.ColorMethod = colorMethodType.byEntity
-        mrk.EntityData = iniEntitydata(20)
+        mrk.EntityData = iniEntitydata(enKind.sphmark)
         ' Field 1 of the comma-separated entity data holds the mark name.
         Dim spdataTmp = mrk.EntityData.ToString().Split(","c)
         spdataTmp(1) = name

@@ -226,7 +226,7 @@ Partial Public Class frmView
                     g_PositionerAttribute(0, axis - 10).vec = New Vector3D(Double.Parse(parts_arr(16)),
                                                                        Double.Parse(parts_arr(18)),
                                                                        Double.Parse(parts_arr(17)))
-                    If parts_arr(3) = 2 Then g_PositionerAttribute(0, axis - 10).slide = True '2021.01.29 スライドタイプのXY平面の移動を検知するためのフラグを追加
+                    If parts_arr(3) = enKind.slide Then g_PositionerAttribute(0, axis - 10).slide = True '2021.01.29 スライドタイプのXY平面の移動を検知するためのフラグを追加
                 End If
                 If axis >= 16 And axis <= 30 Then
                     g_DeviceAttribute(axis - 16).existAxis = True
@@ -253,7 +253,7 @@ Partial Public Class frmView
                     g_PositionerAttribute(0, axis - 10).vec = New Vector3D(Double.Parse(parts_arr(16)),
                                                                        Double.Parse(parts_arr(18)),
                                                                        Double.Parse(parts_arr(17)))
-                    If parts_arr(3) = 2 Then g_PositionerAttribute(0, axis - 10).slide = True '2021.01.29 スライドタイプのXY平面の移動を検知するためのフラグを追加
+                    If parts_arr(3) = enKind.slide Then g_PositionerAttribute(0, axis - 10).slide = True '2021.01.29 スライドタイプのXY平面の移動を検知するためのフラグを追加
                 End If
 
                 If axis >= 16 And axis <= 30 Then
@@ -291,7 +291,7 @@ Partial Public Class frmView
                                     ' Only references of types 4, 39, 40 and 41 whose field 20
                                     ' equals this robot's tool number supply torch data, and the
                                     ' last one found wins.
-                                    If ent_st(3) = 4 OrElse ent_st(3) = 39 OrElse ent_st(3) = 40 OrElse ent_st(3) = 41 Then 'ent_st(20)=g_ToolNo(rbt)を入れたけど
+                                    If ent_st(3) = enKind.weldtorch OrElse ent_st(3) = enKind.cutTorch OrElse ent_st(3) = enKind.grinder OrElse ent_st(3) = enKind.laserDis Then 'ent_st(20)=g_ToolNo(rbt)を入れたけど
                                         If ent_st(20) = g_ToolNo(rbt) Then
                                             buff_str = buff.BlockName
                                             ' Fields map as 22 robot name, 23-25 X/Y/Z in mm, 26
@@ -318,7 +318,7 @@ Partial Public Class frmView
                             If temp(3) <> "" Then
                                 ' A mesh of type 14 for this robot must exist, otherwise the
                                 ' method stops with the FF_View_35 message.
-                                If CInt(rbtNo(1)) = rbt And temp(3) = 14 Then
+                                If CInt(rbtNo(1)) = rbt And temp(3) = enKind.wireExt Then
                                     rtn = True
                                 End If
                             End If

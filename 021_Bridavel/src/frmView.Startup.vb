@@ -812,7 +812,7 @@ Partial Public Class frmView
         ' The fourth field decides the model type: "a,b,c,37" gives PreCollCheck, and any other
         ' integer gives rootRB. A non-integer field leaves the rootRB value set above.
         If Integer.TryParse(tblLine(3), dwBuf) Then
-            If dwBuf = 37 Then
+            If dwBuf = enKind.PreCollCheck Then
                 g_ModelType = enKind.PreCollCheck
             Else
                 g_ModelType = enKind.rootRB

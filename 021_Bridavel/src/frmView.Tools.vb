@@ -25,7 +25,7 @@ Partial Public Class frmView
                 ' and ends the search. If none is found, the error is shown and the menu is
                 ' unchecked.
                 If layerNo = 0 Then
-                    If buff(3) = 38 Then
+                    If buff(3) = enKind.weldBead Then
                         changeLayer(True)
                         Exit Sub
                     End If
@@ -33,7 +33,7 @@ Partial Public Class frmView
                     ' Layer numbers are 1-based and m_Layer is 0-based.
                     layerNo -= 1
                     If m_Layer(layerNo) Then
-                        If buff(3) = 38 Then
+                        If buff(3) = enKind.weldBead Then
                             changeLayer(True)
                             Exit Sub
                         End If
@@ -247,8 +247,8 @@ Partial Public Class frmView
                                 bufEntData = bk2.EntityData.ToString.Split(",")
                                 If Not bufEntData(3) = "" Then
                                     If CInt(bufBkName(1)) = rbt Then
-                                        If bufEntData(3) = 4 _
-                                             Or bufEntData(3) = 39 Or bufEntData(3) = 40 Or bufEntData(3) = 41 Then
+                                        If bufEntData(3) = enKind.weldtorch _
+                                             Or bufEntData(3) = enKind.cutTorch Or bufEntData(3) = enKind.grinder Or bufEntData(3) = enKind.laserDis Then
                                             ' Field 20 is the tool number. When several blocks
                                             ' match, the last one wins.
                                             If bufEntData(20) = g_ToolNo(rbt) Then
@@ -387,8 +387,8 @@ Partial Public Class frmView
                         Continue For
                     End If
                     Dim edVal As Integer = Integer.Parse(buf(7))
-                    If buf(3) = 4 _
-                                               Or buf(3) = 39 Or buf(3) = 40 Or buf(3) = 41 Then
+                    If buf(3) = enKind.weldtorch _
+                                               Or buf(3) = enKind.cutTorch Or buf(3) = enKind.grinder Or buf(3) = enKind.laserDis Then
                         Dim groupNo As Integer = CInt(buf(20))
                         g_ToolExist(toolNo, groupNo) = True
                         ' The first tool found per robot is the fallback. The tool saved in the
