@@ -4,7 +4,7 @@ Imports devDept.Geometry
 Partial Public Class frmView
     Inherits System.Windows.Forms.Form
 
-    Private gm As Short
+    Private m_SingularCaptureCount As Short
 
     ''' <summary>
     ''' Moves the travel axes (positions 6, 7 and 8) so rb's tip lands on the target in trans.
@@ -382,7 +382,7 @@ Partial Public Class frmView
                 ' The threshold is Singularity(1).
                 If Math.Abs(g_RobotPosition(no, 4)) < g_RegData.Singularity(1) Then
                     g_Singular(no) = True
-                    gm = 10
+                    m_SingularCaptureCount = 10
                 Else
                     ' Loads the six joint values and recomputes the wrist point with Cptob. A
                     ' wx/wy distance from the vertical axis below Singularity(0), scaled by
@@ -396,16 +396,16 @@ Partial Public Class frmView
                         wk0 = Math.Sqrt((.wx ^ 2 + .wy ^ 2)) * 1000
                         If wk0 < g_RegData.Singularity(0) Then
                             g_Singular(no) = True
-                            gm = 10
+                            m_SingularCaptureCount = 10
                         End If
                     End With
                 End If
-                ' gm is shared by all robots and counts down once per robot checked, not once
+                ' The count is shared by all robots and counts down once per robot checked, not once
                 ' per pass. After any singular hit, the next 10 robot checks copy that robot's
                 ' g_ArcOn state into g_CaptureInfo.sngl.
-                If gm > 0 Then
+                If m_SingularCaptureCount > 0 Then
                     g_CaptureInfo.sngl(no) = g_ArcOn(no)
-                    gm -= 1
+                    m_SingularCaptureCount -= 1
                 End If
             End If
         Next

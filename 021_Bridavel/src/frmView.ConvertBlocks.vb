@@ -204,8 +204,8 @@ Partial Public Class frmView
         g_WireExt(RNo, 0, g_ToolNo(RNo), 0) = ext
         g_WireExt(RNo, 0, g_ToolNo(RNo), 1) = ext
         g_WireDiameter(RNo, g_ToolNo(RNo)) = 1.4
-        Dim rota As Double = g_WireDiameter(RNo, g_ToolNo(RNo)) / 2
-        Dim outmesh = Mesh.CreateCylinder(rota, ext, 10, Mesh.natureType.Smooth)
+        Dim radius As Double = g_WireDiameter(RNo, g_ToolNo(RNo)) / 2
+        Dim outmesh = Mesh.CreateCylinder(radius, ext, 10, Mesh.natureType.Smooth)
         outmesh.Weld()
         outmesh.EntityData = iniEntitydata(enKind.wireExt)
 
@@ -275,11 +275,11 @@ Partial Public Class frmView
             Next
         Next
 
-        ' Torch meshes of this robot move into the torch block: originals go to libro for removal,
-        ' clones to libro2 to be re-added with field 3 set to 13.
-        Dim libro = New List(Of Mesh)
-        Dim libro2 = New List(Of Mesh)
-        Dim libroBlockNames = New List(Of String)
+        ' Torch meshes of this robot move into the torch block: originals go to torchMeshes for removal,
+        ' clones to torchMeshClones to be re-added with field 3 set to 13.
+        Dim torchMeshes = New List(Of Mesh)
+        Dim torchMeshClones = New List(Of Mesh)
+        Dim torchMeshBlockNames = New List(Of String)
 
         Dim bnameMesh As String = ""
         For Each block In Model1.Blocks
@@ -289,10 +289,10 @@ Partial Public Class frmView
                         Dim datas() As String = blockitem.EntityData.ToString.Split(",")
                         Dim blockname() As String = block.Name.Split("_")
                         If CInt(blockname(1)) = RNo And datas(2) = TorchName Then
-                            libro.Add(blockitem)
-                            libroBlockNames.Add(block.Name)
-                            Dim strResizeArray As Mesh = blockitem.Clone
-                            libro2.Add(strResizeArray)
+                            torchMeshes.Add(blockitem)
+                            torchMeshBlockNames.Add(block.Name)
+                            Dim meshClone As Mesh = blockitem.Clone
+                            torchMeshClones.Add(meshClone)
                             bnameMesh = block.Name
                         End If
                     End If
@@ -302,15 +302,15 @@ Partial Public Class frmView
 
         ' Removal runs after the scan because changing Entities inside its own For Each would
         ' throw. Each original is removed from the block where it was found.
-        For Each entitydata In libro
-            Model1.Blocks(libroBlockNames(libro.IndexOf(entitydata))).Entities.Remove(entitydata)
+        For Each torchMesh In torchMeshes
+            Model1.Blocks(torchMeshBlockNames(torchMeshes.IndexOf(torchMesh))).Entities.Remove(torchMesh)
         Next
 
-        For Each entitydata In libro2
-            Dim datas() As String = entitydata.EntityData.ToString.Split(",")
+        For Each torchMesh In torchMeshClones
+            Dim datas() As String = torchMesh.EntityData.ToString.Split(",")
             datas(3) = enKind.torchParts
-            entitydata.EntityData = String.Join(",", datas)
-            Model1.Blocks(bName).Entities.Add(entitydata)
+            torchMesh.EntityData = String.Join(",", datas)
+            Model1.Blocks(bName).Entities.Add(torchMesh)
         Next
     End Sub
 

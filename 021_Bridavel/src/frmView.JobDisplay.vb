@@ -589,12 +589,12 @@ Partial Public Class frmView
     '
     '****************************************************
     Private Function CollRead() As Boolean
-        Dim ftime As String
-        ftime = My.Application.Info.DirectoryPath   'äJî≠ópÇ÷ïœçX
-        ftime = System.IO.Path.Combine(ftime, "TMP")      'É‰Å[ÉJÉãÉtÉHÉãÉ_
+        Dim tmpDir As String
+        tmpDir = My.Application.Info.DirectoryPath   'äJî≠ópÇ÷ïœçX
+        tmpDir = System.IO.Path.Combine(tmpDir, "TMP")      'É‰Å[ÉJÉãÉtÉHÉãÉ_
         Dim f_nam As String
         ' The file is read from the TMP folder beside the executable.
-        f_nam = System.IO.Path.Combine(ftime, "model2.eye")
+        f_nam = System.IO.Path.Combine(tmpDir, "model2.eye")
         Dim i As Integer
         Dim rf As Translators.ReadFile
 

@@ -20,7 +20,7 @@ Partial Public Class frmView
     Public WithEvents _mnSubDisp_11 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _mnSubDisp_12 As System.Windows.Forms.ToolStripMenuItem
 
-    Private ev As Integer
+    Private m_PrevFrameTime As Integer
 
     Private Sub refreshMenu()
         _mnSubDisp_0.Checked = frmInfo.Instance.Visible
@@ -159,9 +159,9 @@ Partial Public Class frmView
         If m_Edges Is Nothing Then Return False
         If index < 0 Or index >= m_Edges.Length Then Return False
 
-        Dim edge_transform As Point3D
-        edge_transform = Point3D.Origin
-        edge_transform = m_Edges(index)
+        Dim edge_pt As Point3D
+        edge_pt = Point3D.Origin
+        edge_pt = m_Edges(index)
 
         ' The fourth element stays 1 so the 4x4 multiply applies translation as well as rotation.
         ' An unrecognised selector leaves X, Y and Z at 0, so the result is the edge origin mapped
@@ -169,21 +169,21 @@ Partial Public Class frmView
         ' "torch_bottom" gives (10,0,5) before any parent transform.
         Dim tipBotomPosi_Array(3) As Double
         If tipORbottomORPosi = "tip" Then
-            tipBotomPosi_Array(0) = edge_transform.X
-            tipBotomPosi_Array(1) = edge_transform.Y
-            tipBotomPosi_Array(2) = edge_transform.Z
+            tipBotomPosi_Array(0) = edge_pt.X
+            tipBotomPosi_Array(1) = edge_pt.Y
+            tipBotomPosi_Array(2) = edge_pt.Z
         ElseIf tipORbottomORPosi = "torch_bottom" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V1s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V1s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V1s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V1s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V1s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V1s(index).Z
         ElseIf tipORbottomORPosi = "posi_bottom" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V2s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V2s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V2s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V2s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V2s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V2s(index).Z
         ElseIf tipORbottomORPosi = "kabe" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V3s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V3s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V3s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V3s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V3s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V3s(index).Z
         End If
 
         tipBotomPosi_Array(3) = 1
@@ -229,9 +229,9 @@ Partial Public Class frmView
         If m_Edges Is Nothing Then Return False
         If index < 0 Or index >= m_Edges.Length Then Return False
 
-        Dim edge_transform As Point3D
-        edge_transform = Point3D.Origin
-        edge_transform = m_Edges(index)
+        Dim edge_pt As Point3D
+        edge_pt = Point3D.Origin
+        edge_pt = m_Edges(index)
 
         Dim parents_transform As New Transformation()
         ' ======================================================================
@@ -255,21 +255,21 @@ Partial Public Class frmView
 
         Dim tipBotomPosi_Array(3) As Double
         If tipORbottomORPosi = "tip" Then
-            tipBotomPosi_Array(0) = edge_transform.X
-            tipBotomPosi_Array(1) = edge_transform.Y
-            tipBotomPosi_Array(2) = edge_transform.Z
+            tipBotomPosi_Array(0) = edge_pt.X
+            tipBotomPosi_Array(1) = edge_pt.Y
+            tipBotomPosi_Array(2) = edge_pt.Z
         ElseIf tipORbottomORPosi = "torch_bottom" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V1s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V1s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V1s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V1s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V1s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V1s(index).Z
         ElseIf tipORbottomORPosi = "posi_bottom" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V2s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V2s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V2s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V2s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V2s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V2s(index).Z
         ElseIf tipORbottomORPosi = "hiraita" Then
-            tipBotomPosi_Array(0) = edge_transform.X + m_V3s(index).X
-            tipBotomPosi_Array(1) = edge_transform.Y + m_V3s(index).Y
-            tipBotomPosi_Array(2) = edge_transform.Z + m_V3s(index).Z
+            tipBotomPosi_Array(0) = edge_pt.X + m_V3s(index).X
+            tipBotomPosi_Array(1) = edge_pt.Y + m_V3s(index).Y
+            tipBotomPosi_Array(2) = edge_pt.Z + m_V3s(index).Z
         End If
 
         tipBotomPosi_Array(3) = 1
@@ -326,7 +326,7 @@ Partial Public Class frmView
 
         animationExe(True, True, False)
 
-        Dim CurrentTime As Integer
+        Dim frameRate As Integer
         Dim ElapsedTime As Integer
 
         Dim frame As Integer
@@ -415,11 +415,11 @@ Partial Public Class frmView
 
                 If (g_RegData.RemoteMode = "True" AndAlso g_RemoteSubMode = enRemoteSubMode.NoCommunicate) Then 'ローカルモードでEmulation中にRemote通信試行は行わない
                     For remoteCount = 0 To 3
-                        g_CommPosition(remoteCount).RecieveOnlyComm(CurrentTime)
+                        g_CommPosition(remoteCount).RecieveOnlyComm(frameRate)
                     Next
                 Else
                     For remoteCount = 0 To 3
-                        g_CommPosition(remoteCount).RecieveComm(CurrentTime)
+                        g_CommPosition(remoteCount).RecieveComm(frameRate)
                     Next
                 End If
 
@@ -509,7 +509,7 @@ Partial Public Class frmView
                             ' While recording, the collision result is also stored in the capture
                             ' data so replay reproduces it.
                             If (frmCapture.Instance.Rec = True) Then
-                                collision = checkCollision2(CurrentTime, True)
+                                collision = checkCollision2(frameRate, True)
                                 g_Collision = collision
                                 g_CaptureInfo.cld = collision
                             Else
@@ -534,14 +534,14 @@ Partial Public Class frmView
                 RegularRouteSearch()
 
                 If (m_CamMode <> "") Then
-                    CameraMove(CurrentTime)
+                    CameraMove(frameRate)
                 End If
 
                 If (tc.ElapsedMilliseconds > 1000) Then
-                    ' CurrentTime holds the measured frame rate, not a clock. It is 0 until the
+                    ' frameRate is the measured frame rate, not a clock. It is 0 until the
                     ' first one-second window ends, and that value is what the receive, collision
                     ' and camera calls are given. Example: 60 frames over 1000 ms gives 60.
-                    CurrentTime = CInt(1000 * frame / tc3.ElapsedMilliseconds)
+                    frameRate = CInt(1000 * frame / tc3.ElapsedMilliseconds)
                     ElapsedTime = CInt(tc3.ElapsedMilliseconds / frame)
                     Dim remotetime As Integer = CInt(tc5.ElapsedMilliseconds / frame)
                     Dim drawtime As Integer = CInt(tc9.ElapsedMilliseconds / frame2)
@@ -552,7 +552,7 @@ Partial Public Class frmView
                     If (g_RobotKinematic(g_CommRobot, 1) IsNot Nothing) Then
                         sp_ = "SP:" + g_RobotKinematic(g_CommRobot, 1).SP.ToString()
                     End If
-                    Me.Text = String.Format("{0}fps {1}", CurrentTime, m_ZipPath)
+                    Me.Text = String.Format("{0}fps {1}", frameRate, m_ZipPath)
                     tc.Reset()
                     tc.Start()
                     tc3.Reset()
@@ -569,12 +569,12 @@ Partial Public Class frmView
                 ' If the timer value is lower than the previous one, as on counter wrap, the step
                 ' is set to 0 so recording and replay never get a negative interval. This value
                 ' replaces the per-frame average computed above.
-                If (ct < ev) Then
+                If (ct < m_PrevFrameTime) Then
                     ElapsedTime = 0
                 Else
-                    ElapsedTime = ct - ev
+                    ElapsedTime = ct - m_PrevFrameTime
                 End If
-                ev = ct
+                m_PrevFrameTime = ct
 
                 ' The info window (jog panel) is refreshed here every 100 ms too: the loop runs
                 ' inside Timer1's Tick, and Mono fires no further ticks of a timer whose Tick is

@@ -343,7 +343,7 @@ Partial Public Class frmView
             Dim ii As Short
             Dim jj As Short
             Dim aa As Single
-            Dim strDegAry() As Single
+            Dim radAry() As Single
             Dim stmp As Vector3D
 
             'RobotInitファイル内にタレットNoも含まれるノデ流用不可
@@ -356,7 +356,7 @@ Partial Public Class frmView
             End If
 
             'X,Y移動軸を求める
-            ReDim strDegAry(1)
+            ReDim radAry(1)
             stmp = New Vector3D
             Using sr As StreamReader = New StreamReader(My.Application.Info.DirectoryPath & "\master+robot.csv")
                 Dim line As String
@@ -506,12 +506,12 @@ Partial Public Class frmView
                     For ii = 0 To 1
                         ' Each b goes to radians and is scaled by the cosine of the half
                         ' a-difference before the two are averaged.
-                        strDegAry(ii) = g_TorchInfo(rbt, ii, 0).toolb * 3.1415926535897 / 180
-                        strDegAry(ii) = Atn2(CSng(Math.Cos(aa) * Math.Sin(strDegAry(ii))), CSng(Math.Cos(strDegAry(ii))))
+                        radAry(ii) = g_TorchInfo(rbt, ii, 0).toolb * 3.1415926535897 / 180
+                        radAry(ii) = Atn2(CSng(Math.Cos(aa) * Math.Sin(radAry(ii))), CSng(Math.Cos(radAry(ii))))
                     Next
                     ' The averaged b goes back to degrees. The merged c starts at 0 and is set
                     ' further down.
-                    .toolb = (strDegAry(0) + strDegAry(1)) / 2 * 180 / 3.1415926535897
+                    .toolb = (radAry(0) + radAry(1)) / 2 * 180 / 3.1415926535897
                     .toolc = 0
                 End With
 
