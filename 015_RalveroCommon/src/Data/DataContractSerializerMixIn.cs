@@ -36,8 +36,7 @@ namespace Ralvero.Common.Data
 		public static T CloneObject<T>(this DataContractSerializer serializer, T source)
 		{
 			var bytes = serializer.GetBytes(source);
-			var clone = serializer.GetObject<T>(bytes);
-			return clone;
+			return serializer.GetObject<T>(bytes);
 		}
 		public static void Copy<T>(this DataContractSerializer serializer, T source, T result)
 		{
