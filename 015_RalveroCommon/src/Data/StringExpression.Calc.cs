@@ -253,11 +253,11 @@ namespace Ralvero.Common.Data {
         private static string DoMaxFunc(List<string> funcArgs, List<object> expressionArgs) {
             // Returned as text and spliced back into the formula, so the number is re-parsed by
             // Compute.
-            return ((double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMax()).ToString(CultureInfo.InvariantCulture);
+            return FuncArgsToList<double>(funcArgs, expressionArgs).GetMax().ToString(CultureInfo.InvariantCulture);
         }
 
         private static string DoMinFunc(List<string> funcArgs, List<object> expressionArgs) {
-            return ((double) FuncArgsToList<double>(funcArgs, expressionArgs).GetMin()).ToString(CultureInfo.InvariantCulture);
+            return FuncArgsToList<double>(funcArgs, expressionArgs).GetMin().ToString(CultureInfo.InvariantCulture);
         }
 
         private static string DoAvgFunc(List<string> funcArgs, List<object> expressionArgs) {
