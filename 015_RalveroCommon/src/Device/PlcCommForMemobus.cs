@@ -366,7 +366,7 @@ namespace Ralvero.Common.Device
             // frame above gives 21.
             var header = new MemobusHeader
             {
-                Length = (ushort)(12/*header*/ + memo.AllLength),
+                Length = (ushort)(MemobusHeader.HeaderLen + memo.AllLength),
                 CmdType = (byte)0x11,
                 DstCh = (byte)0x00,
                 SrcCh = (byte)0x00,
@@ -429,7 +429,7 @@ namespace Ralvero.Common.Device
                         }
                         // A length under 12 would make memoLen negative; 4096 caps the size of the
                         // body read that follows.
-                        if (header.Length < 12 || header.Length > 4096)
+                        if (header.Length < MemobusHeader.HeaderLen || header.Length > 4096)
                         {
                             throw Exceptions.Plc($"受信したデータ長が異常です。{header.Length}");
                         }
