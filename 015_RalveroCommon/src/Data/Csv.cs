@@ -176,30 +176,30 @@ namespace Ralvero.Common.Data
 			var f = new List<string>();
 			var sb = new StringBuilder();
 
-			var b1 = false;
-			var b2 = false;
+			var inBracket = false;
+			var skipNext = false;
 			for (var i = 0; i < line.Length; i++)
 			{
-				if (b2) { b2 = false; continue; }
+				if (skipNext) { skipNext = false; continue; }
 
 				if (line[i] == this.Bracket)
 				{
-					if (!b1 && (i == 0 || line[i - 1] == this.Separator[0]))
+					if (!inBracket && (i == 0 || line[i - 1] == this.Separator[0]))
 					{
-						b1 = true;
+						inBracket = true;
 						continue;
 					}
-					else if (b1)
+					else if (inBracket)
 					{
 						if (i + 1 < line.Length && line[i + 1] == this.Bracket)
 						{
 							sb.Append(line[i]);
-							b2 = true;
+							skipNext = true;
 							continue;
 						}
 						else
 						{
-							b1 = false;
+							inBracket = false;
 						}
 					}
 					else
@@ -209,7 +209,7 @@ namespace Ralvero.Common.Data
 				}
 				else if (line[i] == this.Separator[0])
 				{
-					if (b1)
+					if (inBracket)
 					{
 						sb.Append(line[i]);
 					}
