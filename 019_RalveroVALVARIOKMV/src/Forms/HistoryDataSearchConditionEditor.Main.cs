@@ -74,7 +74,7 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			Add<ToolingListSearchCondition>(this);
 			Add<WeldingConditionSearchCondition>(this);
 
-			// The string selectors open their pickers through the functions of the .3 part.
+			// The string selectors open their pickers through the functions in HistoryDataSearchConditionEditor.Selectors.cs.
 			toolSelectCtrl.SelectItemsFunc = SelectToolNames;
 			toolNoSelectCtrl.SelectItemsFunc = SelectToolNos;
 			chkModalGCodeSelect.SelectItemsFunc = SelectModalGCodes;
