@@ -204,7 +204,7 @@ namespace Ralvero.VALVARIO.KMV.CutResults
         static void WriteParetoTable(ExcelWorksheet paretoSht, MacroOutputData data)
         {
             // The cumulative column starts at 0% in row 2, just above the first tool in row 3.
-            paretoSht.Cells[2, 9].Value = (double)0.0;
+            paretoSht.Cells[2, 9].Value = 0.0;
             foreach (var (i, datas) in data.ParetoSheetData.AndIndex().Select(x => (x.Index + 3, x.Item)))
             {
                 paretoSht.Cells[i, 2].Value = datas.Tool.No;

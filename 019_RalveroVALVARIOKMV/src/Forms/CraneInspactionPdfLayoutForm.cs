@@ -87,14 +87,14 @@ namespace Ralvero.VALVARIO.KMV.Forms
             {
                 ResStr(5),
                 ResStr(6),
-                "    " + ((string)(new []
+                "    " + ((new []
                 {
                     ResStr(7).FormatStr(CraneInspectionJudgeMixin.Mark(CraneInspectionJudge.A), CraneInspectionJudgeMixin.Name(CraneInspectionJudge.A)),
                     ResStr(8).FormatStr(CraneInspectionJudgeMixin.Mark(CraneInspectionJudge.B), CraneInspectionJudgeMixin.Name(CraneInspectionJudge.B)),
                     ResStr(9).FormatStr(CraneInspectionJudgeMixin.Mark(CraneInspectionJudge.C), CraneInspectionJudgeMixin.Name(CraneInspectionJudge.C))}
                     ).JoinStr("  ")),
                 ResStr(10),
-                "    " + ((string)(new []
+                "    " + ((new []
                 {
                     ResStr(11).FormatStr(CraneInspectionJudgeMixin.Mark(CraneInspectionJudge.A), CraneInspectionJudgeMixin.Name(CraneInspectionJudge.A)),
                     ResStr(12),
