@@ -30,8 +30,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
             get
             {
                 if (_results == null) return -1;
-                var val = cboCondition.SelectedIndex;
-                return val;
+                return cboCondition.SelectedIndex;
             }
         }
         public LoadEqualizeResult CurrentResult

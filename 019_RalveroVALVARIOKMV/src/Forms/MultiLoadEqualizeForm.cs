@@ -803,8 +803,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
     {
         var selectedPathIndex = res.TargetPathNo;
         var mainPrgNo = res.MainPrgNoStr;
-        var lineCount = res.PrgCodes[selectedPathIndex][mainPrgNo].Count;
-        return lineCount;
+        return res.PrgCodes[selectedPathIndex][mainPrgNo].Count;
     }
 
     /// <summary>

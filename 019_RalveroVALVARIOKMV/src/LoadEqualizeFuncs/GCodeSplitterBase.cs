@@ -139,8 +139,7 @@ namespace Ralvero.VALVARIO.KMV.LoadEqualizeFuncs
                                 x.VariableChar.EqualsAny('X', 'Y', 'Z', 'F', 'U','V','W').Not())
                     .ToList();
 
-            var codes = CreatePgCode(info, feedRate2, writeG, point2, variableList, comment, result, pathIndex);
-            return codes;
+            return CreatePgCode(info, feedRate2, writeG, point2, variableList, comment, result, pathIndex);
         }
 
         protected Point3DF CalcWritePoint(Point3DF end, Point3DF target)
@@ -158,8 +157,7 @@ namespace Ralvero.VALVARIO.KMV.LoadEqualizeFuncs
         {
             // The version tag is one more than the previous equalize version, written with two
             // digits.
-            var comment = string.Format("(SELSAREN-MICS{0:00})", befoVersion + 1);
-            return comment;
+            return string.Format("(SELSAREN-MICS{0:00})", befoVersion + 1);
         }
 
         private LengthUnitType TargetUnitType(ICutResult res) { return res.GetLengthUnitType(); }
