@@ -433,8 +433,8 @@ namespace Ralvero.VALVARIO.KMV.Forms
             GraphProcessNames = list;
             // The x positions are 0 .. Count-1, one per sorted step name. graph_ClickSeries maps a
             // clicked valueIndex back through GraphProcessNames using these same positions.
-            var list2 = List.FromRange<double>(0.0, GraphProcessNames.Count - 1);
-            if (list2.Count <= 0)
+            var xs = List.FromRange<double>(0.0, GraphProcessNames.Count - 1);
+            if (xs.Count <= 0)
             {
                 return;
             }
@@ -451,21 +451,21 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     // Max - Average is at least zero and feeds the upward error bar. Min - Average
                     // is at most zero and feeds the downward Error series. For example, with
                     // samples 10, 20 and 30: average 20, top error +10, bottom error -10.
-                    var value = (from x in GraphProcessNames select GraphDatas[x].Max - GraphDatas[x].Average)
+                    var maxOffsets = (from x in GraphProcessNames select GraphDatas[x].Max - GraphDatas[x].Average)
                         .ToList();
-                    var list3 = (from x in GraphProcessNames select GraphDatas[x].Min - GraphDatas[x].Average)
+                    var minOffsets = (from x in GraphProcessNames select GraphDatas[x].Min - GraphDatas[x].Average)
                         .ToList();
-                    var color3 = graph.GetStandardBarColor().Blend(Color.Black, 0.2);
-                    var errorBar = CreateErrorBarSeries(list2, ys, GraphProcessNames, color3);
+                    var barColor = graph.GetStandardBarColor().Blend(Color.Black, 0.2);
+                    var errorBar = CreateErrorBarSeries(xs, ys, GraphProcessNames, barColor);
                     graph.Series.Add(errorBar);
-                    errorBar.ErrorValues.Value = value.ToArray();
+                    errorBar.ErrorValues.Value = maxOffsets.ToArray();
                     errorBar.ErrorStyle = ErrorStyles.Top;
                     errorBar.ErrorWidth = 24;
                     errorBar.CustomBarWidth = graph.Width / 20;
                     Series = errorBar;
                     errorBar.Title = ResStr(4);
 
-                    var error = CreateErrorSeries(list2, ys, list3, ErrorColor);
+                    var error = CreateErrorSeries(xs, ys, minOffsets, ErrorColor);
                     graph.Series.Add(error);
                     error.ErrorWidth = 24;
                     error.ErrorStyle = ErrorStyles.Bottom;
@@ -481,12 +481,12 @@ namespace Ralvero.VALVARIO.KMV.Forms
                     graph.XAxis.Minimum = -1.0;
                     graph.XAxis.Increment = 1.0;
                     graph.XAxis.Maximum = graph.XAxis.Minimum + 10.0;
-                    var num = CalcXLabelWidth(graph, GraphProcessNames);
-                    AutoResizeXAxis(graph, num);
+                    var labelWidth = CalcXLabelWidth(graph, GraphProcessNames);
+                    AutoResizeXAxis(graph, labelWidth);
                     graph.XAxis.SetLimitMin(graph.XAxis.Minimum);
                     // The scroll limit covers every step even when the visible window is narrower
                     // than the number of bars.
-                    graph.XAxis.SetLimitMax(Math.Max(list2.Count, graph.XAxis.Maximum));
+                    graph.XAxis.SetLimitMax(Math.Max(xs.Count, graph.XAxis.Maximum));
                     graph.XAxis.AdjustLimit();
                     // The Y range is capped at the largest Max over all steps, so the tallest
                     // error bar reaches the top.
@@ -581,26 +581,26 @@ namespace Ralvero.VALVARIO.KMV.Forms
                 if (item.Value.IsNullOrEmpty()) continue;
 
                 var neckData = new NeckData();
-                var num = 0.0;
-                var num2 = double.MinValue;
-                var num3 = double.MaxValue;
-                foreach (var num4 in item.Value)
+                var sum = 0.0;
+                var max = double.MinValue;
+                var min = double.MaxValue;
+                foreach (var value in item.Value)
                 {
-                    num += num4;
-                    if (num4 > num2)
+                    sum += value;
+                    if (value > max)
                     {
-                        num2 = num4;
+                        max = value;
                     }
 
-                    if (num4 < num3)
+                    if (value < min)
                     {
-                        num3 = num4;
+                        min = value;
                     }
                 }
 
-                neckData.Max = num2;
-                neckData.Min = num3;
-                neckData.Average = num / item.Value.Count.ToDbl();
+                neckData.Max = max;
+                neckData.Min = min;
+                neckData.Average = sum / item.Value.Count.ToDbl();
                 dictionary[item.Key] = neckData;
             }
 
