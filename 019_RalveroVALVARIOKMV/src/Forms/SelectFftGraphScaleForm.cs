@@ -273,16 +273,16 @@ namespace Ralvero.VALVARIO.KMV.Forms
 			{
 				// The cast truncates toward zero, so for a negative input the parts come out
 				// negative and the % 1 fraction keeps its sign.
-				int num = (int)result;
-				int num2 = num % 100;
-				int num3 = num / 100;
-				int num4 = num3 % 100;
-				int num5 = num3 / 100;
-				decimal num6 = (decimal)num2 + result % 1m;
+				int wholePart = (int)result;
+				int seconds = wholePart % 100;
+				int hoursAndMinutes = wholePart / 100;
+				int minutes = hoursAndMinutes % 100;
+				int hours = hoursAndMinutes / 100;
+				decimal secondsWithFraction = (decimal)seconds + result % 1m;
 				// If the seconds or minutes part is 60 or more, as in "175", the whole value falls
 				// back to "00:00:00.000" and is not carried over into the next unit.
-				text = ((num2 < 60 && num4 < 60)
-					? $"{num5:00}:{num4:00}:{num6:00.000}"
+				text = ((seconds < 60 && minutes < 60)
+					? $"{hours:00}:{minutes:00}:{secondsWithFraction:00.000}"
 					: "00:00:00.000");
 			}
 			else
