@@ -169,14 +169,14 @@ namespace Ralvero.VALVARIO.KMV.Forms
             if(!total.Nearly0())
             {
                 var line = new Steema.TeeChart.Styles.Line();
-                double temp = 0;
+                double cumulativePercent = 0;
                 foreach (var item in this.Comparisons.Measured)
                 {
                     // This is a running percentage of the total measured time, in Measured order.
                     // For tools of 30, 50 and 20 minutes the points are 30, 80 and 100, which
                     // matches the fixed 0–100 range of Y2Axis.
-                    temp += (item.Value.SumTime / total) * 100;
-                    line.Add(temp);
+                    cumulativePercent += (item.Value.SumTime / total) * 100;
+                    line.Add(cumulativePercent);
                 }
 
                 line.CustomVertAxis = graph.Y2Axis;
