@@ -389,7 +389,7 @@ public partial class MultiLoadEqualizeForm : MdiChildFormBase, ILoadEqualizeTabO
         }
 
         GetGraphData( SelectedIndexes );
-        SelectedToolNo = -1;
+        SelectedToolNo = Tool.InvalidNo;
         foreach ( var ctrl in tab.ConditionCtrls )
         {
             ctrl.DisplayGraphItems.Clear();
