@@ -666,7 +666,7 @@ namespace KmsServer
         #region History
         // The history is what the machines' loggers send; the searches below find nothing (the process ends, machine states and
         // tool lives, process pauses and process models that loggers send are kept by KmsServer.Plugins.cs; process starts and
-        // alarms come from the runs in the file folder, KmsServer.PluginsA.cs and KmsServer.Viewer.cs; process stops and
+        // alarms come from the runs in the file folder, KmsServer.ProcessStartsAndAi.cs and KmsServer.Viewer.cs; process stops and
         // production volumes from the process ends and operations, KmsServer.Viewer.cs).
         public SearchResult<ProcessRecord> SearchDwhProcessRecord(string loginKey, ProcessRecordSearchCondition condition, int limit, int offset) => Empty<ProcessRecord>(loginKey);
         public SearchResult<Aggregate> SearchDwhAggregate2(string loginKey, AggregateSearchCondition condition, int limit, int offset) => Empty<Aggregate>(loginKey);
