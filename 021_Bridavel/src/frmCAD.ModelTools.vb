@@ -254,7 +254,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
         MsgBox("面を分割")
     End Sub
-    Private Sub Button4_Click_1(sender As Object, e As EventArgs) Handles hideBtn.Click
+    Private Sub hideBtn_Click(sender As Object, e As EventArgs) Handles hideBtn.Click
         For Each bl As Block In Model1.Blocks
             For e2 As Integer = bl.Entities.Count - 1 To 0 Step -1
                 Dim ent = bl.Entities(e2)
@@ -278,7 +278,7 @@ Partial Public Class frmCAD
         Model1.Refresh()
     End Sub
 
-    Private Sub Button4_Click_2(sender As Object, e As EventArgs) Handles MergeBtn.Click
+    Private Sub MergeBtn_Click(sender As Object, e As EventArgs) Handles MergeBtn.Click
         For Each bl As Block In Model1.Blocks
             Dim tem_mesh As Mesh = Nothing
             Dim tem_brep As Brep = Nothing
