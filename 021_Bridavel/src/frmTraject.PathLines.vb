@@ -312,7 +312,7 @@ Partial Public Class frmTraject
     ''' This handler also fires when JMove is cleared by choosing SMove, which is why the SMove case
     ''' is handled here.
     ''' </summary>
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonJMove.CheckedChanged
+    Private Sub RadioButtonJMove_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonJMove.CheckedChanged
         If RadioButtonJMove.Checked Then
             ComboBox1.SelectedIndex = 0
         ElseIf RadioButtonSMove.Checked Then

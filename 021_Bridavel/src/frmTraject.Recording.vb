@@ -638,7 +638,7 @@ Partial Public Class frmTraject
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Collisionchk.CheckedChanged
+    Private Sub Collisionchk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Collisionchk.CheckedChanged
     End Sub
 
     ''' <summary>
