@@ -11,9 +11,9 @@ Partial Public Class frmToolPath
     Private Function getLinkCenter(ByVal kind As Integer, ByRef Center As Point3D, ByRef RotVec As Vector3D) As Boolean
         Dim s() As String = Nothing
         For i As Integer = 0 To frmView.Instance.m_BlockRef_list.Count - 1
-            Dim s1() As String = DirectCast(frmView.Instance.m_BlockRef_list.Item(i), Entity).EntityData.Split(","c)
+            Dim s1() As String = frmView.Instance.m_BlockRef_list.Item(i).EntityData.Split(","c)
             If CDbl(s1(3)) = kind Then
-                s = DirectCast(frmView.Instance.m_BlockRef_list.Item(i), Entity).EntityData.Split(","c)
+                s = frmView.Instance.m_BlockRef_list.Item(i).EntityData.Split(","c)
                 Exit For
             End If
         Next

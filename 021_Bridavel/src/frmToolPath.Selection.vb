@@ -623,7 +623,7 @@ Partial Public Class frmToolPath
                     ' would be 0.
                     colIndex = PictureBox1.Width * (i + colWidth) / (CDbl(TrackBar1.Maximum) - 1)
                     Dim colIndexp1 As Integer = PictureBox1.Width * (i + colWidth + 1) / (CDbl(TrackBar1.Maximum) - 1)
-                    If i = CInt(TrackBar1.Maximum) - 1 Then
+                    If i = TrackBar1.Maximum - 1 Then
                         colIndex = PictureBox1.Width * (i + colWidth + 1) / (CDbl(TrackBar1.Maximum) - 1)
                         colIndexp1 = PictureBox1.Width * (i + colWidth) / (CDbl(TrackBar1.Maximum) - 1)
                     End If
