@@ -32,7 +32,7 @@ Partial Public Class frmDetailAlign
         Dim ctrl_child As Windows.Forms.Control
         ' Only text boxes placed directly on a tab page are reached; boxes inside a group or panel
         ' on a page keep their IME mode.
-        For Each ctrl In CType(Me.Instance, Windows.Forms.Control).Controls
+        For Each ctrl In Me.Instance.Controls
             If TypeOf ctrl Is Windows.Forms.TabControl Then
                 For Each ctrl_child In ctrl.Controls
                     If TypeOf ctrl_child Is Windows.Forms.TabPage Then
