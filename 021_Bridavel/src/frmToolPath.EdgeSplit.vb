@@ -364,12 +364,12 @@ Partial Public Class frmToolPath
             ' The string layout stores X, Z, Y in that order: X in field 13, Z in 14 and Y in 15.
             ' Fields 16 to 18 follow the same X, Z, Y order, and GetToolPathAxisConfig reads them
             ' that way too.
-            buf(13) = F1.X
-            buf(15) = F1.Y
-            buf(14) = F1.Z
-            buf(16) = F2.X
-            buf(18) = F2.Y
-            buf(17) = F2.Z
+            buf(enEnty.posX) = F1.X
+            buf(enEnty.posY) = F1.Y
+            buf(enEnty.posZ) = F1.Z
+            buf(enEnty.vecX) = F2.X
+            buf(enEnty.vecY) = F2.Y
+            buf(enEnty.vecZ) = F2.Z
 
             fixstring = String.Join(",", buf)
         Catch ex As Exception
@@ -394,11 +394,11 @@ Partial Public Class frmToolPath
                             Dim LayerNo As Integer
                             ' If field 7 does not parse, LayerNo stays 0, and layer 0 is always
                             ' included. m_Layer is zero-based, so layer n is checked at n - 1.
-                            Integer.TryParse(AllThing(7), LayerNo)
+                            Integer.TryParse(AllThing(enEnty.layer), LayerNo)
 
                             If LayerNo = 0 OrElse frmView.Instance.m_Layer(LayerNo - 1) = True Then
                                 ' 溶接線
-                                If CDbl(AllThing(3)) = 15 Then
+                                If CDbl(AllThing(enEnty.kind)) = enKind.weldLine Then
                                     ' Results are appended without clearing the caller's lists.
                                     ' FindWeldLines and ParentBlockList stay index-aligned, one
                                     ' entry per weld line found.
@@ -421,7 +421,7 @@ Partial Public Class frmToolPath
                     Dim AllThing() As String = ent.EntityData.ToString.Split(",")
                     ' Entities whose data has no comma are skipped. Any other entity needs at
                     ' least 20 fields or the index throws.
-                    If AllThing(19) = key Then
+                    If AllThing(enEnty.Tag) = key Then
                         Return True
                     End If
                 End If
@@ -434,9 +434,9 @@ Partial Public Class frmToolPath
             If String.IsNullOrEmpty(ent.EntityData) = False Then
                 If ent.EntityData.ToString.Contains(",") Then
                     Dim AllThing() As String = ent.EntityData.ToString.Split(",")
-                    ' And evaluates both sides, so CDbl(AllThing(3)) runs for every entity, not
+                    ' And evaluates both sides, so the kind field is parsed for every entity, not
                     ' only the ones whose key matches.
-                    If AllThing(19) = key And CDbl(AllThing(3)) = 25 Then
+                    If AllThing(enEnty.Tag) = key And CDbl(AllThing(enEnty.kind)) = enKind.TempEdgeHige Then
                         Return True
                     End If
                 End If
@@ -501,23 +501,23 @@ Partial Public Class frmToolPath
             ' be 1 and field 4 must be an axis code from 10 to 15.
             If AllThing(0) = "1" Then
                 AllThing = br.EntityData.Split(",")
-                If CDbl(AllThing(3)) = 1 Then '基本図形のとき
-                    If AllThing(4) = "10" OrElse
-                    AllThing(4) = "11" OrElse
-                    AllThing(4) = "12" OrElse
-                    AllThing(4) = "13" OrElse
-                    AllThing(4) = "14" OrElse
-                    AllThing(4) = "15" Then
+                If CDbl(AllThing(enEnty.kind)) = 1 Then '基本図形のとき
+                    If AllThing(enEnty.axis) = "10" OrElse
+                    AllThing(enEnty.axis) = "11" OrElse
+                    AllThing(enEnty.axis) = "12" OrElse
+                    AllThing(enEnty.axis) = "13" OrElse
+                    AllThing(enEnty.axis) = "14" OrElse
+                    AllThing(enEnty.axis) = "15" Then
                         Dim V As New Vector3D(0, 0, 0)
                         Dim P As New Point3D(0, 0, 0)
-                        P.X = Double.Parse(AllThing(13))
-                        P.Y = Double.Parse(AllThing(15))
-                        P.Z = Double.Parse(AllThing(14))
-                        V.X = Double.Parse(AllThing(16))
-                        V.Y = Double.Parse(AllThing(18))
-                        V.Z = Double.Parse(AllThing(17))
+                        P.X = Double.Parse(AllThing(enEnty.posX))
+                        P.Y = Double.Parse(AllThing(enEnty.posY))
+                        P.Z = Double.Parse(AllThing(enEnty.posZ))
+                        V.X = Double.Parse(AllThing(enEnty.vecX))
+                        V.Y = Double.Parse(AllThing(enEnty.vecY))
+                        V.Z = Double.Parse(AllThing(enEnty.vecZ))
 
-                        Dim t As Integer = Integer.Parse(AllThing(4))
+                        Dim t As Integer = Integer.Parse(AllThing(enEnty.axis))
                         ' Only the first block reference for each axis code is kept. axis_list,
                         ' Rotvec_list, Rotcenter_list and bl stay index-aligned.
                         If axis_list.IndexOf(t) = -1 Then

@@ -125,7 +125,7 @@ Partial Public Class frmToolPath
                     Dim edgeData() As String = kEntity.EntityData.ToString.Split(","c)
                     ' Every mesh in a block needs EntityData with at least four comma-separated
                     ' fields, the fourth numeric, or this line throws.
-                    If CDbl(edgeData(3)) = 38 Then
+                    If CDbl(edgeData(enEnty.kind)) = enKind.weldBead Then
                         ' Distance is measured to mesh vertices only, so a mesh with a closer face
                         ' but farther vertices can lose.
                         For Each pt In dBead.Vertices
@@ -291,7 +291,7 @@ Partial Public Class frmToolPath
                             Dim edgeData() As String = dEnt.EntityData.ToString.Split(","c)
                             ' The edge key is the twentieth comma-separated field of EntityData.
                             ' Only lines and arcs carrying such data are removed.
-                            If keyList.Contains(edgeData(19)) Then
+                            If keyList.Contains(edgeData(enEnty.Tag)) Then
                                 kBlock.Entities.Remove(dEnt)
                             End If
                         End If

@@ -12,7 +12,7 @@ Partial Public Class frmToolPath
         Dim s() As String = Nothing
         For i As Integer = 0 To frmView.Instance.m_BlockRef_list.Count - 1
             Dim s1() As String = frmView.Instance.m_BlockRef_list.Item(i).EntityData.Split(","c)
-            If CDbl(s1(3)) = kind Then
+            If CDbl(s1(enEnty.kind)) = kind Then
                 s = frmView.Instance.m_BlockRef_list.Item(i).EntityData.Split(","c)
                 Exit For
             End If
@@ -20,12 +20,12 @@ Partial Public Class frmToolPath
         ' Fields are read as 13, 15, 14 for X, Y, Z and 16, 18, 17 for the vector, so the stored
         ' second and third values land in Z and Y. Keep this pairing when the EntityData layout
         ' changes. If no entry has field 3 equal to kind, s stays Nothing and these parses throw.
-        Center.X = Double.Parse(s(13))
-        Center.Y = Double.Parse(s(15))
-        Center.Z = Double.Parse(s(14))
-        RotVec.X = Double.Parse(s(16))
-        RotVec.Y = Double.Parse(s(18))
-        RotVec.Z = Double.Parse(s(17))
+        Center.X = Double.Parse(s(enEnty.posX))
+        Center.Y = Double.Parse(s(enEnty.posY))
+        Center.Z = Double.Parse(s(enEnty.posZ))
+        RotVec.X = Double.Parse(s(enEnty.vecX))
+        RotVec.Y = Double.Parse(s(enEnty.vecY))
+        RotVec.Z = Double.Parse(s(enEnty.vecZ))
         Return True
     End Function
 

@@ -591,12 +591,12 @@ Partial Public Class frmToolPath
         Next
         ' Fields 14 and 17 are read into Z, and 15 and 18 into Y, the same Y/Z swap as in
         ' ToolPathMoveRobot. Parse uses the current culture.
-        Center.X = Double.Parse(ret(13))
-        Center.Y = Double.Parse(ret(15))
-        Center.Z = Double.Parse(ret(14))
-        RotVec.X = Double.Parse(ret(16))
-        RotVec.Y = Double.Parse(ret(18))
-        RotVec.Z = Double.Parse(ret(17))
+        Center.X = Double.Parse(ret(enEnty.posX))
+        Center.Y = Double.Parse(ret(enEnty.posY))
+        Center.Z = Double.Parse(ret(enEnty.posZ))
+        RotVec.X = Double.Parse(ret(enEnty.vecX))
+        RotVec.Y = Double.Parse(ret(enEnty.vecY))
+        RotVec.Z = Double.Parse(ret(enEnty.vecZ))
 
         Return True
     End Function

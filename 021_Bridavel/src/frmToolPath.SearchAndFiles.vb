@@ -85,7 +85,7 @@ Partial Public Class frmToolPath
                                 ' Field 19 of EntityData is the Tag column and holds the edge name
                                 ' shown in the list box. Every Line or Arc tagged with a listed
                                 ' name is dropped from its block.
-                                If lDatas(19) = _ListBox_Edge.Items(lRow) Then
+                                If lDatas(enEnty.Tag) = _ListBox_Edge.Items(lRow) Then
                                     lBlock.Entities.Remove(lEnt)
                                 End If
                             End If
@@ -354,7 +354,7 @@ Partial Public Class frmToolPath
                             If Not String.IsNullOrEmpty(lEnt.EntityData) Then
                                 If lEnt.EntityData.ToString.Contains(",") Then
                                     Dim lDatas() As String = lEnt.EntityData.ToString.Split(",")
-                                    If lDatas(19) = _ListBox_Edge.Items(lRow) Then
+                                    If lDatas(enEnty.Tag) = _ListBox_Edge.Items(lRow) Then
                                         lBlock.Entities.Remove(lEnt)
                                     End If
                                 End If
@@ -393,7 +393,7 @@ Partial Public Class frmToolPath
                     ' The Tag is a kind followed by coordinates joined with "_". The kind labels
                     ' include their trailing spaces and must match exactly. A Line carries 6 numbers
                     ' (two end points) and a Curve carries 9 (three points for the arc).
-                    Dim lShapeData() As String = lDatas(19).Split("_")
+                    Dim lShapeData() As String = lDatas(enEnty.Tag).Split("_")
                     Select Case lShapeData(0)
                         Case "Line   "
                             If lShapeData.Length <> 7 Then
