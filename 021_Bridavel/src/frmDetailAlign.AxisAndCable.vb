@@ -103,7 +103,7 @@ Partial Public Class frmDetailAlign
             Dim tempToken() As String = (ent.EntityData.ToString).Split(",")
             If tempToken.Length <= 3 Then Continue For
 
-            If (CDbl(tempToken(3)) = 45) Or (CDbl(tempToken(3)) = 46) Then  'Cable StartEnd
+            If (CDbl(tempToken(enEnty.kind)) = enKind.CableS) Or (CDbl(tempToken(enEnty.kind)) = enKind.CableE) Then  'Cable StartEnd
                 Return "FF_DetailAlign_028"
             End If
         Next

@@ -343,7 +343,7 @@ Partial Public Class frmDetailAlign
         Dim eDatas As String = bref.EntityData.ToString
         Dim eDataSplitOri() As String = eDatas.Split(",")
         ' Only entity data whose field 4 is "1" gets an offset matrix. Others are left untouched.
-        If eDataSplitOri(4) <> "1" Then
+        If eDataSplitOri(enEnty.axis) <> "1" Then
             Return
         End If
 
@@ -352,26 +352,26 @@ Partial Public Class frmDetailAlign
         If eDatas.Contains("mat55") Then
             ' The stored matrix is read only when the marker sits exactly at field 31. Otherwise
             ' the identity is used.
-            If eDataSplitOri(31) = "mat55" Then
-                mat55.Matrix(0, 0) = eDataSplitOri(32)
-                mat55.Matrix(0, 1) = eDataSplitOri(33)
-                mat55.Matrix(0, 2) = eDataSplitOri(34)
-                mat55.Matrix(0, 3) = eDataSplitOri(35)
+            If eDataSplitOri(enEnty.mat55) = "mat55" Then
+                mat55.Matrix(0, 0) = eDataSplitOri(enEnty.m00)
+                mat55.Matrix(0, 1) = eDataSplitOri(enEnty.m01)
+                mat55.Matrix(0, 2) = eDataSplitOri(enEnty.m02)
+                mat55.Matrix(0, 3) = eDataSplitOri(enEnty.m03)
 
-                mat55.Matrix(1, 0) = eDataSplitOri(36)
-                mat55.Matrix(1, 1) = eDataSplitOri(37)
-                mat55.Matrix(1, 2) = eDataSplitOri(38)
-                mat55.Matrix(1, 3) = eDataSplitOri(39)
+                mat55.Matrix(1, 0) = eDataSplitOri(enEnty.m10)
+                mat55.Matrix(1, 1) = eDataSplitOri(enEnty.m11)
+                mat55.Matrix(1, 2) = eDataSplitOri(enEnty.m12)
+                mat55.Matrix(1, 3) = eDataSplitOri(enEnty.m13)
 
-                mat55.Matrix(2, 0) = eDataSplitOri(40)
-                mat55.Matrix(2, 1) = eDataSplitOri(41)
-                mat55.Matrix(2, 2) = eDataSplitOri(42)
-                mat55.Matrix(2, 3) = eDataSplitOri(43)
+                mat55.Matrix(2, 0) = eDataSplitOri(enEnty.m20)
+                mat55.Matrix(2, 1) = eDataSplitOri(enEnty.m21)
+                mat55.Matrix(2, 2) = eDataSplitOri(enEnty.m22)
+                mat55.Matrix(2, 3) = eDataSplitOri(enEnty.m23)
 
-                mat55.Matrix(3, 0) = eDataSplitOri(44)
-                mat55.Matrix(3, 1) = eDataSplitOri(45)
-                mat55.Matrix(3, 2) = eDataSplitOri(46)
-                mat55.Matrix(3, 3) = eDataSplitOri(47)
+                mat55.Matrix(3, 0) = eDataSplitOri(enEnty.m30)
+                mat55.Matrix(3, 1) = eDataSplitOri(enEnty.m31)
+                mat55.Matrix(3, 2) = eDataSplitOri(enEnty.m32)
+                mat55.Matrix(3, 3) = eDataSplitOri(enEnty.m33)
             End If
         End If
         ' The offset already stored on the reference is multiplied in, so repeated moves
@@ -388,23 +388,23 @@ Partial Public Class frmDetailAlign
 
         ' Layout is the marker at 31, then the 16 matrix values row by row in 32 to 47. It must
         ' match the reading code above.
-        eDataSplit(31) = "mat55"
-        eDataSplit(32) = mat.Matrix(0, 0)
-        eDataSplit(33) = mat.Matrix(0, 1)
-        eDataSplit(34) = mat.Matrix(0, 2)
-        eDataSplit(35) = mat.Matrix(0, 3)
-        eDataSplit(36) = mat.Matrix(1, 0)
-        eDataSplit(37) = mat.Matrix(1, 1)
-        eDataSplit(38) = mat.Matrix(1, 2)
-        eDataSplit(39) = mat.Matrix(1, 3)
-        eDataSplit(40) = mat.Matrix(2, 0)
-        eDataSplit(41) = mat.Matrix(2, 1)
-        eDataSplit(42) = mat.Matrix(2, 2)
-        eDataSplit(43) = mat.Matrix(2, 3)
-        eDataSplit(44) = mat.Matrix(3, 0)
-        eDataSplit(45) = mat.Matrix(3, 1)
-        eDataSplit(46) = mat.Matrix(3, 2)
-        eDataSplit(47) = mat.Matrix(3, 3)
+        eDataSplit(enEnty.mat55) = "mat55"
+        eDataSplit(enEnty.m00) = mat.Matrix(0, 0)
+        eDataSplit(enEnty.m01) = mat.Matrix(0, 1)
+        eDataSplit(enEnty.m02) = mat.Matrix(0, 2)
+        eDataSplit(enEnty.m03) = mat.Matrix(0, 3)
+        eDataSplit(enEnty.m10) = mat.Matrix(1, 0)
+        eDataSplit(enEnty.m11) = mat.Matrix(1, 1)
+        eDataSplit(enEnty.m12) = mat.Matrix(1, 2)
+        eDataSplit(enEnty.m13) = mat.Matrix(1, 3)
+        eDataSplit(enEnty.m20) = mat.Matrix(2, 0)
+        eDataSplit(enEnty.m21) = mat.Matrix(2, 1)
+        eDataSplit(enEnty.m22) = mat.Matrix(2, 2)
+        eDataSplit(enEnty.m23) = mat.Matrix(2, 3)
+        eDataSplit(enEnty.m30) = mat.Matrix(3, 0)
+        eDataSplit(enEnty.m31) = mat.Matrix(3, 1)
+        eDataSplit(enEnty.m32) = mat.Matrix(3, 2)
+        eDataSplit(enEnty.m33) = mat.Matrix(3, 3)
         '書き込み
         bref.EntityData = String.Join(",", eDataSplit)
 
@@ -412,27 +412,27 @@ Partial Public Class frmDetailAlign
 
     Private Sub TransAxis(ByRef ent As Entity, ByVal matrix As Transformation)
         Dim eDataStrs() As String = ent.EntityData.ToString.Split(",")
-        Dim kata As String = eDataStrs(3)
+        Dim kata As String = eDataStrs(enEnty.kind)
         ' Entities whose field 3 is 0 keep their data unchanged.
         If kata = 0 Then
             Return
         End If
 
         '中心座標の更新
-        Dim posi As New Point3D(eDataStrs(13), eDataStrs(15), eDataStrs(14))
+        Dim posi As New Point3D(eDataStrs(enEnty.posX), eDataStrs(enEnty.posY), eDataStrs(enEnty.posZ))
         posi.TransformBy(matrix)
-        eDataStrs(13) = CStr(posi.X)
-        eDataStrs(15) = CStr(posi.Y)
-        eDataStrs(14) = CStr(posi.Z)
+        eDataStrs(enEnty.posX) = CStr(posi.X)
+        eDataStrs(enEnty.posY) = CStr(posi.Y)
+        eDataStrs(enEnty.posZ) = CStr(posi.Z)
 
         '方向ベクトルの更新
-        Dim vec As New Vector3D(eDataStrs(16), eDataStrs(18), eDataStrs(17))
+        Dim vec As New Vector3D(eDataStrs(enEnty.vecX), eDataStrs(enEnty.vecY), eDataStrs(enEnty.vecZ))
         vec.TransformBy(matrix)
         ' Re-normalised so the stored direction stays unit length after the matrix is applied.
         vec.Normalize()
-        eDataStrs(16) = CStr(vec.X)
-        eDataStrs(18) = CStr(vec.Y)
-        eDataStrs(17) = CStr(vec.Z)
+        eDataStrs(enEnty.vecX) = CStr(vec.X)
+        eDataStrs(enEnty.vecY) = CStr(vec.Y)
+        eDataStrs(enEnty.vecZ) = CStr(vec.Z)
 
         ent.EntityData = String.Join(",", eDataStrs)
     End Sub

@@ -145,7 +145,7 @@ Partial Public Class frmDetailAlign
             ' EntityData is a comma-separated record whose field 3 is the type code; the stored
             ' copy must be kept in step with the moved geometry.
             data = ent.EntityData.ToString.Split(",")
-            If data(3) = 18 Or data(3) = 19 Then    'boxcylinder
+            If data(enEnty.kind) = enKind.EditBox Or data(enEnty.kind) = enKind.EditCyli Then    'boxcylinder
                 Dim localtransform As New Geometry.Transformation(1)
                 Dim transform2 As New Geometry.Transformation(1)
                 localtransform = frmEditBoxCyli.Instance.GetBoxCyliTransformation(ent.EntityData.ToString)
@@ -153,17 +153,17 @@ Partial Public Class frmDetailAlign
                 ' new move is applied on top of it.
                 transform2 = transform * localtransform   'increment ent-place
                 ent.EntityData = frmShape.Instance.SetBoxCyliTransformation(ent.EntityData, transform2)
-            ElseIf data(3) = 45 Or data(3) = 46 Then    'text
+            ElseIf data(enEnty.kind) = enKind.CableS Or data(enEnty.kind) = enKind.CableE Then    'text
                 ' Text records store the position as X in field 13, Z in field 14 and Y in field
                 ' 15; the same order must be used when writing back.
-                Dim X As Double = Double.Parse(data(13))
-                Dim Y As Double = Double.Parse(data(15))
-                Dim z As Double = Double.Parse(data(14))
+                Dim X As Double = Double.Parse(data(enEnty.posX))
+                Dim Y As Double = Double.Parse(data(enEnty.posY))
+                Dim z As Double = Double.Parse(data(enEnty.posZ))
                 Dim p3d As New Point3D(X, Y, z)
                 p3d.TransformBy(transform)
-                data(13) = p3d.X
-                data(15) = p3d.Y
-                data(14) = p3d.Z
+                data(enEnty.posX) = p3d.X
+                data(enEnty.posY) = p3d.Y
+                data(enEnty.posZ) = p3d.Z
                 ent.EntityData = String.Join(",", data)
             End If
         Next
