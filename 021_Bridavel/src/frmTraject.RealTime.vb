@@ -52,9 +52,9 @@ Partial Public Class frmTraject
                     RefPos(0) = lstPos_List(MOther_idx).SP.ToString
                     ' Slot layout shared by both ends: 0 SP, 1 to 3 position times 1000, 4 to 6 Abc, 7
                     ' to 9 Rst, 10 to 15 positioner.
-                    RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * CShort(1000).ToString)
-                    RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * CShort(1000).ToString)
-                    RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * CShort(1000).ToString)
+                    RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * 1000.ToString)
+                    RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * 1000.ToString)
+                    RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * 1000.ToString)
                     RefPos(4) = lstPos_List(MOther_idx).Abc(0).ToString
                     RefPos(5) = lstPos_List(MOther_idx).Abc(1).ToString
                     RefPos(6) = lstPos_List(MOther_idx).Abc(2).ToString
@@ -85,9 +85,9 @@ Partial Public Class frmTraject
                     RefRPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
                     ' Scaled by 1000 like the taught point's Xyz on the other end, so both ends of the
                     ' segment use the same scale.
-                    RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
-                    RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
-                    RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
+                    RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * 1000
+                    RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * 1000
+                    RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * 1000
                     RefRPos(4) = g_RobotKinematic(g_CommRobot, 1).a
                     RefRPos(5) = g_RobotKinematic(g_CommRobot, 1).b
                     RefRPos(6) = g_RobotKinematic(g_CommRobot, 1).c
@@ -133,9 +133,9 @@ Partial Public Class frmTraject
                         .Cptob()
                     End With
                     RefPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
-                    RefPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
-                    RefPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
-                    RefPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
+                    RefPos(1) = g_RobotKinematic(g_CommRobot, 1).X * 1000
+                    RefPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * 1000
+                    RefPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * 1000
                     RefPos(4) = g_RobotKinematic(g_CommRobot, 1).a
                     RefPos(5) = g_RobotKinematic(g_CommRobot, 1).b
                     RefPos(6) = g_RobotKinematic(g_CommRobot, 1).c
@@ -148,9 +148,9 @@ Partial Public Class frmTraject
 
                     MOther_idx = lstPos.SelectedIndex
                     RefRPos(0) = lstPos_List(MOther_idx + 1).SP.ToString
-                    RefRPos(1) = (lstPos_List(MOther_idx + 1).Xyz(0) * CShort(1000).ToString)
-                    RefRPos(2) = (lstPos_List(MOther_idx + 1).Xyz(1) * CShort(1000).ToString)
-                    RefRPos(3) = (lstPos_List(MOther_idx + 1).Xyz(2) * CShort(1000).ToString)
+                    RefRPos(1) = (lstPos_List(MOther_idx + 1).Xyz(0) * 1000.ToString)
+                    RefRPos(2) = (lstPos_List(MOther_idx + 1).Xyz(1) * 1000.ToString)
+                    RefRPos(3) = (lstPos_List(MOther_idx + 1).Xyz(2) * 1000.ToString)
                     RefRPos(4) = lstPos_List(MOther_idx + 1).Abc(0).ToString
                     RefRPos(5) = lstPos_List(MOther_idx + 1).Abc(1).ToString
                     RefRPos(6) = lstPos_List(MOther_idx + 1).Abc(2).ToString
@@ -189,9 +189,9 @@ Partial Public Class frmTraject
                 ' The first item has no previous point, so that segment is skipped.
                 If MOther_idx >= 0 Then
                     RefPos(0) = lstPos_List(MOther_idx).SP.ToString
-                    RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * CShort(1000).ToString)
-                    RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * CShort(1000).ToString)
-                    RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * CShort(1000).ToString)
+                    RefPos(1) = (lstPos_List(MOther_idx).Xyz(0) * 1000.ToString)
+                    RefPos(2) = (lstPos_List(MOther_idx).Xyz(1) * 1000.ToString)
+                    RefPos(3) = (lstPos_List(MOther_idx).Xyz(2) * 1000.ToString)
                     RefPos(4) = lstPos_List(MOther_idx).Abc(0).ToString
                     RefPos(5) = lstPos_List(MOther_idx).Abc(1).ToString
                     RefPos(6) = lstPos_List(MOther_idx).Abc(2).ToString
@@ -216,9 +216,9 @@ Partial Public Class frmTraject
                         .Cptob()
                     End With
                     RefRPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
-                    RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
-                    RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
-                    RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
+                    RefRPos(1) = g_RobotKinematic(g_CommRobot, 1).X * 1000
+                    RefRPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * 1000
+                    RefRPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * 1000
                     RefRPos(4) = g_RobotKinematic(g_CommRobot, 1).a
                     RefRPos(5) = g_RobotKinematic(g_CommRobot, 1).b
                     RefRPos(6) = g_RobotKinematic(g_CommRobot, 1).c
@@ -261,9 +261,9 @@ Partial Public Class frmTraject
                         .Cptob()
                     End With
                     RefPos(0) = g_RobotKinematic(g_CommRobot, 1).SP
-                    RefPos(1) = g_RobotKinematic(g_CommRobot, 1).X * CShort(1000)
-                    RefPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * CShort(1000)
-                    RefPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * CShort(1000)
+                    RefPos(1) = g_RobotKinematic(g_CommRobot, 1).X * 1000
+                    RefPos(2) = g_RobotKinematic(g_CommRobot, 1).Y * 1000
+                    RefPos(3) = g_RobotKinematic(g_CommRobot, 1).Z * 1000
                     RefPos(4) = g_RobotKinematic(g_CommRobot, 1).a
                     RefPos(5) = g_RobotKinematic(g_CommRobot, 1).b
                     RefPos(6) = g_RobotKinematic(g_CommRobot, 1).c
@@ -278,9 +278,9 @@ Partial Public Class frmTraject
                     ' whose existence the check above proved.
                     MOther_idx = lstPos.SelectedIndex
                     RefRPos(0) = lstPos_List(MOther_idx + 1).SP.ToString
-                    RefRPos(1) = (lstPos_List(MOther_idx + 1).Xyz(0) * CShort(1000).ToString)
-                    RefRPos(2) = (lstPos_List(MOther_idx + 1).Xyz(1) * CShort(1000).ToString)
-                    RefRPos(3) = (lstPos_List(MOther_idx + 1).Xyz(2) * CShort(1000).ToString)
+                    RefRPos(1) = (lstPos_List(MOther_idx + 1).Xyz(0) * 1000.ToString)
+                    RefRPos(2) = (lstPos_List(MOther_idx + 1).Xyz(1) * 1000.ToString)
+                    RefRPos(3) = (lstPos_List(MOther_idx + 1).Xyz(2) * 1000.ToString)
                     RefRPos(4) = lstPos_List(MOther_idx + 1).Abc(0).ToString
                     RefRPos(5) = lstPos_List(MOther_idx + 1).Abc(1).ToString
                     RefRPos(6) = lstPos_List(MOther_idx + 1).Abc(2).ToString
