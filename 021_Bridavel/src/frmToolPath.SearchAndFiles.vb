@@ -393,7 +393,7 @@ Partial Public Class frmToolPath
                     ' The Tag is a kind followed by coordinates joined with "_". The kind labels
                     ' include their trailing spaces and must match exactly. A Line carries 6 numbers
                     ' (two end points) and a Curve carries 9 (three points for the arc).
-                    Dim lShapeData() As String = lDatas(enEnty.Tag).Split("_")
+                    Dim lShapeData() As String = lDatas(enColResultColumnName.Tag).Split("_")
                     Select Case lShapeData(0)
                         Case "Line   "
                             If lShapeData.Length <> 7 Then
@@ -433,7 +433,7 @@ Partial Public Class frmToolPath
                     Dim lexists As Boolean = False
                     For Each lItem As devDept.Eyeshot.Block In frmView.Instance.Model1.Blocks
                         ' lDatas(80) is the Parent block name written by the save.
-                        If lItem.Name = lDatas(80) Then
+                        If lItem.Name = lDatas(enColResultColumnName.Parent) Then
                             InData = lItem
                             lexists = True
                             Exit For
@@ -483,38 +483,38 @@ CONTINUE_STANDARD_LOOP:
                     ' m_ColResult(iRow) and m_AngleList(iRow - 1) must already exist here. m_ColResult
                     ' was reset to one entry, so the calls above have to add one entry to each list
                     ' per edge.
-                    m_ColResult(iRow).interference = Convert.ToInt32(Decimal.Parse(lDatas(81)))
-                    m_ColResult(iRow).Katamuki = Double.Parse(lDatas(82))
+                    m_ColResult(iRow).interference = Convert.ToInt32(Decimal.Parse(lDatas(enColResultColumnName.Result)))
+                    m_ColResult(iRow).Katamuki = Double.Parse(lDatas(enColResultColumnName._Numeric_TorchKatamuki))
                     m_AngleList(iRow - 1).TorchKatamuki = m_ColResult(iRow).Katamuki
-                    m_ColResult(iRow).Zenshinkaku = Double.Parse(lDatas(83))
+                    m_ColResult(iRow).Zenshinkaku = Double.Parse(lDatas(enColResultColumnName._Numeric_TorchZenshinkaku))
                     m_AngleList(iRow - 1).TorchZenshinkaku = m_ColResult(iRow).Zenshinkaku
-                    m_ColResult(iRow).Offset.X = Double.Parse(lDatas(84))
-                    m_ColResult(iRow).Offset.Y = Double.Parse(lDatas(85))
-                    m_ColResult(iRow).Offset.Z = Double.Parse(lDatas(86))
+                    m_ColResult(iRow).Offset.X = Double.Parse(lDatas(enColResultColumnName.OffsetX))
+                    m_ColResult(iRow).Offset.Y = Double.Parse(lDatas(enColResultColumnName.OffsetY))
+                    m_ColResult(iRow).Offset.Z = Double.Parse(lDatas(enColResultColumnName.OffsetZ))
                     m_AngleList(iRow - 1).SftX = m_ColResult(iRow).Offset.X
                     m_AngleList(iRow - 1).SftY = m_ColResult(iRow).Offset.Y
                     m_AngleList(iRow - 1).SftZ = m_ColResult(iRow).Offset.Z
-                    m_ColResult(iRow).extension = Double.Parse(lDatas(87))
+                    m_ColResult(iRow).extension = Double.Parse(lDatas(enColResultColumnName.extension))
                     m_AngleList(iRow - 1).WireLength = m_ColResult(iRow).extension
-                    m_ColResult(iRow).weaving = Double.Parse(lDatas(88))
+                    m_ColResult(iRow).weaving = Double.Parse(lDatas(enColResultColumnName.weaving))
                     m_AngleList(iRow - 1).WeaveWidth = m_ColResult(iRow).weaving
-                    m_ColResult(iRow).Positioner = Integer.Parse(lDatas(89))
+                    m_ColResult(iRow).Positioner = Integer.Parse(lDatas(enColResultColumnName.Positioner))
                     ' There is one character per point, and characters beyond InterferencePos.Count
                     ' are ignored.
-                    For i = 0 To lDatas(90).Length - 1
+                    For i = 0 To lDatas(enColResultColumnName.ResultDetails).Length - 1
                         If m_ColResult(iRow).InterferencePos.Count > i Then
-                            m_ColResult(iRow).InterferencePos(i) = Convert.ToInt32(Decimal.Parse(lDatas(90)(i)))
+                            m_ColResult(iRow).InterferencePos(i) = Convert.ToInt32(Decimal.Parse(lDatas(enColResultColumnName.ResultDetails)(i)))
                         End If
                     Next
-                    m_ColResult(iRow).R = Integer.Parse(lDatas(91))
-                    m_ColResult(iRow).S = Integer.Parse(lDatas(92))
-                    m_ColResult(iRow).T = Integer.Parse(lDatas(93))
-                    m_ColResult(iRow).ABC = Integer.Parse(lDatas(94))
-                    m_ColResult(iRow).C = Integer.Parse(lDatas(95))
-                    m_ColResult(iRow).PosiKatamuki = Double.Parse(lDatas(96))
-                    m_ColResult(iRow).leg1 = Integer.Parse(lDatas(97))
-                    m_ColResult(iRow).leg2 = Integer.Parse(lDatas(98))
-                    m_ColResult(iRow).PosiJokashin = Double.Parse(lDatas(99))
+                    m_ColResult(iRow).R = Integer.Parse(lDatas(enColResultColumnName.R))
+                    m_ColResult(iRow).S = Integer.Parse(lDatas(enColResultColumnName.S))
+                    m_ColResult(iRow).T = Integer.Parse(lDatas(enColResultColumnName.T))
+                    m_ColResult(iRow).ABC = Integer.Parse(lDatas(enColResultColumnName.ABC))
+                    m_ColResult(iRow).C = Integer.Parse(lDatas(enColResultColumnName.C))
+                    m_ColResult(iRow).PosiKatamuki = Double.Parse(lDatas(enColResultColumnName._Numeric_PosiKatamuki))
+                    m_ColResult(iRow).leg1 = Integer.Parse(lDatas(enColResultColumnName.leg1))
+                    m_ColResult(iRow).leg2 = Integer.Parse(lDatas(enColResultColumnName.leg2))
+                    m_ColResult(iRow).PosiJokashin = Double.Parse(lDatas(enColResultColumnName._Numeric_PosiJokashin))
                 Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
                     MsgBox(My.Resources.FF_ToolPath_74)
                     UIAbleSwitch(True)
@@ -525,7 +525,7 @@ CONTINUE_STANDARD_LOOP:
                 End Try
                 ' PointNum comes from the length of the saved digit string, not from
                 ' InterferencePos.Count.
-                m_ColResult(iRow).PointNum = lDatas(90).Length
+                m_ColResult(iRow).PointNum = lDatas(enColResultColumnName.ResultDetails).Length
                 ' iRow * Maximum / row count, for example 3 rows and Maximum 100 gives 33, 67,
                 ' 100.
                 frmProgress.Instance.ProgressBar1.Value = CInt(((iRow * frmProgress.Instance.ProgressBar1.Maximum)) / (StringData.Count))
