@@ -200,7 +200,7 @@ Partial Public Class frmToolPath
         _NumericUpDownCount.Value = TrackBar1.Value.ToString
         Dim weldWidth As Double = 0
         ' m_ColResult is offset by one from selIndex because entry 0 belongs to the "All" row.
-        If m_ColResult(selIndex + 1).interference <> 0 Then
+        If m_ColResult(selIndex + 1).interference <> InterfereceType.Incomplete Then
             If m_ColResult(selIndex + 1).InterferencePos(selIndexInEdge) <> InterferecePosType.None Then
                 ' The robot is offset by half the weave width, negative on the left side. For
                 ' example, a width of 6 gives +3, or -3 for Left.
@@ -316,7 +316,7 @@ Partial Public Class frmToolPath
         Dim selIndexInEdge As Integer
         Dim bRet As Boolean = GetLineIndexUnderTrackBar(TrackBar1.Value, selIndex, selIndexInEdge)
         If bRet Then
-            If m_ColResult(selIndex + 1).interference <> 0 Then
+            If m_ColResult(selIndex + 1).interference <> InterfereceType.Incomplete Then
                 If m_ColResult(selIndex + 1).InterferencePos(selIndexInEdge) <> InterferecePosType.None Then
                     weldWidth = numWeaveWidth.Value / 2
                     If m_ColResult(selIndex + 1).InterferencePos(selIndexInEdge) = InterferecePosType.Left Then
@@ -371,7 +371,7 @@ Partial Public Class frmToolPath
         Dim bRet As Boolean = GetLineIndexUnderTrackBar(TrackBar1.Value, selIndex, selIndexInEdge)
 
         If bRet Then
-            If m_ColResult(selIndex + 1).interference <> 0 Then
+            If m_ColResult(selIndex + 1).interference <> InterfereceType.Incomplete Then
                 If m_ColResult(selIndex + 1).InterferencePos(selIndexInEdge) <> InterferecePosType.None Then
                     weldWidth = numWeaveWidth.Value / 2
                     If m_ColResult(selIndex + 1).InterferencePos(selIndexInEdge) = InterferecePosType.Left Then
