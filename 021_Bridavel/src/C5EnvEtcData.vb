@@ -18,11 +18,7 @@ Public Class ClsDigPowerData
 
     ReadOnly Property GetTotalSize As Integer
         Get
-            Dim DataSize As Integer
-
-            DataSize = 985
-
-            Return DataSize
+            Return 985
         End Get
     End Property
 
@@ -255,11 +251,7 @@ Public Class ClsOperatArea
     ''' </summary>
     ReadOnly Property GetTotalSize As Integer
         Get
-            Dim DataSize As Integer
-
-            DataSize = ST_SIZE * BLK_SIZE + 1
-
-            Return DataSize
+            Return ST_SIZE * BLK_SIZE + 1
         End Get
     End Property
 
@@ -502,11 +494,7 @@ Public Class ClsToolShape
     ''' </summary>
     ReadOnly Property GetTotalSize As Integer
         Get
-            Dim DataSize As Integer
-
-            DataSize = (D_SIZE_1 * 1) + D_SIZE_1 * D_SIZE_2 * (3 * D_SIZE_3 * 4 + 4) + 1
-
-            Return DataSize
+            Return (D_SIZE_1 * 1) + D_SIZE_1 * D_SIZE_2 * (3 * D_SIZE_3 * 4 + 4) + 1
         End Get
     End Property
 
@@ -628,11 +616,7 @@ Public Class ClsRiggData
 
     ReadOnly Property GetTotalSize As Integer
         Get
-            Dim DataSize As Integer
-
-            DataSize = 13        'バイトデータなし
-
-            Return DataSize
+            Return 13        'バイトデータなし
         End Get
     End Property
 

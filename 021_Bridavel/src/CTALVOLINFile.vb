@@ -308,8 +308,7 @@ Public Class CTALVOLINFile
     ''' <returns></returns>
     Private Function getLastRowIndex(worksheet As ISheet) As Integer
         ' LastRowNum is the zero-based index of the last row, not a count.
-        Dim ret As Integer = worksheet.LastRowNum
-        Return ret
+        Return worksheet.LastRowNum
     End Function
 
     ' 2023.10 ワーク座標から変換

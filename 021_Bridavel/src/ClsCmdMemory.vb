@@ -180,10 +180,7 @@ Public Class ClsCmdMemory
         Next
 
 
-        Dim NewPrm As String
-        NewPrm = Join(PrmString, " ")
-
-        Return NewPrm
+        Return Join(PrmString, " ")
     End Function
 
 End Class

@@ -653,9 +653,7 @@ Public Class ClsCornMark
         Idx = ClsDataInfo.GetItemPos(Idx, m_DataInfo)
         If Idx < 0 Then Return -1
         PointParam = ParamAry(Idx)
-        Dim pno As Integer = Integer.Parse(PointParam)
-
-        Return pno
+        Return Integer.Parse(PointParam)
     End Function
     ''' <summary>
     ''' Maps grid row to cone index. It holds only rows given a cone by Create or Insert, and its

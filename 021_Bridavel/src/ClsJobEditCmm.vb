@@ -282,10 +282,8 @@ Public Class ClsJobEditCmm
             Return 0
         End If
 
-        Dim nLen As Integer
         '文字列取得
-        nLen = System.Text.Encoding.GetEncoding("shift_jis").GetByteCount(strData)
-        Return nLen
+        Return System.Text.Encoding.GetEncoding("shift_jis").GetByteCount(strData)
 
     End Function
 

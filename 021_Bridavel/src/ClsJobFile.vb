@@ -406,8 +406,7 @@ Public Class ClsJobFile
         ' Only the low byte names the file: &H12B4 gives "J-B4.RBT"; the rest of the number is in
         ' the folder name.
         Dim WkStr As String = JobNo.ToString("X4")
-        Dim FileName As String = "J-" + WkStr.Substring(2, 2) + ".RBT"
-        Return FileName
+        Return "J-" + WkStr.Substring(2, 2) + ".RBT"
     End Function
 
     ''' <summary>
@@ -661,8 +660,7 @@ Public Class ClsPoint
     ''' <returns></returns>
     Public Function GetPointRow(ByVal PointNo As Integer) As Integer
         ' With duplicate point numbers the lowest row is returned; -1 when none.
-        Dim Index As Integer = Array.IndexOf(m_Point, PointNo)
-        Return Index
+        Return Array.IndexOf(m_Point, PointNo)
     End Function
 
     ''' <summary>

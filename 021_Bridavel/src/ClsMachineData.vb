@@ -116,7 +116,6 @@ Public Class ClsMachineData
         Dim Div As Double
         Dim Num As Double
         Dim StrFmt As String
-        Dim StrRes As String
 
         If Dec = 0 Then Return Data.ToString
 
@@ -128,9 +127,7 @@ Public Class ClsMachineData
             StrFmt &= "0"
         Next
 
-        StrRes = Double.Parse(CStr(Num)).ToString(StrFmt)
-
-        Return StrRes
+        Return Double.Parse(CStr(Num)).ToString(StrFmt)
     End Function
 
 #End Region

@@ -193,15 +193,13 @@ Public Class ClsRbtData
     ''' </summary>
     Public Function CreateUpDate() As String
 
-        Dim Str As String = ""
         Dim y As String = Byte2String(m_kannri, 36, 4)
         Dim mon As String = Byte2String(m_kannri, 40, 2)
         Dim d As String = Byte2String(m_kannri, 42, 2)
         Dim h As String = Byte2String(m_kannri, 44, 2)
         Dim m As String = Byte2String(m_kannri, 46, 2)
 
-        Str = String.Format("{0}-{1}-{2} {3}:{4}", y, mon, d, h, m)
-        Return Str
+        Return String.Format("{0}-{1}-{2} {3}:{4}", y, mon, d, h, m)
     End Function
 
     ''' <summary>
@@ -325,9 +323,7 @@ Public Class ClsRbtData
     Public Function GetMdRbtType(ByVal Data As Byte()) As Integer
 
         Dim sysNo As Integer = BitConverter.ToInt16(Data, 0)
-        Dim robotType As Integer = (sysNo And &HFF00&) >> 8
-
-        Return robotType
+        Return (sysNo And &HFF00&) >> 8
     End Function
 
     ''' <summary>
@@ -336,15 +332,13 @@ Public Class ClsRbtData
     ''' </summary>
     Public Function CrtMdDate(Data As Byte()) As String
 
-        Dim Str As String = ""
         Dim y As String = Byte2String(Data, 78, 4)
         Dim mon As String = Byte2String(Data, 82, 2)
         Dim d As String = Byte2String(Data, 84, 2)
         Dim h As String = Byte2String(Data, 86, 2)
         Dim m As String = Byte2String(Data, 88, 2)
 
-        Str = String.Format("{0}-{1}-{2} {3}:{4}", y, mon, d, h, m)
-        Return Str
+        Return String.Format("{0}-{1}-{2} {3}:{4}", y, mon, d, h, m)
 
     End Function
 

@@ -460,8 +460,7 @@ Public Class ClsRbtMove
     ''' <remarks></remarks>
     Private Function GetNameAxis(ByVal Name As String) As Integer
         Dim NameArray As String() = {"U", "V", "W", "J", "K", "L"}
-        Dim NP As Integer = System.Array.IndexOf(NameArray, Name)
-        Return NP
+        Return System.Array.IndexOf(NameArray, Name)
     End Function
     ''' <summary>
     ''' ポジショナセット(位置指定有の時)

@@ -641,7 +641,6 @@ Public Class ClsToText
 
         Dim Pattarn As String
         Dim DataBit As Int64
-        Dim Result As String
 
         Pattarn = ""
 
@@ -668,9 +667,7 @@ Public Class ClsToText
 
         Pattarn = m_CjobComm.Reverse(Pattarn)
 
-        Result = Right(Pattarn, Len)
-
-        Return Result
+        Return Right(Pattarn, Len)
 
     End Function
 

@@ -19,11 +19,8 @@ Friend Class UserUtility
     ''' <returns>Integer</returns>
     Public Shared Function LenA(ByVal str As String) As Integer
 
-        Dim strSize As Integer
         ' This counts Shift-JIS bytes, so "aあ" is 3.
-        strSize = System.Text.Encoding.GetEncoding("Shift-JIS").GetBytes(str).Length
-
-        Return strSize
+        Return System.Text.Encoding.GetEncoding("Shift-JIS").GetBytes(str).Length
 
     End Function
 
@@ -516,9 +513,7 @@ As String
             Next
         Next
 
-        Dim copy As New Geometry.Transformation
-        copy = mat.Clone
-        Return copy
+        Return mat.Clone
 
     End Function
 #End Region
@@ -1070,8 +1065,7 @@ As String
         Try
             IO.File.Delete(file)
             Dim folder As String = IO.Path.GetDirectoryName(file)
-            Dim ret As Boolean = RemoveFolderIfEmpty(folder, MethodBase.GetCurrentMethod().Name)
-            Return ret
+            Return RemoveFolderIfEmpty(folder, MethodBase.GetCurrentMethod().Name)
         Catch e As Exception
             Console.WriteLine("{0} L{1} {2}", MethodBase.GetCurrentMethod().Name, GetLineNumber(1331), e.Message)
             Return False

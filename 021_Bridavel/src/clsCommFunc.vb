@@ -98,17 +98,14 @@ Public Class clsCommFunc
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function SetStrDig(ByVal str As String, ByVal size As Integer) As String
-        Dim stmp As String = ""
         If str.Length > size Then
-            stmp = str.Substring(0, size)
-            Return stmp
+            Return str.Substring(0, size)
         End If
         Dim sb As New System.Text.StringBuilder(str)
         Dim tsize As Integer
         tsize = size - str.Length
         sb.Insert(str.Length, " ", tsize)
-        stmp = sb.ToString
-        Return stmp
+        Return sb.ToString
 
     End Function
     ''' <summary>
@@ -120,7 +117,6 @@ Public Class clsCommFunc
     ''' <returns>変換された文字列値</returns>
     ''' <remarks></remarks>
     Public Shared Function SetDecDig(ByVal str As String, ByVal size As Integer, ByVal decp As Integer) As String
-        Dim stmp As String = str
         Dim digform As String = ""
         Dim dtmp As Double
 
@@ -139,9 +135,7 @@ Public Class clsCommFunc
 
         dtmp = CDbl(str)
 
-        stmp = String.Format(digform, dtmp)
-
-        Return stmp
+        Return String.Format(digform, dtmp)
     End Function
 
     ''' <summary>
@@ -153,7 +147,6 @@ Public Class clsCommFunc
     ''' <returns>変換された文字列値</returns>
     ''' <remarks></remarks>
     Public Shared Function SetDecDig2(ByVal str As String, ByVal size As Integer, ByVal decp As Integer) As String
-        Dim stmp As String = str
         Dim digform As String = ""
         Dim dtmp As Double
 
@@ -167,9 +160,7 @@ Public Class clsCommFunc
 
         dtmp = CDbl(str)
 
-        stmp = String.Format(digform, dtmp)
-
-        Return stmp
+        Return String.Format(digform, dtmp)
     End Function
 
     ''' <summary>
@@ -303,15 +294,13 @@ Public Class clsCommFunc
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function TextForm(form As String, txt As String) As String
-        Dim strOut As String = ""
         Dim dvalue As Double = 0
 
         If IsNumeric(txt) Then
             dvalue = Double.Parse(txt)
         End If
 
-        strOut = dvalue.ToString(form)
-        Return strOut
+        Return dvalue.ToString(form)
 
     End Function
 
@@ -367,11 +356,7 @@ Public Class clsCommFunc
             coldtl(i) = CInt(tmcol)
         Next i
 
-        Dim retcol As Drawing.Color
-
-        retcol = Drawing.Color.FromArgb(coldtl(0), coldtl(1), coldtl(2), coldtl(3))
-
-        Return retcol
+        Return Drawing.Color.FromArgb(coldtl(0), coldtl(1), coldtl(2), coldtl(3))
 
     End Function
 

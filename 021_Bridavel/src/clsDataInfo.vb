@@ -118,7 +118,7 @@ Public Class ClsDataInfo
     Public Function GetGroupPos(ByVal DataInfo As List(Of ClsJobDefine.DATA_INFO), ByVal GroupNo As Integer, ByRef Start As Integer) As Integer
 
         Dim ObjCnt As Integer = 0
-        Dim i, Size As Integer
+        Dim i As Integer
 
         For i = 0 To DataInfo.Count - 1
             If DataInfo.Item(i).Dtype = "UN_CN" Then
@@ -128,9 +128,7 @@ Public Class ClsDataInfo
             End If
         Next
 
-        Size = i - Start
-
-        Return Size
+        Return i - Start
 
     End Function
 

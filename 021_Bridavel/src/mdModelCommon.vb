@@ -556,15 +556,13 @@ Module mdModelCommon
     ''' </summary>
     Public Function FindBlock(name As String, model As Eyeshot.Control.Design) As Eyeshot.Entities.BlockReference
 
-        Dim rstBref As Eyeshot.Entities.BlockReference
         For Each blk As Eyeshot.Block In model.Blocks
             For Each ent In blk.Entities
 
                 If TypeOf ent Is Eyeshot.Entities.BlockReference Then
                     Dim bref As Eyeshot.Entities.BlockReference = ent
                     If bref.BlockName = name Then
-                        rstBref = bref
-                        Return rstBref
+                        Return bref
                     End If
                 End If
             Next
