@@ -2596,7 +2596,7 @@ QIT:
                 .max = GetVal(bytes, j, 4S) / 100 : j = j + 4
                 ' The six robot axes are narrowed by 0.01 on each side. Example: -170.00 to 170.00
                 ' becomes -169.99 to 169.99.
-                If i < 6 Then .min = .min + CDbl(0.01) : .max = .max - CDbl(0.01)
+                If i < 6 Then .min = .min + 0.01 : .max = .max - 0.01
             End With
         Next
         For i = 0 To 5

@@ -53,11 +53,11 @@ Friend Class CKOMMICSPosition
     ' KOMMICS Integer[4byte] get function
     '-----------------------------------------------------------
     Public Function GetLong(ByVal inpByte As Byte(), ByVal st As Short) As Integer
-        Return CType(BitConverter.ToInt32(inpByte, st), Integer)
+        Return BitConverter.ToInt32(inpByte, st)
     End Function
     Public Function GetInteger(ByVal inpByte As Byte(), ByVal st As Short) As Short
 
-        Return CType(BitConverter.ToInt16(inpByte, st), Short)
+        Return BitConverter.ToInt16(inpByte, st)
     End Function
     '------------------------------------------------------------
     ' KOMMICS-A information eporting completion

@@ -549,12 +549,12 @@ Public Class ClsSearchShift
                 .sp = Spindle
                 ' Only the position is divided by 1000, so a start X of 1500 becomes 1.5. The a, b
                 ' and c orientation values pass through unscaled.
-                .X = CType((pStart.X / 1000), Double)
-                .Y = CType((pStart.Y / 1000), Double)
-                .Z = CType((pStart.Z / 1000), Double)
-                .a = CType(pCurSP.X, Double)
-                .b = CType(pCurSP.Y, Double)
-                .c = CType(pCurSP.Z, Double)
+                .X = pStart.X / 1000
+                .Y = pStart.Y / 1000
+                .Z = pStart.Z / 1000
+                .a = pCurSP.X
+                .b = pCurSP.Y
+                .c = pCurSP.Z
                 ' 99 in slot 0 marks a Cbtop failure.
                 If .Cbtop(True) = False Then m_LimitRes(0) = CType(99, Byte) : Return 1
                 For i As Integer = 0 To 5

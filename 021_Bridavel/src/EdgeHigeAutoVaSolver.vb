@@ -281,7 +281,7 @@ Public Class EdgeHigeAutoVaSolver
         If TypeOf leaf Is Entities.Mesh Then
             Return DirectCast(leaf, Entities.Mesh).IsPointInside(Pl)
         ElseIf TypeOf leaf Is Entities.Brep Then
-            Return CBool(DirectCast(leaf, Entities.Brep).IsPointInside(Pl, False))
+            Return DirectCast(leaf, Entities.Brep).IsPointInside(Pl, False)
         ElseIf TypeOf leaf Is Entities.Surface Then
             ' ざっくり：まず SBB 的な判定が無いので、NearestFace によるフォールバック（保守的）
             ' m_EyeMousePick は NearestFace で判定していましたが、誤判定リスクが高いので「内部判定できない」扱いにします。
@@ -419,7 +419,7 @@ Public Class EdgeHigeAutoVaSolver
 
         ' winDeg is clamped to 3..120 and then halved with integer division, so 45 gives halfW =
         ' 22 and a window of 45 one-degree slots.
-        Dim halfW As Integer = CInt(Math.Max(3, Math.Min(120, winDeg)) \ 2)
+        Dim halfW As Integer = Math.Max(3, Math.Min(120, winDeg)) \ 2
         For d As Integer = -halfW To halfW
             Dim j As Integer = ((pk2Idx + d) Mod 360)
             If j < 0 Then j += 360
@@ -466,10 +466,10 @@ Public Class EdgeHigeAutoVaSolver
         ' 2σ クラスタ平均方向
         Dim sumV As Vector3D = New Vector3D(0, 0, 0)
 
-        Dim sig As Integer = CInt(halfW)
+        Dim sig As Integer = halfW
         For off As Integer = -sig To sig
             ' Adding 360 keeps the index non-negative, because off is never below -60.
-            Dim kk As Integer = CInt((bestMeanK + off + 360) Mod 360)
+            Dim kk As Integer = (bestMeanK + off + 360) Mod 360
             Dim ww As Double = sc(kk)
             If ww <= 0 Then Continue For
             Dim dirx As Vector3D = DirectCast(bx.Clone, Vector3D)

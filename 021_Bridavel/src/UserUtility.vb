@@ -109,7 +109,7 @@ As String
             Dim c As Byte = bytes(pointer)
             ' ESC is treated as non-ASCII so that text carrying JIS escape sequences reaches the
             ' escape check below.
-            If c = &H1B OrElse CInt(&H80) <= c Then
+            If c = &H1B OrElse &H80 <= c Then
                 isAscii = False
                 Exit For
             End If
@@ -172,9 +172,9 @@ As String
 
             ' A Shift-JIS lead byte is 81–9F or E0–FC, and the trail byte is 40–7E or 80–FC. For
             ' example, 82 A0 adds 2.
-            If (CInt(&H81) <= c1 AndAlso c1 <= CInt(&H9F)) OrElse (CInt(&HE0) <= c1 AndAlso c1 <= CInt(&HFC)) Then
+            If (&H81 <= c1 AndAlso c1 <= &H9F) OrElse (&HE0 <= c1 AndAlso c1 <= &HFC) Then
                 '２バイト系漢字コード』（SHIFT-JISとよく似た体系～）
-                If (CInt(&H40) <= c2 AndAlso c2 <= CInt(&H7E)) OrElse (CInt(&H80) <= c2 AndAlso c2 <= CInt(&HFC)) Then
+                If (&H40 <= c2 AndAlso c2 <= &H7E) OrElse (&H80 <= c2 AndAlso c2 <= &HFC) Then
                     '２バイト系漢字コード』（SHIFT-JISとよく似た体系～）
                     sjisCount += 2
                     ' This skips the trail byte so it is not read again as a lead byte.
@@ -189,12 +189,12 @@ As String
             Dim c2 As Byte = bytes(pointer + 1)
             ' AndAlso binds tighter than OrElse, so this reads as (A1–FE, A1–FE pair) OrElse (8E
             ' followed by A1–DF). Both add 2.
-            If (CInt(&HA1) <= c1 AndAlso c1 <= CInt(&HFE) AndAlso CInt(&HA1) <= c2) AndAlso c2 <= CInt(&HFE) OrElse (c1 = &H8E AndAlso (CInt(&HA1) <= c2 AndAlso c2 <= CInt(&HDF))) Then
+            If (&HA1 <= c1 AndAlso c1 <= &HFE AndAlso &HA1 <= c2) AndAlso c2 <= &HFE OrElse (c1 = &H8E AndAlso (&HA1 <= c2 AndAlso c2 <= &HDF)) Then
                 eucCount += 2
                 pointer += 1
             ElseIf pointer < dataSize - 2 Then
                 Dim c3 As Byte = bytes(pointer + 2)
-                If c1 = &H8F AndAlso CInt(&HA1) <= c2 AndAlso c2 <= CInt(&HFE) AndAlso (CInt(&HA1) <= c3 AndAlso c3 <= CInt(&HFE)) Then
+                If c1 = &H8F AndAlso &HA1 <= c2 AndAlso c2 <= &HFE AndAlso (&HA1 <= c3 AndAlso c3 <= &HFE) Then
                     eucCount += 3
                     pointer += 2
                 End If
@@ -207,13 +207,13 @@ As String
 
             ' Only two-byte (C0–DF lead) and three-byte (E0–EF lead) UTF-8 forms are counted.
             ' Four-byte sequences score nothing.
-            If CInt(&HC0) <= c1 AndAlso c1 <= CInt(&HDF) AndAlso CInt(&H80) <= c2 AndAlso c2 <= CInt(&HBF) Then
+            If &HC0 <= c1 AndAlso c1 <= &HDF AndAlso &H80 <= c2 AndAlso c2 <= &HBF Then
                 'UTF-8 : 2 bytes
                 utf8Count += 2
                 pointer += 1
             ElseIf pointer < dataSize - 2 Then
                 Dim c3 As Byte = bytes(pointer + 2)
-                If CInt(&HE0) <= c1 AndAlso c1 <= CInt(&HEF) AndAlso CInt(&H80) <= c2 AndAlso c2 <= CInt(&HBF) AndAlso CInt(&H80) <= c3 AndAlso c3 <= CInt(&HBF) Then
+                If &HE0 <= c1 AndAlso c1 <= &HEF AndAlso &H80 <= c2 AndAlso c2 <= &HBF AndAlso &H80 <= c3 AndAlso c3 <= &HBF Then
                     'UTF-8 : 3 bytes
                     utf8Count += 3
                     pointer += 2

@@ -152,10 +152,10 @@ Public Class clsTeachTool
          ' already cleared.
          If Kinematic_1.Cbtop(True) Then ' Kinematic data to angle 
             For index = 0 To 5
-               Me.m_MovPara.lAng(i, index + 1) = CInt(Kinematic_1.angle(index) * CInt(mc_Long))
+               Me.m_MovPara.lAng(i, index + 1) = CInt(Kinematic_1.angle(index) * mc_Long)
                If (i = 1) Then
                   'End角度も入力された場合
-                  Me.m_MovPara.lEndAng(index + 1) = CInt(Kinematic_1.angle(index) * CInt(mc_Long))
+                  Me.m_MovPara.lEndAng(index + 1) = CInt(Kinematic_1.angle(index) * mc_Long)
                End If
             Next
          Else
@@ -607,9 +607,9 @@ Public Class clsTeachTool
       mt_mat.ox = CSng(-(first_pos.x - end_pos.x + p_xy.x * mt_mat.nx) / p_xy.y)
       mt_mat.oy = CSng(-(first_pos.y - end_pos.y + p_xy.x * mt_mat.ny) / p_xy.y)
       mt_mat.oz = CSng(-(first_pos.z - end_pos.z + p_xy.x * mt_mat.nz) / p_xy.y)
-      mt_mat.ax = CSng(mt_mat.ny * mt_mat.oz - mt_mat.nz * mt_mat.oy)
-      mt_mat.ay = CSng(mt_mat.nz * mt_mat.ox - mt_mat.nx * mt_mat.oz)
-      mt_mat.az = CSng(mt_mat.nx * mt_mat.oy - mt_mat.ny * mt_mat.ox)
+      mt_mat.ax = mt_mat.ny * mt_mat.oz - mt_mat.nz * mt_mat.oy
+      mt_mat.ay = mt_mat.nz * mt_mat.ox - mt_mat.nx * mt_mat.oz
+      mt_mat.az = mt_mat.nx * mt_mat.oy - mt_mat.ny * mt_mat.ox
 
 
       Me.m_MovPara.lPos(0, 0) = CInt(lStart(0, 0))
@@ -637,7 +637,7 @@ Public Class clsTeachTool
 
          If Kinematic.cbtop(True) Then
             For i1 = 0 To 5
-               Me.m_MovPara.lAng(i, i1 + 1) = CInt(Kinematic.angle(i1) * CInt(mc_Long))
+               Me.m_MovPara.lAng(i, i1 + 1) = CInt(Kinematic.angle(i1) * mc_Long)
             Next
          Else
             Return (False)
