@@ -2417,7 +2417,7 @@ L1:
     End Function
 
 
-    Private Function recievChk(ByRef p_cnt As Integer, ByRef str_Renamed() As Byte) As Boolean
+    Private Function recievChk(ByRef p_cnt As Integer, ByRef rcvData() As Byte) As Boolean
 
         Dim RcvLen As Short
         Dim ByteArray() As Byte
@@ -2448,7 +2448,7 @@ L1:
         m_ns.Read(ByteArray, 0, p_cnt)
 
         For k = 0 To p_cnt - 1
-            str_Renamed(k) = ByteArray(k)
+            rcvData(k) = ByteArray(k)
         Next
 
         recievChk = True
@@ -2569,7 +2569,7 @@ QIT:
         Dim x, y As RobotAttribute(,)
         Dim ret As DialogResult
         Dim vMsg
-        Dim xEnum2 As Object
+        Dim kinematic As Object
 
         If Not m_bOpen Then Exit Function
 
@@ -2656,13 +2656,13 @@ QIT:
 
         For i = 0 To 1
             If g_RobotKinematic(m_ControllerNo, i) IsNot Nothing Then
-                ' Both kinematic objects take the limits of axes 0-5. xEnum2 is late-bound under
+                ' Both kinematic objects take the limits of axes 0-5. kinematic is late-bound under
                 ' Option Strict Off.
-                xEnum2 = g_RobotKinematic(m_ControllerNo, i)
+                kinematic = g_RobotKinematic(m_ControllerNo, i)
 
                 For ii = 0 To 5
-                    xEnum2.min(ii) = g_RobotAttribute(m_ControllerNo, ii).min
-                    xEnum2.max(ii) = g_RobotAttribute(m_ControllerNo, ii).max
+                    kinematic.min(ii) = g_RobotAttribute(m_ControllerNo, ii).min
+                    kinematic.max(ii) = g_RobotAttribute(m_ControllerNo, ii).max
                 Next
             End If
         Next

@@ -44,7 +44,7 @@ Public Class ClsC4_C5Mgr
         ' both are found the user picks in FrmSetC4_C5, so SetRbtNo must be set before this call.
         Dim Ret As Integer
         Dim Flg(1) As Boolean
-        Dim Obj1 As New ClsJobFile
+        Dim jFile As New ClsJobFile
         Dim Dir As String
         Dim File As String
         Dim FileAll As String
@@ -61,8 +61,8 @@ Public Class ClsC4_C5Mgr
                 If m_DataNo(i, no) < 0 Then
                     Continue For
                 End If
-                Dir = Obj1.JobDirName(m_DataNo(i, no))                          'ディレクトリネームを求める
-                File = Obj1.JobFileName(m_DataNo(i, no))                        'ファイルネームを求める
+                Dir = jFile.JobDirName(m_DataNo(i, no))                          'ディレクトリネームを求める
+                File = jFile.JobFileName(m_DataNo(i, no))                        'ファイルネームを求める
                 FileAll = IO.Path.Combine(Path, Dir)                            'フルパスを作成
                 FileAll = IO.Path.Combine(FileAll, File)
 

@@ -340,16 +340,16 @@ Public Class EdgeHigeAutoVaSolver
             End If
             b0.Normalize()
 
-            Dim aa As Double = 45.0R
+            Dim rotDeg As Double = 45.0R
             Dim b45 As Vector3D = DirectCast(b0.Clone, Vector3D)
             Dim bm45 As Vector3D = DirectCast(b0.Clone, Vector3D)
 
             Dim R1 As New Transformation(1)
-            R1.Rotation(Utility.DegToRad(aa), ax, Point3D.Origin)
+            R1.Rotation(Utility.DegToRad(rotDeg), ax, Point3D.Origin)
             b45.TransformBy(R1) : b45.Normalize()
 
             Dim R2 As New Transformation(1)
-            R2.Rotation(Utility.DegToRad(-aa), ax, Point3D.Origin)
+            R2.Rotation(Utility.DegToRad(-rotDeg), ax, Point3D.Origin)
             bm45.TransformBy(R2) : bm45.Normalize()
 
             Dim seg45 As New Segment3D(probe, probe + rayLenMm * b45)
