@@ -1172,7 +1172,7 @@ QIT:
             ReDim Preserve sdata(l)
             sdata(l) = d
             l = l + 1
-        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = &H3
+        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = mc_ETX
 
 
         sum = 0
@@ -1262,7 +1262,7 @@ QIT:
             ReDim Preserve sdata(l)
             sdata(l) = d
             l = l + 1
-        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = &H3
+        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = mc_ETX
 
 
         sum = 0
@@ -1326,7 +1326,7 @@ QIT:
             ReDim Preserve sdata(l)
             sdata(l) = d
             l = l + 1
-        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = &H3
+        Loop Until sdata(l - 4) = mc_CR And sdata(l - 3) = mc_ETX
 
         sum = 0
         For k = 1 To l - 3
@@ -1419,7 +1419,7 @@ QIT:
                 If k > 2 Then
                     ' A block ends two bytes after ETB or after CR ETX, leaving k on the last
                     ' checksum byte. The k > 2 test keeps the look-back inside the array.
-                    If b(k - 2) = mc_ETB Or b(k - 3) = mc_CR And b(k - 2) = 3 Then Exit Do
+                    If b(k - 2) = mc_ETB Or b(k - 3) = mc_CR And b(k - 2) = mc_ETX Then Exit Do
                 End If
                 k = k + 1
             Loop
@@ -1472,7 +1472,7 @@ QIT:
             bACK = Not bACK
 
             ' ETX ends the listing. ETB means another block follows, and k restarts at 0 for it.
-            If b(k - 2) = 3 Then Exit Do
+            If b(k - 2) = mc_ETX Then Exit Do
 
             'in case over 256 bytes
             k = 0
@@ -1663,7 +1663,7 @@ QIT:
             If bSts(0) Then
                 If sdata(l - 3) = mc_ETB Then Exit Do
             Else
-                If sdata(l - 3) = 3 Then Exit Do
+                If sdata(l - 3) = mc_ETX Then Exit Do
             End If
         Loop
 
@@ -1829,7 +1829,7 @@ QIT:
 
             dataCnt = 0
             ReDim sdata(dataCnt)
-            sdata(dataCnt) = 2
+            sdata(dataCnt) = mc_STX
 
             While Loc(cfil) < LOF(cfil)
                 dataCnt = dataCnt + 1
@@ -1850,10 +1850,10 @@ QIT:
             dataCnt = dataCnt + 1
             If tcnt Then
 
-                sdata(dataCnt) = 3
+                sdata(dataCnt) = mc_ETX
             Else
 
-                sdata(dataCnt) = 23
+                sdata(dataCnt) = mc_ETB
             End If
 
             sum = 0
@@ -1907,7 +1907,7 @@ QIT:
                 ' A block ends two bytes after ETB (23) or ETX (3); dataCnt is then the index of
                 ' the last checksum byte.
                 If dataCnt > 2 Then
-                    If sdata(dataCnt - 2) = 23 Or sdata(dataCnt - 2) = &H3 Then Exit Do
+                    If sdata(dataCnt - 2) = mc_ETB Or sdata(dataCnt - 2) = mc_ETX Then Exit Do
                 End If
                 dataCnt = dataCnt + 1
             Loop
@@ -1939,7 +1939,7 @@ QIT:
             End If
             bAck = Not bAck
 
-        Loop Until sdata(dataCnt - 2) = &H3
+        Loop Until sdata(dataCnt - 2) = mc_ETX
         Catch ex As Exception
             Call FileClose(cfil)
             Throw
@@ -2329,7 +2329,7 @@ L1:
 
         If m_tcp.Connected = False Then Exit Function
         ' Every command goes out as three bytes: 5, the code, CR.
-        SendData(0) = 5 : SendData(1) = Cmd : SendData(2) = 13
+        SendData(0) = mc_ENQ : SendData(1) = Cmd : SendData(2) = mc_CR
         '==================================================================
         m_ns.Write(SendData, 0, SendData.Length)
         '==================================================================
@@ -2360,7 +2360,7 @@ L1:
 
         ' The reply must mirror the sendCmd framing: 5, the expected code, then CR. Any other
         ' three bytes fail.
-        If iSts(0) = 5 And iSts(1) = sts And iSts(2) = mc_CR Then
+        If iSts(0) = mc_ENQ And iSts(1) = sts And iSts(2) = mc_CR Then
             recievSts = True
 
         End If
@@ -2380,15 +2380,15 @@ L1:
         Select Case sts
             Case mc_ACK0
                 l = 2
-                iAck(0) = 6 : iAck(1) = sts
+                iAck(0) = mc_ACK : iAck(1) = sts
 
             Case mc_ACK1
                 l = 2
-                iAck(0) = 6 : iAck(1) = sts
+                iAck(0) = mc_ACK : iAck(1) = sts
 
             Case mc_ACK01
                 l = 2
-                iAck(0) = 6 : iAck(1) = sts
+                iAck(0) = mc_ACK : iAck(1) = sts
 
             Case Else
                 l = 1
@@ -2486,7 +2486,7 @@ L1:
 
         ' Request frames are 262 bytes: STX at 0, then bytes 3 and 4 copied from m_System, then
         ' the payload. A two-byte checksum sits at 259-260 and ETB (&H17) at 261.
-        bytes(0) = 2 : bytes(3) = m_System(0) : bytes(4) = m_System(1)
+        bytes(0) = mc_STX : bytes(3) = m_System(0) : bytes(4) = m_System(1)
         ' mc_MRC is 77, and here it serves as an index. stNo goes to 77-78 and EnNo to 79-80, low
         ' byte first.
         bytes(mc_MRC) = GetByte(stNo, 1) : bytes(78) = GetByte(stNo, 2)
@@ -2495,7 +2495,7 @@ L1:
         ' The sum covers bytes 1 to 258 (&H102).
         Do While i <= &H102S : sum = sum + bytes(i) : i = i + 1 : Loop
         bytes(259) = GetByte(sum, 1) : bytes(260) = GetByte(sum, 2)
-        bytes(261) = &H17S
+        bytes(261) = mc_ETB
         m_ns.Write(bytes, 0, bytes.Length)
         sendMDataCtr = True
     End Function
@@ -2550,13 +2550,13 @@ QIT:
         ' BitConverter uses host order, little-endian on x86 and x64, so the low byte lands in 5.
         ' Example: 300 (&H12C) puts &H2C at 5 and &H01 at 6.
         Dim ibyte As Byte() = BitConverter.GetBytes(value)
-        bytes(0) = 2 : bytes(3) = m_System(0) : bytes(4) = m_System(1)
+        bytes(0) = mc_STX : bytes(3) = m_System(0) : bytes(4) = m_System(1)
         bytes(5) = ibyte(0)
         bytes(6) = ibyte(1)
         sum = 0 : i = 1
         Do While i <= &H102S : sum = sum + bytes(i) : i = i + 1 : Loop
         bytes(259) = GetByte(sum, 1) : bytes(260) = GetByte(sum, 2)
-        bytes(261) = &H17S
+        bytes(261) = mc_ETB
         m_ns.Write(bytes, 0, bytes.Length)
         sendJobStepNo = True
 
@@ -2727,12 +2727,12 @@ QIT:
 
         If Not m_bOpen Then Exit Function
 
-        bytes(0) = 2 : bytes(3) = m_System(0) : bytes(4) = m_System(1)
+        bytes(0) = mc_STX : bytes(3) = m_System(0) : bytes(4) = m_System(1)
         bytes(mc_MRC) = GetByte(mNo, 1) : bytes(78) = GetByte(mNo, 2)
         sum = 0 : i = 1
         Do While i <= &H102S : sum = sum + bytes(i) : i = i + 1 : Loop
         bytes(259) = GetByte(sum, 1) : bytes(260) = GetByte(sum, 2)
-        bytes(261) = &H17S
+        bytes(261) = mc_ETB
         m_ns.Write(bytes, 0, bytes.Length)
         sendMonCtr = True
 
@@ -2851,7 +2851,7 @@ QIT:
 
         If Not m_bOpen Then Exit Function
 
-        bytes(0) = 2
+        bytes(0) = mc_STX
         bytes(3) = m_System(0) : bytes(4) = m_System(1)
         ' Bytes 7-10 are fixed. The register number goes to 77-78 and again to 79-80, the slots
         ' sendMDataCtr fills with stNo and EnNo.
@@ -2862,7 +2862,7 @@ QIT:
         sum = 0 : i = 1
         Do While i <= &H102S : sum = sum + bytes(i) : i = i + 1 : Loop
         bytes(259) = GetByte(sum, 1) : bytes(260) = GetByte(sum, 2)
-        bytes(261) = &H17S
+        bytes(261) = mc_ETB
         m_ns.Write(bytes, 0, bytes.Length)
         sendRegCtr = True
 
@@ -2876,7 +2876,7 @@ QIT:
         If Not m_bOpen Then Exit Function
 
         ' Unlike the other request frames, bytes 3-4 here carry ctrl, not m_System.
-        bytes(0) = 2 : bytes(1) = 1 : bytes(2) = 0
+        bytes(0) = mc_STX : bytes(1) = 1 : bytes(2) = 0
         bytes(3) = GetByte(m_dstPositi.ctrl, 1) : bytes(4) = GetByte(m_dstPositi.ctrl, 2)
         bytes(5) = m_dstPositi.sp : j = 6
         For i = 0 To 8 'rbt(0)-rbt(2): x, y, z ; rbt(3)-rbt(5);a, b, c ; rbt(6)-rbt(8): 1EX, 2EX, 3EX
@@ -2896,7 +2896,7 @@ QIT:
         sum = 0 : i = 1
         Do While i <= 258 : sum = sum + bytes(i) : i = i + 1 : Loop
         bytes(259) = GetByte(sum, 1) : bytes(260) = GetByte(sum, 2)
-        bytes(261) = &H17S
+        bytes(261) = mc_ETB
         m_ns.Write(bytes, 0, bytes.Length)
         sendReg = True
 
