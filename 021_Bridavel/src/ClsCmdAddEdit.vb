@@ -34,7 +34,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(7, 1, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(VMove, VMove_Offset, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = m_DataInfo(0).Name
@@ -48,7 +48,7 @@ Public Class ClsCmdAddEdit
         NewParam(8) = m_DataInfo(4).Name
         NewParam(9) = OffsetZ.ToString("0.00")
 
-        Ret = m_JobEditForm.AddStep(7, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(VMove, VMove_Offset, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
     End Function
@@ -66,7 +66,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(9, 3, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(ExMove, ExMove_AReg, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = RegNo.ToString
@@ -75,7 +75,7 @@ Public Class ClsCmdAddEdit
         NewParam(3) = m_DataInfo(2).Name
         NewParam(4) = Pass.ToString
        
-        Ret = m_JobEditForm.AddStep(9, 3, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(ExMove, ExMove_AReg, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
     End Function
@@ -91,7 +91,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(10, 3, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(ExSMove, ExSMove_AReg, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = RegNo.ToString
@@ -100,7 +100,7 @@ Public Class ClsCmdAddEdit
         NewParam(3) = m_DataInfo(2).Name
         NewParam(4) = Pass.ToString
 
-        Ret = m_JobEditForm.AddStep(10, 3, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(ExSMove, ExSMove_AReg, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -118,7 +118,7 @@ Public Class ClsCmdAddEdit
         Dim m_CJobDef As ClsJobDefine = ClsJobDefine.Instance
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
-        Ret = m_CJobDef.GetDefineSem(10, 7, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(ExSMove, ExSMove_PosGet, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         ' Split makes one element per single space. A doubled space adds an empty element, and an
@@ -148,7 +148,7 @@ Public Class ClsCmdAddEdit
             NewParam(StartPos + LoopCnt) = PosVal(LoopCnt)
         Next
 
-        Ret = m_JobEditForm.AddStep(10, 7, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(ExSMove, ExSMove_PosGet, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -170,26 +170,26 @@ Public Class ClsCmdAddEdit
         Dim m_DataInfo2 As New List(Of ClsJobDefine.DATA_INFO)
         Dim AddStepData(2 - 1) As FrmMain.ADD_STEP_DATA
 
-        Ret = m_CJobDef.GetDefineSem(12, 3, m_CmdInfo1, m_DataInfo1)
+        Ret = m_CJobDef.GetDefineSem(ExCMove2, ExCMove2_AReg, m_CmdInfo1, m_DataInfo1)
         If Ret = False Then Return Ret
 
-        Ret = m_CJobDef.GetDefineSem(13, 3, m_CmdInfo2, m_DataInfo2)
+        Ret = m_CJobDef.GetDefineSem(ExCMove3, ExCMove3_AReg, m_CmdInfo2, m_DataInfo2)
         If Ret = False Then Return Ret
 
         NewParam1(0) = CMove2RegNo.ToString
         NewParam1(1) = m_DataInfo1(1).Name
         NewParam1(2) = Speed
 
-        AddStepData(0).CmdNo = 12
-        AddStepData(0).TypeNo = 3
+        AddStepData(0).CmdNo = ExCMove2
+        AddStepData(0).TypeNo = ExCMove2_AReg
         AddStepData(0).Param = NewParam1
 
         NewParam2(0) = CMove3RegNo.ToString
         NewParam2(1) = m_DataInfo2(1).Name
         NewParam2(2) = Pass
 
-        AddStepData(1).CmdNo = 13
-        AddStepData(1).TypeNo = 3
+        AddStepData(1).CmdNo = ExCMove3
+        AddStepData(1).TypeNo = ExCMove3_AReg
         AddStepData(1).Param = NewParam2
 
         ' Both steps go to AddSteps in a single call and in this order.
@@ -216,10 +216,10 @@ Public Class ClsCmdAddEdit
         Dim LoopCnt As Integer
 
 
-        Ret = m_CJobDef.GetDefineSem(12, 7, m_CmdInfo1, m_DataInfo1)
+        Ret = m_CJobDef.GetDefineSem(ExCMove2, ExCMove2_PosGet, m_CmdInfo1, m_DataInfo1)
         If Ret = False Then Return Ret
 
-        Ret = m_CJobDef.GetDefineSem(13, 7, m_CmdInfo2, m_DataInfo2)
+        Ret = m_CJobDef.GetDefineSem(ExCMove3, ExCMove3_PosGet, m_CmdInfo2, m_DataInfo2)
         If Ret = False Then Return Ret
 
         Dim PosVal1 As String() = Split(CMove2Pos, " ")
@@ -245,8 +245,8 @@ Public Class ClsCmdAddEdit
             NewParam1(StartPos + LoopCnt) = PosVal1(LoopCnt)
         Next
 
-        AddStepData(0).CmdNo = 12
-        AddStepData(0).TypeNo = 7
+        AddStepData(0).CmdNo = ExCMove2
+        AddStepData(0).TypeNo = ExCMove2_PosGet
         AddStepData(0).Param = NewParam1
 
         NewParam2(0) = CMove3RegNo.ToString
@@ -263,8 +263,8 @@ Public Class ClsCmdAddEdit
             NewParam2(StartPos + LoopCnt) = PosVal2(LoopCnt)
         Next
 
-        AddStepData(1).CmdNo = 13
-        AddStepData(1).TypeNo = 7
+        AddStepData(1).CmdNo = ExCMove3
+        AddStepData(1).TypeNo = ExCMove3_PosGet
         AddStepData(1).Param = NewParam2
 
         Ret = m_JobEditForm.AddSteps(AddStepData, HistoryUpDate, StepNo)
@@ -291,7 +291,7 @@ Public Class ClsCmdAddEdit
         NewParam(2) = NewParam(2).Replace(" ", vbStx)
         NewParam(3) = "]"
 
-        Ret = m_JobEditForm.AddStep(15, 0, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(Label, 0, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -306,14 +306,14 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(20, 0, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(mdlOrderNumber.WaitTime, 0, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         ' Uses "0.0", so 1.24 is written as "1.2". The keyword from item 1 follows the value.
         NewParam(0) = WaitTime.ToString("0.0")
         NewParam(1) = m_DataInfo(1).Name
 
-        Ret = m_JobEditForm.AddStep(20, 0, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(mdlOrderNumber.WaitTime, 0, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -334,7 +334,7 @@ Public Class ClsCmdAddEdit
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
         Dim StrArray As String(,) = Nothing
         Dim StrCoordinate As String = ""
-        Ret = m_CJobDef.GetDefineSem(36, 1, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(ToolSft, ToolSft_Offset, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         'Coordinateに対応するI/NOを求める
@@ -362,7 +362,7 @@ Public Class ClsCmdAddEdit
         NewParam(7) = m_DataInfo(4).Name
         NewParam(8) = OffsetB.ToString("0.00")
 
-        Ret = m_JobEditForm.AddStep(36, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(ToolSft, ToolSft_Offset, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
     End Function
@@ -377,13 +377,13 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(37, 3, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(LineSft, LineSft_Skip, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = m_DataInfo(0).Name
         NewParam(1) = ShiftY.ToString("0.00")
 
-        Ret = m_JobEditForm.AddStep(37, 3, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(LineSft, LineSft_Skip, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -401,7 +401,7 @@ Public Class ClsCmdAddEdit
 
         NewParam(0) = ""
 
-        Ret = m_JobEditForm.AddStep(38, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(SftCancel, SftCancel_All, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -424,7 +424,7 @@ Public Class ClsCmdAddEdit
         Dim StrArray As String(,) = Nothing
         Dim StrDir As String = ""
 
-        Ret = m_CJobDef.GetDefineSem(48, 1, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(Weave, Weave_Sin, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         'Dir(1(時計回り),-1(反時計回り))に対応するI/NOを求める
@@ -456,7 +456,7 @@ Public Class ClsCmdAddEdit
         NewParam(11) = ""
         NewParam(12) = m_DataInfo(6).Name
         NewParam(13) = urto.ToString("0.00")
-        Ret = m_JobEditForm.AddStep(48, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(Weave, Weave_Sin, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -475,7 +475,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(48, 4, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(Weave, Weave_FillGap, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = m_DataInfo(0).Name
@@ -487,7 +487,7 @@ Public Class ClsCmdAddEdit
         NewParam(6) = m_DataInfo(3).Name
         NewParam(7) = Gap2.ToString
 
-        Ret = m_JobEditForm.AddStep(48, 4, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(Weave, Weave_FillGap, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -505,7 +505,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(50, 1, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(Weld, Weld_Set, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         ' Current and speed use "0", so 150.6 is written as "151". Voltage and time keep one
@@ -526,7 +526,7 @@ Public Class ClsCmdAddEdit
         NewParam(13) = m_DataInfo(7).Name
         NewParam(14) = PowSupNo.ToString
 
-        Ret = m_JobEditForm.AddStep(50, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(Weld, Weld_Set, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -544,7 +544,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(51, 0, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(WeldEnd, 0, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = Current.ToString("0")
@@ -563,7 +563,7 @@ Public Class ClsCmdAddEdit
         NewParam(13) = m_DataInfo(7).Name
         NewParam(14) = PowSupNo.ToString
 
-        Ret = m_JobEditForm.AddStep(51, 0, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(WeldEnd, 0, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
@@ -582,7 +582,7 @@ Public Class ClsCmdAddEdit
         Dim m_CmdInfo As New ClsJobDefine.CMD_INFO
         Dim m_DataInfo As New List(Of ClsJobDefine.DATA_INFO)
 
-        Ret = m_CJobDef.GetDefineSem(69, 1, m_CmdInfo, m_DataInfo)
+        Ret = m_CJobDef.GetDefineSem(ArcSens, ArcSens_Track, m_CmdInfo, m_DataInfo)
         If Ret = False Then Return Ret
 
         NewParam(0) = m_DataInfo(0).Name
@@ -594,7 +594,7 @@ Public Class ClsCmdAddEdit
         NewParam(6) = m_DataInfo(3).Name
         NewParam(7) = ZCorrect.ToString
     
-        Ret = m_JobEditForm.AddStep(69, 1, NewParam, HistoryUpDate, StepNo)
+        Ret = m_JobEditForm.AddStep(ArcSens, ArcSens_Track, NewParam, HistoryUpDate, StepNo)
 
         Return Ret
 
