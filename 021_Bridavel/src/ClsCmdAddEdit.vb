@@ -281,7 +281,6 @@ Public Class ClsCmdAddEdit
     ''' </summary>
     Public Function AddLabelCmd(ByVal LabelNo As Integer, ByVal LabelText As String, ByVal HistoryUpDate As Boolean, Optional ByVal StepNo As Integer = 0) As Boolean
 
-        Dim Ret As Boolean = False
         Dim NewParam(4 - 1) As String
 
         NewParam(0) = LabelNo.ToString
@@ -291,9 +290,7 @@ Public Class ClsCmdAddEdit
         NewParam(2) = NewParam(2).Replace(" ", vbStx)
         NewParam(3) = "]"
 
-        Ret = m_JobEditForm.AddStep(Label, 0, NewParam, HistoryUpDate, StepNo)
-
-        Return Ret
+        Return m_JobEditForm.AddStep(Label, 0, NewParam, HistoryUpDate, StepNo)
 
     End Function
 
@@ -396,14 +393,11 @@ Public Class ClsCmdAddEdit
     Public Function AddShtCancelCmd(ByVal HistoryUpDate As Boolean, _
                                    Optional ByVal StepNo As Integer = 0) As Boolean
 
-        Dim Ret As Boolean = False
         Dim NewParam(1 - 1) As String
 
         NewParam(0) = ""
 
-        Ret = m_JobEditForm.AddStep(SftCancel, SftCancel_All, NewParam, HistoryUpDate, StepNo)
-
-        Return Ret
+        Return m_JobEditForm.AddStep(SftCancel, SftCancel_All, NewParam, HistoryUpDate, StepNo)
 
     End Function
 

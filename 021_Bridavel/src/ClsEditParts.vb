@@ -298,7 +298,7 @@ Public Class ClsEditParts
         ' Brackets are stripped, so "(12.5)" is shown as 12.5.
         Dim Buf As String = Value.Replace("(", "") ' 2017/02/24
         Buf = Buf.Replace(")", "")
-        Dim rtn As NumericUpDown = New NumericUpDown With {
+        Return New NumericUpDown With {
             .Name = Name,
             .AutoSize = False,
             .Left = Integer.Parse(PosStr(0)) + m_OffSet,
@@ -312,7 +312,6 @@ Public Class ClsEditParts
             .TextAlign = HorizontalAlignment.Right,
             .Text = Buf
         }
-        Return rtn
     End Function
 
     Public Function CrtPullDown(Index As Integer, Seq As Integer, Value As String) As ComboBox

@@ -58,10 +58,7 @@ As String
         'バイト配列に変換する
         Dim bytes As Byte() = sjEnc.GetBytes(stTarget)
         'iStart番目からiByteSize分切り出す
-        Dim result As String = _
-            sjEnc.GetString(bytes, iStart - 1, iByteSize)
-
-        Return result
+        Return sjEnc.GetString(bytes, iStart - 1, iByteSize)
     End Function
 
     ''' <summary>

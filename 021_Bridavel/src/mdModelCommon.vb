@@ -666,10 +666,7 @@ Module mdModelCommon
         End If
 
         ' 3) Find the BlockReference whose BlockName == parentBlockName
-        Dim parentBR As Eyeshot.Entities.BlockReference =
-            FindBlockReferenceByBlockName(design, parentBlockName)
-
-        Return parentBR
+        Return FindBlockReferenceByBlockName(design, parentBlockName)
     End Function
 
     ''' <summary>
