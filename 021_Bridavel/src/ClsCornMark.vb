@@ -80,7 +80,7 @@ Public Class ClsCornMark
             '//コマンドチェック
             GetCmdType(Dgv.Rows(i).Cells(0).Value.ToString(), m_CmdNo, m_TypeNo)
             '//最終行
-            If m_CmdNo = 57 Then Exit For
+            If m_CmdNo = JOB_END Then Exit For
 
             DataStr = Dgv.Rows(i).Cells(4).Value.ToString()
 
@@ -206,7 +206,7 @@ Public Class ClsCornMark
             '//コマンドチェック
             GetCmdType(Dgv.Rows(i).Cells(0).Value.ToString(), m_CmdNo, m_TypeNo)
             '//最終行
-            If m_CmdNo = 57 Then Exit Sub
+            If m_CmdNo = JOB_END Then Exit Sub
 
             If Dgv.Rows(i).Cells(4).Value Is Nothing = True Then
                 DataStr = ""
@@ -420,7 +420,7 @@ Public Class ClsCornMark
 
         ' This replaces the command layout with the point-row layout, so the caller's following
         ' SetData reads the point row's fields. Keep this before SetData.
-        ChkFlg = m_CJobDef.GetDefineSem(127, 0, m_CmdInfo, m_DataInfo)
+        ChkFlg = m_CJobDef.GetDefineSem(POINT_NO, 0, m_CmdInfo, m_DataInfo)
         If ChkFlg = False Then Return ChkFlg
 
         ChkFlg = False
@@ -608,7 +608,7 @@ Public Class ClsCornMark
             '//コマンドチェック
             GetCmdType(Dgv.Rows(i).Cells(0).Value.ToString(), m_CmdNo, m_TypeNo)
             '//最終行
-            If m_CmdNo = 57 Then Exit For
+            If m_CmdNo = JOB_END Then Exit For
             PointFlg = False
             ChkFlg = ChkCmd(PointFlg)
             If ChkFlg = False Then Continue For
@@ -645,7 +645,7 @@ Public Class ClsCornMark
         Dim PointParam As String = ""
         Dim ChkFlg As Boolean
 
-        ChkFlg = m_CJobDef.GetDefineSem(127, 0, m_CmdInfo, m_DataInfo)
+        ChkFlg = m_CJobDef.GetDefineSem(POINT_NO, 0, m_CmdInfo, m_DataInfo)
         If ChkFlg = False Then Return -1
         ParamAry = Split(Param, " ")
         '//POINT検索

@@ -610,7 +610,7 @@ Public Class ClsPoint
         ' parameters.
         For row = Dgv.Rows.Count - 1 To 1 Step -1
             CmdNo = Split(Dgv.Rows(row).Cells(0).Value.ToString, ",")
-            If CmdNo(0) = 127 Then
+            If CmdNo(0) = POINT_NO Then
                 SetPointNo(row, Dgv.Rows(row).Cells(4).Value.ToString)
                 m_Cnt += 1
             End If
@@ -672,7 +672,7 @@ Public Class ClsPoint
 
         ' Reloaded because SetCmdPoint and ChgPointNo overwrite m_DataInfo with other commands'
         ' definitions.
-        Dim bRet As Boolean = m_CJobDef.GetDefineSem(127, 0, m_CmdInfo, m_DataInfo)
+        Dim bRet As Boolean = m_CJobDef.GetDefineSem(POINT_NO, 0, m_CmdInfo, m_DataInfo)
         If Not bRet Then
             Return bRet
         End If

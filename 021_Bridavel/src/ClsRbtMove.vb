@@ -178,7 +178,7 @@ Public Class ClsRbtMove
 
         ' This overwrites m_CmdInfo and m_DataInfo with the point definition. From here on, item
         ' positions refer to point parameters, not the command's.
-        Dim bRet As Boolean = m_CJobDef.GetDefineSem(127, 0,
+        Dim bRet As Boolean = m_CJobDef.GetDefineSem(POINT_NO, 0,
                                 m_CmdInfo, m_DataInfo)      'POINT DEF定義
         If bRet = False Then Return bRet
 
@@ -499,7 +499,7 @@ Public Class ClsRbtMove
 
         ' Switches back to the point definition so the axis value is read from the point
         ' parameters.
-        bRet = m_CJobDef.GetDefineSem(127, 0, m_CmdInfo, m_DataInfo)      'POINT DEF定義
+        bRet = m_CJobDef.GetDefineSem(POINT_NO, 0, m_CmdInfo, m_DataInfo)      'POINT DEF定義
 
         If bRet = False Then Exit Sub
 

@@ -83,7 +83,7 @@ Public Class ClsSetRbtPosi
 
         dataInfo = New ClsDataInfo
 
-        If CmdNo = 46 Then Return -3 'SPCL only command
+        If CmdNo = SEARCH_SHIFT Then Return -3 'SPCL only command
 
         'PointData Position
         PosCnt = dataInfo.GetPointIndex(m_DataInfo, PntPosi)
@@ -101,7 +101,7 @@ Public Class ClsSetRbtPosi
         Next
         If PosCnt = 1 Then
             ' A single point item is accepted only for command 127.
-            If Not CmdNo = 127 Then Return -4
+            If Not CmdNo = POINT_NO Then Return -4
         End If
 
         'RBS Check

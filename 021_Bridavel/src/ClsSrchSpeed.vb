@@ -54,7 +54,7 @@ Public Class ClsSrchSpeed
 
         m_JobDefine = ClsJobDefine.Instance
 
-        If Not ((CmdNo = 46) Or (CmdNo = 47)) Then Return RetCode
+        If Not ((CmdNo = SEARCH_SHIFT) Or (CmdNo = SEARCH_CMD)) Then Return RetCode
 
         Try
             ' TypeNo is 1-based. A missing array or an out-of-range TypeNo lands in the Catch and

@@ -328,8 +328,8 @@ Public Class ClsTextJobInp
 			' Command 12 must be directly followed by 13 of the same type, and 92 by 93. The block
 			' below checks the reverse, that 13 and 93 only follow their partner, so no other step
 			' can sit inside such a pair.
-			If (Pre_Cmd_No = 12) Then
-				If (CheckAndMakeData.NowCmdNo = 13) Then
+			If (Pre_Cmd_No = CMD_EX_ARC2_1) Then
+				If (CheckAndMakeData.NowCmdNo = CMD_EX_ARC3_1) Then
 					If (Pre_Type_No <> CheckAndMakeData.NowTypeNo) Then
 						' フレーム座標作成終了
 						Return False
@@ -337,8 +337,8 @@ Public Class ClsTextJobInp
 				Else
 					Return False
 				End If
-			ElseIf (Pre_Cmd_No = 92) Then
-				If (CheckAndMakeData.NowCmdNo = 93) Then
+			ElseIf (Pre_Cmd_No = CMD_EX_ARC2_2) Then
+				If (CheckAndMakeData.NowCmdNo = CMD_EX_ARC3_2) Then
 					If (Pre_Type_No <> CheckAndMakeData.NowTypeNo) Then
 						' ツール姿勢作成終了
 						Return False
@@ -348,8 +348,8 @@ Public Class ClsTextJobInp
 				End If
 			End If
 
-			If (CheckAndMakeData.NowCmdNo = 13) Then
-				If (Pre_Cmd_No = 12) Then
+			If (CheckAndMakeData.NowCmdNo = CMD_EX_ARC3_1) Then
+				If (Pre_Cmd_No = CMD_EX_ARC2_1) Then
 					If (Pre_Type_No <> CheckAndMakeData.NowTypeNo) Then
 						' フレーム座標作成終了失敗
 						Return False
@@ -357,8 +357,8 @@ Public Class ClsTextJobInp
 				Else
 					Return False
 				End If
-			ElseIf (CheckAndMakeData.NowCmdNo = 93) Then
-				If (Pre_Cmd_No = 92) Then
+			ElseIf (CheckAndMakeData.NowCmdNo = CMD_EX_ARC3_2) Then
+				If (Pre_Cmd_No = CMD_EX_ARC2_2) Then
 					If (Pre_Type_No <> CheckAndMakeData.NowTypeNo) Then
 						' ツール姿勢作成終了失敗
 						Return False
@@ -370,19 +370,19 @@ Public Class ClsTextJobInp
 
 			' エンド作成済み、ポジション以外をチェック
 			If (WriteBin_OK = True) Then
-				If (CheckAndMakeData.NowCmdNo <> 127) Then
+				If (CheckAndMakeData.NowCmdNo <> POINT_NO) Then
 					' エンドの後にスッテプを書き込んだ
 					Return False
 				End If
 			Else
 				' エンド作成前、ポジションをチェック
-				If (CheckAndMakeData.NowCmdNo = 127) Then
+				If (CheckAndMakeData.NowCmdNo = POINT_NO) Then
 					' ポジションがエンドより前にある
 					Return False
 				End If
 			End If
 
-			If (CheckAndMakeData.NowCmdNo = 57) Then
+			If (CheckAndMakeData.NowCmdNo = JOB_END) Then
 				WriteBin_OK = True
 			End If
 
@@ -1893,7 +1893,7 @@ Public Class ClsTextJobInp
 		ByVal CmdNo As Byte,
 		ByVal TypeNo As Byte,
 		ByRef CmdBinaryData() As Byte)
-		If (CmdNo = 127) Then
+		If (CmdNo = POINT_NO) Then
 			' ポジションの場合
 			For i = 0 To (JobMakeData.PointDataSize - 1)
 				JobMakeData.CheckSum += CmdBinaryData(i)
