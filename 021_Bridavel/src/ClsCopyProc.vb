@@ -431,7 +431,7 @@ Public Class ClsCopyProc
             End If
 
             w_Drow = Fmain.GetRowData(Dgv, w_Cnt)
-            Dgv.Rows(w_Cnt).Cells(0).Value = "127,0"
+            Dgv.Rows(w_Cnt).Cells(0).Value = POINT_CMD_TYPE
             Dgv.Rows(w_Cnt).Cells(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
             Dgv.Rows(w_Cnt).Cells(2).Value = m_CmdInfo.CmdName
             Dgv.Rows(w_Cnt).Cells(3).Value = m_CmdInfo.TypeName
@@ -478,7 +478,7 @@ Public Class ClsCopyProc
             End If
             '
             w_StepNo += 1
-            Dgv.Rows(w_Pos).Cells(0).Value = "127,0"
+            Dgv.Rows(w_Pos).Cells(0).Value = POINT_CMD_TYPE
             Dgv.Rows(w_Pos).Cells(1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
             Dgv.Rows(w_Pos).Cells(1).Value = w_StepNo
             Dgv.Rows(w_Pos).Cells(2).Value = m_CmdInfo.CmdName

@@ -427,7 +427,7 @@ Public Class ClsCornMark
         ' Point rows must form an unbroken block at the bottom of the grid. The scan walks upward
         ' from the last row, stops at the first row that is not "127,0", and never examines row 0.
         For i As Integer = Dgv.Rows.Count - 1 To 1 Step -1
-            If Dgv.Rows(i).Cells(0).Value.ToString() <> "127,0" Then Exit For
+            If Dgv.Rows(i).Cells(0).Value.ToString() <> POINT_CMD_TYPE Then Exit For
             PointParamAry = Split(Dgv.Rows(i).Cells(4).Value.ToString())
             '//POINT検索
             Idx = m_DataInfo.FindIndex(Function(x) x.Dtype = "UN_P")

@@ -190,7 +190,7 @@ Public Class ClsRbtMove
         ' point definitions at the end of the grid are searched, and row 0 is never read.
         For ii As Integer = (m_Dgv.Rows.Count - 1) To 1 Step -1
 
-            If m_Dgv.Rows(ii).Cells(0).Value.ToString <> "127,0" Then Exit For
+            If m_Dgv.Rows(ii).Cells(0).Value.ToString <> POINT_CMD_TYPE Then Exit For
             sParam = Split(m_Dgv.Rows(ii).Cells(4).Value.ToString, " ")
             PP = m_DataInfo.FindIndex(Function(n) n.Dtype = "UN_P")      '「UN_P」を検索
             PP = CDataInfo.GetItemPos(PP, m_DataInfo)

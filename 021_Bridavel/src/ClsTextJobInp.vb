@@ -1174,7 +1174,7 @@ Public Class ClsTextJobInp
 					' CnvTextToBin checks both lists after the last step.
 					If (DataInfoList(Index).Dtype = "UN_P" OrElse (DataInfoList(Index).Dtype = "UN_RP" AndAlso read_line_seg = 2)) Then
 						Select Case JobMakeData.NowCmdNo
-							Case 127
+							Case POINT_NO
 								JobMakeData.ExistPointList.Add(Integer.Parse(PositionStr))
 
 							Case Else
