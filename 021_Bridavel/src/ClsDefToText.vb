@@ -67,7 +67,7 @@ Public Class ClsDefToText
         End If
         m_AxisUm = oHd.GetAxisUm
         ' Bit &H8000 is always set here, so the &H8000 test in AxisData always passes.
-        m_CntlData = (m_AxisUm Or &H8000)
+        m_CntlData = (m_AxisUm Or KYOUJI_CNTL)
         Return True
     End Function
     ''' <summary>定義名からテキスト作成</summary>
@@ -205,7 +205,7 @@ Public Class ClsDefToText
         End If
         ' The comparison binds before And, and &H8000 is always set. So this holds exactly when
         ' the axis bit is off, giving "(---)".
-        If (m_CntlData And &H8000 And (m_CntlData And iVal) = 0) Then
+        If (m_CntlData And KYOUJI_CNTL And (m_CntlData And iVal) = 0) Then
             Str = "(" + Str + ")"
         End If
         Return Str

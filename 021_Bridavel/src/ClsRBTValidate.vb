@@ -125,7 +125,7 @@ Public NotInheritable Class ClsRBTValidate
 
             ' Numbers outside 1-9999 are not recorded, so they get no duplicate or index
             ' comparison.
-            If jobNo2 < 1 OrElse jobNo2 > 9999 Then
+            If jobNo2 < JOBNO_MIN OrElse jobNo2 > JOBNO_MAX Then
                 Continue For
             End If
 
@@ -191,7 +191,7 @@ Public NotInheritable Class ClsRBTValidate
             End If
 
             Dim jobNo As Integer = BitConverter.ToUInt16(data, offset + IDX_JOB_NO_OFFSET)
-            If jobNo < 1 OrElse jobNo > 9999 Then
+            If jobNo < JOBNO_MIN OrElse jobNo > JOBNO_MAX Then
                 Continue For
             End If
 
@@ -269,7 +269,7 @@ Public NotInheritable Class ClsRBTValidate
         jobNo = (groupHigh << 8) Or index
         ' jobNo keeps the computed value even when False is returned, since the high byte can
         ' reach 65535.
-        Return jobNo >= 1 AndAlso jobNo <= 9999
+        Return jobNo >= JOBNO_MIN AndAlso jobNo <= JOBNO_MAX
     End Function
 
     ''' <summary>

@@ -157,7 +157,7 @@ Public Class ClsRegisterData
                 ' SP is shown as binary text aligned to Len 4 digits.
                 Res = Convert.ToString(Val, 2)
                 Res = Cdata.DegitAlign(Res, DataInfo.Len)
-                If (m_CntlData And 32768) = 0 Then
+                If (m_CntlData And KYOUJI_CNTL) = 0 Then
                     Res = "*"
                 End If
                 Res = RegInfo.Name + " " + Res
@@ -174,14 +174,14 @@ Public Class ClsRegisterData
         Dim WorkVal As Integer = 0
         Dim Id As Integer
         ' When bit 32768 of the control word is clear, the axis value is hidden as "*".
-        If (m_CntlData And 32768) = 0 Then Return "*"
+        If (m_CntlData And KYOUJI_CNTL) = 0 Then Return "*"
         Id = m_CRbtData.GetRbtExtIndex(DataInfo.Dtype, WorkVal)
 
         Dim CToText = New ClsToText()
 
         Val = m_CRbtData.GetValue(Data, DataInfo)
         Res = CToText.NumFormat(Val, DataInfo.Len)
-        If ((m_CntlData And 32768) And (m_CntlData And WorkVal) = 0) <> 0 Then
+        If ((m_CntlData And KYOUJI_CNTL) And (m_CntlData And WorkVal) = 0) <> 0 Then
             Res = "(" + Res + ")"
         End If
 

@@ -605,7 +605,7 @@ Public Class ClsTextJobExp
         ' An axis missing from the robot's axis bits shows "---". A present axis shows "*" unless
         ' bit &H8000 of the control word is set.
         If (m_AxisInfo And Pattarn) Then
-            If ((m_CntlData And &H8000) = 0) Then
+            If ((m_CntlData And KYOUJI_CNTL) = 0) Then
                 Disp = "*"
             End If
         Else
@@ -614,7 +614,7 @@ Public Class ClsTextJobExp
 
         ' When &H8000 is set and the axis bit is clear in the control word, the text is wrapped in
         ' parentheses, e.g. "(12.50)" or "(---)".
-        If ((m_CntlData And &H8000) And ((m_CntlData And Pattarn) = 0)) Then
+        If ((m_CntlData And KYOUJI_CNTL) And ((m_CntlData And Pattarn) = 0)) Then
             Disp = "(" + Disp + ")"
         End If
 
@@ -662,7 +662,7 @@ Public Class ClsTextJobExp
         ' Same display rule as AxisData, applied to bit &H200, which GetAxisUm shows as the first
         ' letter.
         If (m_AxisInfo And &H200) Then
-            If ((m_CntlData And &H8000) = 0) Then
+            If ((m_CntlData And KYOUJI_CNTL) = 0) Then
                 Str = "*"
             End If
         Else

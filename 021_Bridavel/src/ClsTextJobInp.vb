@@ -1089,7 +1089,7 @@ Public Class ClsTextJobInp
 		BinCtrl_Index = -1
 		' Each axis value written in parentheses clears that axis's bit in AxisData, e.g. bit
 		' &H100 turns &H83FF into &H82FF.
-		BinCtrl_Data = &H83FF 'デフォルトは内蔵
+		BinCtrl_Data = INIT_CNTL 'デフォルトは内蔵
 
 		Dim _
 			Dtype As String,
@@ -1196,7 +1196,7 @@ Public Class ClsTextJobInp
 							MultiPosData.CtrlData(MultiPosData.CtrlDataCount - 1) = BinCtrl_Data
 						End If
 
-						BinCtrl_Data = &H83FF 'デフォルトは内蔵
+						BinCtrl_Data = INIT_CNTL 'デフォルトは内蔵
 						MultiPosData.CtrlDataIndex(MultiPosData.CtrlDataCount) = Index
 						MultiPosData.CtrlDataCount += 1
 

@@ -205,7 +205,7 @@ Public Class ClsToBin
 
         ' AxisData clears bits from this start value. The value is written only when the
         ' definition has a CNTL field.
-        m_Cntl = &H83FF                 '基本CNTL値
+        m_Cntl = INIT_CNTL                 '基本CNTL値
         m_CtrlIndex = -1
         ' DataProc adds each field's size, and SetJobSize then adds 5 for the record prefix.
         m_NowSize = 0                   'ジョブの1レコードのサイズ {ステップNO,COMMAND No,統くTYPE No }
@@ -309,7 +309,7 @@ Public Class ClsToBin
                         If m_MultiPosiCnt > 0 Then
                             m_MultiPosiCntl(m_MultiPosiCnt - 1) = m_Cntl
                         End If
-                        m_Cntl = &H83FF
+                        m_Cntl = INIT_CNTL
                         m_MultiPosiCtrlIndex(m_MultiPosiCnt) = intI
                         m_MultiPosiCnt += 1
                         OffSet = 0

@@ -434,7 +434,7 @@ Public Class ClsToText
 
             ' While bit &H8000 of the control value is clear, an axis present in the header shows
             ' "*" instead of its value.
-            cntlflg = m_CntlData And &H8000
+            cntlflg = m_CntlData And KYOUJI_CNTL
 
             If cntlflg = 0 Then
                 DispStr = "*"
@@ -447,7 +447,7 @@ Public Class ClsToText
 
 
         '除外されていれば括弧をつける
-        If ((m_CntlData And &H8000) And (((m_CntlData And AxID) = 0))) <> 0 Then
+        If ((m_CntlData And KYOUJI_CNTL) And (((m_CntlData And AxID) = 0))) <> 0 Then
             ' If bit &H8000 is set and this axis's bit is clear in the control value, the text is
             ' wrapped, for example "(12.5)" or "(---)".
             DispStr = "(" & DispStr & ")"
@@ -550,7 +550,7 @@ Public Class ClsToText
         ' field's own axis bit.
         If (m_AxisInfo And &H200) <> 0 Then
 
-            ChkAxis = m_CntlData And &H8000
+            ChkAxis = m_CntlData And KYOUJI_CNTL
 
             If ChkAxis = 0 Then
                 Ret = "*"

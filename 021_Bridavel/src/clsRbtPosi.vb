@@ -74,7 +74,7 @@ Public Class ClsRbtPosi
 
         ' With bit 15 of the control word clear, no axis values are shown: every axis prints as
         ' "*".
-        If (RbtPosi.Cntl And 32768) = 0 Then Return StrFormat2()
+        If (RbtPosi.Cntl And KYOUJI_CNTL) = 0 Then Return StrFormat2()
 
         Value = System.Convert.ToString(RbtPosi.Cntl, 2)
 
@@ -88,7 +88,7 @@ Public Class ClsRbtPosi
             Index = m_CRbtData.GetRbtExtIndex(m_AxisInfo(i).Dtype, Ext)
 
             ' An axis whose Ext bits are all clear in the control word is printed in parentheses.
-            If (RbtPosi.Cntl And 32768) And _
+            If (RbtPosi.Cntl And KYOUJI_CNTL) And _
                (RbtPosi.Cntl And Ext) = 0 Then
                 Value = "(" & Value & ")"
             End If
