@@ -98,7 +98,7 @@ Public Class FrmAxisInput
         If (m_AxisUm And &H200) = 0 Then
             For i As Integer = 0 To 5
                 NumUpDownNo = "NumUpDown" & (i + 1).ToString
-                TextBox = CType(Me.Controls(NumUpDownNo), Control)
+                TextBox = Me.Controls(NumUpDownNo)
                 If Not TextBox Is Nothing Then
                     NumUpDown = CType(TextBox, NumericUpDown)
                     NumUpDown.BackColor = Color.DimGray
@@ -116,7 +116,7 @@ Public Class FrmAxisInput
         For i As Integer = 7 To 15
             If (m_AxisUm And i2) = 0 Then
                 NumUpDownNo = "NumUpDown" & i.ToString
-                TextBox = CType(Me.Controls(NumUpDownNo), Control)
+                TextBox = Me.Controls(NumUpDownNo)
                 If Not TextBox Is Nothing Then
                     NumUpDown = CType(TextBox, NumericUpDown)
                     NumUpDown.BackColor = Color.DimGray
@@ -135,7 +135,7 @@ Public Class FrmAxisInput
 
         For i As Integer = 0 To 14
             NumUpDownNo = "NumUpDown" & (i + 1).ToString
-            TextBox = CType(Me.Controls(NumUpDownNo), Control)
+            TextBox = Me.Controls(NumUpDownNo)
             NumUpDown = CType(TextBox, NumericUpDown)
 
             If Not TextBox Is Nothing Then
@@ -199,7 +199,7 @@ Public Class FrmAxisInput
         '----Set Increment to All NumericUpDown
         For i = 0 To 14
             NumUpDownNo = "NumUpDown" & (i + 1).ToString
-            TextBox = CType(Me.Controls(NumUpDownNo), Control)
+            TextBox = Me.Controls(NumUpDownNo)
             NumUpDown = CType(TextBox, NumericUpDown)
 
             If Not TextBox Is Nothing AndAlso Not NumUpDown.ReadOnly Then

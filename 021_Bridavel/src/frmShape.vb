@@ -127,7 +127,7 @@ Public Class frmShape
         If sx <= 0 Or sz = 0 Then Exit Sub
 
         ' Create Cylinder
-        Dim mesh1 As Mesh = Mesh.CreateCylinder(CDbl(sx), System.Math.Abs(sz), CInt(div), CType(5, Mesh.natureType))
+        Dim mesh1 As Mesh = Mesh.CreateCylinder(sx, System.Math.Abs(sz), CInt(div), CType(5, Mesh.natureType))
         Dim oz As Double
         ' A negative height builds the cylinder at full height and then lowers it. For example, sz
         ' = -30 spans z from -30 to 0 above the placement point.
@@ -138,7 +138,7 @@ Public Class frmShape
         trans.Translation(X, Y, Z)
         mesh1.TransformBy(trans)
 
-        mesh1.EntityData = setCyliEntityData(mesh1, CDbl(sx), CDbl(sz), trans)
+        mesh1.EntityData = setCyliEntityData(mesh1, sx, sz, trans)
         '部品表へ作成部品を登録
         create(mesh1)
         frmMake.Instance.TreeViewRefresh()
