@@ -1202,7 +1202,6 @@ CmdErr: '-----------------------------------------------------------------------
                             ByVal Len As Integer) As Integer
         'Init
         Dim Bdat(3) As Byte
-        Dim Ival As Integer
 
         'Convert cnt
         For i = 0 To Len - 1
@@ -1213,8 +1212,7 @@ CmdErr: '-----------------------------------------------------------------------
         Next
 
         'Create value
-        Ival = BitConverter.ToInt32(Bdat, 0)
-        Return Ival
+        Return BitConverter.ToInt32(Bdat, 0)
     End Function
     'Write Binary File
     '<V1.05> A change
