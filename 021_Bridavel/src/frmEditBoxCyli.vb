@@ -47,7 +47,7 @@ Public Class frmEditBoxCyli
                     Dim strDatas() = en.EntityData.ToString.Split(",")
 
                     If strDatas IsNot Nothing Then
-                        If strDatas(3) = 18 Then
+                        If strDatas(enEnty.kind) = enKind.EditBox Then
                             '選択されたの形状は直方体
                             Me._txt_BoxX.Visible = True
                             Me._txt_BoxY.Visible = True
@@ -59,9 +59,9 @@ Public Class frmEditBoxCyli
 
                             ' The box shows fields 20, 21 and 30; the cylinder branch leaves Z
                             ' hidden and untouched.
-                            Me._txt_BoxX.Text = strDatas(20)
-                            Me._txt_BoxY.Text = strDatas(21)
-                            Me._txt_BoxZ.Text = strDatas(30)
+                            Me._txt_BoxX.Text = strDatas(enEnty.Jiyu1)
+                            Me._txt_BoxY.Text = strDatas(enEnty.Jiyu2)
+                            Me._txt_BoxZ.Text = strDatas(enEnty.Jiyu3)
 
                             Me._lbl_BoxX.Text = "X"
                             Me._lbl_BoxY.Text = "Y"
@@ -75,7 +75,7 @@ Public Class frmEditBoxCyli
                             Me._lbl_BoxY.Refresh()
                             Me._lbl_BoxZ.Refresh()
 
-                        ElseIf strDatas(3) = 19 Then
+                        ElseIf strDatas(enEnty.kind) = enKind.EditCyli Then
                             '選択されたの形状は円柱
                             Me._txt_BoxX.Visible = True
                             Me._txt_BoxY.Visible = True
@@ -85,8 +85,8 @@ Public Class frmEditBoxCyli
                             Me._lbl_BoxY.Visible = True
                             Me._lbl_BoxZ.Visible = False
 
-                            Me._txt_BoxX.Text = strDatas(20)
-                            Me._txt_BoxY.Text = strDatas(21)
+                            Me._txt_BoxX.Text = strDatas(enEnty.Jiyu1)
+                            Me._txt_BoxY.Text = strDatas(enEnty.Jiyu2)
 
                             ' The localized radius and height labels are set again because an
                             ' earlier box selection may have left X and Y here.
@@ -132,9 +132,9 @@ Public Class frmEditBoxCyli
             Dim selEnt As Entity = frmMake.Instance.AssemblyTreeViewEx1.AssemblyTreeView.SelectedNodes(u).Tag.Entity
             Dim strDatas() = selEnt.EntityData.ToString.Split(",")
 
-            If strDatas(3) = 18 Then
+            If strDatas(enEnty.kind) = enKind.EditBox Then
                 EditBox(selEnt)
-            ElseIf strDatas(3) = 19 Then
+            ElseIf strDatas(enEnty.kind) = enKind.EditCyli Then
                 EditCyli(selEnt)
             Else
                 MessageBox.Show(My.Resources.ResourceManager.GetString("FF_Editboxcyli_05"))
@@ -207,9 +207,9 @@ Public Class frmEditBoxCyli
         ' transformation.
         strDatas = BaseEnt.EntityData.ToString.Split(",")
 
-        strDatas(20) = dblX
-        strDatas(21) = dblY
-        strDatas(30) = dblZ
+        strDatas(enEnty.Jiyu1) = dblX
+        strDatas(enEnty.Jiyu2) = dblY
+        strDatas(enEnty.Jiyu3) = dblZ
         BaseEnt.EntityData = String.Join(",", strDatas)
 
         ' Shrinks the old mesh so its largest extent becomes 1/10000, e.g. 200 gives a factor of
@@ -268,8 +268,8 @@ Public Class frmEditBoxCyli
         BaseEnt.EntityData = frmShape.Instance.SetBoxCyliTransformation(BaseEnt.EntityData, transfEnt)
         strDatas = BaseEnt.EntityData.ToString.Split(",")
 
-        strDatas(20) = dblX
-        strDatas(21) = dblY
+        strDatas(enEnty.Jiyu1) = dblX
+        strDatas(enEnty.Jiyu2) = dblY
         BaseEnt.EntityData = String.Join(",", strDatas)
 
         Dim movepoint = 1 / BaseEnt.BoxSize.Max
@@ -287,26 +287,26 @@ Public Class frmEditBoxCyli
         Dim trans As New Transformation(1)
 
         Dim strDatas() = EntityData.Split(",")
-        If strDatas(32) <> "0" Then
-            trans.Matrix(0, 0) = strDatas(32)
-            trans.Matrix(0, 1) = strDatas(33)
-            trans.Matrix(0, 2) = strDatas(34)
-            trans.Matrix(0, 3) = strDatas(35)
+        If strDatas(enEnty.m00) <> "0" Then
+            trans.Matrix(0, 0) = strDatas(enEnty.m00)
+            trans.Matrix(0, 1) = strDatas(enEnty.m01)
+            trans.Matrix(0, 2) = strDatas(enEnty.m02)
+            trans.Matrix(0, 3) = strDatas(enEnty.m03)
 
-            trans.Matrix(1, 0) = strDatas(36)
-            trans.Matrix(1, 1) = strDatas(37)
-            trans.Matrix(1, 2) = strDatas(38)
-            trans.Matrix(1, 3) = strDatas(39)
+            trans.Matrix(1, 0) = strDatas(enEnty.m10)
+            trans.Matrix(1, 1) = strDatas(enEnty.m11)
+            trans.Matrix(1, 2) = strDatas(enEnty.m12)
+            trans.Matrix(1, 3) = strDatas(enEnty.m13)
 
-            trans.Matrix(2, 0) = strDatas(40)
-            trans.Matrix(2, 1) = strDatas(41)
-            trans.Matrix(2, 2) = strDatas(42)
-            trans.Matrix(2, 3) = strDatas(43)
+            trans.Matrix(2, 0) = strDatas(enEnty.m20)
+            trans.Matrix(2, 1) = strDatas(enEnty.m21)
+            trans.Matrix(2, 2) = strDatas(enEnty.m22)
+            trans.Matrix(2, 3) = strDatas(enEnty.m23)
 
-            trans.Matrix(3, 0) = strDatas(44)
-            trans.Matrix(3, 1) = strDatas(45)
-            trans.Matrix(3, 2) = strDatas(46)
-            trans.Matrix(3, 3) = strDatas(47)
+            trans.Matrix(3, 0) = strDatas(enEnty.m30)
+            trans.Matrix(3, 1) = strDatas(enEnty.m31)
+            trans.Matrix(3, 2) = strDatas(enEnty.m32)
+            trans.Matrix(3, 3) = strDatas(enEnty.m33)
         End If
 
         Return trans.Clone

@@ -193,14 +193,14 @@ Public Class frmShape
         Next
 
         XmlEntityData(enEnty.head) = "0#0"
-        XmlEntityData(enEnty.kind) = 18
+        XmlEntityData(enEnty.kind) = enKind.EditBox
         XmlEntityData(enEnty.name) = "BOX"
         XmlEntityData(enEnty.color) = "C6C6C6"
         XmlEntityData(enEnty.shade) = "1.0"
         XmlEntityData(enEnty.smplfy) = "1"
         XmlEntityData(enEnty.Jiyu1) = size.X
         XmlEntityData(enEnty.Jiyu2) = size.Y
-        XmlEntityData(30) = size.Z '負数をいれておかないとx軸が負の場合にWizUI_ReadSolidenitiesで復元時にサイズがマイナスにならないため
+        XmlEntityData(enEnty.Jiyu3) = size.Z '負数をいれておかないとx軸が負の場合にWizUI_ReadSolidenitiesで復元時にサイズがマイナスにならないため
         XmlEntityData(enEnty.ctrlgrp) = GetCtrlGrp()
         EntityData = String.Join(",", XmlEntityData)
         EntityData = SetBoxCyliTransformation(EntityData, trans)
@@ -216,7 +216,7 @@ Public Class frmShape
         Next
 
         XmlEntityData(enEnty.head) = "0#0"
-        XmlEntityData(enEnty.kind) = 19
+        XmlEntityData(enEnty.kind) = enKind.EditCyli
         XmlEntityData(enEnty.name) = "Cylinder"
         XmlEntityData(enEnty.color) = "C6C6C6"
         XmlEntityData(enEnty.shade) = "1.0"

@@ -172,7 +172,7 @@ Partial Public Class frmView
                     ' Every entity's EntityData must have a numeric field 3, or CDbl throws. Type
                     ' 42 or 43 switches the tool path form to cut mode, and only while that form
                     ' is hidden.
-                    If CDbl(EntityData(3)) = 43 Or CDbl(EntityData(3)) = 42 Then
+                    If CDbl(EntityData(enEnty.kind)) = enKind.Oshiyu Or CDbl(EntityData(enEnty.kind)) = enKind.Setsu Then
                         frmToolPath.Instance.m_FormOpenMode = frmToolPath.FormToolPathOpenMode.CutToolPath
                         Exit For
                     End If
@@ -282,7 +282,7 @@ Partial Public Class frmView
         arrowMesh.ColorMethod = colorMethodType.byLayer
         arrowMesh.Color = Drawing.Color.Yellow
 
-        Dim initialEntityData() As String = iniEntitydata(23).ToString.Split(",")
+        Dim initialEntityData() As String = iniEntitydata(enKind.Arrow).ToString.Split(",")
         arrowMesh.EntityData = String.Join(",", initialEntityData)
 
         ' Shifting by -(h + hh) = -26 along X and then turning the X axis onto vec puts the mesh
@@ -396,7 +396,7 @@ Partial Public Class frmView
                 If tempLine.EntityData.ToString.Contains(",") = False Then Continue For
                 Dim entityData() As String = tempLine.EntityData.ToString.Split(",")
                 Dim val As Integer
-                If Integer.TryParse(entityData(7), val) = False Then
+                If Integer.TryParse(entityData(enEnty.layer), val) = False Then
                     Continue For
                 End If
                 ' Field 7 holds a 1-based layer number. 0 skips the layer filter; otherwise the
@@ -426,7 +426,7 @@ Partial Public Class frmView
                 If tempArc.EntityData.ToString.Contains(",") = False Then Continue For
                 Dim entityData() As String = tempArc.EntityData.ToString.Split(",")
                 Dim val As Integer
-                If Integer.TryParse(entityData(7), val) = False Then
+                If Integer.TryParse(entityData(enEnty.layer), val) = False Then
                     Continue For
                 End If
                 If val <> 0 Then
