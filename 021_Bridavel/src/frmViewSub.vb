@@ -414,8 +414,8 @@ Partial Public Class frmView
                         refParentBlock = parentBlocks(i).Name
                         ' Clones are returned so that caller edits do not reach the model.
                         refICurve = CType(tempLine.Clone(), Entities.ICurve)
-                        ' refKind receives the value of the WM_PAINT constant, 15.
-                        refKind = WM_PAINT
+                        ' refKind receives enKind.weldLine (15): the curve is a weld line.
+                        refKind = enKind.weldLine
                         Return True
                     End If
                 End If
@@ -439,7 +439,7 @@ Partial Public Class frmView
                 If worldp.DistanceTo(tempArc.PointAt(tempParameter)) < 1.0 Then
                     refParentBlock = parentBlocks(i).Name
                     refICurve = CType(tempArc.Clone(), Entities.ICurve)
-                    refKind = WM_PAINT
+                    refKind = enKind.weldLine
                     Return True
                 End If
 
