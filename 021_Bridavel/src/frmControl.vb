@@ -46,7 +46,7 @@ Public Class frmControl
         Me.Text = My.Application.Info.Title & " " & My.Application.Info.Version.ToString
         m_chkJob = New CheckBox() {chkJob1, chkJob2, chkJob3, chkJob4}
         m_txtJob = New TextBox() {txtJob1, txtJob2, txtJob3, txtJob4}
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To g_MAX_ROBOT_NO
             m_chkJob(i).Checked = g_JobCheckBoxList(i)
             m_txtJob(i).Text = g_JobPathList(i)
         Next
@@ -159,7 +159,7 @@ Public Class frmControl
     ''' open editor keeps its own.
     ''' </summary>
     Private Sub PrepareJobFolders()
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To g_MAX_ROBOT_NO
             If isJobChecked(i) AndAlso Not m_CEditorMgr(i) Then ClsJobEditCmm.CopyJobFolders(JobFolder(i), String.Format(JOBWORK_RBT_FOLDER, i + 1), True, Nothing)
         Next
     End Sub
@@ -205,7 +205,7 @@ Public Class frmControl
 
     ''' <summary>An open job editor with unsaved changes keeps the program from closing.</summary>
     Private Sub frmControl_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To g_MAX_ROBOT_NO
             If Not m_CEditorMgr.ChkClose(i) Then
                 e.Cancel = True
                 Return

@@ -5,7 +5,7 @@ Public Class frmStatus
     Inherits System.Windows.Forms.Form
 
     Private Shared _instance As frmStatus
-    Private m_Lamp(3) As Label
+    Private m_Lamp(g_MAX_ROBOT_NO) As Label
 
     Public Shared ReadOnly Property Instance() As frmStatus
         Get
@@ -17,7 +17,7 @@ Public Class frmStatus
     End Property
 
     Public Sub New()
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To g_MAX_ROBOT_NO
             m_Lamp(i) = New Label With {.Text = "R" & (i + 1).ToString, .TextAlign = ContentAlignment.MiddleCenter,
                                         .BorderStyle = BorderStyle.FixedSingle, .Location = New Point(8 + i * 56, 8), .Size = New Size(48, 24)}
             Me.Controls.Add(m_Lamp(i))
