@@ -491,7 +491,7 @@ Partial Public Class FrmJobComm
         SendCmd(mc_QIT)
 
         'Recievi sum & dummy
-        Irc = 90
+        Irc = mc_END
         RecievSts(Irc)
 
         Exit Function
@@ -785,7 +785,7 @@ NCK:    '-----------------------------------------------------------------------
         SendCmd(mc_QIT)
 
         'Revieve sum 
-        Irc = 90
+        Irc = mc_END
         RecievSts(Irc)
         Return False
     End Function
