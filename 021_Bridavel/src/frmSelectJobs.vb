@@ -139,10 +139,10 @@ Friend Class frmSelectJobs
         For i = 0 To optRbt.Length - 1
             ' Radio captions come from str7031 and str7032, and check box captions from str7033 to
             ' str7035.
-            optRbt(i).Text = My.Resources.ResourceManager.GetString(CStr("str" & (7031 + i)))
+            optRbt(i).Text = My.Resources.ResourceManager.GetString("str" & (7031 + i))
         Next i
         For i = 0 To chkEx.Length - 1
-            chkEx(i).Text = My.Resources.ResourceManager.GetString(CStr("str" & (7033 + i)))
+            chkEx(i).Text = My.Resources.ResourceManager.GetString("str" & (7033 + i))
         Next i
 
         chkDisp.Text = My.Resources.str7040
@@ -175,7 +175,7 @@ Friend Class frmSelectJobs
         For i = 0 To 5
             ' Columns are added in fListCol order from str7010 to str7015. Each header text also
             ' serves as the column name.
-            dg.Columns.Add(My.Resources.ResourceManager.GetString(CStr("str" & (7010 + i))), My.Resources.ResourceManager.GetString(CStr("str" & (7010 + i))))
+            dg.Columns.Add(My.Resources.ResourceManager.GetString("str" & (7010 + i)), My.Resources.ResourceManager.GetString("str" & (7010 + i)))
         Next i
         dg.Columns(fListCol.JobNo).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
         dg.Columns(fListCol.JobName).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
