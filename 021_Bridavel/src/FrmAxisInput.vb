@@ -184,13 +184,13 @@ Public Class FrmAxisInput
             Exit Sub
         End If
 
-        RadioButton(0) = CBool(RadioButton1.Checked)
-        RadioButton(1) = CBool(RadioButton2.Checked)
-        RadioButton(2) = CBool(RadioButton3.Checked)
-        RadioButton(3) = CBool(RadioButton4.Checked)
+        RadioButton(0) = RadioButton1.Checked
+        RadioButton(1) = RadioButton2.Checked
+        RadioButton(2) = RadioButton3.Checked
+        RadioButton(3) = RadioButton4.Checked
 
         For i = 0 To 3
-            If CBool(RadioButton(i)) Then
+            If RadioButton(i) Then
                 Inc = Rb(i)
             End If
         Next
