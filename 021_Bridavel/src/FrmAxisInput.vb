@@ -90,7 +90,7 @@ Public Class FrmAxisInput
 
     'XYZの矯正入力が無効なのでグレー表示にする
     Private Sub SetNumeric()
-        Dim TextBox As Control = Nothing
+        Dim Ctrl As Control = Nothing
         Dim NumUpDown As NumericUpDown
         Dim NumUpDownNo As String = ""
 
@@ -98,9 +98,9 @@ Public Class FrmAxisInput
         If (m_AxisUm And &H200) = 0 Then
             For i As Integer = 0 To 5
                 NumUpDownNo = "NumUpDown" & (i + 1).ToString
-                TextBox = Me.Controls(NumUpDownNo)
-                If Not TextBox Is Nothing Then
-                    NumUpDown = CType(TextBox, NumericUpDown)
+                Ctrl = Me.Controls(NumUpDownNo)
+                If Not Ctrl Is Nothing Then
+                    NumUpDown = CType(Ctrl, NumericUpDown)
                     NumUpDown.BackColor = Color.DimGray
                     ' A zero increment stops the arrows and ReadOnly stops typing, so an
                     ' unavailable axis keeps its value.
@@ -116,9 +116,9 @@ Public Class FrmAxisInput
         For i As Integer = 7 To 15
             If (m_AxisUm And i2) = 0 Then
                 NumUpDownNo = "NumUpDown" & i.ToString
-                TextBox = Me.Controls(NumUpDownNo)
-                If Not TextBox Is Nothing Then
-                    NumUpDown = CType(TextBox, NumericUpDown)
+                Ctrl = Me.Controls(NumUpDownNo)
+                If Not Ctrl Is Nothing Then
+                    NumUpDown = CType(Ctrl, NumericUpDown)
                     NumUpDown.BackColor = Color.DimGray
                     NumUpDown.Increment = 0
                     NumUpDown.ReadOnly = True
@@ -129,16 +129,16 @@ Public Class FrmAxisInput
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim TextBox As Control = Nothing
+        Dim Ctrl As Control = Nothing
         Dim NumUpDown As NumericUpDown
         Dim NumUpDownNo As String = ""
 
         For i As Integer = 0 To 14
             NumUpDownNo = "NumUpDown" & (i + 1).ToString
-            TextBox = Me.Controls(NumUpDownNo)
-            NumUpDown = CType(TextBox, NumericUpDown)
+            Ctrl = Me.Controls(NumUpDownNo)
+            NumUpDown = CType(Ctrl, NumericUpDown)
 
-            If Not TextBox Is Nothing Then
+            If Not Ctrl Is Nothing Then
                 m_Axis(i) = Double.Parse(NumUpDown.Value)
             Else
                 ' A missing control gives 0 rather than stopping the loop.
@@ -160,19 +160,19 @@ Public Class FrmAxisInput
     End Sub
 
     Private Sub NumUpDown_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumUpDown1.Leave, NumUpDown2.Leave, NumUpDown3.Leave, NumUpDown4.Leave, NumUpDown5.Leave, NumUpDown6.Leave, NumUpDown7.Leave, NumUpDown8.Leave, NumUpDown9.Leave, NumUpDown10.Leave, NumUpDown11.Leave, NumUpDown12.Leave, NumUpDown13.Leave, NumUpDown14.Leave, NumUpDown15.Leave
-        Dim TextBox As Control = CType(sender, Control)
+        Dim Ctrl As Control = CType(sender, Control)
         Dim NumUpDown As NumericUpDown = CType(sender, NumericUpDown)
 
         ' This rewrites the text from Value so the box shows the value that was actually accepted.
-        TextBox.Text = NumUpDown.Value.ToString
+        Ctrl.Text = NumUpDown.Value.ToString
     End Sub
 
     Private Sub RadioButton_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged
-        Dim RadioButton() As Boolean = {False, False, False, False}
+        Dim RbChecked() As Boolean = {False, False, False, False}
         Dim Rb() As Double = {0.1, 1.0, 10.0, 100.0}
         Dim i As Integer
         Dim Inc As Double
-        Dim TextBox As Control = Nothing
+        Dim Ctrl As Control = Nothing
         Dim NumUpDown As NumericUpDown
         Dim NumUpDownNo As String = ""
 
@@ -184,13 +184,13 @@ Public Class FrmAxisInput
             Exit Sub
         End If
 
-        RadioButton(0) = RadioButton1.Checked
-        RadioButton(1) = RadioButton2.Checked
-        RadioButton(2) = RadioButton3.Checked
-        RadioButton(3) = RadioButton4.Checked
+        RbChecked(0) = RadioButton1.Checked
+        RbChecked(1) = RadioButton2.Checked
+        RbChecked(2) = RadioButton3.Checked
+        RbChecked(3) = RadioButton4.Checked
 
         For i = 0 To 3
-            If RadioButton(i) Then
+            If RbChecked(i) Then
                 Inc = Rb(i)
             End If
         Next
@@ -199,10 +199,10 @@ Public Class FrmAxisInput
         '----Set Increment to All NumericUpDown
         For i = 0 To 14
             NumUpDownNo = "NumUpDown" & (i + 1).ToString
-            TextBox = Me.Controls(NumUpDownNo)
-            NumUpDown = CType(TextBox, NumericUpDown)
+            Ctrl = Me.Controls(NumUpDownNo)
+            NumUpDown = CType(Ctrl, NumericUpDown)
 
-            If Not TextBox Is Nothing AndAlso Not NumUpDown.ReadOnly Then
+            If Not Ctrl Is Nothing AndAlso Not NumUpDown.ReadOnly Then
                 NumUpDown.Increment = Inc
             End If
         Next
