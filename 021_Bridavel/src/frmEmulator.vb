@@ -855,18 +855,18 @@ Public Class frmEmulator
 
         Dim maskJob As New List(Of Integer)
 
-        If CheckBoxIfMove.Checked Then maskJob.Add(8) '001XXX='イフ直線'
-        If CheckBoxJump.Checked Then maskJob.Add(16) '002XXX='分岐'
-        If CheckBoxJobJump.Checked Then maskJob.Add(17) '002XXX='ジョブ分岐'
-        If CheckBoxWaitDI.Checked Then maskJob.Add(19) '002XXX='入力待ち'
-        If CheckBoxSyncPosi.Checked Then maskJob.Add(35) '002XXX='ポジショナ同期'
-        If CheckBoxSrchSft.Checked Then maskJob.Add(46) '002XXX='サーチシフト'
-        If CheckBoxSearch.Checked Then maskJob.Add(47) '002XXX='サーチ'
-        If CheckBoxStopJob.Checked Then maskJob.Add(56) '002XXX='停止'
-        If CheckBoxIfMoveSp.Checked Then maskJob.Add(88) '002XXX='イフ直線＊'
-        If CheckBoxSyncRobo.Checked Then maskJob.Add(94) '002XXX='シンクロ'
-        If CheckBoxWireExtAdj.Checked Then maskJob.Add(96) '002XXX='ワイヤ調整'
-        If CheckBoxArcSens.Checked Then maskJob.Add(69) '002XXX='センサ'
+        If CheckBoxIfMove.Checked Then maskJob.Add(IfMove) '001XXX='イフ直線'
+        If CheckBoxJump.Checked Then maskJob.Add(Jump) '002XXX='分岐'
+        If CheckBoxJobJump.Checked Then maskJob.Add(JobJump) '002XXX='ジョブ分岐'
+        If CheckBoxWaitDI.Checked Then maskJob.Add(WaitDI) '002XXX='入力待ち'
+        If CheckBoxSyncPosi.Checked Then maskJob.Add(SyncPosi) '002XXX='ポジショナ同期'
+        If CheckBoxSrchSft.Checked Then maskJob.Add(SrchSft) '002XXX='サーチシフト'
+        If CheckBoxSearch.Checked Then maskJob.Add(Search) '002XXX='サーチ'
+        If CheckBoxStopJob.Checked Then maskJob.Add(StopJob) '002XXX='停止'
+        If CheckBoxIfMoveSp.Checked Then maskJob.Add(IfMoveSp) '002XXX='イフ直線＊'
+        If CheckBoxSyncRobo.Checked Then maskJob.Add(SyncRobo) '002XXX='シンクロ'
+        If CheckBoxWireExtAdj.Checked Then maskJob.Add(WireExtAdj) '002XXX='ワイヤ調整'
+        If CheckBoxArcSens.Checked Then maskJob.Add(ArcSens) '002XXX='センサ'
 
         Return maskJob
 
