@@ -186,14 +186,14 @@ Public Class FrmCmdFilter
                 ' A range start also writes its end code. For example, row 4 checked writes
                 ' Check_4=1 and Check_5=1. If the end code has a later row of its own, that row's
                 ' write wins.
-                Case 4
-                    Key = KEY_USE & 5.ToString
-                Case 84
-                    Key = KEY_USE & 85.ToString
-                Case 12
-                    Key = KEY_USE & 13.ToString
-                Case 92
-                    Key = KEY_USE & 93.ToString
+                Case CMove2
+                    Key = KEY_USE & CMove3.ToString
+                Case CMove2Sp
+                    Key = KEY_USE & CMove3Sp.ToString
+                Case ExCMove2
+                    Key = KEY_USE & ExCMove3.ToString
+                Case ExCMove2Sp
+                    Key = KEY_USE & ExCMove3Sp.ToString
                 Case Else
                     Continue For
             End Select

@@ -680,7 +680,7 @@ Public Class FrmEdit
         Next
         If m_Param IsNot Nothing Then m_EditParam = String.Join(" ", m_Param)
 
-        If m_CmdNo = 46 Then '軸シフト微移動
+        If m_CmdNo = SrchSft Then '軸シフト微移動
             'サーチシフト復帰軸微移動は０２000０移動しない
             If CheckSearchShift(m_Param) = False Then
                 frmMsgBox.Disp(ClsResource.Instance.GetString("FJ_Edit_17"), MsgBoxStyle.OkOnly, "", False)
@@ -786,7 +786,7 @@ Public Class FrmEdit
                 If m_Mode = 0 And NewPointNo = m_PointInfo(Dcnt).SrcPointNo Then Continue For
                 ' When changing an existing step with command 127, a new point number that already
                 ' exists in m_Cpoint is refused.
-                If m_Mode = 0 And m_CmdNo = 127 Then            '目標位置変更の場合は新規の場合未登録チェック
+                If m_Mode = 0 And m_CmdNo = POINT_NO Then            '目標位置変更の場合は新規の場合未登録チェック
                     If m_Cpoint.ChkPoint(NewPointNo) = True Then
                         Dim Message As String = ClsResource.Instance.GetString("FJ_Edit_09")
                         Message = Message.Replace("$?$", Val)
@@ -1135,7 +1135,7 @@ Public Class FrmEdit
     ''' with the numbers 1 and 2 and hides ButPos3. A single group gets the text without a number.
     ''' </summary>
     Private Sub SetButDisp()
-        If m_CmdNo = 46 Then '軸シフト微移動
+        If m_CmdNo = SrchSft Then '軸シフト微移動
             ButDir.Enabled = True
             ButDir2.Enabled = True
             ButSearch.Enabled = True
@@ -1151,7 +1151,7 @@ Public Class FrmEdit
         Dim buts As Button() = {ButPos1, ButPos2, ButPos3}
         Dim GroupCount As Integer = ClsDataInfo.MultiPosCount(m_DataInfo)
 
-        If GroupCount < 1 Or m_CmdNo = 46 Then
+        If GroupCount < 1 Or m_CmdNo = SrchSft Then
             For I As Integer = 0 To buts.Length - 1
                 buts(I).Enabled = False
                 buts(I).Visible = False
@@ -1492,14 +1492,14 @@ Public Class FrmEdit
     ''' </summary>
     Private Sub Arc3Add()
         Select Case m_CmdNo
-            Case 4
-                m_CmdNo = 5
-            Case 84
-                m_CmdNo = 85
-            Case 12
-                m_CmdNo = 13
-            Case 92
-                m_CmdNo = 93
+            Case CMove2
+                m_CmdNo = CMove3
+            Case CMove2Sp
+                m_CmdNo = CMove3Sp
+            Case ExCMove2
+                m_CmdNo = ExCMove3
+            Case ExCMove2Sp
+                m_CmdNo = ExCMove3Sp
         End Select
         AddControl()
     End Sub
