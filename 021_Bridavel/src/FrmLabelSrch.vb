@@ -215,7 +215,7 @@ Public Class FrmLabelSrch
             m_FrmParent.GetCmdType(m_Dgv.Rows(i).Cells(0).Value.ToString, cmd, stype)
             ' A row with command type 57 ends the search in either direction, so rows beyond it
             ' are never examined.
-            If cmd = 57 Then        '終端に来たら検索終了
+            If cmd = EndJob Then        '終端に来たら検索終了
                 Exit For
             End If
             If cmd <> LABEL_CMD Then

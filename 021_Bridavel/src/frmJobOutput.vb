@@ -451,13 +451,13 @@ Public Class frmJobOutput
             ' Command codes 9, 10, 12 and 13 map to Axis, Straight, Round2 and Round3. Any other
             ' step aborts the whole conversion with a message.
             Select Case wordValueSplit(0)
-                Case CByte(9).ToString
+                Case ExMove.ToString
                     cmdOrder = Order.Axis
-                Case CByte(10).ToString
+                Case ExSMove.ToString
                     cmdOrder = Order.Straight
-                Case CByte(12).ToString
+                Case ExCMove2.ToString
                     cmdOrder = Order.Round2
-                Case CByte(13).ToString
+                Case ExCMove3.ToString
                     cmdOrder = Order.Round3
                 Case Else
                     Return My.Resources.JO_MessageOrder
@@ -1439,11 +1439,11 @@ Public Class frmJobOutput
                                     ' specific 9/3, 10/3 and 10/7 cases must stay above the
                                     ' generic kind-3 and kind-7 cases. Those generic cases consume
                                     ' two locus rows.
-                                    Case cmdNo = 9 And cmdKind = 3
+                                    Case cmdNo = ExMove And cmdKind = ExMove_AReg
                                         result = cmdAddEdit.AddEXMoveARegCmd(m_LocusList(jj).Index, m_LocusList(speedIdx).Speed, m_LocusList(jj).Path, False, insertRow)
-                                    Case cmdNo = 10 And cmdKind = 3
+                                    Case cmdNo = ExSMove And cmdKind = ExSMove_AReg
                                         result = cmdAddEdit.AddEXSMoveARegCmd(m_LocusList(jj).Index, m_LocusList(speedIdx).Speed, m_LocusList(jj).Path, False, insertRow)
-                                    Case cmdNo = 10 And cmdKind = 7
+                                    Case cmdNo = ExSMove And cmdKind = ExSMove_PosGet
                                         result = cmdAddEdit.AddEXSMovePosGetCmd(m_LocusList(jj).Index, m_LocusList(speedIdx).Speed, m_LocusList(jj).Path, m_LocusList(jj).Text, False, insertRow)
                                     Case cmdKind = 3
                                         ' 円弧（レジスタ）
@@ -1482,7 +1482,7 @@ Public Class frmJobOutput
                                     ' arc-sensor commands follow after the move.
                                     Dim labelRow As Integer = insertRow
                                     If Not singleStep Then
-                                        If cmdNo = 12 OrElse cmdNo = 13 Then
+                                        If cmdNo = ExCMove2 OrElse cmdNo = ExCMove3 Then
                                             labelRow -= 2
                                         Else
                                             labelRow -= 1
@@ -1501,7 +1501,7 @@ Public Class frmJobOutput
                                 ' lands between the label and the move.
                                 toolRow = insertRow
                                 If Not singleStep Then
-                                    If cmdNo = 12 OrElse cmdNo = 13 Then
+                                    If cmdNo = ExCMove2 OrElse cmdNo = ExCMove3 Then
                                         toolRow -= 2
                                     Else
                                         toolRow -= 1
@@ -1540,7 +1540,7 @@ Public Class frmJobOutput
                                     ' follow after the move.
                                     Dim lineShiftRow As Integer = insertRow
                                     If Not singleStep Then
-                                        If cmdNo = 12 OrElse cmdNo = 13 Then
+                                        If cmdNo = ExCMove2 OrElse cmdNo = ExCMove3 Then
                                             lineShiftRow -= 2
                                         Else
                                             lineShiftRow -= 1
