@@ -1449,9 +1449,9 @@ SaveExit:
                         g_RobotKinematic(i, 0).sp = .rbtpi(i).isp
 
                         ' X,Y,Z,Rz,Ry,Rx
-                        g_RobotKinematic(i, 0).X = .rbtpi(i).ix / 1000
-                        g_RobotKinematic(i, 0).Y = .rbtpi(i).iy / 1000
-                        g_RobotKinematic(i, 0).z = .rbtpi(i).iz / 1000
+                        g_RobotKinematic(i, 0).X = .rbtpi(i).ix / mc_CapUnit
+                        g_RobotKinematic(i, 0).Y = .rbtpi(i).iy / mc_CapUnit
+                        g_RobotKinematic(i, 0).z = .rbtpi(i).iz / mc_CapUnit
 
                         g_RobotKinematic(i, 0).a = .rbtpi(i).ia
                         g_RobotKinematic(i, 0).b = .rbtpi(i).ib

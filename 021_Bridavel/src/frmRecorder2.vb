@@ -1255,11 +1255,11 @@ ErrHand1:
                     ' are copied as they are.
                     If g_RobotKinematic(i, 0) IsNot Nothing Then
                         g_RobotKinematic(i, 0).sp = .rbtpi(i).isp
-                        ' The division by 1000 undoes the mc_CapUnit scaling that setPosData
+                        ' The division by mc_CapUnit undoes the scaling that setPosData
                         ' applies to X/Y/Z.
-                        g_RobotKinematic(i, 0).X = .rbtpi(i).ix / 1000
-                        g_RobotKinematic(i, 0).Y = .rbtpi(i).iy / 1000
-                        g_RobotKinematic(i, 0).z = .rbtpi(i).iz / 1000
+                        g_RobotKinematic(i, 0).X = .rbtpi(i).ix / mc_CapUnit
+                        g_RobotKinematic(i, 0).Y = .rbtpi(i).iy / mc_CapUnit
+                        g_RobotKinematic(i, 0).z = .rbtpi(i).iz / mc_CapUnit
                         g_RobotKinematic(i, 0).a = .rbtpi(i).ia
                         g_RobotKinematic(i, 0).b = .rbtpi(i).ib
                         g_RobotKinematic(i, 0).c = .rbtpi(i).ic
