@@ -317,9 +317,9 @@ Public Class FrmJobHdEdit
                 ' pass, so a missing UB_SP item means a zero value, not "*".
                 ChkNo0 = FindIndex("UB_SP", ChkNo0 + 1)
                 If ChkNo0 >= 0 Then
-                    ChkNo0 = m_CDataInfo.GetItemPos(ChkNo0, m_DataInfo)
-                    If ChkNo0 >= 0 Then
-                        nowBuf = Param(ChkNo0)
+                    Index = m_CDataInfo.GetItemPos(ChkNo0, m_DataInfo)
+                    If Index >= 0 Then
+                        nowBuf = Param(Index)
                     End If
                 End If
 
