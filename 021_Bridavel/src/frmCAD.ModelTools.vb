@@ -316,9 +316,10 @@ Partial Public Class frmCAD
     Private Sub PurgeFnc(sender As Object, e As EventArgs) Handles PurgeBtn.Click
         Model1.Entities.Regen()
         For Each blk In Model1.Blocks
-            For Each ent In blk.Entities
+            For Each ent In blk.Entities.ToArray()
                 If ent.Visible = False Then
                     ent.Dispose()
+                    blk.Entities.Remove(ent)
                 End If
             Next
         Next

@@ -369,4 +369,22 @@ Public Class CadTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CadToolPurgeRemovesTheHiddenEntities()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            Dim shown As New Line(0, 0, 0, 100, 0, 0), hidden As New Line(0, 0, 0, 0, 100, 0)
+            m.Entities.Add(shown) : m.Entities.Add(hidden)
+            ' one line hidden ("非表示"), then "メモリクリア": only the shown line stays in the model
+            hidden.Selected = True
+            f.hideBtn.PerformClick()
+            f.PurgeBtn.PerformClick()
+            Assert.Equal(shown, Assert.Single(m.Entities))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
