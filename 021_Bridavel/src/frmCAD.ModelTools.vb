@@ -127,10 +127,10 @@ Partial Public Class frmCAD
                 If ent.Selected Then
                     If TypeOf ent Is BlockReference Then
                         Dim br As BlockReference = ent
-                        ' bl2 is cloned before the translation loop, so the entities appended from
-                        ' it keep their pre-move positions.
+                        ' bl2 is a copy of the block's content; it is raised by 10 and appended,
+                        ' so the block holds its content twice, the copy 10 higher.
                         Dim bl2 As Block = CType(Model1.Blocks(br.BlockName).Clone(), Block)
-                        For Each ent2 As Entity In Model1.Blocks(br.BlockName).Entities.Explode(True, False)
+                        For Each ent2 As Entity In bl2.Entities
                             ent2.Translate(0.0, 0.0, 10.0)
                         Next
                         Model1.Blocks(br.BlockName).Entities.AddRange(bl2.Entities)

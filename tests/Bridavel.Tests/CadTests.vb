@@ -387,4 +387,24 @@ Public Class CadTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CadToolRaisesACopyOfTheSelectedBlockReferencesContent()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' block "B" holds a reference to block "P" (a line on z = 0); the model holds a selected reference to "B"
+            m.Blocks.Add(New Block("P")) : m.Blocks("P").Entities.Add(New Line(0, 0, 0, 100, 0, 0))
+            m.Blocks.Add(New Block("B")) : m.Blocks("B").Entities.Add(New BlockReference("P"))
+            Dim ref As New BlockReference("B")
+            m.Entities.Add(ref) : ref.Selected = True
+            GetType(Bridavel.frmCAD).GetMethod("Button4_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+            ' "B" now holds the line twice: on z = 0 and 10 higher
+            Assert.Equal(2, m.Blocks("B").Entities.Count)
+            Assert.Equal(New Double() {0, 10}, {ref.BoxMin.Z, ref.BoxMax.Z})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
