@@ -194,9 +194,9 @@ Partial Public Class frmCAD
 
         For Each bl As Block In Model1.Blocks
             For Each ent As Entity In bl.Entities
-                Dim spl = ent.EntityData.split(",")
+                Dim spl = Convert.ToString(ent.EntityData).split(",")
                 ' EntityData is read as comma-separated fields, and field index 7 is the layer
-                ' number. Entities with fewer than eight fields keep their visibility. Only Mesh
+                ' number. Entities with no EntityData or fewer than eight fields keep their visibility. Only Mesh
                 ' and Brep entities are changed.
                 If spl.Length > 7 Then
                     Dim lay = Integer.Parse(spl(7))

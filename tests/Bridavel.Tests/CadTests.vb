@@ -407,4 +407,25 @@ Public Class CadTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CadToolLayerFilterSkipsEntitiesWithoutData()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            Dim plain = Mesh.CreateBox(10, 10, 10), layered = Mesh.CreateBox(20, 20, 20)
+            m.Entities.Add(plain) : m.Entities.Add(layered)
+            ' "SetEntData" with layer 3 in the eighth field on one box, then "レイヤ" 5: that box is hidden
+            layered.Selected = True
+            f.EntdataTxt.Text = "a,b,c,d,e,f,g,3"
+            f.SetEntdataBtn.PerformClick()
+            f.LayerTextbox.Text = "5"
+            f.Layer_Button.PerformClick()
+            Assert.True(plain.Visible)
+            Assert.False(layered.Visible)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
