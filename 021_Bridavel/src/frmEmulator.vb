@@ -38,6 +38,8 @@ Public Class frmEmulator
 
     Private Const EMULATOR_PROCESSNAME As String = "C4RobotEmulator_2022_MFC"
     Private Const EMULATOR_PROCESSNAME_E As String = "C4RobotEmulator_2022_E_MFC"
+    ''' <summary>How long InitEmulator waits for a started emulator's remote link and mode.</summary>
+    Private Const EmulatorUpTimeoutMs As Integer = 10000
 
     Private EMULATOR_EXE_PATHNAME As String = My.Application.Info.DirectoryPath & "\Emulator\" & EMULATOR_PROCESSNAME & ".exe"
     Private EMULATOR_EXE_PATHNAME_E As String = My.Application.Info.DirectoryPath & "\Emulator\" & EMULATOR_PROCESSNAME_E & ".exe"
@@ -763,8 +765,8 @@ Public Class frmEmulator
             Else
                 hispeed = False
             End If
-            ' StartEmulator does not wait for the process. InitEmulator returns only once the
-            ' remote mode read back is above 1.
+            ' StartEmulator does not wait for the process. InitEmulator returns once the remote
+            ' mode read back is above 1, or when the emulator is not up within its time.
             StartEmulator(i, maskJob, hispeed)
 
             frmView.Instance.ConnectEmulator(i)
@@ -1285,7 +1287,10 @@ Public Class frmEmulator
     Private Function InitEmulator(ByVal rbtno As Integer) As Boolean
 
         ' An emulator still starting is not listening yet: the view's connection timer (TimConn) opens the link meanwhile.
+        ' Both waits keep the program answering; an emulator not up within EmulatorUpTimeoutMs ends them with False.
+        Dim upTime As Stopwatch = Stopwatch.StartNew()
         Do Until g_CommRemote(rbtno).bOpen
+            If upTime.ElapsedMilliseconds > EmulatorUpTimeoutMs Then Return False
             Application.DoEvents()
             Sleep(100)
         Loop
@@ -1298,12 +1303,16 @@ Public Class frmEmulator
             If (st > 1) Then
                 Exit Do
             End If
+            If upTime.ElapsedMilliseconds > EmulatorUpTimeoutMs Then Return False
+            Application.DoEvents()
+            Sleep(100)
         Loop
 
         ' Job and step numbers below 1 are raised to 1.
         Dim no As Integer = Math.Max(g_RegData.EmulatorJobNo(rbtno), 1)
         Dim step_ As Integer = Math.Max(g_RegData.EmulatorStepNo(rbtno), 1)
         g_CommRemote(rbtno).sendJobStepNo(no, step_)
+        Return True
 
     End Function
     ''' <summary>

@@ -102,6 +102,41 @@ Public Class CommTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The emulator's start, once its remote link is open, switches the servo on and waits for a mode above 1: an
+    ''' emulator that keeps reporting "stopped" ends the wait in its time, and the start goes on (after 20 s the
+    ''' stand-in comes up in any case).
+    ''' </summary>
+    <Fact>
+    Public Sub EmulatorThatNeverComesUpEndsTheStartsWait()
+        Init()
+        Dim port As Integer = FreePort()
+        Dim state As New RobotState With {.Log = Sub(s) Return}
+        state.LimitMin(0) = g_RobotAttribute(0, 0).min - 1
+        Dim remote As New RemotePort(state, IPAddress.Parse("127.0.0.2"), port)
+        remote.OnMode = Sub(m) state.ModeCode = 1
+        remote.Start()
+        Dim restore As Action = UseRobot1("127.0.0.2", port, port + 1)
+        Dim comm As CCommRemote = g_CommRemote(0)
+        Dim rescue As New Threading.Timer(Sub(o) state.ModeCode = 3, Nothing, 20000, Timeout.Infinite)
+        Try
+            comm.bDisconnect = False
+            comm.OpenComm()
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.No, "MessageBoxForm")     ' the soft limits: keep the settings
+            comm.StartComm()
+            Dim took As Stopwatch = Stopwatch.StartNew()
+            Dim started As Boolean = CBool(GetType(frmEmulator).GetMethod("InitEmulator", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmEmulator.Instance, {0}))
+            Assert.InRange(took.ElapsedMilliseconds, 0, 15000)
+            Assert.False(started)
+        Finally
+            rescue.Dispose()
+            comm.bDisconnect = True
+            comm.CloseComm()
+            remote.Stop()
+            restore()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MonitorStreamOverUdpFollowsTheControllersPose()
         Init()
