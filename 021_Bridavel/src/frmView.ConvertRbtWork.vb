@@ -532,9 +532,11 @@ Partial Public Class frmView
             End If
         Catch ex As Exception
 
-            ' Errors are only written to the console, and the function returns True whether or not
-            ' reading finished.
-            Console.WriteLine(ex.StackTrace)
+            ' A line that cannot be read (e.g. a field that is not a number) ends the conversion: the
+            ' error is shown and False returned, so no cell is built from part of the file.
+            Model1.Enabled = True
+            frmMsgBox.Instance.Disp(My.Resources.ResourceManager.GetString("FF_View_06") & vbCrLf & filepath & vbCrLf & ex.Message, MsgBoxStyle.Critical, "", False)
+            Return False
         End Try
 
         Return True

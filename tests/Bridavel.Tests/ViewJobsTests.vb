@@ -144,6 +144,30 @@ Public Class ViewJobsTests
     End Sub
 
     <Fact>
+    Public Sub WorkFileWithAMistypedNumberIsRefusedWithAMessage()
+        ' the test work with a letter O for a zero in its first vertex
+        Dim lines() As String = File.ReadAllLines(DataFile("work.txt"))
+        Dim i As Integer = Array.FindIndex(lines, Function(l) l.StartsWith("21,"))
+        lines(i) = "21,9O0" & lines(i).Substring(lines(i).IndexOf(","c, 3))
+        Dim work As String = TempFile(".txt")
+        File.WriteAllLines(work, lines)
+        Dim tch As String = TempFile(".TCH")
+        Dim told As Boolean = False
+        Dim tm As Timer = Answer(Of Bridavel.frmMsgBox)(Sub(b)
+                                                             told = True
+                                                             b.BtnOK.PerformClick()
+                                                         End Sub)
+        Try
+            Assert.False(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), work, tch))
+            Assert.True(told)
+            Assert.False(File.Exists(tch))
+        Finally
+            tm.Dispose()
+            Bridavel.frmView.Instance.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ToolMenuChangesTheRobotsTool()
         ' a second torch on the sixth axis: tool 2 (field 20)
         Dim v As Bridavel.frmView = OpenCell("###RobotInfo###", Part("0,Torch2,7,4,31,808080,1.0,0,1,0,0,0,1,1100,1100,0,1,0,0,0,1", 900, 1090, -10, 1100, 1110, 10))
