@@ -383,7 +383,7 @@ Public Class WeldCondGenSettingData
     ''' </summary>
     Public Sub Save()
         ' Any exception, such as a denied folder or a serialization error, is caught and
-        ' ignored, and callers get no signal that nothing was written.
+        ' shown, so the user knows that nothing was written.
         Try
             ' Only public read/write properties are written. The XmlIgnore lists, widths and
             ' file name are left out.
@@ -396,7 +396,7 @@ Public Class WeldCondGenSettingData
                 Serializer.Serialize(SW, WeldCondGenSettingData.Instance)
             End Using
         Catch ex As Exception
-
+            MessageBox.Show(My.Resources.ResourceManager.GetString("MessageFailedSave"), My.Resources.ResourceManager.GetString("MessageError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

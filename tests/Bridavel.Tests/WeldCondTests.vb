@@ -154,6 +154,36 @@ Public Class WeldCondTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Equipment registration, OK and No (kept without a file of its own), while the generator's settings file
+    ''' cannot be written (a folder stands in its place): the user is told that the settings were not saved.
+    ''' </summary>
+    <Fact>
+    Public Sub RegistrationWhoseSettingsCannotBeSavedSaysSo()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Dim setting As String = WeldCondGenSettingData.Instance.SettingFileFullPath
+        IO.Directory.CreateDirectory(setting)
+        Dim told As String = Nothing, box As Timer = Nothing
+        Answer(Of frmFacilitiesRegistration)(Sub(r)
+                                                 Answer(Of Form)(Sub(q)
+                                                                     q.DialogResult = DialogResult.No
+                                                                     box = Answer(Of Form)(Sub(m)
+                                                                                         told = m.Text
+                                                                                         m.DialogResult = DialogResult.OK
+                                                                                     End Sub, "MessageBoxForm")
+                                                                 End Sub, "MessageBoxForm")
+                                                 r.ButtonOK.PerformClick()
+                                             End Sub)
+        Try
+            f.ButtonResister.PerformClick()
+            Assert.Equal(Bridavel.My.Resources.ResourceManager.GetString("MessageError"), told)
+        Finally
+            box?.Dispose()
+            f.Close()
+            IO.Directory.Delete(setting)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub EditWithTheLayerColumnHiddenGreysTheLockedToolShiftColumn()
         Dim s As WeldCondGenSettingData = WeldCondGenSettingData.Instance
