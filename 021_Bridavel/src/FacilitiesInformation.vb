@@ -408,6 +408,32 @@ Public Class FacilitiesInformationSettingData
     End Sub
 
     ''' <summary>
+    ''' Copies every setting of source into this object, the power supply tables as lists of its own.
+    ''' </summary>
+    Public Sub CopyFrom(source As FacilitiesInformationSettingData)
+        Me.FacilitiesName = source.FacilitiesName
+        Me.WeldingRobot = source.WeldingRobot
+        Me.PowerSupply = source.PowerSupply
+        Me.WireMaterial = source.WireMaterial
+        Me.WireDiameter = source.WireDiameter
+
+        Me.WeldingMethod1 = source.WeldingMethod1
+        Me.WireExtension1 = source.WireExtension1
+        Me.WeldingMethod2 = source.WeldingMethod2
+        Me.WireExtension2 = source.WireExtension2
+        Me.WeldingMethod3 = source.WeldingMethod3
+        Me.WireExtension3 = source.WireExtension3
+        Me.WeldingMethod4 = source.WeldingMethod4
+        Me.WireExtension4 = source.WireExtension4
+
+        Me.ListPowerSupplySettings = source.ListPowerSupplySettings.Select(Function(ps) New PowerSupply With {
+            .Current = New List(Of String)(ps.Current),
+            .Output = New List(Of String)(ps.Output),
+            .Feed = New List(Of String)(ps.Feed)
+        }).ToList()
+    End Sub
+
+    ''' <summary>
     ''' Source numbers are 1-based. Anything outside 1-4 throws IndexOutOfRangeException instead of
     ''' returning a default.
     ''' </summary>

@@ -306,6 +306,10 @@ Public Class frmFacilitiesRegistration
     ''' </summary>
     ''' <param name="path">読込先</param>
     Private Sub LoadFacilitiesResistrationData(ByVal path As String)
+        ' The file is read into the shared settings only to fill the form: they are put back at the
+        ' end, since they change only through OK.
+        Dim saved As New FacilitiesInformationSettingData()
+        saved.CopyFrom(FacilitiesInformationSettingData.Instance)
         ' If Load fails, the form is left exactly as it was.
         If FacilitiesInformationSettingData.Instance.Load(path) Then
             Try
@@ -355,6 +359,7 @@ Public Class frmFacilitiesRegistration
             '読込み失敗
             MessageBox.Show(My.Resources.ResourceManager.GetString("MessageLoadBinaryError"), My.Resources.ResourceManager.GetString("MessageError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
+        FacilitiesInformationSettingData.Instance.CopyFrom(saved)
 
     End Sub
 

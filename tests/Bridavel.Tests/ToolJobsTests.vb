@@ -19,7 +19,7 @@ Public Class ToolJobsTests
     Private Const HEADER As String = "Job,1,[JOB1],World,1,Tool,1,Area,0,Step,5,2024-01-01,12:00,Axis,M---------,System,W,G-STD"
 
     ''' <summary>Types path into the open/save dialog's file name box and presses its button (Open or Save).</summary>
-    Private Shared Function AnswerFileDialog(path As String, button As String) As Timer
+    Friend Shared Function AnswerFileDialog(path As String, button As String) As Timer
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Controls.OfType(Of Button).Any(Function(b) b.Text = button))

@@ -60,4 +60,29 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The registered equipment, the registration opened: a facilities file opened in it shows in the form, and
+    ''' Cancel leaves the registered equipment as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub FacilitiesFileOpenedAndCancelledLeavesTheRegisteredEquipment()
+        RegisterEquipment()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "bcomm_facilities_" & Guid.NewGuid().ToString("N") & ".csv")
+        IO.File.WriteAllLines(file, {"Data type,value,comment", "FacilitiesName,Cell 2,name", "PowerSupply1Current1,120,current"})
+        Dim f As New frmFacilitiesRegistration()
+        f.Show()
+        Application.DoEvents()
+        Try
+            ToolJobsTests.AnswerFileDialog(file, "Open")
+            f.ButtonOpen.PerformClick()
+            Assert.Equal("Cell 2", f.TextBoxFacilitiesName.Text)
+            f.ButtonCancel.PerformClick()
+            Assert.Equal("Cell 1", FacilitiesInformationSettingData.Instance.FacilitiesName)
+            Assert.Equal("100", FacilitiesInformationSettingData.Instance.ListPowerSupplySettings(0).Current(0))
+        Finally
+            f.Close()
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
