@@ -446,7 +446,7 @@ Partial Public Class frmWeldCondGen
                 temFontSize = 24
         End Select
 
-        PanelFront.Controls.Clear()
+        ClearLaminateControls()
 
         'PanelFrontとPictureBoxFrontの設定を行う
         Dim Ox As Integer = mc_Origin
@@ -585,7 +585,7 @@ Partial Public Class frmWeldCondGen
                 temFontSize = 22
         End Select
 
-        PanelFront.Controls.Clear()
+        ClearLaminateControls()
 
         'PanelFrontとPictureBoxFrontの設定を行う
         Dim Ox As Integer = 60
@@ -705,9 +705,23 @@ Partial Public Class frmWeldCondGen
 
     End Sub
 
+    ''' <summary>
+    ''' Removes the map's pass buttons and drawing and releases them, together with the fonts and the
+    ''' bitmap that each paint makes for them.
+    ''' </summary>
+    Private Sub ClearLaminateControls()
+        For Each c As Control In PanelFront.Controls.Cast(Of Control)().ToArray()
+            Dim img As Image = If(TypeOf c Is PictureBox, DirectCast(c, PictureBox).Image, Nothing)
+            Dim fnt As Font = If(TypeOf c Is PictureBox, Nothing, c.Font)
+            c.Dispose()
+            img?.Dispose()
+            fnt?.Dispose()
+        Next
+    End Sub
+
     Private Sub ClearLaminateMethod()
         'Initialize LaminateMethod controls
-        PanelFront.Controls.Clear()
+        ClearLaminateControls()
 
         ' Two pixels less than PanelBack, the same margin the horizontal fit uses.
         PanelFront.Size = New Size(PanelBack.Size.Width - 2, PanelBack.Size.Height - 2)

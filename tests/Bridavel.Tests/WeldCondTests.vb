@@ -53,6 +53,26 @@ Public Class WeldCondTests
     End Sub
 
     <Fact>
+    Public Sub ZoomingTheMapReleasesTheButtonsAndDrawingItReplaces()
+        Dim f As frmWeldCondGen = OpenGenerator()
+        Try
+            f.ComboBoxWeldingPotision.SelectedIndex = 1           ' horizontal
+            f.NumericUpDownLegLength1.Value = 10
+            f.NumericUpDownLegLength2.Value = 10
+            f.TextBoxCommandCurrentValue.Text = "250"
+            f.ButtonConditionGeneration.PerformClick()
+            Dim before() As Control = f.PanelFront.Controls.Cast(Of Control)().ToArray()
+            Dim drawing As Drawing.Image = before.OfType(Of PictureBox)().Single().Image
+            f.ButtonPlus.PerformClick()
+            Assert.All(before, Sub(c) Assert.True(c.IsDisposed))
+            Assert.Throws(Of ArgumentException)(Function() drawing.Width)
+            Assert.Equal(before.Length, f.PanelFront.Controls.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DownwardFilletIsOnePassPerLayerAndLongerLegsSplitIntoLayers()
         Dim f As frmWeldCondGen = OpenGenerator()
         Try
