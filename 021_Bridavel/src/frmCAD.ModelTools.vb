@@ -452,6 +452,7 @@ Partial Public Class frmCAD
                         ' The solid is appended to the same block. The backward loop started from
                         ' the old count, so new solids are not converted again.
                         bl.Entities.Add(sol)
+                        br = bri
                     End If
                 End If
             Next

@@ -428,4 +428,26 @@ Public Class CadTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CadToolToSolidReplacesTheSelectedBrep()
+        Dim f As Bridavel.frmCAD = Bridavel.frmCAD.Instance
+        f.Show()
+        Try
+            Dim m As devDept.Eyeshot.Control.Design = f.Model1
+            ' a rectangle "Z押し出し" into a solid (Brep), then "ToSolid" on it alone: a closed mesh takes its place
+            For Each l In {New Line(0, 0, 0, 100, 0, 0), New Line(100, 0, 0, 100, 60, 0), New Line(100, 60, 0, 0, 60, 0), New Line(0, 60, 0, 0, 0, 0)}
+                m.Entities.Add(l) : l.Selected = True
+            Next
+            f.Z_value.Text = "40"
+            f.Make3D.PerformClick()
+            m.Entities.ClearSelection()
+            Assert.Single(m.Entities.OfType(Of Brep)()).Selected = True
+            f.AddBtn.PerformClick()
+            Assert.Empty(m.Entities.OfType(Of Brep)())
+            Assert.Equal(100 * 60 * 40, Bridavel.CadTools.Volume(Assert.Single(m.Entities.OfType(Of Mesh)())), 6)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
