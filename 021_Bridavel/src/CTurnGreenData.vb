@@ -235,7 +235,7 @@ Class CTurnGreenData
         Dim nowSpherePos As Integer() = New Integer(14) {}
         Dim endSpherePos As Integer() = New Integer(14) {}
         Dim turnGreenNo As Integer = 1
-        Dim beforeRSJV As Integer = -1
+        Dim beforeRSJV As String = ""
 
         Dim makeDgLine As String
         Dim befWeldLineData As String = ""

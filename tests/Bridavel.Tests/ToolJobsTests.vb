@@ -459,4 +459,24 @@ Public Class ToolJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RecorderLogImportTakesARunWhoseJobColumnIsAName()
+        StartProgram(False)
+        ' A recorder log: status 1 on rows 2-3 (column 6), the job column a job's name.
+        Dim Csv As String = Path.GetTempFileName()
+        Dim Row As String = "2024/01/01 12:00:00,0,JOB-A,1,0,1,{0}" & String.Concat(Enumerable.Repeat(",0", 63))
+        File.WriteAllLines(Csv, {String.Format(Row, 0), String.Format(Row, 1), String.Format(Row, 1), String.Format(Row, 0)})
+        Dim Shown As String = Nothing
+        Dim tm As Timer = Answer(Of frmMsgBox)(Sub(m)
+                                                  Shown = m.lblMsg.Text
+                                                  m.Close()
+                                              End Sub)
+        Dim Disp As New CTurnGreenData.TurnGreenDispLine With {.FilePath = Csv, .StartLineNo = 1, .EndLineNo = 5}
+        Dim PartsId As String = ""
+        Call New CTurnGreenData().Import(Disp, 0, 0, PartsId, "1", False)
+        tm.Dispose()
+        File.Delete(Csv)
+        Assert.Null(Shown)
+    End Sub
+
 End Class
