@@ -496,6 +496,26 @@ namespace Parts.Tests
             });
             Assert.Equal(new[] { "MSPINDLE" }, ticked);
         }
+
+        [Fact]
+        public void LearningWizard_StartPageHeaderNamesTheStep1PagesOfItsSource()
+        {
+            var names = PluginsBUi.Run(() =>
+            {
+                var seq = new LearningSeq();
+                seq.ClearConfig();
+                seq.SearchConfig.SrcDataType = SrcDataType.KomMics;
+                using (var page = new StartPage())
+                using (var header = new PageHeader())
+                {
+                    page.OnNavigating(seq);
+                    header.Init(false);
+                    header.Draw(page);
+                    return page.SubStepNames;
+                }
+            });
+            Assert.Equal(new[] { 2, 4, 5, 6, 19, 15, 24, 8, 9 }.Select(n => AiPlugin.ResStr.Get("LearningPageBase", n)), names);
+        }
         #endregion
     }
 }

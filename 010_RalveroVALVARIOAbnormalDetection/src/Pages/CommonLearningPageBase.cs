@@ -146,6 +146,7 @@ namespace Ralvero.VALVARIO.AbnormalDetectionAiPlugin.Pages
             return pageType.Switch()
                 .Case(typeof(MultiAutoPage), () => ResStr(22))
                 .Case(typeof(FilterForMultiAutoPage), () => ResStr(23))
+                .Case(typeof(StartPage), () => ResStr(2))
                 .Case(typeof(McAndDatePage), () => ResStr(4))
                 .Case(typeof(ProcessPage), () => ResStr(5))
                 .Case(typeof(CsvDirPage), () => ResStr(1))
