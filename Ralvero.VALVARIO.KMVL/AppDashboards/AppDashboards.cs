@@ -22,6 +22,7 @@ namespace Ralvero.VALVARIO.KMVL.AppDashboards
 		ProcessStartHistory,
 		ProcessPauseHistory,
 		ChangeOpStateHistory,
+		OperationForecast,
 	}
 
 	public static class DashboardAppTypeMixIn

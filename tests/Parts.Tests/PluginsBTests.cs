@@ -814,6 +814,36 @@ namespace Parts.Tests
             Assert.Equal(works.OrderBy(x => x.Substring(0, 11)), works);
         }
 
+        /// <summary>A dashboard plug-in that keeps the apps added to it.</summary>
+        public class DashboardPlugin : Ralvero.VALVARIO.ViewerPluginBase.ViewerPluginBase
+        {
+            public List<DashboardAppType> Added { get; } = new List<DashboardAppType>();
+            public override string Name => "Dashboard";
+            public void AddDashboardApp(DashboardAppType type) => Added.Add(type);
+        }
+
+        [Fact]
+        public void OperationForecast_AddsItselfToTheDashboard()
+        {
+            var dashboard = new DashboardPlugin();
+            Kmv.PluginMng.Plugins.Add(dashboard);
+            try
+            {
+                PluginsBUi.Run(() =>
+                {
+                    PluginsBViewer.RunMenuItem(Ralvero.VALVARIO.OperationForecastPlugin.ViewerPlugin.OperationForecastMenuId);
+                    var form = PluginsBViewer.Window<Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast.OperationForecastForm>();
+                    PluginsBUi.All<Button>(PluginsBUi.Find<Ralvero.VALVARIO.KMLib.AppDashBoards.EditDashboardCtrl>(form, "editDashboardCtrl")).Single().PerformClick();
+                    form.Close();
+                });
+            }
+            finally
+            {
+                Kmv.PluginMng.Plugins.Remove(dashboard);
+            }
+            Assert.Equal("OperationForecast", dashboard.Added.Single().ToString());
+        }
+
         [Fact]
         public void PauseHistogram_SpreadsThePausesOverSturgesBinsOfWholeMinutes()
         {

@@ -378,7 +378,7 @@ namespace Ralvero.VALVARIO.OperationForecastPlugin.OperationForecast
 		/// <param name="e"></param>
 		private void editDashboardCtrl_EditDashboard(object sender, EventArgs e)
 		{
-			Program.Viewer.AddDashboardApp(DashboardAppType.Mc360Detail);
+			Program.Viewer.AddDashboardApp(DashboardAppType.OperationForecast);
 		}
 	}
 }
