@@ -274,6 +274,29 @@ namespace Parts.Tests
             }
         }
 
+        [Fact]
+        public void APinEditorWhoseSessionTheServerEndedSaysSo()
+        {
+            var mc = Program.DbManager.GetMcList(true).Single(x => x.McId == "MC001");
+            server.Host.Service.Logout(Program.Service.LoginKey);
+            var told = new List<string>();
+            // Mono hands every window thread's awaits to the thread that first made such a context: this test's thread takes them meanwhile.
+            var poster = typeof(WindowsFormsSynchronizationContext).GetField("invoke_control", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Static);
+            var before = poster?.GetValue(null);
+            // As the machine information's "edit the pin" opens it.
+            PluginsBUi.Run(() =>
+                {
+                    var control = new Control();
+                    control.CreateControl();
+                    poster?.SetValue(null, control);
+                    try { new McPositionEditSeq(mc, 10).Show(null); }
+                    finally { poster?.SetValue(null, before); }
+                },
+                PluginsBUi.OnMsgBox(Ralvero.Common.UI.MsgBoxButtons.OK, told),
+                PluginsBUi.On<McPositionEditForm>(f => PluginsBUi.Find<Button>(f, "btnCancel").PerformClick()));
+            Assert.Single(told);
+        }
+
         /// <summary>Handles the window messages until the condition holds (at most 20 s).</summary>
         static void WaitFor(Func<bool> done)
         {

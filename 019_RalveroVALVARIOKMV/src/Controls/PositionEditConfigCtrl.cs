@@ -4,6 +4,7 @@ using Ralvero.Common.UI;
 using Ralvero.VALVARIO.KMLib.Controls;
 using System;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 
 namespace Ralvero.VALVARIO.KMV.Controls
@@ -107,6 +108,9 @@ namespace Ralvero.VALVARIO.KMV.Controls
             // because Marker is the first marker on the map and Reset moves it.
             map.Init().ContinueWith(async (_ch) =>
             {
+                // A failed map initialization ends the setup here; its error is shown below.
+                await _ch;
+
                 // The continuation may run off the UI thread, so map and marker work is marshalled
                 // back onto the control's thread.
                 await this.InvokeAndCast(async () =>
@@ -132,7 +136,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
                     // floor plans are added, so the unpositioned pin is never shown.
                     map.Visible = true;
                 });
-            });
+            }).Unwrap().ContinueWith(t => this.InvokeAndCast(() => Skin.ExceptionMsg(t.Wait)), TaskContinuationOptions.OnlyOnFaulted);
 
             Draw();
         }
