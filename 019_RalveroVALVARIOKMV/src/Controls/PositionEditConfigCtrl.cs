@@ -45,8 +45,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
         }
 
         /// <summary>
-        /// Null until InitLazily has added the marker; handlers that use it rely on their buttons
-        /// being disabled until a target exists.
+        /// Null until InitLazily has added the marker; Reset leaves the pin alone until then, and the
+        /// other handlers that use it rely on their buttons being disabled until it and a target exist.
         /// </summary>
         private MapMarker Marker => map.Markers.FirstOrDefault();
 
@@ -75,7 +75,7 @@ namespace Ralvero.VALVARIO.KMV.Controls
         {
             Seq.Reset();
 
-            Marker.Move(Seq.LatLng.Lat, Seq.LatLng.Lng);
+            Marker?.Move(Seq.LatLng.Lat, Seq.LatLng.Lng);
 
             if (zoomReset)
             {
@@ -147,8 +147,8 @@ namespace Ralvero.VALVARIO.KMV.Controls
             lblName.Text = Seq.TargetName;
 
             btnDelete.Enabled = Seq.HasTarget;
-            btnUpdate.Enabled = Seq.HasTarget;
-            btnMoveMapCenter.Enabled = Seq.HasTarget;
+            btnUpdate.Enabled = Seq.HasTarget && Marker != null;
+            btnMoveMapCenter.Enabled = Seq.HasTarget && Marker != null;
             btnPanToPin.Enabled = Seq.HasTarget;
             btnResetPinPosition.Enabled = Seq.HasTarget;
         }
