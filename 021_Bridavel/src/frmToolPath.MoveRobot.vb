@@ -40,9 +40,10 @@ Partial Public Class frmToolPath
         frmView.Instance.GetEdgePointRobotFrame(TrackBar1.Value, En_ToolBottom, "torch_bottom")
         'Tip Next座標を取得
         If TrackBar1.Value = TrackBar1.Maximum Then
-            ' The last slider position has no next point, so the previous point sets the path
-            ' direction.
+            ' The last slider position has no next point, so the previous point, mirrored through
+            ' the tip, sets the path direction.
             frmView.Instance.GetEdgePointRobotFrame(TrackBar1.Value - 1, En_ToolTipNext, "tip")
+            En_ToolTipNext = En_ToolPath + (En_ToolPath - En_ToolTipNext)
         Else
             frmView.Instance.GetEdgePointRobotFrame(TrackBar1.Value + 1, En_ToolTipNext, "tip")
         End If

@@ -368,6 +368,54 @@ Public Class ViewTests
         End Try
     End Sub
 
+    ''' <summary>The test cell with the web's part copied as a wall at the corners Wall (the work file's X, Z, Y order) and the seams as weld lines, opened in the view.</summary>
+    Private Shared Function SeamCell(Wall As String, ParamArray Seams() As Line) As Bridavel.frmView
+        Dim work As List(Of String) = File.ReadAllLines(DataFile("work.txt")).ToList()
+        If Wall <> "" Then work.AddRange({work(3).Replace(",Web,", ",Wall,"), "21," & Wall, work(5)})
+        Dim workFile As String = Path.Combine(Path.GetTempPath(), "bwork_" & Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllLines(workFile, work)
+        Dim tch As String = Path.Combine(Path.GetTempPath(), "bview_" & Guid.NewGuid().ToString("N") & ".TCH")
+        Assert.True(Bridavel.frmRbtWorkCnv.Instance.ConvertFiles(DataFile("robot.txt"), workFile, tch))
+        Bridavel.frmView.Instance.Close()
+        Dim mk As Bridavel.frmMake = Bridavel.frmMake.Instance
+        Assert.True(mk.ShowParts(tch))
+        For Each seam As Line In Seams
+            seam.EntityData = Bridavel.mdModelCommon.iniEntitydata(Bridavel.enKind.weldLine)
+            mk.Model1.Blocks("1_0_0_0_0").Entities.Add(seam)
+        Next
+        Return SaveAndView(mk, tch)
+    End Function
+
+    ''' <summary>E held, a double-click on the middle of the view looking at the web's foot from its side (the seam at X 1300, Z 500).</summary>
+    Private Shared Sub PickSeam(v As Bridavel.frmView)
+        Dim vp As devDept.Eyeshot.Control.Viewport = v.Model1.ActiveViewport
+        vp.Camera.Target = New Point3D(1300, 0, 500)
+        vp.Camera.Location = New Point3D(700, -300, 1100)
+        Raise(v.Model1, "OnKeyDown", New KeyEventArgs(Keys.E))
+        Raise(v.Model1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, vp.Location.X + vp.Size.Width \ 2, vp.Location.Y + vp.Size.Height \ 2, 0))
+    End Sub
+
+    <Fact>
+    Public Sub WeaveCheckBesideAWallFindsItOnTheSameSideUpToTheLastPoint()
+        ' a wall 1 mm off the torch's web-side corner along the whole seam: half of a 6 mm weave
+        ' toward it touches it, away from it nothing
+        Dim v As Bridavel.frmView = SeamCell("1297.5,515,-250,1299,515,-250,1297.5,515,250,1299,515,250,1297.5,540,-250,1299,540,-250,1297.5,540,250,1299,540,250",
+                                             New Line(New Point3D(1300, -200, 500), New Point3D(1300, 200, 500)))
+        Try
+            ' Tools > Tool Path > Pre-Collision Check, the seam picked, weave width 6, Collision Check
+            v.ToolStripMenuItem_preColCheck.PerformClick()
+            Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+            PickSeam(v)
+            tp.numWeaveWidth.Value = 6
+            tp._btn_Collision.PerformClick()
+            Assert.Equal(401, tp.m_ColResult(1).InterferencePos.Count)
+            Assert.All(tp.m_ColResult(1).InterferencePos, Sub(p) Assert.Equal(Bridavel.frmToolPath.InterferecePosType.Right, p))
+            tp.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CutToolPathTakesThePieceOfACurveNearestTheCursor()
         ' a straight curve of 24 mm on the plate's top, cut into 16 pieces of 1.5 mm; the cursor
