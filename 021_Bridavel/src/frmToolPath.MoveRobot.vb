@@ -445,7 +445,7 @@ Partial Public Class frmToolPath
         If GetLineIndexUnderTrackBar(TrackBar1.Value, index, IndexSubj) Then
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
         End If
-        m_AngleList(index).TorchKatamuki = _Numeric_PosiJokashin.Value
+        m_AngleList(index).PosiJokashin = _Numeric_PosiJokashin.Value
         ToolPathMovePositioner("Wide")
         ToolPathMoveRobot()
     End Sub

@@ -417,6 +417,25 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub PositionerUpDownAngleOfAnEdgeIsKeptAsThatAngle()
+        Dim v As Bridavel.frmView = SeamCell("", New Line(New Point3D(1300, -200, 500), New Point3D(1300, 200, 500)))
+        Try
+            ' Weld Tool Path, the seam picked and its start shown, positioner below, up/down angle 5
+            v.ToolStripMenuItem_weldToolPath.PerformClick()
+            Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+            PickSeam(v)
+            tp._StartP.PerformClick()
+            tp._RadioShita.Checked = True
+            tp._Numeric_PosiJokashin.Value = 5
+            Assert.Equal(5.0, tp.m_AngleList(0).PosiJokashin)
+            Assert.Equal(0.0, tp.m_AngleList(0).TorchKatamuki)
+            tp.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CutToolPathTakesThePieceOfACurveNearestTheCursor()
         ' a straight curve of 24 mm on the plate's top, cut into 16 pieces of 1.5 mm; the cursor
         ' is 0.6 mm past the middle of piece 8 and 0.9 mm before the middle of piece 9
