@@ -378,10 +378,10 @@ Partial Public Class frmToolPath
             ' List items are one ahead of m_AngleList, and m_ColResult is indexed like the list,
             ' so edge index i is item i + 1.
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
+            m_AngleList(index).PosiKatamuki = _Numeric_PosiKatamuki.Value
+            ToolPathMovePositioner("Wide")
+            ToolPathMoveRobot()
         End If
-        m_AngleList(index).PosiKatamuki = _Numeric_PosiKatamuki.Value
-        ToolPathMovePositioner("Wide")
-        ToolPathMoveRobot()
     End Sub
 
     Private Sub _Numeric_Leg1_ValueChanged(sender As Object, e As EventArgs)
@@ -406,10 +406,10 @@ Partial Public Class frmToolPath
         Dim IndexSubj As Integer
         If GetLineIndexUnderTrackBar(TrackBar1.Value, index, IndexSubj) Then
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
+            m_AngleList(index).Leg1 = _Numeric_Leg1.Value
+            ToolPathMovePositioner("Wide")
+            ToolPathMoveRobot()
         End If
-        m_AngleList(index).Leg1 = _Numeric_Leg1.Value
-        ToolPathMovePositioner("Wide")
-        ToolPathMoveRobot()
     End Sub
 
     Private Sub _Numeric_Leg2_ValueChanged(sender As Object, e As EventArgs)
@@ -431,10 +431,10 @@ Partial Public Class frmToolPath
         Dim IndexSubj As Integer
         If GetLineIndexUnderTrackBar(TrackBar1.Value, index, IndexSubj) Then
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
+            m_AngleList(index).Leg2 = _Numeric_Leg2.Value
+            ToolPathMovePositioner("Wide")
+            ToolPathMoveRobot()
         End If
-        m_AngleList(index).Leg2 = _Numeric_Leg2.Value
-        ToolPathMovePositioner("Wide")
-        ToolPathMoveRobot()
     End Sub
 
     Private Sub _Numeric_PosiJokashin_ValueChanged(sender As Object, e As EventArgs)
@@ -444,10 +444,10 @@ Partial Public Class frmToolPath
         Dim IndexSubj As Integer
         If GetLineIndexUnderTrackBar(TrackBar1.Value, index, IndexSubj) Then
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
+            m_AngleList(index).PosiJokashin = _Numeric_PosiJokashin.Value
+            ToolPathMovePositioner("Wide")
+            ToolPathMoveRobot()
         End If
-        m_AngleList(index).PosiJokashin = _Numeric_PosiJokashin.Value
-        ToolPathMovePositioner("Wide")
-        ToolPathMoveRobot()
     End Sub
 
 
