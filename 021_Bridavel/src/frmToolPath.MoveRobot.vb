@@ -486,23 +486,23 @@ Partial Public Class frmToolPath
         Dim IndexSubj As Integer
         If GetLineIndexUnderTrackBar(TrackBar1.Value, index, IndexSubj) Then
             frmView.Instance.EdgeReMake(_ListBox_Edge.Items(index + 1))
-        End If
-        Dim WeaveWidth2 As Double = 0
-        Select Case m_ColResult(index + 1).interference
-            Case InterfereceType.None
-            Case Else
-                If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.None Then
-                Else
-                    WeaveWidth2 = CDbl(numWeaveWidth.Value) / 2
-                    '垂直方向移動量
-                    If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.Left Then
-                        WeaveWidth2 = WeaveWidth2 * -1
+            Dim WeaveWidth2 As Double = 0
+            Select Case m_ColResult(index + 1).interference
+                Case InterfereceType.None
+                Case Else
+                    If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.None Then
+                    Else
+                        WeaveWidth2 = CDbl(numWeaveWidth.Value) / 2
+                        '垂直方向移動量
+                        If m_ColResult(index + 1).InterferencePos(IndexSubj) = InterferecePosType.Left Then
+                            WeaveWidth2 = WeaveWidth2 * -1
+                        End If
                     End If
-                End If
-        End Select
-        m_AngleList(index).TorchZenshinkaku = _Numeric_TorchZenshinkaku.Value
-        ToolPathMovePositioner("Wide")
-        ToolPathMoveRobot(WeaveWidth2)
+            End Select
+            m_AngleList(index).TorchZenshinkaku = _Numeric_TorchZenshinkaku.Value
+            ToolPathMovePositioner("Wide")
+            ToolPathMoveRobot(WeaveWidth2)
+        End If
     End Sub
 
     Private Sub _Numeric_Sft_ValueChanged(sender As Object, e As EventArgs) Handles _Numeric_SftX.ValueChanged, _Numeric_SftZ.ValueChanged, _Numeric_SftY.ValueChanged
