@@ -314,8 +314,9 @@ Partial Public Class frmToolPath
         '''Represent  the interference result(Min value of each index)
         m_ColResult.RemoveAt(Index)
         ' The edge's result was removed at list position Index. The overall result in slot 0 is
-        ' then rebuilt: Incomplete wins and stops the scan, and otherwise the last Contact or
-        ' NotReach found is kept.
+        ' then rebuilt from None: Incomplete wins and stops the scan, and otherwise the last
+        ' Contact or NotReach found is kept.
+        m_ColResult(0).interference = InterfereceType.None
         For i = 1 To m_ColResult.Count - 1
             If m_ColResult(i).interference = InterfereceType.Incomplete Then
                 m_ColResult(0).interference = InterfereceType.Incomplete

@@ -436,6 +436,31 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub RemovingTheUncheckedEdgeLeavesAllWithTheCheckedEdgesResult()
+        ' the seam in two halves, both weld lines
+        Dim v As Bridavel.frmView = SeamCell("", New Line(New Point3D(1300, -200, 500), New Point3D(1300, 0, 500)),
+                                             New Line(New Point3D(1300, 0, 500), New Point3D(1300, 200, 500)))
+        Try
+            ' Weld Tool Path, Search Weld Lines answered OK, the first edge checked, the second removed
+            v.ToolStripMenuItem_weldToolPath.PerformClick()
+            Dim tp As Bridavel.frmToolPath = Bridavel.frmToolPath.Instance
+            Answer(Of Form)(Sub(m) m.DialogResult = DialogResult.OK, "MessageBoxForm")
+            tp._btn_WeldLineSearch.PerformClick()
+            Assert.Equal(3, tp._ListBox_Edge.Items.Count)
+            tp._btn_Collision.PerformClick()
+            Assert.Equal(Bridavel.frmToolPath.InterfereceType.None, tp.m_ColResult(1).interference)
+            tp._ListBox_Edge.ClearSelected()
+            tp._ListBox_Edge.SetSelected(2, True)
+            tp._btn_Remove.PerformClick()
+            Assert.Equal(2, tp._ListBox_Edge.Items.Count)
+            Assert.Equal(Bridavel.frmToolPath.InterfereceType.None, tp.m_ColResult(0).interference)
+            tp.Close()
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CutToolPathTakesThePieceOfACurveNearestTheCursor()
         ' a straight curve of 24 mm on the plate's top, cut into 16 pieces of 1.5 mm; the cursor
         ' is 0.6 mm past the middle of piece 8 and 0.9 mm before the middle of piece 9
