@@ -670,18 +670,18 @@ Partial Public Class frmToolPath
 
         Next i
 
-        ' After a stop on any list entry other than the first, the current edge is marked
-        ' Incomplete and padded with Incomplete up to PointNum. The strip image is discarded.
+        ' After a stop, the current edge is marked Incomplete and padded with Incomplete up to
+        ' PointNum. On any list entry other than the first, the strip image is discarded.
         If m_ForceStop = True Then
             If _ListBox_Edge.SelectedIndex = 0 Then
                 StopPoint = i
             Else
-                m_ColResult(j).interference = InterfereceType.Incomplete
-                For i2 = m_ColResult(j).InterferencePos.Count To m_ColResult(j).PointNum - 1
-                    m_ColResult(j).InterferencePos.Add(InterferecePosType.Incomplete)
-                Next i2
                 Img = New Bitmap(PictureBox1.Width, PictureBox1.Height)
             End If
+            m_ColResult(j).interference = InterfereceType.Incomplete
+            For i2 = m_ColResult(j).InterferencePos.Count To m_ColResult(j).PointNum - 1
+                m_ColResult(j).InterferencePos.Add(InterferecePosType.Incomplete)
+            Next i2
         End If
 
         ' The track bar and counters end at the maximum, and the values shown come from the last
